@@ -1,0 +1,57 @@
+Partial Class frmBericht
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Grid1 As dalneVia.Grid
+    Friend WithEvents GridCol2 As dalneVia.GridCol
+    Friend WithEvents GridRow2 As dalneVia.GridRow
+    Friend WithEvents GridColor2 As dalneVia.GridColor
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents GridCellBorder1 As dalneVia.GridCellBorder
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents ImageListSchalter As System.Windows.Forms.ImageList
+    Friend WithEvents GBMonat As System.Windows.Forms.Panel
+    Friend WithEvents GBTag As System.Windows.Forms.Panel
+    Friend WithEvents GBJahr As System.Windows.Forms.Panel
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MBkopieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MBAuswahlKopieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExportXML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AuswahlLöschen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportCSV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextPARsuchen As System.Windows.Forms.TextBox
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
+    Friend WithEvents btnJBLöschen As System.Windows.Forms.Button
+    Friend WithEvents btnJBumbennen As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ListBoxJahr As System.Windows.Forms.ListBox
+    Friend WithEvents btnJBneu As System.Windows.Forms.Button
+    Friend WithEvents GridJB As dalneVia.Grid
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents Grid3 As dalneVia.Grid
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Grid4 As dalneVia.Grid
+    Friend WithEvents TextEditBoxGrid5 As System.Windows.Forms.TextBox
+    Friend WithEvents Grid5 As dalneVia.Grid
+    Friend WithEvents GridRow3 As dalneVia.GridRow
+    Friend WithEvents GridColor3 As dalneVia.GridColor
+    Friend WithEvents GridCol3 As dalneVia.GridCol
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Grid6 As dalneVia.Grid
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmBericht
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents MonthCalendar1 As System.Windows.Forms.MonthCalendar
+    Friend WithEvents ListBoxTag As System.Windows.Forms.ListBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents GridTB As dalneVia.Grid
+    Friend WithEvents TextEditBoxTB As System.Windows.Forms.TextBox
+    Friend WithEvents GridRow4 As dalneVia.GridRow
+    Friend WithEvents GridColor4 As dalneVia.GridColor
+    Friend WithEvents GridCellBorder2 As dalneVia.GridCellBorder
+    Friend WithEvents GridCol4 As dalneVia.GridCol
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents CheckBox4 As System.Windows.Forms.CheckBox
+    Friend WithEvents DTP_TB As System.Windows.Forms.DateTimePicker
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents rtbInfobox As System.Windows.Forms.RichTextBox
+    Friend WithEvents RB1MB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB2MB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB3MB As System.Windows.Forms.RadioButton
+    Friend WithEvents txtBisMonat As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents txtVonMonat As System.Windows.Forms.TextBox
+    Friend WithEvents RB2TB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB1TB As System.Windows.Forms.RadioButton
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents SplitContainer6 As System.Windows.Forms.SplitContainer
+    Friend WithEvents PanMoBeErstellen As System.Windows.Forms.Panel
+    Friend WithEvents PanMoBeÜberschrift As System.Windows.Forms.Panel
+    Friend WithEvents GridCol6 As dalneVia.GridCol
+    Friend WithEvents GridCol5 As dalneVia.GridCol
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents RBAuswertungJB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB12KAJB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB12JB As System.Windows.Forms.RadioButton
+    Friend WithEvents RB365JB As System.Windows.Forms.RadioButton
+    Friend WithEvents Button34 As System.Windows.Forms.Button
+    Friend WithEvents Button35 As System.Windows.Forms.Button
+    Friend WithEvents panAenderungen As System.Windows.Forms.Panel
+    Friend WithEvents GridAenderungen As dalneVia.Grid
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dtpAenderungen As System.Windows.Forms.DateTimePicker
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox8 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class frmBerichtW
+    Inherits System.Windows.Forms.Form
+
+End Class

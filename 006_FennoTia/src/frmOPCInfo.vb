@@ -1,0 +1,3 @@
+Public Class frmOPCInfo
+
+End Class
