@@ -150,6 +150,7 @@ namespace dalneVia {
             rct.Top = vOffsetY + fixY;
             rct.Right = vOffsetX + clpW;
             rct.Bottom = vOffsetY + clpH;
+            if (Type.GetType("Mono.Runtime") != null) Invalidate(Rectangle.FromLTRB(rct.Left, rct.Top, rct.Right, rct.Bottom)); else // Mono: no user32
             Win32.ScrollWindow(Handle, 0, -diffY, ref rct, ref rct);
 
             // After the shift, the mouse is over a different cell; simulating a move recomputes
@@ -184,6 +185,7 @@ namespace dalneVia {
             rct.Top = vOffsetY;
             rct.Right = vOffsetX + clpW;
             rct.Bottom = vOffsetY + clpH;
+            if (Type.GetType("Mono.Runtime") != null) Invalidate(Rectangle.FromLTRB(rct.Left, rct.Top, rct.Right, rct.Bottom)); else // Mono: no user32
             Win32.ScrollWindow(Handle, -diffX, 0, ref rct, ref rct);
         }
         private void InvalidateBackgroundImage() {

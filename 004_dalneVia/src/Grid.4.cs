@@ -1070,12 +1070,12 @@ namespace dalneVia
 				if (cellKey == null || cellKey == "")
 					throw (new ArgumentException());
 
-				int idx = vCellKeyList.IndexOfKey(cellKey);
+				int idx = Cells.vKeyList.IndexOfKey(cellKey);
 
 				if (idx == -1)
 					throw (new ArgumentException());
 
-				return (vCellKeyList[cellKey] as GridCell);
+				return (Cells.vKeyList[cellKey] as GridCell);
 			}
 		}
 
@@ -1240,14 +1240,14 @@ namespace dalneVia
 				if (srcollTo && !IsCellFullVisible(pt.X, pt.Y))
 					ScrollToFullCell(pt.X, pt.Y);
 
-				if (bl != null)
+				if (FocusCellChanged != null)
 				{
 					FocusCellChangedEventArgs e;
 					// The event carries the new indices and the previous focus cell recorded
 					// above.
 					Point pnt = this.vLastFocusCell;
 					e = new FocusCellChangedEventArgs(vFocusCell.X, vFocusCell.Y, pnt);
-					bl(this, e);
+					FocusCellChanged(this, e);
 				}
 			}
 		}

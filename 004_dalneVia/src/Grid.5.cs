@@ -788,7 +788,7 @@ namespace dalneVia
 						{
 							for (int cr = 0; cr < this.Rows.Count; cr++)
 							{
-								if (this.Rows[cr].AutoHeight == eHeightType.Optimized && this.Rows[cr].Visible)
+								if (this.Rows[cr].AutoHeight == eHeightType.AutoHeight && this.Rows[cr].Visible)
 									this.CalcOptimizeRowHeight(cr, false);
 							}
 							this.FireRowSizeEnd();
@@ -802,7 +802,7 @@ namespace dalneVia
 						{
 							for (int cc = 0; cc < this.Cols.Count; cc++)
 							{
-								if (this.Cols[cc].AutoWidth == eWidthType.Optimized && this.Cols[cc].Visible)
+								if (this.Cols[cc].AutoWidth == eWidthType.AutoWidth && this.Cols[cc].Visible)
 									this.CalcOptimizeColWidth(cc, false, null, null);
 							}
 							this.FireColSizeEnd();
@@ -812,9 +812,9 @@ namespace dalneVia
 				else
 				{
 					// Nur einzelne Zeile/Spalte anpassen?
-					if (this.Cursor == Cursors.SizeNS && (this.FixedRowType & eFixedRowType.Sizeable) == eFixedRowType.Sizeable && this.Rows[t].AutoHeight == eHeightType.Optimized)
+					if (this.Cursor == Cursors.SizeNS && (this.FixedRowType & eFixedRowType.Sizeable) == eFixedRowType.Sizeable && this.Rows[t].AutoHeight == eHeightType.AutoHeight)
 						this.CalcOptimizeRowHeight(t, true);
-					if (this.Cursor == Cursors.SizeWE && (this.FixedColType & eFixedColType.Sizeable) == eFixedColType.Sizeable && this.Cols[l].AutoWidth == eWidthType.Optimized)
+					if (this.Cursor == Cursors.SizeWE && (this.FixedColType & eFixedColType.Sizeable) == eFixedColType.Sizeable && this.Cols[l].AutoWidth == eWidthType.AutoWidth)
 						this.CalcOptimizeColWidth(l, false, null, null);
 				}
 
@@ -973,13 +973,13 @@ namespace dalneVia
 						{
 							eSelectionType tmpSelType = this.vSelectionType;
 							eSelectionMode tmpSelMode = this.vSelectionMode;
-							int lastSelCount = vSelection.Cells.Count;
+							int lastSelCount = Selection.Cells.Count;
 
 							// Umconvertierungen vornehmen
 							if (tmpSelType == eSelectionType.Single && (keysdown & Keys.Shift) == Keys.Shift)
 								keysdown -= Keys.Shift;
 
-							if (tmpSelMode == eSelectionMode.None || tmpSelMode == eSelectionMode.One)
+							if (tmpSelMode == eSelectionMode.Single || tmpSelMode == eSelectionMode.One)
 							{
 								if ((keysdown & Keys.Control) == Keys.Control) keysdown -= Keys.Control;
 								// Ganze Zeile/Spalte?
@@ -1106,20 +1106,20 @@ namespace dalneVia
 				newDir = this.SortUpdate(aC);
 
 				// BeforeColumnSort - Event aufrufen
-				if (bi != null)
+				if (BeforeColumnSort != null)
 				{
 					bs = new BeforeColumnSortEventArgs(mc, newDir);
-					bi(this, bs);
+					BeforeColumnSort(this, bs);
 				}
 				if (bs == null || !bs.Cancel)
 				{
 					aC.DoSort(newDir, null);
 
 					// AfterColumnSort - Event aufrufen
-					if (bj != null)
+					if (AfterColumnSort != null)
 					{
 						AfterColumnSortEventArgs eargs = new AfterColumnSortEventArgs(mc, newDir);
-						bj(this, eargs);
+						AfterColumnSort(this, eargs);
 					}
 				}
 			}

@@ -98,9 +98,9 @@ namespace dalneVia {
 							// mouse over a cell...
 							if(lastcelltmp.X == row & lastcelltmp.Y == col) {
 								// ... but not over another cell
-								if(bp != null) {
+								if(CellMouseHover != null) {
 									CellMouseEventArgs ce = new CellMouseEventArgs(lastcelltmp.X, lastcelltmp.Y);
-									bp(this, ce);
+									CellMouseHover(this, ce);
 								}
 							} else {
 								// ... over another cell: repaint the previous one
@@ -123,14 +123,14 @@ namespace dalneVia {
 								}
 
 								CellMouseEventArgs ce;
-								if(bq != null) {
+								if(CellMouseLeave != null) {
 									ce = new CellMouseEventArgs(lastcelltmp.X, lastcelltmp.Y);
-									bq(this, ce);
+									CellMouseLeave(this, ce);
 								}
 
-								if(bo != null) {
+								if(CellMouseEnter != null) {
 									ce = new CellMouseEventArgs(row, col);
-									bo(this, ce);
+									CellMouseEnter(this, ce);
 								}
 
 								string tmpToolTip = Cells[row, col]._ToolTipText;
@@ -215,7 +215,7 @@ namespace dalneVia {
 									break;
 								case eSelectionType.Row:
 								case eSelectionType.Column:
-									if(vSelectionMode == eSelectionMode.Normal) {
+									if(vSelectionMode == eSelectionMode.Single) {
 										vLastCellByMouse.X = row;
 										vLastCellByMouse.Y = col;
 									}
@@ -410,8 +410,8 @@ namespace dalneVia {
 						// the system double-click time is a plain click, whatever the hit test
 						// says.
 						if(System.Windows.Forms.SystemInformation.DoubleClickTime < duration.TotalMilliseconds) {
-							if(bm != null) {
-								bm(this, e);
+							if(CellClick != null) {
+								CellClick(this, e);
 							}
 						} else {
 							Size tmpsize = new Size(x - vTmpMouseDownPos.X, y - vTmpMouseDownPos.Y);
@@ -425,8 +425,8 @@ namespace dalneVia {
 									if(Math.Abs(tmpsize.Height) <= System.Windows.Forms.SystemInformation.DoubleClickSize.Height) {
 										if(MouseToCell(vTmpMouseDownPos, out oldcol, out oldrow) == true) {
 											if(tmpCol == oldcol & tmpRow == oldrow) {
-												if(bn != null) {
-													bn(this, e);
+												if(CellDoubleClick != null) {
+													CellDoubleClick(this, e);
 													// Only set when a double-click handler exists.
 													// Without one, a quick second release is reported as
 													// a click.
@@ -439,8 +439,8 @@ namespace dalneVia {
 
 								// Click
 								if(fireclick == false) {
-									if(bm != null) {
-										bm(this, e);
+									if(CellClick != null) {
+										CellClick(this, e);
 									}
 								}
 							}

@@ -76,9 +76,9 @@ namespace dalneVia
                     if (e.KeyData == htmp.KeyEditBegin) {
                         bool allowEdit = true;
 
-                        if (br != null) {
+                        if (CellBeforeEdit != null) {
                             CellBeforeEditEventArgs args = new CellBeforeEditEventArgs(col, row);
-                            br(this, args);
+                            CellBeforeEdit(this, args);
                             allowEdit = !args.Cancel;
                         }
 
@@ -99,7 +99,7 @@ namespace dalneVia
                             // puts the original width or height back. For a move, the temporary
                             // drag state is reset to empty and -1.
                             switch (vCurrMouseMode) {
-                                case eMouseMode.ColumnSize:
+                                case eMouseMode.ColumnSizing:
                                     colTyp = vColList[vTmpRowCol];
                                     vCurrMouseMode = eMouseMode.None;
                                     colTyp.Width = vTmpHeightWidth;
@@ -107,15 +107,15 @@ namespace dalneVia
                                     colTyp.Invalidate();
                                     break;
 
-                                case eMouseMode.ColumnMove:
-                                case eMouseMode.RowMove:
+                                case eMouseMode.ColumnMoving:
+                                case eMouseMode.RowMoving:
                                     vCurrMouseMode = eMouseMode.None;
                                     vTmpMoveFrom = vTmpMoveTo = Point.Empty;
                                     vTmpRowCol = vTmpTopLeft = -1;
                                     Invalidate();
                                     break;
 
-                                case eMouseMode.RowSize:
+                                case eMouseMode.RowSizing:
                                     rowTyp = vRowList[vTmpRowCol];
                                     vCurrMouseMode = eMouseMode.None;
                                     rowTyp.Height = vTmpHeightWidth;
@@ -294,7 +294,7 @@ namespace dalneVia
                         cntrl &= ~Keys.Shift;
                     }
 
-                    if (vSelectionMode == eSelectionMode.FreeSelect) {
+                    if ((vSelectionMode == eSelectionMode.Single || vSelectionMode == eSelectionMode.One)) {
                         if ((cntrl & Keys.Control) == Keys.Control) {
                             cntrl &= ~Keys.Control;
                         }
@@ -455,9 +455,9 @@ namespace dalneVia
             bool Cancel = false;
 
             if (oldCol != newCol || oldRow != newRow) {
-                if (aj != null) {
+                if (BeforeSelectionChange != null) {
                     BeforeSelectionChangeEventArgs e = new BeforeSelectionChangeEventArgs(newCol, newRow);
-                    aj(this, e);
+                    BeforeSelectionChange(this, e);
                     Cancel = e.Cancel;
                 }
             }
@@ -465,12 +465,12 @@ namespace dalneVia
         } // FireBeforeSelectionChange
 
         internal void FireAfterSelectionChange(int oldCol, int newCol, int oldRow, int newRow, bool oldSelState) { // FireAfterSelectionChange
-            if (ak != null) {
+            if (AfterSelectionChange != null) {
                 // This also fires when only the selection state of the cell changed, for example
                 // when the same cell is toggled.
                 if (oldCol != newCol || oldRow != newRow || this[newCol, newRow].Selected != oldSelState) {
                     AfterSelectionChangeEventArgs e = new AfterSelectionChangeEventArgs(newCol, newRow);
-                    ak(this, e);
+                    AfterSelectionChange(this, e);
                 }
             }
         } // FireAfterSelectionChange
@@ -478,180 +478,180 @@ namespace dalneVia
         private bool FireSelectionStart(int col, int row) { // FireSelectionStart
             bool Cancel = false;
 
-            if (al != null) {
+            if (SelectionStart != null) {
                 SelectionStartEventArgs e = new SelectionStartEventArgs(col, row);
-                al(this, e);
+                SelectionStart(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireSelectionStart
 
         private void FireSelectionEnd(int col, int row) { // FireSelectionEnd
-            if (am != null) {
+            if (SelectionEnd != null) {
                 SelectionEndEventArgs e = new SelectionEndEventArgs(col, row);
-                am(this, e);
+                SelectionEnd(this, e);
             }
         } // FireSelectionEnd		
 
         private bool FireBeforeColMove(int col) { // FireBeforeColMove
             bool Cancel = false;
 
-            if (aw != null) {
+            if (BeforeColumnMove != null) {
                 BeforeColumnMoveEventArgs e = new BeforeColumnMoveEventArgs(col);
-                aw(this, e);
+                BeforeColumnMove(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeColMove
 
         private void FireAfterColMove(int before, int after) { // FireAfterColMove
-            if (before != after && ax != null) {
-                ax(this, new AfterColumnMoveEventArgs(before, after));
+            if (before != after && AfterColumnMove != null) {
+                AfterColumnMove(this, new AfterColumnMoveEventArgs(before, after));
             }
         } // FireAfterColMove
 
         private bool FireBeforeRowMove(int row) { // FireBeforeRowMove
             bool Cancel = false;
 
-            if (ay != null) {
+            if (BeforeRowMove != null) {
                 BeforeRowMoveEventArgs e = new BeforeRowMoveEventArgs(row);
-                ay(this, e);
+                BeforeRowMove(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeRowMove
 
         private void FireAfterRowMove(int before, int after) { // FireAfterRowMove
-            if (before != after && az != null) {
-                az(this, new AfterRowMoveEventArgs(before, after));
+            if (before != after && AfterRowMove != null) {
+                AfterRowMove(this, new AfterRowMoveEventArgs(before, after));
             }
         } // FireAfterRowMove
 
         private bool FireBeforeColSize(int col) { // FireBeforeColSize
             bool Cancel = false;
 
-            if (ba != null) {
+            if (BeforeColumnSize != null) {
                 BeforeColumnSizeEventArgs e = new BeforeColumnSizeEventArgs(col);
-                ba(this, e);
+                BeforeColumnSize(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeColSize
 
         private void FireAfterColSize(int colIdx, int oldWidth) { // FireAfterColSize
-            if (bd != null) {
-                bd(this, new AfterColumnSizeEventArgs(colIdx, oldWidth));
+            if (AfterColumnSize != null) {
+                AfterColumnSize(this, new AfterColumnSizeEventArgs(colIdx, oldWidth));
             }
         } // FireAfterColSize
 
         private bool FireColSizeStart() { // FireColSizeStart
             bool Cancel = false;
 
-            if (bb != null) {
+            if (ColumnSizeStart != null) {
                 ColumnSizeStartEventArgs e = new ColumnSizeStartEventArgs();
-                bb(this, e);
+                ColumnSizeStart(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireColSizeStart
 
         private void FireColSizeEnd() { // FireColSizeEnd
-            if (bc != null) {
+            if (ColumnSizeEnd != null) {
                 ColumnSizeEndEventArgs e = new ColumnSizeEndEventArgs();
-                bc(this, e);
+                ColumnSizeEnd(this, e);
             }
         } // FireColSizeEnd
 
         private bool FireBeforeRowSize(int row) { // FireBeforeRowSize
             bool Cancel = false;
 
-            if (be != null) {
+            if (BeforeRowSize != null) {
                 BeforeRowSizeEventArgs e = new BeforeRowSizeEventArgs(row);
-                be(this, e);
+                BeforeRowSize(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeRowSize
 
         private void FireAfterRowSize(int rowIdx, int oldHght) { // FireAfterRowSize
-            if (bh != null) {
-                bh(this, new AfterRowSizeEventArgs(rowIdx, oldHght));
+            if (AfterRowSize != null) {
+                AfterRowSize(this, new AfterRowSizeEventArgs(rowIdx, oldHght));
             }
         } // FireAfterRowSize
 
         private bool FireRowSizeStart() { // FireRowSizeStart
             bool Cancel = false;
 
-            if (bf != null) {
+            if (RowSizeStart != null) {
                 RowSizeStartEventArgs e = new RowSizeStartEventArgs();
-                bf(this, e);
+                RowSizeStart(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireRowSizeStart
 
         private void FireRowSizeEnd() { // FireRowSizeEnd
-            if (bg != null) {
+            if (RowSizeEnd != null) {
                 RowSizeEndEventArgs e = new RowSizeEndEventArgs();
-                bg(this, e);
+                RowSizeEnd(this, e);
             }
         } // FireRowSizeEnd
 
         internal bool FireCollapseStart(int col, int row) { // FireCollapseStart
             bool Cancel = false;
 
-            if (au != null) {
+            if (CollapseStart != null) {
                 CollapseStartEventArgs e = new CollapseStartEventArgs(col, row);
-                au(this, e);
+                CollapseStart(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireCollapseStart
 
         internal void FireCollapseEnd(int col, int row) { // FireCollapseEnd
-            if (av != null) {
-                av(this, new CollapseEndEventArgs(col, row));
+            if (CollapseEnd != null) {
+                CollapseEnd(this, new CollapseEndEventArgs(col, row));
             }
         } // FireCollapseEnd
 
         internal bool FireBeforeCollapse(int col, int row) { // FireBeforeCollapse
             bool Cancel = false;
 
-            if (ar != null) {
+            if (BeforeCollapse != null) {
                 BeforeCollapseEventArgs e = new BeforeCollapseEventArgs(col, row);
-                ar(this, e);
+                BeforeCollapse(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeCollapse
 
         internal void FireAfterCollapse(int col, int row) { // FireAfterCollapse
-            if (at != null) {
-                at(this, new AfterCollapseEventArgs(col, row));
+            if (AfterCollapse != null) {
+                AfterCollapse(this, new AfterCollapseEventArgs(col, row));
             }
         } // FireAfterCollapse
 
         internal bool FireExpandStart(int col, int row) { // FireExpandStart
             bool Cancel = false;
 
-            if (ap != null) {
+            if (ExpandStart != null) {
                 ExpandStartEventArgs e = new ExpandStartEventArgs(col, row);
-                ap(this, e);
+                ExpandStart(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireExpandStart
 
         internal void FireExpandEnd(int col, int row) { // FireExpandEnd
-            if (aq != null) {
-                aq(this, new ExpandEndEventArgs(col, row));
+            if (ExpandEnd != null) {
+                ExpandEnd(this, new ExpandEndEventArgs(col, row));
             }
         } // FireExpandEnd
 
         internal bool FireBeforeExpand(int col, int row) { // FireBeforeExpand
             bool Cancel = false;
 
-            if (an != null) {
+            if (BeforeExpand != null) {
                 BeforeExpandEventArgs e = new BeforeExpandEventArgs(col, row);
                 if (row != -1) {
                     // _OpenCounter is incremented only while a handler is attached. vFirstTime is
@@ -665,24 +665,24 @@ namespace dalneVia
                         e.vFirstTime = true;
                     }
                 }
-                an(this, e);
+                BeforeExpand(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
         } // FireBeforeExpand
 
         internal void FireAfterExpand(int col, int row) { // FireAfterExpand
-            if (ao != null) {
-                ao(this, new AfterExpandEventArgs(col, row));
+            if (AfterExpand != null) {
+                AfterExpand(this, new AfterExpandEventArgs(col, row));
             }
         } // FireAfterExpand
 
         internal bool FireBeforeEdit(int col, int row) {
             bool Cancel = false;
 
-            if (br != null) {
+            if (CellBeforeEdit != null) {
                 CellBeforeEditEventArgs e = new CellBeforeEditEventArgs(col, row);
-                br(this, e);
+                CellBeforeEdit(this, e);
                 Cancel = e.Cancel;
             }
             return Cancel;
@@ -692,8 +692,8 @@ namespace dalneVia
         /// oldValue is not forwarded to the event arguments.
         /// </summary>
         internal void FireAfterEdit(int col, int row, object oldValue) {
-            if (bs != null) {
-                bs(this, new CellAfterEditEventArgs(col, row));
+            if (CellAfterEdit != null) {
+                CellAfterEdit(this, new CellAfterEditEventArgs(col, row));
             }
         } // FireAfterEdit
 

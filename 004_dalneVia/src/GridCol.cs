@@ -188,7 +188,7 @@ namespace dalneVia
 			
 			vBackColorCell = vForeColorCell = vBackColorFixed = vForeColorFixed = vBackColorFocus = vForeColorFocus = vBackColorHighlight = vForeColorHighlight = vOutlineColor = vCellFrameColor = Color.Empty;
 			
-			vImageAlignHorz = vImageAlignVert = vStringAlignHorz = vStringAlignVert = eContentAlign.MiddleCenter;
+			vImageAlignHorz = vImageAlignVert = vStringAlignHorz = vStringAlignVert = eContentAlign.None;
 			
 			vStringTrimming = StringTrimming.None;
 			

@@ -1,0 +1,102 @@
+using System;
+using System.Drawing;
+using System.Reflection;
+using System.Windows.Forms;
+using dalneVia;
+using Xunit;
+
+// A Grid on a Form, filled and driven as 001's forms do it (run under Xvfb).
+public class GridTests : IDisposable
+{
+	readonly Form form = new Form { Width = 500, Height = 300 };
+	readonly Grid grid = new Grid { Dock = DockStyle.Fill };
+
+	public GridTests()
+	{
+		form.Controls.Add(grid);
+		grid.AddCols(4);
+		grid.AddRows(40);
+		grid.Rows[0].Fixed = true;
+		for (int r = 1; r < 40; r++)
+		{
+			grid.Cells[0, r].Value = "R" + r;
+			grid.Cells[1, r].Value = (40 - r) * 1.5;
+		}
+		form.Show();
+		Application.DoEvents();
+	}
+
+	public void Dispose() { form.Close(); form.Dispose(); }
+
+	static void Call(Control c, string name, EventArgs e)
+	{
+		c.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic).Invoke(c, new object[] { e });
+	}
+
+	[Fact]
+	public void AddRowsColsValuesAndText()
+	{
+		Assert.Equal(4, grid.Cols.Count);
+		Assert.Equal(40, grid.Rows.Count);
+		grid.Cells[2, 3].Value = 12.5;
+		grid.Cells[2, 3].ForeColorCell = Color.Red;
+		Assert.Equal(12.5, grid.Cells[2, 3].Value);
+		Assert.Equal(12.5.ToString(), grid.Cells[2, 3].Text);
+		Assert.Equal("", grid.Cells[3, 3].Text);
+		Assert.Same(grid.Cols[2], grid.Cells[2, 3].Column);
+		Assert.Equal(3, grid.Cells[2, 3].Row.Row);
+	}
+
+	[Fact]
+	public void ClickOnCellRaisesCellClickWithColumnAndRow()
+	{
+		int col = -1, row = -1;
+		grid.CellClick += (s, e) => { col = e.Column; row = e.Row; };
+		int x = grid.Cols[0].Width + grid.Cols[1].Width / 2;
+		int y = grid.Rows[0].Height + grid.Rows[1].Height + grid.Rows[2].Height / 2;
+		var me = new MouseEventArgs(MouseButtons.Left, 1, x, y, 0);
+		Call(grid, "OnMouseDown", me);
+		System.Threading.Thread.Sleep(SystemInformation.DoubleClickTime + 50);
+		Call(grid, "OnMouseUp", me);
+		Assert.Equal(1, col);
+		Assert.Equal(2, row);
+		Assert.True(grid.Cells[1, 2].Selected);
+	}
+
+	[Fact]
+	public void EditThroughControlEditInfo()
+	{
+		bool after = false;
+		grid.CellAfterEdit += (s, e) => after = true;
+		var box = new TextBox();
+		grid.FocusCell = new Point(1, 4);
+		grid.ControlEditInfo.Control = box;
+		grid.ControlEditInfo.PropertyName = "Text";
+		box.Dock = DockStyle.Fill;
+		grid.BeginEdit();
+		Assert.True(box.Parent.Visible);
+		Assert.Equal(grid.Cells[1, 4].Text, box.Text);
+		box.Text = "neu";
+		grid.EndEdit();
+		Assert.False(box.Parent.Visible);
+		Assert.True(after);
+		Assert.Equal("neu", grid.Cells[1, 4].Text);
+	}
+
+	[Fact]
+	public void SortByColumn()
+	{
+		grid.Cols[1].Sort(eSortDirection.Ascending);
+		Assert.Equal(1.5, grid.Cells[1, 1].Value);
+		Assert.Equal("R39", grid.Cells[0, 1].Text);
+		Assert.Equal(39 * 1.5, grid.Cells[1, 39].Value);
+	}
+
+	[Fact]
+	public void ScrollToRow()
+	{
+		grid.TopRow = grid.Rows[15];
+		Application.DoEvents();
+		Assert.Equal(15, grid.TopRow.Row);
+	}
+}
