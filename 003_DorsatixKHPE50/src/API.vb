@@ -83,7 +83,9 @@ Friend Class API
     ''' <summary>
     ''' A return value above 32 means success.
     ''' </summary>
-    Public Declare Function ShellExecute Lib "Shell32.dll" Alias "ShellExecuteA" (ByVal hWnd As IntPtr, ByVal lOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+    Public Shared Function ShellExecute(ByVal hWnd As IntPtr, ByVal lOperation As String, ByVal lpFile As String, ByVal lpParameters As String, ByVal lpDirectory As String, ByVal nShowCmd As Integer) As Integer
+        Return KHPENative.Gdi.ShellExecute(hWnd, lOperation, lpFile, lpParameters, lpDirectory, nShowCmd)
+    End Function
     Public Declare Function SetParent Lib "user32" (ByVal hWndChild As IntPtr, ByVal hWndNewParent As IntPtr) As Long
     ''' <summary>
     ''' Computes nNumber * nNumerator / nDenominator with a 64-bit intermediate and rounds the
@@ -91,8 +93,12 @@ Friend Class API
     ''' overflows.
     ''' </summary>
     Public Declare Function MulDiv Lib "kernel32" (nNumber As Integer, nNumerator As Integer, nDenominator As Integer) As Integer
-    Public Declare Function ExtEscape Lib "gdi32" (ByVal hDC As IntPtr, ByVal nEscape As Integer, ByVal cbInput As Integer, ByVal lpszInData As String, ByVal cbOutput As Integer, ByVal lpszOutData As String) As Integer
-    Public Declare Function GetDeviceCaps Lib "gdi32.dll" (ByVal hDc As IntPtr, ByVal funct As Integer) As Integer
+    Public Shared Function ExtEscape(ByVal hDC As IntPtr, ByVal nEscape As Integer, ByVal cbInput As Integer, ByVal lpszInData As String, ByVal cbOutput As Integer, ByVal lpszOutData As String) As Integer
+        Return KHPENative.Gdi.ExtEscape(hDC, nEscape, cbInput, lpszInData, cbOutput, lpszOutData)
+    End Function
+    Public Shared Function GetDeviceCaps(ByVal hDc As IntPtr, ByVal funct As Integer) As Integer
+        Return KHPENative.Gdi.GetDeviceCaps(hDc, funct)
+    End Function
     ''' <summary>
     ''' With hInst 0 and LR_LOADFROMFILE, lpsz is a file path.
     ''' </summary>
@@ -100,39 +106,57 @@ Friend Class API
     ''' <summary>
     ''' Stock objects from GetStockObject need no deletion.
     ''' </summary>
-    Public Declare Function DeleteObject Lib "gdi32" (ByVal hObject As IntPtr) As Boolean
+    Public Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
+        Return KHPENative.Gdi.DeleteObject(hObject)
+    End Function
     Public Declare Function CreateCompatibleDC Lib "gdi32" (ByVal hdc As IntPtr) As IntPtr ' HDC
     Public Declare Function CreateCompatibleBitmap Lib "gdi32" (ByVal hdc As IntPtr, ByVal nWidth As Integer, ByVal nHeight As Integer) As IntPtr 'HBITMAP
     ''' <summary>
     ''' The returned handle is the object that was selected before. Select it back before
     ''' deleting the new one, because an object still selected into a DC must not be deleted.
     ''' </summary>
-    Public Declare Function SelectObject Lib "gdi32" (ByVal hdc As IntPtr, ByVal hObject As IntPtr) As IntPtr 'HANDLE
+    Public Shared Function SelectObject(ByVal hdc As IntPtr, ByVal hObject As IntPtr) As IntPtr
+        Return KHPENative.Gdi.SelectObject(hdc, hObject)
+    End Function
     Public Declare Function DeleteDC Lib "gdi32" (ByVal hdc As IntPtr) As Boolean
     ''' <summary>
     ''' Each DC from GetDC goes back through ReleaseDC, while DCs from CreateDC or
     ''' CreateCompatibleDC go to DeleteDC.
     ''' </summary>
-    Public Declare Function GetDC Lib "user32" (ByVal hWnd As IntPtr) As IntPtr ' HDC
+    Public Shared Function GetDC(ByVal hWnd As IntPtr) As IntPtr
+        Return KHPENative.Gdi.GetDC(hWnd)
+    End Function
     ''' <summary>
     ''' Pass 0 for lpOutput and lpInitData to mean null.
     ''' </summary>
     Public Declare Function CreateDC Lib "gdi32" Alias "CreateDCA" (ByVal lpDriverName As String, ByVal lpDeviceName As String, ByVal lpOutput As Integer, ByVal lpInitData As Integer) As IntPtr ' HDC
-    Public Declare Function ReleaseDC Lib "user32" (ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
-    Public Declare Function GetStockObject Lib "gdi32" (ByVal nIndex As Integer) As IntPtr  'HGDIOBJ
+    Public Shared Function ReleaseDC(ByVal hWnd As IntPtr, ByVal hDC As IntPtr) As Integer
+        Return KHPENative.Gdi.ReleaseDC(hWnd, hDC)
+    End Function
+    Public Shared Function GetStockObject(ByVal nIndex As Integer) As IntPtr
+        Return KHPENative.Gdi.GetStockObject(nIndex)
+    End Function
     ''' <summary>
     ''' A negative nHeight asks for character height rather than cell height, for example
     ''' -MulDiv(12, 96, 72) = -16 for 12 pt at 96 dpi. f must fit within LF_FACESIZE including
     ''' its null.
     ''' </summary>
-    Public Declare Function CreateFont Lib "gdi32" Alias "CreateFontA" (ByVal nHeight As Integer, ByVal nWidth As Integer, ByVal E As Integer, ByVal o As Integer, ByVal w As Integer, ByVal I As Integer, ByVal u As Integer, ByVal s As Integer, ByVal c As Integer, ByVal op As Integer, ByVal cp As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal f As String) As IntPtr
-    Public Declare Function SetBkMode Lib "gdi32" (ByVal hDC As IntPtr, ByVal nBkMode As Integer) As Integer
-    Public Declare Function GetTextColor Lib "gdi32" (ByVal hDC As IntPtr) As Integer
+    Public Shared Function CreateFont(ByVal nHeight As Integer, ByVal nWidth As Integer, ByVal E As Integer, ByVal o As Integer, ByVal w As Integer, ByVal I As Integer, ByVal u As Integer, ByVal s As Integer, ByVal c As Integer, ByVal op As Integer, ByVal cp As Integer, ByVal Q As Integer, ByVal PAF As Integer, ByVal f As String) As IntPtr
+        Return KHPENative.Gdi.CreateFont(nHeight, nWidth, E, o, w, I, u, s, c, op, cp, Q, PAF, f)
+    End Function
+    Public Shared Function SetBkMode(ByVal hDC As IntPtr, ByVal nBkMode As Integer) As Integer
+        Return KHPENative.Gdi.SetBkMode(hDC, nBkMode)
+    End Function
+    Public Shared Function GetTextColor(ByVal hDC As IntPtr) As Integer
+        Return KHPENative.Gdi.GetTextColor(hDC)
+    End Function
     ''' <summary>
     ''' Colors are COLORREF values 0x00BBGGRR, not Color.ToArgb values, so pure red is &amp;HFF.
     ''' The Set* state calls return the previous value so it can be restored.
     ''' </summary>
-    Public Declare Function SetTextColor Lib "gdi32" (ByVal hDC As IntPtr, ByVal crColor As Integer) As Integer
+    Public Shared Function SetTextColor(ByVal hDC As IntPtr, ByVal crColor As Integer) As Integer
+        Return KHPENative.Gdi.SetTextColor(hDC, crColor)
+    End Function
     Public Declare Function SetTextAlign Lib "gdi32" (ByVal hDC As IntPtr, ByVal wFlags As Integer) As Integer
     ''' <summary>
     ''' These declarations marshal String as ANSI through the system code page. nCount therefore
@@ -144,18 +168,30 @@ Friend Class API
     ''' lpRect comes back resized to fit the text.
     ''' </summary>
     Public Declare Function DrawText Lib "user32" Alias "DrawTextA" (ByVal hDC As IntPtr, ByVal lpStr As String, ByVal nCount As Integer, ByRef lpRect As RECT, ByVal wFormat As Integer) As Integer
-    Public Declare Function CreatePen Lib "gdi32" (ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As IntPtr ' HPEN
+    Public Shared Function CreatePen(ByVal nPenStyle As Integer, ByVal nWidth As Integer, ByVal crColor As Integer) As IntPtr
+        Return KHPENative.Gdi.CreatePen(nPenStyle, nWidth, crColor)
+    End Function
     ''' <summary>
     ''' lpStyle must be 0 and dwStyleCount 0 unless a user-defined style is requested.
     ''' </summary>
-    Public Declare Function ExtCreatePen Lib "gdi32" (ByVal dwPenStyle As Integer, ByVal dwWidth As Integer, ByRef lplb As LOGBRUSH, ByVal dwStyleCount As Integer, ByVal lpStyle As Integer) As IntPtr 'HPEN
+    Public Shared Function ExtCreatePen(ByVal dwPenStyle As Integer, ByVal dwWidth As Integer, ByRef lplb As LOGBRUSH, ByVal dwStyleCount As Integer, ByVal lpStyle As Integer) As IntPtr
+        Return KHPENative.Gdi.ExtCreatePen(dwPenStyle, dwWidth, lplb.lbColor)
+    End Function
     Public Declare Function LineTo Lib "gdi32" (ByVal hDC As IntPtr, ByVal X As Integer, ByVal Y As Integer) As Integer
     Public Declare Function MoveToEx Lib "gdi32" (ByVal hDC As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As POINTAPI) As Integer
     Public Declare Function MoveToEx Lib "gdi32" (ByVal hDC As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByRef lpPoint As Integer) As Integer
-    Public Declare Function CreateSolidBrush Lib "gdi32" (ByVal crColor As Integer) As IntPtr 'HBRUSH
-    Public Declare Function Ellipse Lib "gdi32" (ByVal hDC As IntPtr, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
-    Public Declare Function FillRect Lib "user32" (ByVal hDC As IntPtr, ByRef lpRect As RECT, ByVal hBrush As IntPtr) As Integer
-    Public Declare Function Rectangle Lib "gdi32" (ByVal hDC As IntPtr, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+    Public Shared Function CreateSolidBrush(ByVal crColor As Integer) As IntPtr
+        Return KHPENative.Gdi.CreateSolidBrush(crColor)
+    End Function
+    Public Shared Function Ellipse(ByVal hDC As IntPtr, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return KHPENative.Gdi.Ellipse(hDC, X1, Y1, X2, Y2)
+    End Function
+    Public Shared Function FillRect(ByVal hDC As IntPtr, ByRef lpRect As RECT, ByVal hBrush As IntPtr) As Integer
+        Return KHPENative.Gdi.FillRect(hDC, lpRect.Left, lpRect.Top, lpRect.Right, lpRect.Bottom, hBrush)
+    End Function
+    Public Shared Function Rectangle(ByVal hDC As IntPtr, ByVal X1 As Integer, ByVal Y1 As Integer, ByVal X2 As Integer, ByVal Y2 As Integer) As Integer
+        Return KHPENative.Gdi.Rectangle(hDC, X1, Y1, X2, Y2)
+    End Function
     Public Declare Function SetStretchBltMode Lib "gdi32" (ByVal hDC As IntPtr, ByVal nStretchMode As Integer) As Integer
     Public Declare Function GetStretchBltMode Lib "gdi32" (ByVal hDC As IntPtr) As Integer
     Public Declare Function StretchBlt Lib "gdi32" (ByVal hDC As IntPtr, ByVal X As Integer, ByVal Y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal hSrcDC As IntPtr, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal nSrcWidth As Integer, ByVal nSrcHeight As Integer, ByVal dwRop As Integer) As Integer
@@ -194,50 +230,104 @@ Friend Class API
     ''' Every khpe5032.dll entry is resolved on its first call, so a missing DLL raises
     ''' DllNotFoundException there rather than at startup.
     ''' </summary>
-    Public Declare Function GetRtfCount Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal hwnd As IntPtr) As Integer
-    Public Declare Function GetRect Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal hwnd As IntPtr, ByVal nStart As Integer, ByVal nEnd As Integer, ByRef w As Integer, ByRef h As Integer) As Integer
-    Public Declare Sub SetPage Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByRef r As RECT)
-    Public Declare Sub SetMargin Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByRef r As RECT)
-    Public Declare Function RtfToEmf Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal hwnd As IntPtr) As Boolean
-    Public Declare Function CreateEnh Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal FileName As String, ByRef r As RECT) As IntPtr
-    Public Declare Function CloseMeta Lib "khpe5032.dll" (ByVal hdc As IntPtr) As Integer
-    Public Declare Function PlayMeta Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal FileName As String, ByRef r As RECT) As IntPtr
-    Public Declare Function SetTheOld Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal fOld As IntPtr, ByVal fNew As IntPtr) As IntPtr
-    Public Declare Function GetFontSize Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal s As Integer) As Integer
-    Public Declare Function GetTextWitdh Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal s As String, ByVal nLen As Integer) As Integer
-    Public Declare Sub GetTextHeight Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByRef s1 As Integer, ByRef s2 As Integer)
-    Public Declare Function CalcRect Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal s As String, ByRef r As KHPE.RECT, ByVal nLen As Integer, ByVal flag As Integer) As Integer
-    Public Declare Sub LineX Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal x1 As Integer, ByVal x2 As Integer, ByVal top As Integer)
-    Public Declare Sub LineY Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal y1 As Integer, ByVal y2 As Integer, ByVal left As Integer)
-    Public Declare Sub LineXY Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
-    Public Declare Function WriteTextOut Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal Text As String, ByVal nLen As Integer, ByVal uFlag As Integer) As Integer
-    Public Declare Function WriteTextOutRect Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal Text As String, ByRef r As RECT, ByVal nLen As Integer, ByVal uFlag As Integer) As Integer
-    Public Declare Function PaintPicture Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal hbm As IntPtr, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer) As Integer
+    Public Shared Function GetRtfCount(ByVal hdc As IntPtr, ByVal hwnd As IntPtr) As Integer
+        Return KHPENative.Gdi.GetRtfCount(hdc, hwnd)
+    End Function
+    Public Shared Function GetRect(ByVal hdc As IntPtr, ByVal hwnd As IntPtr, ByVal nStart As Integer, ByVal nEnd As Integer, ByRef w As Integer, ByRef h As Integer) As Integer
+        Return KHPENative.Gdi.GetRect(hdc, hwnd, nStart, nEnd, w, h)
+    End Function
+    Public Shared Sub SetPage(ByVal hdc As IntPtr, ByRef r As RECT)
+        KHPENative.Gdi.SetPage(hdc, r.Left, r.Top, r.Right, r.Bottom)
+    End Sub
+    Public Shared Sub SetMargin(ByVal hdc As IntPtr, ByRef r As RECT)
+        KHPENative.Gdi.SetMargin(hdc, r.Left, r.Top, r.Right, r.Bottom)
+    End Sub
+    Public Shared Function RtfToEmf(ByVal hdc As IntPtr, ByVal hwnd As IntPtr) As Boolean
+        Return KHPENative.Gdi.RtfToEmf(hdc, hwnd)
+    End Function
+    Public Shared Function CreateEnh(ByVal hdc As IntPtr, ByVal FileName As String, ByRef r As RECT) As IntPtr
+        Return KHPENative.Gdi.CreateEnh(hdc, FileName, r.Left, r.Top, r.Right, r.Bottom)
+    End Function
+    Public Shared Function CloseMeta(ByVal hdc As IntPtr) As Integer
+        Return KHPENative.Gdi.CloseMeta(hdc)
+    End Function
+    Public Shared Function PlayMeta(ByVal hdc As IntPtr, ByVal FileName As String, ByRef r As RECT) As IntPtr
+        Return KHPENative.Gdi.PlayMeta(hdc, FileName, r.Left, r.Top, r.Right, r.Bottom)
+    End Function
+    Public Shared Function SetTheOld(ByVal hdc As IntPtr, ByVal fOld As IntPtr, ByVal fNew As IntPtr) As IntPtr
+        Return KHPENative.Gdi.SetTheOld(hdc, fOld, fNew)
+    End Function
+    Public Shared Function GetFontSize(ByVal hdc As IntPtr, ByVal s As Integer) As Integer
+        Return KHPENative.Gdi.GetFontSize(hdc, s)
+    End Function
+    Public Shared Function GetTextWitdh(ByVal hdc As IntPtr, ByVal s As String, ByVal nLen As Integer) As Integer
+        Return KHPENative.Gdi.GetTextWitdh(hdc, s, nLen)
+    End Function
+    Public Shared Sub GetTextHeight(ByVal hdc As IntPtr, ByRef s1 As Integer, ByRef s2 As Integer)
+        KHPENative.Gdi.GetTextHeight(hdc, s1, s2)
+    End Sub
+    Public Shared Function CalcRect(ByVal hdc As IntPtr, ByVal s As String, ByRef r As KHPE.RECT, ByVal nLen As Integer, ByVal flag As Integer) As Integer
+        Return KHPENative.Gdi.CalcRect(hdc, s, r.Left, r.Top, r.Right, r.Bottom, nLen, flag)
+    End Function
+    Public Shared Sub LineX(ByVal hdc As IntPtr, ByVal x1 As Integer, ByVal x2 As Integer, ByVal top As Integer)
+        KHPENative.Gdi.LineX(hdc, x1, x2, top)
+    End Sub
+    Public Shared Sub LineY(ByVal hdc As IntPtr, ByVal y1 As Integer, ByVal y2 As Integer, ByVal left As Integer)
+        KHPENative.Gdi.LineY(hdc, y1, y2, left)
+    End Sub
+    Public Shared Sub LineXY(ByVal hdc As IntPtr, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+        KHPENative.Gdi.LineXY(hdc, x1, y1, x2, y2)
+    End Sub
+    Public Shared Function WriteTextOut(ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal Text As String, ByVal nLen As Integer, ByVal uFlag As Integer) As Integer
+        Return KHPENative.Gdi.WriteTextOut(hdc, x, y, Text, nLen, uFlag)
+    End Function
+    Public Shared Function WriteTextOutRect(ByVal hdc As IntPtr, ByVal Text As String, ByRef r As RECT, ByVal nLen As Integer, ByVal uFlag As Integer) As Integer
+        Return KHPENative.Gdi.WriteTextOutRect(hdc, Text, r.Left, r.Top, r.Right, r.Bottom, nLen, uFlag)
+    End Function
+    Public Shared Function PaintPicture(ByVal hdc As IntPtr, ByVal hbm As IntPtr, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal x3 As Integer, ByVal y3 As Integer) As Integer
+        Return KHPENative.Gdi.PaintPicture(hdc, hbm, x1, y1, x2, y2, x3, y3)
+    End Function
     Public Declare Function PrintOpen Lib "khpe5032.dll" (ByVal hdc As IntPtr, ByVal Jobname As String, ByVal nFile As String) As Integer
     Public Declare Function PrintNewPage Lib "khpe5032.dll" (ByVal hdc As IntPtr) As Integer
     Public Declare Function PrintEndPage Lib "khpe5032.dll" (ByVal hdc As IntPtr) As Integer
     Public Declare Function PrintEndPrint Lib "khpe5032.dll" (ByVal hdc As IntPtr) As Integer
     Public Declare Function PrintKillDoc Lib "khpe5032.dll" (ByVal hdc As IntPtr) As Integer
-    Public Declare Function SetMain Lib "khpe5032.dll" () As Integer
-    Public Declare Function SetMain2 Lib "khpe5032.dll" (ByVal val As Integer, ByVal p1 As Integer) As Integer
+    Public Shared Function SetMain() As Integer
+        Return KHPENative.Gdi.SetMain()
+    End Function
+    Public Shared Function SetMain2(ByVal val As Integer, ByVal p1 As Integer) As Integer
+        Return KHPENative.Gdi.SetMain2(val, p1)
+    End Function
     Public Declare Function mg Lib "khpe5032.dll" (ByVal hwnd As IntPtr, ByVal fromC As Integer, ByVal toC As Integer, ByVal w As Integer, ByVal h As Integer, ByVal direction As Integer) As Integer
     Public Declare Function CallBackInt Lib "khpe5032.dll" (ByVal ptr As IntPtr, ByVal val As Integer) As Integer
     Public Declare Function CallBackChar Lib "khpe5032.dll" (ByVal ptr As IntPtr, ByVal val As String) As Integer
     ''' <summary>
     ''' All three arguments are passed by address, so the native side can write to them.
     ''' </summary>
-    Public Declare Function SetApi Lib "khpe5032.dll" (ByRef f As Integer, ByRef n As Integer, ByRef k As Integer) As Integer
-    Public Declare Function GetValue Lib "khpe5032.dll" (ByVal f As Integer) As Integer
+    Public Shared Function SetApi(ByRef f As Integer, ByRef n As Integer, ByRef k As Integer) As Integer
+        Return KHPENative.Gdi.SetApi(f, n, k)
+    End Function
+    Public Shared Function GetValue(ByVal f As Integer) As Integer
+        Return KHPENative.Gdi.GetValue(f)
+    End Function
     Public Declare Function mf1 Lib "khpe5032.dll" (ByVal strFile As String, ByVal val As Integer) As Integer
     ''' <summary>
     ''' For a String return, the .NET marshaler frees the returned pointer with CoTaskMemFree,
     ''' so the native side must allocate it with CoTaskMemAlloc.
     ''' </summary>
     Public Declare Function GetMf Lib "khpe5032.dll" (ByVal strFile As String) As String
-    Public Declare Function CheckValue Lib "khpe5032.dll" (ByVal Val As Integer) As Integer
-    Public Declare Function Setxy Lib "khpe5032.dll" (ByVal Val1 As Single, ByVal Val2 As Single) As Single
-    Public Declare Function GetPdfType Lib "khpe5032.dll" () As String
-    Public Declare Function GetPdfImg Lib "khpe5032.dll" () As String
+    Public Shared Function CheckValue(ByVal Val As Integer) As Integer
+        Return KHPENative.Gdi.CheckValue(Val)
+    End Function
+    Public Shared Function Setxy(ByVal Val1 As Single, ByVal Val2 As Single) As Single
+        Return KHPENative.Gdi.Setxy(Val1, Val2)
+    End Function
+    Public Shared Function GetPdfType() As String
+        Return KHPENative.Gdi.GetPdfType()
+    End Function
+    Public Shared Function GetPdfImg() As String
+        Return KHPENative.Gdi.GetPdfImg()
+    End Function
 
     Public Const LF_FACESIZE As Short = 32
     Public Const ANSI_CHARSET As Short = 0

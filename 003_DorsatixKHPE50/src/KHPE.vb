@@ -1983,7 +1983,7 @@ Public NotInheritable Class KHPE
     ''' The easy font has a name, a size and bold, italic and underline flags only; escapement,
     ''' strike-out and weight are stored as 0. The same job and table rules as in sSetFont apply.
     ''' </summary>
-    <DebuggerHidden()> Public Sub sSetFontEasy(ByVal FontName As String, ByVal Size As Integer, ByVal Bold As Byte, ByVal Italic As Byte, ByVal Underline As Byte)
+    <DebuggerHidden()> Public Sub sSetFontEasy(ByVal FontName As String, ByVal Size As Integer, Optional ByVal Bold As Byte = 0, Optional ByVal Italic As Byte = 0, Optional ByVal Underline As Byte = 0)
 
         'Wenn C-Open Font übernehmen
         'sonst in Buffer
@@ -2148,7 +2148,7 @@ Public NotInheritable Class KHPE
     ''' font height, both without the offset. For example, X 100, text width 350 and font height 45
     ''' at Y 500 give 450 and 545.
     ''' </summary>
-    <DebuggerHidden()> Public Sub pTextOut(ByVal Text As String, ByVal X As Integer, ByVal Y As Integer, ByVal Format As gTO)
+    <DebuggerHidden()> Public Sub pTextOut(ByVal Text As String, ByVal X As Integer, ByVal Y As Integer, Optional ByVal Format As gTO = 0)
         If mvarC_Open = False Then Exit Sub
 
         ' Null characters are removed when one appears after the first character.

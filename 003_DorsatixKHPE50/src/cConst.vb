@@ -55,6 +55,11 @@ Friend Class cConst
     LineY = 108
     LineXY = 112
     LineXYPreview = 116
+    LineXY_Selection = 112
+    LineXY_Selection2 = 113
+    LineXY_Selection3 = 114
+    LineXY_Selection4 = 115
+    LineXY_Selection5 = 116
     Ellipse = 120
     Rectangel = 124
     Picture = 160

@@ -131,7 +131,7 @@ Friend Class cFile
     Public Shared Function GetCheckFilenameOK(ByVal strFile As String) As Boolean
         Dim i As Integer
 
-        i = InStrRev(strFile, "\")
+        i = Math.Max(InStrRev(strFile, "\"), InStrRev(strFile, "/"))
 
         If Not i = 0 Then
             Return GetExistPath(Mid(strFile, 1, i))
@@ -287,7 +287,7 @@ Friend Class cFile
         Dim x%
         x = Len(strFile)
         Do While x >= 1
-            If Mid(strFile, x, 1) = "\" Then Exit Do
+            If Mid(strFile, x, 1) = "\" OrElse Mid(strFile, x, 1) = "/" Then Exit Do
             x = x - 1
         Loop
 

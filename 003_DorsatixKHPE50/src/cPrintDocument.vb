@@ -61,7 +61,7 @@ Friend Class cPrintDocument
 
         Dim tEvent As New cPrintPageEventArgs
         ' Measurement graphics give a device context for the printer without starting a print job.
-        Dim pe As New PrintPageEventArgs(PrinterSettings.CreateMeasurementGraphics(DefaultPageSettings), DefaultPageSettings.Bounds, DefaultPageSettings.Bounds, DefaultPageSettings)
+        Dim pe As New PrintPageEventArgs(KHPENative.Gdi.MeasurementGraphics(PrinterSettings, DefaultPageSettings), DefaultPageSettings.Bounds, DefaultPageSettings.Bounds, DefaultPageSettings)
 
         mvarGrfx = pe.Graphics
 

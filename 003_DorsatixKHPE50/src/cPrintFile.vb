@@ -117,7 +117,7 @@ Friend Class cPrintFile
 
         ' The Graphics origin is the printable-area corner. Shifting by the negative margins moves
         ' the image toward the paper edge.
-        e.Graphics.DrawImage(bmp, 0 - mvarKhrRead.RandLinks - 1, 0 - mvarKhrRead.RandOben - 1, TempImageX, TempImageY)
+        KHPENative.Gdi.DrawPage(e.Graphics, bmp, TempString, 0 - mvarKhrRead.RandLinks - 1, 0 - mvarKhrRead.RandOben - 1, TempImageX, TempImageY)
 
         ' HasMorePages must stay True until the last collected page, or the job ends early.
         If Not mvarAktSeite = mvarCollSeiten.Count Then

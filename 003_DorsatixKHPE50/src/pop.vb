@@ -169,7 +169,7 @@ Partial Public NotInheritable Class Pop
     Public Function GetTime(ByRef datDay As Date, ByRef datTime As Date) As String
         Try
             Dim d As New GetTime
-            GetTime = d.GetTime(datDay, datTime)
+            GetTime = d.GetTimeDateNTP(datDay, datTime)
         Catch ex As Exception
             GetTime = ""
         End Try
@@ -177,7 +177,7 @@ Partial Public NotInheritable Class Pop
     Public Function GetTime(Server As String, ByRef datDay As Date, ByRef datTime As Date) As String
         Try
             Dim d As New GetTime
-            GetTime = d.GetTime(datDay, datTime)
+            GetTime = d.GetTimeDateNTP(Server, datDay, datTime)
         Catch ex As Exception
             GetTime = ""
         End Try

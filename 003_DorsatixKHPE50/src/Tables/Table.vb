@@ -223,7 +223,7 @@ Namespace Tables
         ''' formatting. Otherwise the first row takes the table's values and every later row copies
         ''' the row before it. Height is never copied.
         ''' </summary>
-        Public Sub Add(ByVal Row As TableRow, ByVal LastRowFormat As Boolean)
+        Public Sub Add(ByVal Row As TableRow, Optional ByVal LastRowFormat As Boolean = False)
             mvarRows = mvarRows + 1
             ReDim Preserve mvarFeldRows(mvarRows)
             mvarFeldRows(mvarRows) = Row

@@ -117,7 +117,7 @@ Namespace Tables
 		''' Appends the cell at position Cols + 1. With LastCellFormat True the first cell takes the
 		''' row's formatting and later cells copy the cell before them.
 		''' </summary>
-		Public Sub Add(ByVal Cell As TableCell, ByVal LastCellFormat As Boolean)
+		Public Sub Add(ByVal Cell As TableCell, Optional ByVal LastCellFormat As Boolean = False)
 			mvarCols = mvarCols + 1
 			ReDim Preserve mvarFeldCols(mvarCols)
 			mvarFeldCols(mvarCols) = Cell

@@ -1,0 +1,68 @@
+Imports Dorsatix.KHPE50
+Imports Dorsatix.KHPE50.Tables
+
+''' <summary>Drives a report through KHPE as 001's frmPE does, then reads and exports it.</summary>
+Public Class ReportTests
+    Private ReadOnly Dir As String
+
+    Public Sub New()
+        Dir = Path.Combine(Path.GetTempPath(), "khpe-test-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Dir)
+        Environment.SetEnvironmentVariable("HOME", Dir)
+    End Sub
+
+    ''' <summary>Records a one-page report (texts, a table, a line) to a named .khr file.</summary>
+    Private Function Record(khr As String) As KHPE
+        Dim k As New KHPE
+        Assert.True(k.C_HavePrinter, "a printer (CUPS queue) is needed")
+        Assert.True(k.C_Open(False, khr, False))
+        k.sSetFontEasy("Arial", 14, 1, 0, 0)
+        k.pTextOut("Betriebstagebuch Kläranlage", k.gPrinter.PaperX_zmm / 2, 200, KHPE.gTO.cTO_CENTER)
+        k.sSetFontEasy("Arial", 10)
+        k.pTextOut("Zulauf Messwerte", 200, 300)
+        Dim t As New Table
+        t.X = 200 : t.Y = 400 : t.Width = 1200
+        For r As Integer = 1 To 2
+            Dim row As New TableRow
+            row.Height = 60
+            For c As Integer = 1 To 2
+                Dim cell As New TableCell
+                cell.Width = 600
+                cell.Text = "Zelle" & r & c
+                row.Add(cell)
+            Next
+            t.Add(row)
+        Next
+        k.pTableDraw(t)
+        k.pLineX(0, 3, Color.Black, 700, 200, 1800)
+        k.C_EndPage()
+        k.C_EndPrint()
+        Return k
+    End Function
+
+    <Fact>
+    Public Sub ReportRecordedReadBackAndExported()
+        Dim khr = Path.Combine(Dir, "bericht.khr")
+        Dim k = Record(khr)
+        Assert.True(File.Exists(khr), "named .khr written")
+
+        Dim txt = Path.Combine(Dir, "bericht.txt")
+        Assert.True(k.C_Export(khr, txt, KHPE.ExportFormat.Text))
+        Dim text = File.ReadAllText(txt, System.Text.Encoding.Default)
+        Assert.Contains("Zulauf Messwerte", text)
+        Assert.Contains("Zelle21", text)
+
+        Dim pdf = Path.Combine(Dir, "bericht.pdf")
+        Assert.True(k.C_Export(khr, pdf, KHPE.ExportFormat.Pdf))
+        Assert.Contains("Zulauf Messwerte", PdfToText(pdf))
+        Assert.Contains("Zelle12", PdfToText(pdf))
+        k.Dispose()
+    End Sub
+
+    Private Shared Function PdfToText(pdf As String) As String
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim s = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Return s
+    End Function
+End Class
