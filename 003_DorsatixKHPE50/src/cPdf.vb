@@ -415,7 +415,8 @@ Friend Class cPdf
             mvarFileName = strFileName
 
             'create the file itself
-            FileOpen(mvarFileNumber, mvarFileName, OpenMode.Output)
+            IO.File.Delete(mvarFileName) ' Binary mode does not truncate an older file
+            FileOpen(mvarFileNumber, mvarFileName, OpenMode.Binary)
 
             'write document header
             cPdfFunction.WriteToPdfFile(mvarFileNumber, "%PDF-1.3" & vbCr & "% 2007 KHPE 5.0")
@@ -3045,7 +3046,7 @@ Friend Class cPdf
         If FontLength > 0 Then cPdfFunction.WriteToPdfFile(mvarFileNumber, "/Length1 " & FontLength)
 
         'writes stream lenght and stream content
-        cPdfFunction.WriteToPdfFile(mvarFileNumber, "/Length " & (intDim + 1) & " >>" & vbCr & "stream" & vbCr & Left(System.Text.Encoding.Default.GetString(InBuf), intDim + 1) & vbCr & "endstream")
+        cPdfFunction.WriteToPdfFile(mvarFileNumber, "/Length " & (intDim + 1) & " >>" & vbCr & "stream" & vbCr & Left(System.Text.Encoding.GetEncoding(1252).GetString(InBuf), intDim + 1) & vbCr & "endstream")
 
     End Sub
     '

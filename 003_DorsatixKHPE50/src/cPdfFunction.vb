@@ -38,7 +38,7 @@ Friend Class cPdfFunction
     End Function
 
     Public Shared Sub WriteToPdfFile(ByRef f As Integer, ByVal Value As String)
-        PrintLine(f, Value)
+        FilePut(f, System.Text.Encoding.GetEncoding(1252).GetBytes(Value & vbCrLf)) ' the file is opened Binary: Windows-1252 bytes as PDF needs, on Mono too
     End Sub
 
     ''' <summary>

@@ -215,6 +215,7 @@ Friend Class cPrintDocument
     ''' </summary>
     Public Function C_GetPrinterPapersizeIndex(ByVal Papersize As Integer) As Integer
         Dim tempID As Integer
+        If Papersize = 0 Then Return -1 ' kind 0 is no paper size; Mono's CUPS list gives it to its custom sizes (first: Custom 0 x 0)
 
         Dim CollPapersize As PrinterSettings.PaperSizeCollection = C_GetPrinterPapersizeCollection()
 

@@ -15,6 +15,7 @@ Friend Class cWritePdf
     Private mvarFontSize As Single = 10
     Private mvarStyle As cPdfFont.pdfFontStyle
     Private mvarEscapement As Single
+    Private mvarTextColor As String = "#000000" ' cPdf draws text in the fill colour, so it is set again before each text
 
     ''' <summary>Opens the file and the first page. False when no file can be written.</summary>
     Public Function C_PdfCreate() As Boolean
@@ -22,7 +23,7 @@ Friend Class cWritePdf
         mvarPdf = New cPdf
         mvarPdf.DocAuthor = Author
         mvarPdf.DocTitle = Title
-        mvarPdf.FilterDecode = cPdf.pdfFilter.pdfNothing ' the run-length coder garbles bytes above 127, so streams stay plain
+        mvarPdf.FilterDecode = If(Compress, cPdf.pdfFilter.pdfRunLengthDecode, cPdf.pdfFilter.pdfNothing)
         If mvarPdf.StartDoc(FileName) = "" Then mvarPdf = Nothing : Return False
         NewPage()
         Return True
@@ -66,18 +67,21 @@ Friend Class cWritePdf
 
     Public Sub sSetFontColor(ByVal Win32Color As Integer)
         Dim c As Color = ColorTranslator.FromWin32(Win32Color)
-        mvarPdf.SetColorText("#" & c.R.ToString("X2") & c.G.ToString("X2") & c.B.ToString("X2"))
+        mvarTextColor = "#" & c.R.ToString("X2") & c.G.ToString("X2") & c.B.ToString("X2")
+        mvarPdf.SetColorText(mvarTextColor)
     End Sub
 
     ''' <summary>Format holds TA_ flags (left 0, right 2, centre 6, bottom 8, baseline 24).</summary>
     Public Sub pTextOut(ByVal Text As String, ByVal X As Integer, ByVal Y As Integer, ByVal Format As Integer)
         If Text Is Nothing OrElse Text = "" Then Return
+        mvarPdf.SetColorFill(mvarTextColor)
         mvarPdf.DrawText(X / 10.0F, Y / 10.0F, Text, CType(Format, cPdf.pdfTextAlignment), mvarEscapement)
     End Sub
 
     ''' <summary>Format holds DT_ flags (centre 1, right 2, vcentre 4, bottom 8).</summary>
     Public Sub pDrawText(ByVal Text As String, ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Format As Integer)
         If Text Is Nothing OrElse Text = "" Then Return
+        mvarPdf.SetColorFill(mvarTextColor)
         mvarPdf.DrawTextBox(Left / 10.0F, Top / 10.0F, (Right - Left) / 10.0F, (Bottom - Top) / 10.0F, Text, 0, CType(Format And &HF, cPdf.DT_pdfTextAlignment), cPdf.pdfDrawOptions.pdfInvisible)
     End Sub
 

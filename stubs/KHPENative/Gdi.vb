@@ -67,6 +67,8 @@ Public NotInheritable Class Gdi
     Private Shared ReadOnly Lock As New Object
     ''' <summary>Page pictures are kept at this resolution at most (the drawing steps keep full detail).</summary>
     Public Shared PageImageDpi As Single = 150
+    ''' <summary>Mono's printer Graphics draws a Pixel-unit font as if a pixel were a point; DrawPage sets 72/dpi for its text.</summary>
+    Private Shared TextScale As Single = 1
 
     Private Shared Function Add(o As Object) As IntPtr
         SyncLock Lock
@@ -380,9 +382,14 @@ Public NotInheritable Class Gdi
         g.PageUnit = GraphicsUnit.Pixel
         g.TranslateTransform(x * toPx, y * toPy)
         g.ScaleTransform(w * toPx / d.WidthDev, h * toPy / d.HeightDev)
-        For Each op In d.Ops
-            op(g)
-        Next
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso g.VisibleClipBounds.IsEmpty Then TextScale = 72 / g.DpiY ' only Mono's print surface has no clip bounds
+        Try
+            For Each op In d.Ops
+                op(g)
+            Next
+        Finally
+            TextScale = 1
+        End Try
         g.Restore(st)
     End Sub
     Public Shared Function SetTheOld(hdc As IntPtr, fOld As IntPtr, fNew As IntPtr) As IntPtr
@@ -427,9 +434,9 @@ Public NotInheritable Class Gdi
         Dim d = GetDCState(hdc)
         Dim f = CurFont(d), c = TextBrush(d), s = Left(text, n)
         Dim esc As Integer = If(TryCast(GetObj(d.Font), FontObj) Is Nothing, 0, CType(GetObj(d.Font), FontObj).Escapement)
+        Dim sz = CType(Measure(hdc, Function(g) g.MeasureString(s, f, New PointF(0, 0), TypoFormat)), SizeF) ' measured here: Mono's printer Graphics measures wrongly
         Draw(hdc, Sub(g)
                       Dim sf = TypoFormat
-                      Dim sz = g.MeasureString(s, f, New PointF(0, 0), sf)
                       Dim dx As Single = 0, dy As Single = 0
                       If (flags And 6) = 6 Then dx = -sz.Width / 2 Else If (flags And 2) = 2 Then dx = -sz.Width
                       Dim em = f.FontFamily.GetEmHeight(f.Style)
@@ -441,8 +448,9 @@ Public NotInheritable Class Gdi
                       Dim st = g.Save()
                       g.TranslateTransform(x, y)
                       If esc <> 0 Then g.RotateTransform(-esc / 10.0F)
+                      g.TranslateTransform(dx, dy) : g.ScaleTransform(TextScale, TextScale) ' Mono's printer Graphics does not scale a drawing origin
                       Using br As New SolidBrush(c)
-                          g.DrawString(s, f, br, dx, dy, sf)
+                          g.DrawString(s, f, br, 0, 0, sf)
                       End Using
                       g.Restore(st)
                   End Sub)
@@ -457,10 +465,20 @@ Public NotInheritable Class Gdi
         sf.LineAlignment = If((flags And 4) <> 0, StringAlignment.Center, If((flags And 8) <> 0, StringAlignment.Far, StringAlignment.Near))
         If (flags And &H10) = 0 Then sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
         sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
+        Dim sz = CType(Measure(hdc, Function(g) g.MeasureString(s, f, New SizeF(r - l, b - t), sf)), SizeF)
+        Dim px = l + If(sf.Alignment = StringAlignment.Center, (r - l - sz.Width) / 2, If(sf.Alignment = StringAlignment.Far, r - l - sz.Width, 0))
+        Dim py = t + If(sf.LineAlignment = StringAlignment.Center, (b - t - sz.Height) / 2, If(sf.LineAlignment = StringAlignment.Far, b - t - sz.Height, 0))
         Draw(hdc, Sub(g)
+                      Dim st = g.Save()
                       Using br As New SolidBrush(c)
-                          g.DrawString(s, f, br, New RectangleF(l, t, r - l, b - t), sf)
+                          If TextScale = 1 Then
+                              g.DrawString(s, f, br, New RectangleF(l, t, r - l, b - t), sf)
+                          Else ' Mono's printer Graphics lays out a rectangle wrongly: placed here, drawn from a point
+                              g.TranslateTransform(px, py) : g.ScaleTransform(TextScale, TextScale)
+                              g.DrawString(s, f, br, New RectangleF(0, 0, sz.Width / TextScale + 1, sz.Height / TextScale + 1), TypoFormat)
+                          End If
                       End Using
+                      g.Restore(st)
                   End Sub)
         Return 1
     End Function

@@ -59,6 +59,28 @@ Public Class ReportTests
         k.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ReportPrintedToPdfQueue()
+        Dim khr = Path.Combine(Dir, "druck.khr")
+        Record(khr).Dispose()
+        Dim start = Date.Now.AddSeconds(-2)
+        Dim k As New KHPE
+        k.C_OpenReport(khr, True, "1")
+        ' cups-pdf writes to Out (/etc/cups/cups-pdf.conf, ${HOME} = the job user's home) or to its anonymous folder.
+        Dim home = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(f) f(0) = Environment.UserName)(5)
+        Dim outs = File.ReadAllLines("/etc/cups/cups-pdf.conf").Where(Function(l) l.StartsWith("Out ")).Select(Function(l) l.Substring(4).Trim().Replace("${HOME}", home)).Concat({home & "/PDF", "/var/spool/cups-pdf/ANONYMOUS"})
+        Dim found = ""
+        For i = 1 To 60
+            For Each f In outs.Where(AddressOf Directory.Exists).SelectMany(Function(d) Directory.GetFiles(d, "*.pdf"))
+                If File.GetLastWriteTime(f) >= start AndAlso PdfToText(f).Contains("Zulauf Messwerte") Then found = f
+            Next
+            If found <> "" Then Exit For
+            Threading.Thread.Sleep(500)
+        Next
+        Assert.True(found <> "", "printed PDF with the report's text in " & String.Join(", ", outs))
+        k.Dispose()
+    End Sub
+
     Private Shared Function PdfToText(pdf As String) As String
         Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim s = p.StandardOutput.ReadToEnd()
