@@ -9,7 +9,7 @@ passed=0; failed=0; rc=0
 for proj in $(dotnet sln Suite.sln list | grep '^tests/'); do
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
-  out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1) || rc=1
+  out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1) || rc=1
   echo "$out"
   sum=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
   [ -z "$sum" ] && { echo "$name: no result"; rc=1; continue; }

@@ -36,7 +36,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub DTPAbfrageDatumTB_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub DTPAbfrageDatumTB_ValueChanged(sender As Object, e As EventArgs) Handles DTPAbfrageDatumTB.ValueChanged
 
         If DTPAbfrageDatumTB.Value.Date > Now.Date Then
             DTPAbfrageDatumTB.Value = Now.Date
@@ -133,12 +133,52 @@ End Class
 #Region "Ini File IO"
 
 Public Class INI
-    Declare Function iniW Lib "kernel32" Alias "WritePrivateProfileString" (ByVal Sektion As String, ByVal Key As String, ByVal Value As String, ByVal Dateiname As String) As Integer
+    Public Shared Function iniW(ByVal Sektion As String, ByVal Key As String, ByVal Value As String, ByVal Dateiname As String) As Integer
+        ' Managed body for kernel32 WritePrivateProfileString: Key Nothing drops the section, Value Nothing the key.
+        Try
+            Dim l As New List(Of String)(If(IO.File.Exists(Dateiname), IO.File.ReadAllLines(Dateiname), New String() {}))
+            Dim s = l.FindIndex(Function(x) x.Trim().Equals("[" & Sektion & "]", StringComparison.OrdinalIgnoreCase))
+            If s < 0 AndAlso Key Is Nothing Then Return 1
+            If s < 0 Then l.Add("[" & Sektion & "]") : s = l.Count - 1
+            Dim e = l.FindIndex(s + 1, Function(x) x.TrimStart().StartsWith("[")) : If e < 0 Then e = l.Count
+            Do While e - 1 > s AndAlso l(e - 1).Trim() = "" : e -= 1 : Loop
+            Dim k = l.FindIndex(s + 1, e - s - 1, Function(x) x.Contains("=") AndAlso x.Split("="c)(0).Trim().Equals(Key, StringComparison.OrdinalIgnoreCase))
+            If Key Is Nothing Then
+                l.RemoveRange(s, e - s)
+            ElseIf Value Is Nothing Then
+                If k >= 0 Then l.RemoveAt(k)
+            ElseIf k >= 0 Then
+                l(k) = Key & "=" & Value
+            Else
+                l.Insert(e, Key & "=" & Value)
+            End If
+            IO.File.WriteAllLines(Dateiname, l)
+            Return 1
+        Catch
+            Return 0
+        End Try
+    End Function
     ''' <summary>
     ''' Without a charset modifier, Declare marshals strings as ANSI. At most Size characters are
     ''' copied into Result, and StandartVal is used when the key is absent.
     ''' </summary>
-    Declare Function iniR Lib "kernel32" Alias "GetPrivateProfileString" (ByVal Sektion As String, ByVal Key As String, ByVal StandartVal As String, ByVal Result As System.Text.StringBuilder, ByVal Size As Integer, ByVal Dateiname As String) As Integer
+    Public Shared Function iniR(ByVal Sektion As String, ByVal Key As String, ByVal StandartVal As String, ByVal Result As System.Text.StringBuilder, ByVal Size As Integer, ByVal Dateiname As String) As Integer
+        ' Managed body for kernel32 GetPrivateProfileString: returns the count of characters copied.
+        Dim v As String = StandartVal, inS As Boolean = False
+        If IO.File.Exists(Dateiname) Then
+            For Each x In IO.File.ReadAllLines(Dateiname)
+                Dim t = x.Trim()
+                If t.StartsWith("[") Then
+                    inS = t.Equals("[" & Sektion & "]", StringComparison.OrdinalIgnoreCase)
+                ElseIf inS AndAlso t.Contains("=") AndAlso t.Split("="c)(0).Trim().Equals(Key, StringComparison.OrdinalIgnoreCase) Then
+                    v = t.Substring(t.IndexOf("="c) + 1).Trim() : Exit For
+                End If
+            Next
+        End If
+        v = If(v, "") : If v.Length > Size - 1 Then v = v.Substring(0, Math.Max(Size - 1, 0))
+        Result.Length = 0 : Result.Append(v)
+        Return v.Length
+    End Function
 End Class
 
 #End Region

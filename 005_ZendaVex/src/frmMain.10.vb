@@ -1,5 +1,5 @@
 Imports System.IO.Ports
-Imports MethodInvoker = System.Windows.Forms.MethodInvoker
+' Imports MethodInvoker = System.Windows.Forms.MethodInvoker
 Imports System.Data.Odbc
 Imports System.Data.OleDb
 Imports ADODB

@@ -99,12 +99,12 @@ Partial Public Class frmMain
 
                 Try
                     ' The database password is passed as empty.
-                    Dim Conn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source='" & DbName & "';Jet OLEDB:Database Password=;")
-                    Dim Cmd As System.Data.OleDb.OleDbCommand
+                    Dim Conn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source='" & DbName & "';Jet OLEDB:Database Password=;")
+                    Dim Cmd As OleDb.OleDbCommand
                     Conn.Open()
                     Dim SQLstatement As String = ""
                     SQLstatement = "SELECT [" + ColName + "] FROM [" & TableName & "]  WHERE [" & DatumsSpalteDB & "]  = '" & BedingungWert & "' "
-                    Cmd = New System.Data.OleDb.OleDbCommand(SQLstatement, Conn)
+                    Cmd = New OleDb.OleDbCommand(SQLstatement, Conn)
                     ' ExecuteScalar returns Nothing when no row matches, which leaves the label
                     ' empty. A null field value cannot be converted to text, so it ends in the
                     ' Catch, which also clears the label.

@@ -5,7 +5,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub CBTypCsv_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CBTypCsv_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBTypCSV.SelectedValueChanged
         'Steuerung Optionen nach Auswahl des Typs-CS
         ' ----------------------------------------------------
 
@@ -198,7 +198,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub Button13_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button13_Click_1(sender As System.Object, e As System.EventArgs) Handles Button13.Click
         'Pfad auswählen für Quellpfad der CSV-Datei
         ' --------------------------------------------
         Dim strAnfangsOrdner As String
@@ -254,20 +254,20 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button10_Speichern_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button10_Speichern_Click(sender As System.Object, e As System.EventArgs) Handles Button10_Speichern.Click
         TimerAbfrageZeiten.Start()
         inOPCDBspeichern()
         ProgEinstellungenSpeichern()
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
 
         WertHolenAusQuelleTest_CSV()
         DateTimePickerCSV.Focus()
 
     End Sub
 
-    Private Sub DateTimePicker1_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub DateTimePicker1_KeyUp(sender As Object, e As KeyEventArgs) Handles DateTimePickerCSV.KeyUp
         WertHolenAusQuelleTest_CSV()
     End Sub
 
@@ -284,7 +284,7 @@ Partial Public Class frmMain
         End Select
     End Sub
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         'Button Starten
         cbSchreibschutz.Visible = False
         GroupBoxINI.Visible = False
@@ -330,7 +330,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub ButtonSofort_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ButtonSofort_Click(sender As System.Object, e As System.EventArgs) Handles ButtonSofort.Click
         'Button Auslesen Sofort Start des automatischen Auslesens: Moantsbericht
 
         AusgabeMBFlag = True

@@ -180,7 +180,7 @@ FoundMinuteStart:
     ''' <summary>
     ''' The warning appears only when the box ends up checked; unchecking shows nothing.
     ''' </summary>
-    Private Sub CBWertÜberschreiben_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CBWertÜberschreiben_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CBWertÜberschreiben.MouseUp
         If CBWertÜberschreiben.CheckState = CheckState.Checked Then
             If Sprache = "e" Then
                 MsgBox("Note! An already existing value in the operating log is " & vbCrLf & "overwritten with the new value from the data source!", MsgBoxStyle.Exclamation)

@@ -9,7 +9,7 @@ Imports System.Math
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub CBTypCSV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CBTypCSV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBTypCSV.SelectionChangeCommitted
         CBTypDB.Text = ""   ' sonst würde das Selectevent des cbtyp ausgedeckt
         CBTypXLS.Text = ""
         HakenAktivierenInLV() ' Verhindert das man ohne aktivierten Suchend Eine Konfiguration eintragen kann
@@ -100,7 +100,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub MaskedUhrzeitTB_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MaskedUhrzeitTB_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MaskedUhrzeitTB.TextChanged
         If MaskedUhrzeitTB.Text = "00:00" Then
             MaskedUhrzeit0001TB.Text = "00:00:12"
         Else
@@ -509,7 +509,7 @@ ZyklusGefunden:
         End If
     End Sub
 
-    Private Sub RBAlleParameter_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RBAlleParameter_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RBAlleParameter.MouseUp
         CBEinParameter.Text = ""
     End Sub
 
@@ -525,7 +525,7 @@ ZyklusGefunden:
         End If
     End Sub
 
-    Private Sub RBEinParameter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RBEinParameter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RBEinParameter.CheckedChanged
     End Sub
 
 End Class

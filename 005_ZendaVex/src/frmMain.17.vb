@@ -83,7 +83,7 @@ Partial Public Class frmMain
     ''' XLS counterpart of Button5_Click, with the same start-folder fallback and save-on-accept;
     ''' *.xls is preselected.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim Startpfad As String
         Dim BackValue As String = ""
 
@@ -133,7 +133,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub Label57_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label57_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label57.Click
 
     End Sub
 
@@ -157,7 +157,7 @@ Partial Public Class frmMain
     ''' Only digits and backspace pass, so a column number cannot hold a sign or decimal separator.
     ''' Backspace can still leave the box empty.
     ''' </summary>
-    Private Sub txtXLSparameterSpalte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtXLSparameterSpalte_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtXLSparameterSpalte.KeyPress
         Select Case e.KeyChar
             Case ControlChars.Back, "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
             Case Else
@@ -470,7 +470,7 @@ Partial Public Class frmMain
     ''' The status text is cleared and the timer stopped first, so one start yields exactly one
     ''' tick. The form closes only when cbLoggerNachAuslesenBeenden is checked.
     ''' </summary>
-    Private Sub TimerLoggerAusschalten_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerLoggerAusschalten_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerLoggerAusschalten.Tick
         ToolStripStatusLabel1.Text = ""
         Me.TimerLoggerAusschalten.Stop()
         If cbLoggerNachAuslesenBeenden.Checked = True Then

@@ -8,7 +8,7 @@ Imports System.Text.Encoding
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub TimerAusleseverzBeimStart_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerAusleseverzBeimStart_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAusleseverzBeimStart.Tick
         '----------------------------------------------------------------------------
         ' Funktion :    Ausleseverzögerung Log-Dateien beim Programmstart (TB+SB)
         ' Übergabe :    -
@@ -18,7 +18,7 @@ Partial Public Class frmMain
         Dim i As Integer = 3
 
         ' The value from nudStartTage replaces the initial 3.
-        i = Convert.ToInt32(nudStartTage.Value)
+        i = System.Convert.ToInt32(nudStartTage.Value)
 
         ToolStripStatusLabel1.Text = ""
         ' Stopping the timer first makes the start-up read run only once, even though the reads
@@ -70,7 +70,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub PictureBox16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox16.Click
         Try
             ' The file opens through its Windows file association. Any start failure shows the
             ' same message.
@@ -80,7 +80,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub PictureBox15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox15.Click
         Try
             System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\Hilfe\opc.swf")
         Catch
@@ -88,7 +88,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub PictureBox18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox18.Click
         Try
             System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\Hilfe\csv.swf.html")
         Catch
@@ -96,7 +96,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub PictureBox17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox17.Click
         Try
             System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\Hilfe\csv.swf")
         Catch
@@ -104,12 +104,12 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub TimerLoggerEinAusInRegistry_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerLoggerEinAusInRegistry_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerLoggerEinAusInRegistry.Tick
         ' Every tick writes "1" to the current user's VB settings key under DALTETECBtNet\frmMain.
         SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "1")
     End Sub
 
-    Private Sub PictureBox25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox25.Click
         Try
             ' The online copy opens in the default browser, so a network is needed.
             System.Diagnostics.Process.Start("http://www.vendor.example/downloadNG/csv.swf")
@@ -118,7 +118,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub PictureBox26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PictureBox26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox26.Click
         Try
             System.Diagnostics.Process.Start("http://www.vendor.example/downloadNG/opc.swf")
         Catch
@@ -135,7 +135,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         '*************************************************************************************************
         'Einstellungen in Tabelle tblOPC zurücksetzen
         '*************************************************************************************************
@@ -165,13 +165,13 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' SchleifeExit is the shared stop flag that the reading loops check on each pass.
         SchleifeExit = True
         cbAbDatumEinlesen.Checked = False
     End Sub
 
-    Private Sub cbAbDatumEinlesen_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbAbDatumEinlesen_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbAbDatumEinlesen.MouseUp
 
         ' Starting a range read switches off both timed modes and remembers each one in its own
         ' Merker flag.
@@ -214,7 +214,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub ButtonSofortTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonSofortTB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSofortTB.Click
 
         Me.Cursor = Cursors.WaitCursor
         ' Exactly one Ausgabe flag is set, so the shared read routine writes to the daily report
@@ -303,7 +303,7 @@ Partial Public Class frmMain
             ' between the two dates. For example, from the 1st to the 3rd gives 2, and the loop
             ' below runs 3 times, reading the 1st, 2nd and 3rd. A "to" date before the "from" date
             ' gives 0 and no read.
-            AnzahlWerte = DateDiff(Differenz, Me.DTPAbfrageDatumTB.Value.Date, Me.DTPAbfrageBisDatumTB.Value.Date)
+            AnzahlWerte = DateDiff(CType(Differenz, DateInterval), Me.DTPAbfrageDatumTB.Value.Date, Me.DTPAbfrageBisDatumTB.Value.Date)
             If AnzahlWerte < 0 Then
                 AnzahlWerte = 0
             ElseIf AnzahlWerte = 0 Then
@@ -488,7 +488,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub txtMinutenTB_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtMinutenTB_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMinutenTB.KeyPress
         '***************************************************************************************
         'Bei Eingabe nur Zahlen (integer) zulassen
         'chr(0 bis 47)  Steuerzeichen und Interpunktionsz. 
@@ -512,7 +512,7 @@ Partial Public Class frmMain
     ''' Values are clamped to 15–1440 minutes, for example 5 becomes 15 and 2000 becomes 1440.
     ''' Non-numeric text becomes 60.
     ''' </summary>
-    Private Sub txtMinutenTB_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtMinutenTB_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMinutenTB.Validated
         'checken, ob eingegebener Wert zwischen 15 und 1440 ist
         If IsNumeric(Me.txtMinutenTB.Text) Then
             If CLng(Me.txtMinutenTB.Text) > 1440 Then
@@ -560,7 +560,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub CBZielCSV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CBZielCSV_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBZielCSV.SelectionChangeCommitted
         If CBZielCSV.Text = "Tagesbericht" Then
             cbVerdichtungTB.Enabled = True
             TabControl2.SelectTab(0)
@@ -675,7 +675,7 @@ Partial Public Class frmMain
             ' DateInterval.Day again, but this loop runs only AnzahlWerte times. From the 1st to
             ' the 3rd reads the 1st and 2nd. The same day on both pickers is raised to 1 and reads
             ' that one day.
-            AnzahlWerte = DateDiff(Differenz, Me.dtpAbfrageDatumSB.Value.Date, Me.dtpAbfrageBisDatumSB.Value.Date)
+            AnzahlWerte = DateDiff(CType(Differenz, DateInterval), Me.dtpAbfrageDatumSB.Value.Date, Me.dtpAbfrageBisDatumSB.Value.Date)
             If AnzahlWerte < 0 Then
                 AnzahlWerte = 0
             ElseIf AnzahlWerte = 0 Then

@@ -210,21 +210,21 @@ Partial Public Class frmMain
                 e.Handled = True 'Ungültig
         End Select
     End Sub
-    Private Sub txSBW4BENullM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txSBW4BENullM_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txSBW4BENullM.KeyPress
         Select Case e.KeyChar
             Case ControlChars.Back, "0"c To "9"c, ","c
             Case Else
                 e.Handled = True 'Ungültig
         End Select
     End Sub
-    Private Sub txSBW4KUm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txSBW4KUm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txSBW4KUm.KeyPress
         Select Case e.KeyChar
             Case ControlChars.Back, "0"c To "9"c, ","c
             Case Else
                 e.Handled = True 'Ungültig
         End Select
     End Sub
-    Private Sub txSBW4BUm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txSBW4BUm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txSBW4BUm.KeyPress
         Select Case e.KeyChar
             Case ControlChars.Back, "0"c To "9"c, ","c
             Case Else
@@ -303,7 +303,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub cbAbDatumEinlesen_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub cbAbDatumEinlesen_CheckedChanged(sender As Object, e As EventArgs) Handles cbAbDatumEinlesen.CheckedChanged
         If cbAbDatumEinlesen.Checked Then
             cbImmerXTageRuckwirkend.Checked = False
         End If

@@ -80,7 +80,7 @@ Partial Public Class frmMain
             ' user's Startup folder. If it does not, Bool1 is written back as False and the box is
             ' cleared.
             If Not File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Startup) & "\" & ShortcutName) Then
-                INI.iniW("Logger_" & AktuBTB, "Bool1", "" & False, BTBINIDatei)
+                My.Settings.Bool1 = False
                 DLWindowsAutostart.Checked = False
             End If
         End If

@@ -88,11 +88,11 @@ Partial Public Class frmMain
         INI.iniW("Logger_" & AktuBTB, "cbLoggerBeimStartAuslesenSB", cbLoggerBeimStartAuslesenSB.Checked, BTBINIDatei)
         INI.iniW("Logger_" & AktuBTB, "cbLoggerStartMinimiert", cbMinimiertStarten.Checked, BTBINIDatei)
         INI.iniW("Logger_" & AktuBTB, "cbWerteVortagUndAktutagTB", cbWerteVortagUndAktutagTB.Checked, BTBINIDatei)
-        ' The archive checkbox is stored under the key FreeBackupPfad. Code that reads this option
-        ' back must use the same key.
-        INI.iniW("Logger_" & AktuBTB, "FreeBackupPfad", cbInArchivTB.Checked, BTBINIDatei)
-        ' cbInArchivMB is stored under the key cbAusgelDateiInArchivTB.
-        INI.iniW("Logger_" & AktuBTB, "cbAusgelDateiInArchivTB", cbInArchivMB.Checked, BTBINIDatei)
+        ' The archive checkboxes are stored under the keys that ProgEinstellungenLaden reads
+        ' back (one name each).
+        INI.iniW("Logger_" & AktuBTB, "cbAusgelDateiInArchivTB", cbInArchivTB.Checked, BTBINIDatei)
+        ' cbInArchivMB is stored under the key cbAusgelDateiInArchivMB.
+        INI.iniW("Logger_" & AktuBTB, "cbAusgelDateiInArchivMB", cbInArchivMB.Checked, BTBINIDatei)
         INI.iniW("Logger_" & AktuBTB, "cbNachAuslesenBeenden", cbLoggerNachAuslesenBeenden.Checked, BTBINIDatei)
         INI.iniW("Logger_" & AktuBTB, "cbTagInMonat", cbTagInMonat.Checked, BTBINIDatei)
         INI.iniW("Logger_" & AktuBTB, "cbMBWertÜberschreiben", cbMBWertÜberschreiben.Checked, BTBINIDatei)
@@ -372,13 +372,13 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Little Helper: Doppelklick auf den Splitter zurücksetzen.
     ''' </summary>
-    Private Sub SplitContainer1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SplitContainer1_MouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SplitContainer1.MouseDoubleClick
         SplitContainer1.SplitterDistance = 240
     End Sub
     ''' <summary>
     ''' Click in die Liste.
     ''' </summary>
-    Private Sub ListView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub ListView1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListView1.MouseUp
         'Auf ausgewählten Eintrag prüfen
         If ListView1.SelectedItems.Count > 0 Then
             ' These values are taken from the subitem layout built in ListViewfüllen.
