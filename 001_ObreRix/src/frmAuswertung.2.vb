@@ -7,7 +7,7 @@ Imports System.Windows.Forms.DataVisualization
 Partial Public Class frmAuswertung
     Inherits System.Windows.Forms.Form
 
-    Public Function dbOpenRs(ByVal oConn As ADODB.Connection, ByVal sSQL As String, _
+    Public Shared Function dbOpenRs(ByVal oConn As ADODB.Connection, ByVal sSQL As String, _
                              Optional ByVal CursorType As ADODB.CursorTypeEnum = ADODB.CursorTypeEnum.adOpenDynamic, _
                              Optional ByVal LockType As ADODB.LockTypeEnum = ADODB.LockTypeEnum.adLockOptimistic, _
                              Optional ByVal CursorLocation As ADODB.CursorLocationEnum = ADODB.CursorLocationEnum.adUseClient) _
@@ -22,14 +22,14 @@ Partial Public Class frmAuswertung
         dbOpenRs = oRs  'Rückgabewert
     End Function
 
-    Public Function dbOpenRsTBL(ByVal oConn As ADODB.Connection, ByVal sSQL As String, _
+    Public Shared Function dbOpenRsTBL(ByVal oConn As ADODB.Connection, ByVal sSQL As String, _
                          Optional ByVal CursorType As ADODB.CursorTypeEnum = ADODB.CursorTypeEnum.adOpenDynamic, _
                          Optional ByVal LockType As ADODB.LockTypeEnum = ADODB.LockTypeEnum.adLockOptimistic, _
                          Optional ByVal CursorLocation As ADODB.CursorLocationEnum = ADODB.CursorLocationEnum.adUseClient) _
                          As ADODB.Recordset
         ' Any text without "select" (case ignored) is taken as a table name; a table name that
         ' itself contains "select" is passed on unchanged.
-        If InStr(1, sSQL, "select", CompareMethod.Text) = 0 Then
+        If InStr(1, sSQL, "select", Microsoft.VisualBasic.CompareMethod.Text) = 0 Then
             'kein select vorhanden
             sSQL = "SELECT * FROM " & sSQL
         End If
@@ -41,7 +41,7 @@ Partial Public Class frmAuswertung
         dbOpenRsTBL = oRs  'Rückgabewert
     End Function
 
-    Public Sub lvwAddItem(ByVal lvw As ListView, ByVal ParamArray Text() As String)
+    Public Shared Sub lvwAddItem(ByVal lvw As ListView, ByVal ParamArray Text() As String)
         Dim tmpRest() As String
         Dim lvwItem As ListViewItem
         With lvw.Items
@@ -61,7 +61,7 @@ Partial Public Class frmAuswertung
     ''' DateSerial(2024, 3, 0) gives the 29th, so 29 is returned. Month 13 for December rolls over
     ''' into January of the next year.
     ''' </summary>
-    Private Function DaysInMonth(ByVal datum As DateTime) As Integer
+    Friend Shared Function DaysInMonth(ByVal datum As DateTime) As Integer
         'Hier kommen die Monatstage aus einem echten Datum
         DaysInMonth = Format(DateSerial(Year(datum), Month(datum) + 1, 0), "dd")
     End Function

@@ -592,7 +592,7 @@ Partial Public Class frmAuswertung
         Dim row3 As dalneVia.GridRow = GridGrafik.Rows(0)
         row3(0).Value = "Überschrift"
         row3.Height = 19
-        row3.StringAlignHorz = dalneVia.eContentAlign.mmRight
+        row3.StringAlignHorz = dalneVia.eContentAlign.Far
 
         For k = 1 To anz
 
@@ -600,7 +600,7 @@ Partial Public Class frmAuswertung
             ' and k=2 is row 7 with children in rows 8 to 12.
             row3 = GridGrafik.Rows(k + Jumper)
             row3.Height = 19
-            row3.StringAlignHorz = dalneVia.eContentAlign.mmLeft
+            row3.StringAlignHorz = dalneVia.eContentAlign.Near
             row3.Outline.AddChilds(down)
             ' Categories are read from index 1 upward, while the loop above starts filling at
             ' index 0.
@@ -609,7 +609,7 @@ Partial Public Class frmAuswertung
             For i = k + Jumper + 1 To k + Jumper + AnzZeilenGesamt
                 row3 = GridGrafik.Rows(i)
                 row3.Height = 19
-                row3.StringAlignHorz = dalneVia.eContentAlign.mmLeft
+                row3.StringAlignHorz = dalneVia.eContentAlign.Near
                 row3.OutlineColor = Color.Red
                 row3(0).Value = Parameter(index)
                 index = index + 1

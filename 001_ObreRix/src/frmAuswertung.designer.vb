@@ -905,15 +905,15 @@ Partial Class frmAuswertung
         Me.GridGrafik.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridGrafik.MinColWidth = 100
         Me.GridGrafik.Name = "GridGrafik"
-        Me.GridGrafik.OptimizeColWidth = dalneVia.eOptimizeColWidth.Default
+        Me.GridGrafik.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
         Me.GridGrafik.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.None
         Me.GridGrafik.Scrollbar = dalneVia.eScrollbar.Both
-        Me.GridGrafik.ScrollbarVisible = dalneVia.eScrollbarVisible.BarIfNeeded
+        Me.GridGrafik.ScrollbarVisible = dalneVia.eScrollbarVisible.Required
         Me.GridGrafik.Size = New System.Drawing.Size(719, 121)
         Me.GridGrafik.SortMode = dalneVia.eSortMode.None
         Me.GridGrafik.SortVisual = dalneVia.eSortVisual.None
-        Me.GridGrafik.StringAlignHorz = dalneVia.eContentAlign.Left
-        Me.GridGrafik.StringAlignVert = dalneVia.eContentAlign.Top
+        Me.GridGrafik.StringAlignHorz = dalneVia.eContentAlign.Near
+        Me.GridGrafik.StringAlignVert = dalneVia.eContentAlign.Near
         Me.GridGrafik.TabIndex = 35
         '
         'ToolTip1

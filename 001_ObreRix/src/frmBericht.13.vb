@@ -294,7 +294,7 @@ L0:
     Public Sub JB_LadenSteuerung()
 
         Grid1.SelectionType = 6
-        Grid1.SelectionMode = dalneVia.eSelectionMode.FreeForm
+        Grid1.SelectionMode = dalneVia.eSelectionMode.MultiExtended
 
         ' Layout is suspended while rows and columns are rebuilt and resumed only after
         ' JB_Laden365 has filled the grid.

@@ -386,8 +386,8 @@ Partial Public Class frmBericht
 
         If RB1TB.Checked = True Then
 
-            GridTB.SelectionType = dalneVia.eSelectionType.Rectangle
-            GridTB.SelectionMode = dalneVia.eSelectionMode.SelectedRange
+            GridTB.SelectionType = dalneVia.eSelectionType.Free
+            GridTB.SelectionMode = dalneVia.eSelectionMode.MultiExtended
 
             ' Layout is held while the grid is cleared, filled and docked, and recalculated once
             ' at ResumeLayout.
@@ -411,8 +411,8 @@ Partial Public Class frmBericht
             ' Marks the summary view. The single-report branch leaves this flag unchanged.
             TBAuswertungFlag = 1
 
-            Grid1.SelectionType = dalneVia.eSelectionType.Rectangle
-            Grid1.SelectionMode = dalneVia.eSelectionMode.SelectedRange
+            Grid1.SelectionType = dalneVia.eSelectionType.Free
+            Grid1.SelectionMode = dalneVia.eSelectionMode.MultiExtended
 
             Grid1.SuspendLayout()
             Grid1.Rows.Clear()

@@ -214,7 +214,7 @@ Partial Public Class frmBericht
         GridTB.Cells(0, 2).Font = New Font("Microsoft Sans Serif", 11, FontStyle.Bold)
         GridTB.Cells(0, 2).StringAlignHorz = dalneVia.eContentAlign.Center
 
-        GridTB.Rows(2).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        GridTB.Rows(2).StringAlignHorz = dalneVia.eContentAlign.Center
         GridTB.Rows(2).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
         GridTB.Rows(2).BackColorFixed = Color.WhiteSmoke
 
@@ -229,7 +229,7 @@ Partial Public Class frmBericht
         GridTB.Rows(3).ForeColorFixed = Color.White
 
         GridTB.Cols(0).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
-        GridTB.Cols(0).StringAlignHorz = dalneVia.eContentAlign.LeftCenter
+        GridTB.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
 
         'DBNr - vom Anzahl erhalten und rückwärts im Raster laden  (Spalte)
         RowNr = 1
@@ -780,7 +780,7 @@ MyCatch:
             GridTB.Cells(0, TBParamt3 + 6).Value = "Takeover filter"
             GridTB.Rows(TBParamt3 + 6).BackColorCell = Color.Gray
             GridTB.Rows(TBParamt3 + 6).ForeColorCell = Color.White
-            GridTB.Cells(0, TBParamt3 + 6).StringAlignHorz = dalneVia.eContentAlign.LeftCenter
+            GridTB.Cells(0, TBParamt3 + 6).StringAlignHorz = dalneVia.eContentAlign.Near
             GridTB.Cells(0, TBParamt3 + 6).BackColorFixed = Color.Gray
             GridTB.Cells(0, TBParamt3 + 6).ForeColorFixed = Color.White
 
@@ -819,7 +819,7 @@ MyCatch:
             GridTB.Cells(0, TBParamt3 + 8).Value = "Übernahmefilter"
             GridTB.Rows(TBParamt3 + 8).BackColorCell = Color.Gray
             GridTB.Rows(TBParamt3 + 8).ForeColorCell = Color.White
-            GridTB.Cells(0, TBParamt3 + 8).StringAlignHorz = dalneVia.eContentAlign.LeftCenter
+            GridTB.Cells(0, TBParamt3 + 8).StringAlignHorz = dalneVia.eContentAlign.Near
             GridTB.Cells(0, TBParamt3 + 8).BackColorFixed = Color.Gray
             GridTB.Cells(0, TBParamt3 + 8).ForeColorFixed = Color.White
 
@@ -949,12 +949,12 @@ MyCatch:
             End If
         Next
 
-        GridTB.Rows(0).AutoHeight = dalneVia.eHeightType.AutoSize
-        GridTB.Rows(1).AutoHeight = dalneVia.eHeightType.AutoSize
+        GridTB.Rows(0).AutoHeight = dalneVia.eHeightType.AutoHeight
+        GridTB.Rows(1).AutoHeight = dalneVia.eHeightType.AutoHeight
         GridTB.Rows(1).CellMerge = True
 
-        GridTB.Rows(2).AutoHeight = dalneVia.eHeightType.AutoSize
-        GridTB.Rows(2).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        GridTB.Rows(2).AutoHeight = dalneVia.eHeightType.AutoHeight
+        GridTB.Rows(2).StringAlignHorz = dalneVia.eContentAlign.Center
 
         GridTB.Rows(3).Height = 23
         For GridZeile = 4 To GridTB.Rows.Count - 1
@@ -965,13 +965,13 @@ MyCatch:
 
         GridTB.Rows(GridTB.Rows.Count - 4).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Bottom, Color.Black, 1, dalneVia.eDashStyle.Solid))
 
-        GridTB.Cols(0).AutoWidth = dalneVia.eWidthType.AutoSize
+        GridTB.Cols(0).AutoWidth = dalneVia.eWidthType.AutoWidth
 
-        GridTB.Cols(0).AutoWidth = dalneVia.eWidthType.Standard
+        GridTB.Cols(0).AutoWidth = dalneVia.eWidthType.None
 
         GridTB.Cols(0).Width = GridTB.Cols(0).Width + 10
 
-        GridTB.Cols(0).StringAlignHorz = dalneVia.eContentAlign.LeftCenter
+        GridTB.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
 
         ToolStripStatusLabel1.Text = ""
 

@@ -335,11 +335,11 @@ L_1000:
         I = 0
 
         ' Kopfdaten in Tabelle einbinden
-        Grid1.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Center
         Grid1.Rows(0).Font = New Font("Microsoft Sans Serif", 7, FontStyle.Regular)
         Grid1.Cells(I, 1).Value = "Kategorie"
 
-        Grid1.Rows(1).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Rows(1).StringAlignHorz = dalneVia.eContentAlign.Center
         Grid1.Rows(1).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         Grid1.Rows(1).BackColorFixed = Color.Gray
         Grid1.Rows(1).ForeColorFixed = Color.White
@@ -351,22 +351,22 @@ L_1000:
         End If
 
         Grid1.Cells(I, 2).Font = New Font("Microsoft Sans Serif", 11, FontStyle.Bold)
-        Grid1.Cells(I, 2).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Cells(I, 2).StringAlignHorz = dalneVia.eContentAlign.Center
 
-        Grid1.Rows(2).StringAlignHorz = dalneVia.eContentAlign.TopRight
+        Grid1.Rows(2).StringAlignHorz = dalneVia.eContentAlign.Far
         Grid1.Rows(2).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
         Grid1.Rows(2).BackColorFixed = Color.Gainsboro
 
         Grid1.Cells(I, 3).Value = "Dimension"
 
-        Grid1.Rows(3).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        Grid1.Rows(3).StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Rows(3).StringAlignHorz = dalneVia.eContentAlign.Center
+        Grid1.Rows(3).StringAlignVert = dalneVia.eContentAlign.Center
         Grid1.Rows(3).Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Grid1.Rows(3).BackColorFixed = Color.Gray
         Grid1.Rows(3).ForeColorFixed = Color.White
 
         Grid1.Cols(0).Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
-        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.TopLeft
+        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
 
         ' Datum eintragen
         For col = 1 To MonatTage
@@ -625,7 +625,7 @@ L_1000:
                 If Min <> "" Then
                     ' A non-empty eFormel other than "0" colours and centres the whole column.
                     Grid1.Cols(I).BackColorCell = FormelFarbe
-                    Grid1.Cols(I).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+                    Grid1.Cols(I).StringAlignHorz = dalneVia.eContentAlign.Center
                 End If
 
                 col = 4
@@ -910,9 +910,9 @@ L_1000:
                 If OZW = "Bemerkungen" Or VorlageName2 = "Bemerkungen" Then
                     ' Auto and then Fixed takes the content width as the base before adding
                     ' 30.
-                    Grid1.Cols(I).AutoWidth = dalneVia.eWidthType.Auto
-                    Grid1.Cols(I).StringAlignHorz = dalneVia.eContentAlign.TopLeft
-                    Grid1.Cols(I).AutoWidth = dalneVia.eWidthType.Fixed
+                    Grid1.Cols(I).AutoWidth = dalneVia.eWidthType.AutoWidth
+                    Grid1.Cols(I).StringAlignHorz = dalneVia.eContentAlign.Near
+                    Grid1.Cols(I).AutoWidth = dalneVia.eWidthType.None
                     Grid1.Cols(I).Width = Grid1.Cols(I).Width + 30
                 End If
 
@@ -952,14 +952,14 @@ L_1000:
         'Leerzeile / Summenzeile
 
         Grid1.Rows(35).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Right, Color.Black, 1, dalneVia.eDashStyle.Solid))
-        Grid1.Rows(0).AutoHeight = dalneVia.eHeightType.Auto
+        Grid1.Rows(0).AutoHeight = dalneVia.eHeightType.AutoHeight
         Grid1.Rows(1).Height = 30
         Grid1.Rows(1).CellMerge = True
-        Grid1.Rows(2).AutoHeight = dalneVia.eHeightType.Auto
+        Grid1.Rows(2).AutoHeight = dalneVia.eHeightType.AutoHeight
         Grid1.Rows(1).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
         Grid1.Rows(2).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
         Grid1.Rows(3).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
-        Grid1.Rows(2).StringAlignHorz = dalneVia.eContentAlign.TopRight
+        Grid1.Rows(2).StringAlignHorz = dalneVia.eContentAlign.Far
 
         Grid1.Rows(3).Height = 24
 
@@ -978,10 +978,10 @@ L_1000:
             Grid1.Rows(col).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
         Next
 
-        Grid1.Cols(0).AutoWidth = dalneVia.eWidthType.Auto
-        Grid1.Cols(0).AutoWidth = dalneVia.eWidthType.Fixed
+        Grid1.Cols(0).AutoWidth = dalneVia.eWidthType.AutoWidth
+        Grid1.Cols(0).AutoWidth = dalneVia.eWidthType.None
         Grid1.Cols(0).Width = Grid1.Cols(0).Width + 10
-        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.TopLeft
+        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
 
     End Sub
 

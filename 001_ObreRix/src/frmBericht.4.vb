@@ -197,7 +197,7 @@ Partial Public Class frmBericht
         Grid1.Rows(1).Fixed = True
 
 
-        Grid1.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Center
         Grid1.Rows(0).Font = New Font("Microsoft Sans Serif", 7.0!, FontStyle.Regular)
 
         Grid1.Cells(0, 1).Value = Format(ED, "MMMM " & " yyyy")
@@ -222,7 +222,7 @@ Partial Public Class frmBericht
         ' summaries.
         Grid1.Cols(MaxZeile - 6).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Right, Color.Gray, 2, dalneVia.eDashStyle.Solid))
 
-        Grid1.Rows(1).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        Grid1.Rows(1).StringAlignHorz = dalneVia.eContentAlign.Center
 
         Grid1.Rows(1).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
 
@@ -240,13 +240,13 @@ Partial Public Class frmBericht
 
 
         Grid1.Cols(0).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
-        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+        Grid1.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
 
         Grid1.Cols(1).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
-        Grid1.Cols(1).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+        Grid1.Cols(1).StringAlignHorz = dalneVia.eContentAlign.Near
 
         Grid1.Cols(2).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
-        Grid1.Cols(2).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+        Grid1.Cols(2).StringAlignHorz = dalneVia.eContentAlign.Near
 
         'Datum
 
@@ -627,8 +627,8 @@ Partial Public Class frmBericht
 
 
             For X = 0 To MaxZeile - 1 Step 1
-                .Cols(X).AutoWidth = dalneVia.eWidthType.NotAll
-                .Cols(X).AutoWidth = dalneVia.eWidthType.Off
+                .Cols(X).AutoWidth = dalneVia.eWidthType.None
+                .Cols(X).AutoWidth = dalneVia.eWidthType.None
                 .Cols(X).Width = .Cols(X).Width + 4
             Next
 

@@ -817,8 +817,8 @@ Partial Public Class frmBericht
             Next
 
             For Spalte = 0 To MonatEnde - 1
-                Grid1.Cols(Spalte).AutoWidth = eWidthType.Header
-                Grid1.Cols(Spalte).AutoWidth = eWidthType.Content
+                Grid1.Cols(Spalte).AutoWidth = eWidthType.AutoWidth
+                Grid1.Cols(Spalte).AutoWidth = eWidthType.AutoWidth
                 ' 10 pixels of padding after automatic sizing.
                 Grid1.Cols(Spalte).Width = Grid1.Cols(Spalte).Width + 10
             Next

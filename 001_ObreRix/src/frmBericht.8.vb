@@ -276,7 +276,7 @@ Partial Public Class frmBericht
                 MBPfeilZeigen = True
                 Dim xp As Integer = PunktD.X
                 Dim yp As Integer = PunktD.Y
-                Grid1.Cols(0).ImageAlignHorz = dalneVia.eContentAlign.MiddleCenter
+                Grid1.Cols(0).ImageAlignHorz = dalneVia.eContentAlign.Center
                 ' Rows 4 and below are data rows. The marker is cleared there first so that only
                 ' the focused row shows a copy of the PictureBox19 image.
                 If yp < Grid1.Rows.Count And yp > 3 And xp > 0 Then

@@ -221,7 +221,7 @@ Partial Public Class frmBericht
 
          Try
             If BtnFlag <> "Jahr" Then
-               Grid1.Cols(0).ImageAlignHorz = dalneVia.eContentAlign.eHorzCenter
+               Grid1.Cols(0).ImageAlignHorz = dalneVia.eContentAlign.Center
                If MBPfeilZeigen = True Then
                   Dim j As Integer
 
@@ -321,7 +321,7 @@ Partial Public Class frmBericht
       ' StartRow. The content follows the mouse, so dragging left advances LeftCol.
       If e.Button = Windows.Forms.MouseButtons.Left And DelayGrid = 1 Then
          Grid1.Cursor = Cursors.SizeAll
-         Grid1.SelectionType = dalneVia.eSelectionType.eRowsAndCols ' bringt Absturz
+         Grid1.SelectionType = dalneVia.eSelectionType.Free ' bringt Absturz
          Grid1.Cursor = Cursors.SizeAll
          Dim linkeSpalte As Integer = Grid1.LeftCol.Column
          Dim obereZeile As Integer = Grid1.TopRow.Row
@@ -343,7 +343,7 @@ Partial Public Class frmBericht
 
       Else
          ' Any move without a drag restores single-cell selection.
-         Grid1.SelectionType = dalneVia.eSelectionType.eCells
+         Grid1.SelectionType = dalneVia.eSelectionType.Single
       End If
 
    End Sub

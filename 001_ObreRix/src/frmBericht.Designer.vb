@@ -2120,24 +2120,24 @@ Partial Class frmBericht
         Me.GridTB.CellFrameColor = System.Drawing.Color.Silver
         Me.GridTB.CellHomeVisible = True
         Me.GridTB.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.GridTB.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.GridTB.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridTB.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridTB.HideSelection = dalneVia.eHighlight.None
         Me.GridTB.Location = New System.Drawing.Point(11, 1)
         Me.GridTB.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridTB.MinColWidth = 20
         Me.GridTB.Name = "GridTB"
-        Me.GridTB.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.GridTB.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
-        Me.GridTB.Scrollbar = dalneVia.eScrollbar.Always
+        Me.GridTB.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.GridTB.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.GridTB.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridTB.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.GridTB.SelectionMode = dalneVia.eSelectionMode.Multiple
-        Me.GridTB.SelectionType = dalneVia.eSelectionType.Block
+        Me.GridTB.SelectionType = dalneVia.eSelectionType.Free
         Me.GridTB.Size = New System.Drawing.Size(67, 45)
-        Me.GridTB.SortMode = dalneVia.eSortMode.OneFix
+        Me.GridTB.SortMode = dalneVia.eSortMode.Single
         Me.GridTB.SortVisual = dalneVia.eSortVisual.None
-        Me.GridTB.StringAlignHorz = dalneVia.eContentAlign.MiddleRight
-        Me.GridTB.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridTB.StringAlignHorz = dalneVia.eContentAlign.Far
+        Me.GridTB.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridTB.TabIndex = 11
         Me.GridTB.Visible = False
         '
@@ -2225,24 +2225,24 @@ Partial Class frmBericht
         Me.GridJB.CellFrameColor = System.Drawing.Color.Silver
         Me.GridJB.CellHomeVisible = True
         Me.GridJB.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.GridJB.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.GridJB.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridJB.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridJB.HideSelection = dalneVia.eHighlight.None
         Me.GridJB.Location = New System.Drawing.Point(11, 152)
         Me.GridJB.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridJB.MinColWidth = 20
         Me.GridJB.Name = "GridJB"
-        Me.GridJB.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.GridJB.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
-        Me.GridJB.Scrollbar = dalneVia.eScrollbar.Always
+        Me.GridJB.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.GridJB.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.GridJB.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridJB.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.GridJB.SelectionMode = dalneVia.eSelectionMode.Multiple
-        Me.GridJB.SelectionType = dalneVia.eSelectionType.Block
+        Me.GridJB.SelectionType = dalneVia.eSelectionType.Free
         Me.GridJB.Size = New System.Drawing.Size(67, 45)
-        Me.GridJB.SortMode = dalneVia.eSortMode.OneFix
+        Me.GridJB.SortMode = dalneVia.eSortMode.Single
         Me.GridJB.SortVisual = dalneVia.eSortVisual.None
-        Me.GridJB.StringAlignHorz = dalneVia.eContentAlign.MiddleRight
-        Me.GridJB.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridJB.StringAlignHorz = dalneVia.eContentAlign.Far
+        Me.GridJB.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridJB.TabIndex = 8
         Me.GridJB.Visible = False
         '
@@ -2280,24 +2280,24 @@ Partial Class frmBericht
         Me.Grid1.CellHomeVisible = True
         Me.Grid1.ContextMenuStrip = Me.ContextMenuStrip1
         Me.Grid1.Cursor = System.Windows.Forms.Cursors.Default
-        Me.Grid1.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.Grid1.FixedRowType = dalneVia.eFixedRowType.None
         Me.Grid1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Grid1.HideSelection = dalneVia.eHighlight.None
         Me.Grid1.Location = New System.Drawing.Point(11, 73)
         Me.Grid1.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.Grid1.MinColWidth = 20
         Me.Grid1.Name = "Grid1"
-        Me.Grid1.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.Grid1.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
-        Me.Grid1.Scrollbar = dalneVia.eScrollbar.Always
+        Me.Grid1.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.Grid1.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.Grid1.Scrollbar = dalneVia.eScrollbar.Both
         Me.Grid1.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.Grid1.SelectionMode = dalneVia.eSelectionMode.Multiple
-        Me.Grid1.SelectionType = dalneVia.eSelectionType.Block
+        Me.Grid1.SelectionType = dalneVia.eSelectionType.Free
         Me.Grid1.Size = New System.Drawing.Size(67, 45)
-        Me.Grid1.SortMode = dalneVia.eSortMode.OneFix
+        Me.Grid1.SortMode = dalneVia.eSortMode.Single
         Me.Grid1.SortVisual = dalneVia.eSortVisual.None
-        Me.Grid1.StringAlignHorz = dalneVia.eContentAlign.MiddleRight
-        Me.Grid1.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.Grid1.StringAlignHorz = dalneVia.eContentAlign.Far
+        Me.Grid1.StringAlignVert = dalneVia.eContentAlign.Center
         Me.Grid1.TabIndex = 6
         Me.Grid1.Visible = False
         '
@@ -2760,7 +2760,7 @@ Partial Class frmBericht
         Me.GridAenderungen.CellFrameColor = System.Drawing.Color.Silver
         Me.GridAenderungen.CellHomeVisible = True
         Me.GridAenderungen.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.GridAenderungen.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.GridAenderungen.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridAenderungen.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridAenderungen.ForeColorRowAlternate = System.Drawing.Color.Black
         Me.GridAenderungen.HideSelection = dalneVia.eHighlight.None
@@ -2769,16 +2769,16 @@ Partial Class frmBericht
         Me.GridAenderungen.MinColWidth = 100
         Me.GridAenderungen.MinRowHeight = 30
         Me.GridAenderungen.Name = "GridAenderungen"
-        Me.GridAenderungen.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.GridAenderungen.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
-        Me.GridAenderungen.Scrollbar = dalneVia.eScrollbar.Always
+        Me.GridAenderungen.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.GridAenderungen.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.GridAenderungen.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridAenderungen.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.GridAenderungen.SelectionType = dalneVia.eSelectionType.Row
         Me.GridAenderungen.Size = New System.Drawing.Size(742, 259)
-        Me.GridAenderungen.SortMode = dalneVia.eSortMode.OneFix
+        Me.GridAenderungen.SortMode = dalneVia.eSortMode.Single
         Me.GridAenderungen.SortVisual = dalneVia.eSortVisual.None
-        Me.GridAenderungen.StringAlignHorz = dalneVia.eContentAlign.MiddleRight
-        Me.GridAenderungen.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridAenderungen.StringAlignHorz = dalneVia.eContentAlign.Far
+        Me.GridAenderungen.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridAenderungen.TabIndex = 60
         '
         'TabControl1
@@ -2920,7 +2920,7 @@ Partial Class frmBericht
         Me.Grid3.CellHomeVisible = True
         Me.Grid3.Dock = System.Windows.Forms.DockStyle.Left
         Me.Grid3.FixedColType = dalneVia.eFixedColType.None
-        Me.Grid3.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.Grid3.FixedRowType = dalneVia.eFixedRowType.None
         Me.Grid3.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Grid3.ForeColorCell = System.Drawing.Color.Black
         Me.Grid3.ForeColorFixed = System.Drawing.Color.Black
@@ -2928,14 +2928,14 @@ Partial Class frmBericht
         Me.Grid3.MinColWidth = 10
         Me.Grid3.MinRowHeight = 15
         Me.Grid3.Name = "Grid3"
-        Me.Grid3.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.Grid3.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
+        Me.Grid3.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.Grid3.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.Grid3.Padding = New System.Windows.Forms.Padding(25, 2, 25, 2)
         Me.Grid3.PreferredRowHeight = 19
-        Me.Grid3.Scrollbar = dalneVia.eScrollbar.Always
+        Me.Grid3.Scrollbar = dalneVia.eScrollbar.Both
         Me.Grid3.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.Grid3.Size = New System.Drawing.Size(671, 194)
-        Me.Grid3.StringAlignHorz = dalneVia.eContentAlign.TopLeft
+        Me.Grid3.StringAlignHorz = dalneVia.eContentAlign.Near
         Me.Grid3.TabIndex = 0
         '
         'TabPage2
@@ -2957,7 +2957,7 @@ Partial Class frmBericht
         Me.Grid6.CellHomeVisible = True
         Me.Grid6.Dock = System.Windows.Forms.DockStyle.Left
         Me.Grid6.FixedColType = dalneVia.eFixedColType.None
-        Me.Grid6.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.Grid6.FixedRowType = dalneVia.eFixedRowType.None
         Me.Grid6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Grid6.ForeColorCell = System.Drawing.Color.Black
         Me.Grid6.ForeColorFixed = System.Drawing.Color.Black
@@ -2965,15 +2965,15 @@ Partial Class frmBericht
         Me.Grid6.MinColWidth = 10
         Me.Grid6.MinRowHeight = 15
         Me.Grid6.Name = "Grid6"
-        Me.Grid6.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.Grid6.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
+        Me.Grid6.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.Grid6.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.Grid6.Padding = New System.Windows.Forms.Padding(2)
         Me.Grid6.PreferredColWidth = 50
         Me.Grid6.PreferredRowHeight = 19
-        Me.Grid6.Scrollbar = dalneVia.eScrollbar.Always
+        Me.Grid6.Scrollbar = dalneVia.eScrollbar.Both
         Me.Grid6.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.Grid6.Size = New System.Drawing.Size(578, 194)
-        Me.Grid6.StringAlignHorz = dalneVia.eContentAlign.TopLeft
+        Me.Grid6.StringAlignHorz = dalneVia.eContentAlign.Near
         Me.Grid6.TabIndex = 1
         '
         'TabPage3
@@ -3007,7 +3007,7 @@ Partial Class frmBericht
         Me.Grid5.CellFrameColor = System.Drawing.Color.Silver
         Me.Grid5.CellHomeVisible = True
         Me.Grid5.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.Grid5.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.Grid5.FixedRowType = dalneVia.eFixedRowType.None
         Me.Grid5.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Grid5.HideSelection = dalneVia.eHighlight.None
         Me.Grid5.Location = New System.Drawing.Point(2, 30)
@@ -3015,16 +3015,16 @@ Partial Class frmBericht
         Me.Grid5.MinColWidth = 100
         Me.Grid5.MinRowHeight = 25
         Me.Grid5.Name = "Grid5"
-        Me.Grid5.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.Grid5.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
-        Me.Grid5.Scrollbar = dalneVia.eScrollbar.Always
+        Me.Grid5.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.Grid5.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.Grid5.Scrollbar = dalneVia.eScrollbar.Both
         Me.Grid5.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.Grid5.SelectionType = dalneVia.eSelectionType.Row
         Me.Grid5.Size = New System.Drawing.Size(578, 156)
-        Me.Grid5.SortMode = dalneVia.eSortMode.OneFix
+        Me.Grid5.SortMode = dalneVia.eSortMode.Single
         Me.Grid5.SortVisual = dalneVia.eSortVisual.None
-        Me.Grid5.StringAlignHorz = dalneVia.eContentAlign.MiddleRight
-        Me.Grid5.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.Grid5.StringAlignHorz = dalneVia.eContentAlign.Far
+        Me.Grid5.StringAlignVert = dalneVia.eContentAlign.Center
         Me.Grid5.TabIndex = 8
         '
         'TextEditBoxGrid5
@@ -3061,7 +3061,7 @@ Partial Class frmBericht
         Me.Grid4.CellHomeVisible = True
         Me.Grid4.Dock = System.Windows.Forms.DockStyle.Left
         Me.Grid4.FixedColType = dalneVia.eFixedColType.None
-        Me.Grid4.FixedRowType = dalneVia.eFixedRowType.TopFixed
+        Me.Grid4.FixedRowType = dalneVia.eFixedRowType.None
         Me.Grid4.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Grid4.ForeColorCell = System.Drawing.Color.Black
         Me.Grid4.ForeColorFixed = System.Drawing.Color.Black
@@ -3069,14 +3069,14 @@ Partial Class frmBericht
         Me.Grid4.MinColWidth = 120
         Me.Grid4.MinRowHeight = 21
         Me.Grid4.Name = "Grid4"
-        Me.Grid4.OptimizeColWidth = dalneVia.eOptimizeColWidth.SelectedCell
-        Me.Grid4.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.AllRows
+        Me.Grid4.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.Grid4.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.Grid4.Padding = New System.Windows.Forms.Padding(2)
         Me.Grid4.PreferredRowHeight = 21
-        Me.Grid4.Scrollbar = dalneVia.eScrollbar.Always
+        Me.Grid4.Scrollbar = dalneVia.eScrollbar.Both
         Me.Grid4.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.Grid4.Size = New System.Drawing.Size(583, 200)
-        Me.Grid4.StringAlignHorz = dalneVia.eContentAlign.TopLeft
+        Me.Grid4.StringAlignHorz = dalneVia.eContentAlign.Near
         Me.Grid4.TabIndex = 1
         '
         'TabPage5

@@ -9,7 +9,7 @@ Partial Public Class frmBerichtW
     ''' Enter commits the focused cell and writes it to the tblAmt row for the selected year,
     ''' measurement number and sample type. The arrow keys only close the editor.
     ''' </summary>
-    Private Sub TBGridAmt_KeyDown(sender As Object, e As KeyEventArgs) Handles tbGridAmt.KeyDown
+    Private Sub TBGridAmt_KeyDown(sender As Object, e As KeyEventArgs) Handles tbGridAmt.KeyDown, dtpGridAmt.KeyDown
         Dim Zeit As String
         Dim Wert As String
         Dim Jahr As Integer

@@ -1100,15 +1100,15 @@ REDIM_ZUL:
 
             ' Row 3's bottom border separates the header block from the Zulauf rows. Row 14's
             ' bottom border does the same for the Ablauf rows.
-            .Rows(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsBottom, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
-            .Rows(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsRight, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
+            .Rows(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Bottom, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
+            .Rows(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Right, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
 
-            .Rows(14).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsBottom, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
-            .Rows(15).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsRight, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
+            .Rows(14).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Bottom, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
+            .Rows(15).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Right, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
 
-            .Cols(2).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsLeft, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
-            .Cols(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsLeft, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
-            .Cols(12).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.cbsLeft, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.gdsNone))
+            .Cols(2).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Left, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
+            .Cols(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Left, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
+            .Cols(12).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Left, System.Drawing.Color.Black, 1, dalneVia.eDashStyle.None))
 
 
             ' ... Kopfzeilen
@@ -1158,34 +1158,34 @@ REDIM_ZUL:
             ' ... Alignment
 
             ' ... row 15
-            .Rows(15).StringAlignHorz = dalneVia.eContentAlign.caCenter
+            .Rows(15).StringAlignHorz = dalneVia.eContentAlign.Center
 
             ' ... row 2
-            .Rows(2).StringAlignHorz = dalneVia.eContentAlign.caCenter
+            .Rows(2).StringAlignHorz = dalneVia.eContentAlign.Center
 
             ' ... row 3
-            .Rows(3).StringAlignHorz = dalneVia.eContentAlign.caCenter
+            .Rows(3).StringAlignHorz = dalneVia.eContentAlign.Center
 
             ' ... Spalten
-            .Cols(0).StringAlignHorz = dalneVia.eContentAlign.caLeft
+            .Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
             ' Column 1 holds the unit, "mg/l" for every parameter.
-            .Cols(1).StringAlignHorz = dalneVia.eContentAlign.caLeft
-            .Cols(2).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(3).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(4).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(5).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(6).StringAlignHorz = dalneVia.eContentAlign.caRight
-            .Cols(7).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(8).StringAlignHorz = dalneVia.eContentAlign.caRight
-            .Cols(9).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(10).StringAlignHorz = dalneVia.eContentAlign.caRight
-            .Cols(11).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(12).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(13).StringAlignHorz = dalneVia.eContentAlign.caRight
-            .Cols(14).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(15).StringAlignHorz = dalneVia.eContentAlign.caRight
-            .Cols(16).StringAlignHorz = dalneVia.eContentAlign.caCenter
-            .Cols(17).StringAlignHorz = dalneVia.eContentAlign.caRight
+            .Cols(1).StringAlignHorz = dalneVia.eContentAlign.Near
+            .Cols(2).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(3).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(4).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(5).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(6).StringAlignHorz = dalneVia.eContentAlign.Far
+            .Cols(7).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(8).StringAlignHorz = dalneVia.eContentAlign.Far
+            .Cols(9).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(10).StringAlignHorz = dalneVia.eContentAlign.Far
+            .Cols(11).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(12).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(13).StringAlignHorz = dalneVia.eContentAlign.Far
+            .Cols(14).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(15).StringAlignHorz = dalneVia.eContentAlign.Far
+            .Cols(16).StringAlignHorz = dalneVia.eContentAlign.Center
+            .Cols(17).StringAlignHorz = dalneVia.eContentAlign.Far
 
             ' ... Spaltenbreite
 

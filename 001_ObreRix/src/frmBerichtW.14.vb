@@ -630,14 +630,14 @@ Partial Public Class frmBerichtW
         GridAmt3.Rows(1).Height = 45
 
         'Ausrichtung der Spalte
-        GridAmt3.Cols(0).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(1).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(2).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(3).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(4).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(5).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(6).StringAlignHorz = dalneVia.eContentAlign.CenterContent
-        GridAmt3.Cols(7).StringAlignHorz = dalneVia.eContentAlign.CenterContent
+        GridAmt3.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(1).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(2).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(3).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(4).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(5).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(6).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridAmt3.Cols(7).StringAlignHorz = dalneVia.eContentAlign.Center
 
 
         'Breite der Spalte

@@ -272,12 +272,12 @@ Partial Public Class frmBerichtW
         GridEinzParameter.Rows(0).BackColorFixed = Color.Gray
         GridEinzParameter.Rows(0).ForeColorFixed = Color.White
         GridEinzParameter.Rows(0).Height = 25
-        GridEinzParameter.Cols(0).StringAlignHorz = eContentAlign.RightCenter
-        GridEinzParameter.Cols(1).StringAlignHorz = eContentAlign.RightCenter
-        GridEinzParameter.Cols(2).StringAlignHorz = eContentAlign.RightCenter
-        GridEinzParameter.Cols(3).StringAlignHorz = eContentAlign.LeftCenter
-        GridEinzParameter.Cols(4).StringAlignHorz = eContentAlign.CenterCenter
-        GridEinzParameter.Cols(5).StringAlignHorz = eContentAlign.LeftCenter
+        GridEinzParameter.Cols(0).StringAlignHorz = eContentAlign.Far
+        GridEinzParameter.Cols(1).StringAlignHorz = eContentAlign.Far
+        GridEinzParameter.Cols(2).StringAlignHorz = eContentAlign.Far
+        GridEinzParameter.Cols(3).StringAlignHorz = eContentAlign.Near
+        GridEinzParameter.Cols(4).StringAlignHorz = eContentAlign.Center
+        GridEinzParameter.Cols(5).StringAlignHorz = eContentAlign.Near
         GridEinzParameter.Cols(0).Width = 50
         ' Day-report rows show date and time, so this column needs more width.
         If rbEinzParaTagesbericht.Checked = True Then
@@ -415,9 +415,9 @@ Partial Public Class frmBerichtW
 
             GridEinzParameter.Rows(Ix2 + 1).Height = 22
             If IsNumeric(Wert) Then
-                GridEinzParameter.Cells(2, Ix2 + 1).StringAlignHorz = eContentAlign.CenterCenter
-                GridEinzParameter.Cells(3, Ix2 + 1).StringAlignHorz = eContentAlign.LeftCenter
-            Else : GridEinzParameter.Cells(2, Ix2 + 1).StringAlignHorz = eContentAlign.LeftCenter
+                GridEinzParameter.Cells(2, Ix2 + 1).StringAlignHorz = eContentAlign.Center
+                GridEinzParameter.Cells(3, Ix2 + 1).StringAlignHorz = eContentAlign.Near
+            Else : GridEinzParameter.Cells(2, Ix2 + 1).StringAlignHorz = eContentAlign.Near
             End If
             GridEinzParameter.Cells(0, Ix2 + 1).Value = (Ix2 + 1).ToString()
             GridEinzParameter.Cells(1, Ix2 + 1).Value = WertZw
@@ -482,8 +482,8 @@ Partial Public Class frmBerichtW
             End If
             GridEinzParameter.Cells(3, Ix2 + 1).Value = ckEeinheit
             ' The bar columns grow to fit the longest bar drawn so far.
-            GridEinzParameter.Cols(4).AutoWidth = eWidthType.ToContent
-            GridEinzParameter.Cols(5).AutoWidth = eWidthType.ToContent
+            GridEinzParameter.Cols(4).AutoWidth = eWidthType.AutoWidth
+            GridEinzParameter.Cols(5).AutoWidth = eWidthType.AutoWidth
         Next  ' Ix2
         PictureBox19.Width = EndlichesDatum
 

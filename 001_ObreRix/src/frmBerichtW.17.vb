@@ -51,7 +51,7 @@ Partial Public Class frmBerichtW
             GridAbGEK.Rows(1).BackColorFixed = System.Drawing.Color.Gray
             GridAbGEK.Rows(1).ForeColorFixed = System.Drawing.Color.White
 
-            GridAbGEK.Cols(0).StringAlignHorz = eContentAlign.MiddleLeft
+            GridAbGEK.Cols(0).StringAlignHorz = eContentAlign.Near
             GridAbGEK.Cols(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
             GridAbGEK.Cols(0).BackColorFixed = System.Drawing.Color.Gray
             GridAbGEK.Cols(0).ForeColorFixed = System.Drawing.Color.White
@@ -127,7 +127,7 @@ Partial Public Class frmBerichtW
             ' Odd columns are narrow for the one-digit weather code, and even columns are wide for
             ' the flow values.
             For i = 0 To GridAbGEK.Cols.Count - 1
-                GridAbGEK.Cols(i).StringAlignHorz = eContentAlign.MiddleCenter
+                GridAbGEK.Cols(i).StringAlignHorz = eContentAlign.Center
                 If i = 0 Then
                     GridAbGEK.Cols(i).Width = 50
                 ElseIf i = 1 Or i = 3 Or i = 5 Or i = 7 Or i = 9 Or i = 11 Or _
@@ -142,7 +142,7 @@ Partial Public Class frmBerichtW
             ' an empty cell instead.
             For Zeile = 2 To GridAbGEK.Rows.Count - 1
                 GridAbGEK.Cells(0, Zeile).Value = Zeile - 1
-                GridAbGEK.Rows(Zeile).StringAlignHorz = eContentAlign.MiddleRight
+                GridAbGEK.Rows(Zeile).StringAlignHorz = eContentAlign.Far
                 ' The odd rows 33 to 39 are merged captions, and each value sits in the row below
                 ' in the B column of the month. Row 34 holds the dry-day count, row 36 the
                 ' dry-weather flow sum, row 38 the days of the month, and row 40 the monthly
@@ -153,7 +153,7 @@ Partial Public Class frmBerichtW
                         ' The same text in columns 1 to 24 lets CellMerge show it as one caption
                         ' across the grid.
                         GridAbGEK.Cells(k, Zeile).Value = "Zahl der Tage mit Wetter 1 oder 2"
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
                     GridAbGEK.Rows(Zeile).CellMerge = True
@@ -163,7 +163,7 @@ Partial Public Class frmBerichtW
                     GridAbGEK.Cells(0, Zeile).Value = "Zeile 2"
                     For k = 1 To 24
                         GridAbGEK.Cells(k, Zeile).Value = "Summe in m³ der Tage mit Wetter 1 oder 2"
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
                     GridAbGEK.Rows(Zeile).CellMerge = True
@@ -173,7 +173,7 @@ Partial Public Class frmBerichtW
                     GridAbGEK.Cells(0, Zeile).Value = "Zeile 3"
                     For k = 1 To 24
                         GridAbGEK.Cells(k, Zeile).Value = "Zahl der Tage des Monats"
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
                     GridAbGEK.Rows(Zeile).CellMerge = True
@@ -183,7 +183,7 @@ Partial Public Class frmBerichtW
                     GridAbGEK.Cells(0, Zeile).Value = "Zeile 4"
                     For k = 1 To 24
                         GridAbGEK.Cells(k, Zeile).Value = "Monatsschmutzwassermenge in m³  (Zeile 2 : Zeile 1) x Zeile 3"
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
                     GridAbGEK.Rows(Zeile).CellMerge = True
@@ -194,7 +194,7 @@ Partial Public Class frmBerichtW
                     GridAbGEK.Cells(0, Zeile).Value = "Zeile 4"
                     For k = 1 To 24
                         GridAbGEK.Cells(k, Zeile).Value = "Die Summe der Zeile 4 ist die Jahresschmutzwassermenge in m³  = "
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
                     GridAbGEK.Rows(Zeile).Font = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
@@ -534,7 +534,7 @@ nxtMonat:
                     ' 240000 shows as 240,000 with a comma separator. A total of 0 prints no
                     ' digits.
                     GridAbGEK.Cells(k, 41).Value = "Jahresschmutzwassermenge = " & Format(SJSM, "#,##") & " m³"
-                    GridAbGEK.Cells(k, 41).StringAlignHorz = eContentAlign.MiddleLeft
+                    GridAbGEK.Cells(k, 41).StringAlignHorz = eContentAlign.Near
                 Next
             Else
                 ' SJSM is rebuilt from the grid below, so the filled-in months are part of the
@@ -564,7 +564,7 @@ nxtMonat:
 
                 For k = 1 To 24
                     GridAbGEK.Cells(k, 41).Value = "Jahresschmutzwassermenge = " & Format(SJSM, "#,##") & " m³"
-                    GridAbGEK.Cells(k, 41).StringAlignHorz = eContentAlign.MiddleLeft
+                    GridAbGEK.Cells(k, 41).StringAlignHorz = eContentAlign.Near
                 Next
             End If
             GridAbGEK.Rows(41).CellBorderList.Add(New dalneVia.GridCellBorder(eCellBorderSide.Bottom, Color.Black, 1))
@@ -616,7 +616,7 @@ nxtMonat:
             GridAbGEK.Rows(1).BackColorFixed = System.Drawing.Color.Gray
             GridAbGEK.Rows(1).ForeColorFixed = System.Drawing.Color.White
 
-            GridAbGEK.Cols(0).StringAlignHorz = eContentAlign.MiddleLeft
+            GridAbGEK.Cols(0).StringAlignHorz = eContentAlign.Near
             GridAbGEK.Cols(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
             GridAbGEK.Cols(0).BackColorFixed = System.Drawing.Color.Gray
             GridAbGEK.Cols(0).ForeColorFixed = System.Drawing.Color.White
@@ -688,7 +688,7 @@ nxtMonat:
             ' The widths are the reverse of the municipal layout: the wide odd columns take the
             ' flows and the narrow even ones the weather codes.
             For i = 0 To GridAbGEK.Cols.Count - 1
-                GridAbGEK.Cols(i).StringAlignHorz = eContentAlign.MiddleCenter
+                GridAbGEK.Cols(i).StringAlignHorz = eContentAlign.Center
                 If i = 0 Then
                     GridAbGEK.Cols(i).Width = 90
                 ElseIf i = 1 Or i = 3 Or i = 5 Or i = 7 Or i = 9 Or i = 11 Or _
@@ -706,7 +706,7 @@ nxtMonat:
 
             For Zeile = 2 To GridAbGEK.Rows.Count - 1
                 GridAbGEK.Cells(0, Zeile).Value = Zeile - 1
-                GridAbGEK.Rows(Zeile).StringAlignHorz = eContentAlign.MiddleRight
+                GridAbGEK.Rows(Zeile).StringAlignHorz = eContentAlign.Far
                 ' Row 33 carries the legend. Rows 34 to 38 hold, in the A column of the month, the
                 ' dry-weather flow sum, the dry-day count, the daily average, the days of the
                 ' month and the monthly volume. Row 39 holds the annual total.
@@ -714,7 +714,7 @@ nxtMonat:
                     GridAbGEK.Cells(0, Zeile).Value = ""
                     For k = 1 To 24
                         GridAbGEK.Cells(k, Zeile).Value = "A = Tagesabflussmengen in m³        B = Wetterschlüssel: 1=trocken; 2=Frost; 3=Regen; 4=Gewitter; 5=Schneeschmelze; 6=Schnellfall; 7=Regennachlauf"
-                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.MiddleLeft
+                        GridAbGEK.Cells(k, Zeile).StringAlignHorz = eContentAlign.Near
                     Next
                     GridAbGEK.Rows(Zeile).CellMerge = True
                 ElseIf Zeile = 34 Then
@@ -1043,7 +1043,7 @@ nxtMonat2:
             ' method leaves early below.
             For k = 1 To 24
                 GridAbGEK.Cells(k, 39).Value = "Jahresschmutzwassermenge = " & Format(SJSM, "#,##") & " m³"
-                GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.MiddleLeft
+                GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.Near
             Next
 
             '         hier unten kommt dann die Berechnung der Jahresschmutzwasser
@@ -1060,7 +1060,7 @@ nxtMonat2:
             If xAnz39 = 12 Then
                 For k = 1 To 24
                     GridAbGEK.Cells(k, 39).Value = "Jahresschmutzwassermenge = " & Format(SJSM, "#,##") & " m³"
-                    GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.MiddleLeft
+                    GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.Near
                 Next
 
             Else
@@ -1089,7 +1089,7 @@ nxtMonat2:
 
                 For k = 1 To 24
                     GridAbGEK.Cells(k, 39).Value = "Jahresschmutzwassermenge = " & Format(SJSM, "#,##") & " m³"
-                    GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.MiddleLeft
+                    GridAbGEK.Cells(k, 39).StringAlignHorz = eContentAlign.Near
                 Next
             End If
 

@@ -433,7 +433,7 @@ Partial Public Class frmBerichtW
     Private Sub TextEditBoxGrid5_TextChanged(sender As Object, e As EventArgs)
     End Sub
 
-    Private Sub PictureBox22_Click(sender As Object, e As EventArgs)
+    Friend Shared Sub PictureBox22_Click(sender As Object, e As EventArgs)
         MsgBox("Zuerst Mausklick auf Bericht, dann ..." & vbNewLine & vbNewLine &
        "- Doppelklick bzw. Eingabetaste -> Daten-Eingabefeld einblenden" & vbNewLine &
        "- Strg. Taste erweitert Markierung im Eingabefeld" & vbNewLine &

@@ -649,23 +649,23 @@ Partial Class frmBerichtW
         GridWeitere.CellFrameColor = System.Drawing.Color.Silver
         GridWeitere.CellHomeVisible = True
         GridWeitere.ContextMenuStrip = ContextMenuStrip1
-        GridWeitere.FixedRowType = dalneVia.eFixedRowType.Locked
+        GridWeitere.FixedRowType = dalneVia.eFixedRowType.None
         GridWeitere.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        GridWeitere.HideSelection = dalneVia.eHighlight.NeverShow
+        GridWeitere.HideSelection = dalneVia.eHighlight.None
         GridWeitere.Location = New System.Drawing.Point(310, 51)
         GridWeitere.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         GridWeitere.MinColWidth = 100
         GridWeitere.Name = "GridWeitere"
-        GridWeitere.OptimizeColWidth = dalneVia.eOptimizeColWidth.MinPlusText
-        GridWeitere.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.Locked
-        GridWeitere.Scrollbar = dalneVia.eScrollbar.VerticalOnDemand
-        GridWeitere.ScrollbarVisible = dalneVia.eScrollbarVisible.EveryTime
-        GridWeitere.SelectionType = dalneVia.eSelectionType.Cell
+        GridWeitere.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByAllCells
+        GridWeitere.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.None
+        GridWeitere.Scrollbar = dalneVia.eScrollbar.Vertical
+        GridWeitere.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
+        GridWeitere.SelectionType = dalneVia.eSelectionType.Single
         GridWeitere.Size = New System.Drawing.Size(391, 185)
-        GridWeitere.SortMode = dalneVia.eSortMode.DefaultOutlook
-        GridWeitere.SortVisual = dalneVia.eSortVisual.Locked
-        GridWeitere.StringAlignHorz = dalneVia.eContentAlign.TopCenter
-        GridWeitere.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        GridWeitere.SortMode = dalneVia.eSortMode.Single
+        GridWeitere.SortVisual = dalneVia.eSortVisual.None
+        GridWeitere.StringAlignHorz = dalneVia.eContentAlign.Center
+        GridWeitere.StringAlignVert = dalneVia.eContentAlign.Center
         GridWeitere.TabIndex = 55
         '
         'ContextMenuStrip1
@@ -858,24 +858,24 @@ Partial Class frmBerichtW
         GridFW.CellFrameColor = System.Drawing.Color.Silver
         GridFW.CellHomeVisible = True
         GridFW.ContextMenuStrip = ContextMenuStrip1
-        GridFW.FixedRowType = dalneVia.eFixedRowType.Locked
+        GridFW.FixedRowType = dalneVia.eFixedRowType.None
         GridFW.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        GridFW.HideSelection = dalneVia.eHighlight.NeverShow
+        GridFW.HideSelection = dalneVia.eHighlight.None
         GridFW.Location = New System.Drawing.Point(2, 42)
         GridFW.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         GridFW.MinColWidth = 100
         GridFW.Name = "GridFW"
-        GridFW.OptimizeColWidth = dalneVia.eOptimizeColWidth.MinPlusText
-        GridFW.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.Locked
+        GridFW.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByAllCells
+        GridFW.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.None
         GridFW.Rows.AddRange(New Object() {GridRow5, GridRow6})
-        GridFW.Scrollbar = dalneVia.eScrollbar.VerticalOnDemand
-        GridFW.ScrollbarVisible = dalneVia.eScrollbarVisible.EveryTime
-        GridFW.SelectionType = dalneVia.eSelectionType.Cell
+        GridFW.Scrollbar = dalneVia.eScrollbar.Vertical
+        GridFW.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
+        GridFW.SelectionType = dalneVia.eSelectionType.Single
         GridFW.Size = New System.Drawing.Size(581, 77)
-        GridFW.SortMode = dalneVia.eSortMode.DefaultOutlook
-        GridFW.SortVisual = dalneVia.eSortVisual.Locked
-        GridFW.StringAlignHorz = dalneVia.eContentAlign.TopCenter
-        GridFW.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        GridFW.SortMode = dalneVia.eSortMode.Single
+        GridFW.SortVisual = dalneVia.eSortVisual.None
+        GridFW.StringAlignHorz = dalneVia.eContentAlign.Center
+        GridFW.StringAlignVert = dalneVia.eContentAlign.Center
         GridFW.TabIndex = 55
         '
         'GridRow5

@@ -293,21 +293,21 @@ Partial Class frmBerichtW
         Me.GridGMBY.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GridGMBY.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridGMBY.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GridGMBY.HideSelection = dalneVia.eHighlight.Highlight
+        Me.GridGMBY.HideSelection = dalneVia.eHighlight.Always
         Me.GridGMBY.Location = New System.Drawing.Point(0, 0)
         Me.GridGMBY.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridGMBY.MinColWidth = 100
         Me.GridGMBY.Name = "GridGMBY"
-        Me.GridGMBY.OptimizeColWidth = dalneVia.eOptimizeColWidth.Window
-        Me.GridGMBY.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.All
+        Me.GridGMBY.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByClientCells
+        Me.GridGMBY.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.GridGMBY.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridGMBY.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
-        Me.GridGMBY.SelectionType = dalneVia.eSelectionType.Block
+        Me.GridGMBY.SelectionType = dalneVia.eSelectionType.Free
         Me.GridGMBY.Size = New System.Drawing.Size(706, 97)
         Me.GridGMBY.SortMode = dalneVia.eSortMode.None
         Me.GridGMBY.SortVisual = dalneVia.eSortVisual.None
-        Me.GridGMBY.StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        Me.GridGMBY.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridGMBY.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridGMBY.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridGMBY.TabIndex = 57
         '
         'PanMessprogramm
@@ -535,22 +535,22 @@ Partial Class frmBerichtW
         Me.GridAmt3.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridAmt3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridAmt3.ForeColorRowAlternate = System.Drawing.Color.Black
-        Me.GridAmt3.HideSelection = dalneVia.eHighlight.Highlight
+        Me.GridAmt3.HideSelection = dalneVia.eHighlight.Always
         Me.GridAmt3.Location = New System.Drawing.Point(6, 130)
         Me.GridAmt3.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridAmt3.MinColWidth = 100
         Me.GridAmt3.MinRowHeight = 25
         Me.GridAmt3.Name = "GridAmt3"
-        Me.GridAmt3.OptimizeColWidth = dalneVia.eOptimizeColWidth.Window
-        Me.GridAmt3.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.All
+        Me.GridAmt3.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByClientCells
+        Me.GridAmt3.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.GridAmt3.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridAmt3.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.GridAmt3.SelectionType = dalneVia.eSelectionType.None
         Me.GridAmt3.Size = New System.Drawing.Size(972, 223)
         Me.GridAmt3.SortMode = dalneVia.eSortMode.None
         Me.GridAmt3.SortVisual = dalneVia.eSortVisual.None
-        Me.GridAmt3.StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        Me.GridAmt3.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridAmt3.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridAmt3.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridAmt3.TabIndex = 61
         '
         'PictureBox19
@@ -733,23 +733,23 @@ Partial Class frmBerichtW
         Me.GridEKVO.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridEKVO.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GridEKVO.ForeColorRowAlternate = System.Drawing.Color.Black
-        Me.GridEKVO.HideSelection = dalneVia.eHighlight.Highlight
+        Me.GridEKVO.HideSelection = dalneVia.eHighlight.Always
         Me.GridEKVO.Location = New System.Drawing.Point(6, 107)
         Me.GridEKVO.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridEKVO.MinColWidth = 100
         Me.GridEKVO.MinRowHeight = 25
         Me.GridEKVO.Name = "GridEKVO"
-        Me.GridEKVO.OptimizeColWidth = dalneVia.eOptimizeColWidth.Window
-        Me.GridEKVO.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.All
+        Me.GridEKVO.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByClientCells
+        Me.GridEKVO.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
         Me.GridEKVO.Scrollbar = dalneVia.eScrollbar.Both
         Me.GridEKVO.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
-        Me.GridEKVO.SelectionMode = dalneVia.eSelectionMode.MultipleCells
-        Me.GridEKVO.SelectionType = dalneVia.eSelectionType.Block
+        Me.GridEKVO.SelectionMode = dalneVia.eSelectionMode.Multiple
+        Me.GridEKVO.SelectionType = dalneVia.eSelectionType.Free
         Me.GridEKVO.Size = New System.Drawing.Size(921, 256)
         Me.GridEKVO.SortMode = dalneVia.eSortMode.None
         Me.GridEKVO.SortVisual = dalneVia.eSortVisual.None
-        Me.GridEKVO.StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        Me.GridEKVO.StringAlignVert = dalneVia.eContentAlign.MiddleCenter
+        Me.GridEKVO.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridEKVO.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridEKVO.TabIndex = 62
         '
         'PanEinzelParameter

@@ -53,13 +53,13 @@ Partial Public Class frmBerichtW
         Return Format(DateSerial(Year(datum), Month(datum) + 1, 0), "dd")
     End Function
 
-    Function GetDecimals(ByVal vNumber) As Object
+    Shared Function GetDecimals(ByVal vNumber) As Object
         ' Fix truncates toward zero, so the result keeps the sign of the input: 3.25 gives 0.25,
         ' -2.75 gives -0.75.
         Return vNumber - Fix(vNumber)
     End Function
 
-    Public Function IsFileInUse(ByVal fullFilePath As String) As Boolean
+    Public Shared Function IsFileInUse(ByVal fullFilePath As String) As Boolean
         ' The file counts as in use when it cannot be opened with an exclusive read/write lock. A
         ' file that does not exist falls through and returns False.
         Dim nFileNum As Integer = FreeFile()

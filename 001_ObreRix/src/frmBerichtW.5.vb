@@ -88,7 +88,7 @@ Partial Public Class frmBerichtW
         GridFW.Rows(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold) : GridFW.Rows(0).BackColorFixed = Color.Gray : GridFW.Rows(0).ForeColorFixed = Color.White
         GridFW.Rows(1).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold) : GridFW.Rows(1).BackColorFixed = Color.Gray : GridFW.Rows(1).ForeColorFixed = Color.White
 
-        GridFW.Cols(0).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        GridFW.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Center
         GridFW.Cols(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular) : GridFW.Cols(0).BackColorFixed = Color.Gray : GridFW.Cols(0).ForeColorFixed = Color.White
 
         If Sprache = "e" Then
@@ -692,10 +692,10 @@ nächsterMonat:
 
         For Tmp1 = 0 To (GridFW.Cols.Count - 1)
             If Tmp1 = 0 Then
-                GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.AutoSize : GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.Fix : GridFW.Cols(Tmp1).Width = CInt(GridFW.Cols(Tmp1).Width * 0.55)
+                GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.AutoWidth : GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.None : GridFW.Cols(Tmp1).Width = CInt(GridFW.Cols(Tmp1).Width * 0.55)
             Else
-                GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.AutoSize : GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.Fix : GridFW.Cols(Tmp1).Width = CInt(GridFW.Cols(Tmp1).Width * 1.1)
-                GridFW.Cols(Tmp1).StringAlignHorz = dalneVia.eContentAlign.MiddleRight
+                GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.AutoWidth : GridFW.Cols(Tmp1).AutoWidth = dalneVia.eWidthType.None : GridFW.Cols(Tmp1).Width = CInt(GridFW.Cols(Tmp1).Width * 1.1)
+                GridFW.Cols(Tmp1).StringAlignHorz = dalneVia.eContentAlign.Far
             End If
         Next
 

@@ -111,21 +111,21 @@ Partial Public Class frmBerichtW
         Me.GridGMBY.Rows(0).ForeColorFixed = System.Drawing.Color.White
         Me.GridGMBY.Rows(0).Height = 40
 
-        Me.GridGMBY.Cols(0).StringAlignHorz = eContentAlign.RightCenter
+        Me.GridGMBY.Cols(0).StringAlignHorz = eContentAlign.Far
         Me.GridGMBY.Cols(0).Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular)
-        Me.GridGMBY.Cols(0).StringAlignHorz = eContentAlign.RightCenter
-        Me.GridGMBY.Cols(1).StringAlignHorz = eContentAlign.RightCenter
-        Me.GridGMBY.Cols(2).StringAlignHorz = eContentAlign.RightCenter
-        Me.GridGMBY.Cols(3).StringAlignHorz = eContentAlign.RightCenter
-        Me.GridGMBY.Cols(4).StringAlignHorz = eContentAlign.RightCenter
-        Me.GridGMBY.Cols(5).StringAlignHorz = eContentAlign.LeftTop
+        Me.GridGMBY.Cols(0).StringAlignHorz = eContentAlign.Far
+        Me.GridGMBY.Cols(1).StringAlignHorz = eContentAlign.Far
+        Me.GridGMBY.Cols(2).StringAlignHorz = eContentAlign.Far
+        Me.GridGMBY.Cols(3).StringAlignHorz = eContentAlign.Far
+        Me.GridGMBY.Cols(4).StringAlignHorz = eContentAlign.Far
+        Me.GridGMBY.Cols(5).StringAlignHorz = eContentAlign.Near
 
-        Me.GridGMBY.Cols(0).AutoWidth = eWidthType.AllVisibleLines
-        Me.GridGMBY.Cols(1).AutoWidth = eWidthType.AllVisibleLines
-        Me.GridGMBY.Cols(2).AutoWidth = eWidthType.AllVisibleLines
-        Me.GridGMBY.Cols(3).AutoWidth = eWidthType.AllVisibleLines
-        Me.GridGMBY.Cols(4).AutoWidth = eWidthType.AllVisibleLines
-        Me.GridGMBY.Cols(5).AutoWidth = eWidthType.AllVisibleLines
+        Me.GridGMBY.Cols(0).AutoWidth = eWidthType.AutoWidth
+        Me.GridGMBY.Cols(1).AutoWidth = eWidthType.AutoWidth
+        Me.GridGMBY.Cols(2).AutoWidth = eWidthType.AutoWidth
+        Me.GridGMBY.Cols(3).AutoWidth = eWidthType.AutoWidth
+        Me.GridGMBY.Cols(4).AutoWidth = eWidthType.AutoWidth
+        Me.GridGMBY.Cols(5).AutoWidth = eWidthType.AutoWidth
 
 
         Me.GridGMBY.Cells(0, 0).Value = "Tag"

@@ -37,7 +37,7 @@ Partial Public Class frmErstellen
         End With
         rs = Nothing
     End Function
-    Private Function MakeShortcut(File As String, ShortcutFolder As String, Name As String, WorkDirectory As String)
+    Friend Shared Function MakeShortcut(File As String, ShortcutFolder As String, Name As String, WorkDirectory As String)
         Dim oShell
         oShell = CreateObject("WScript.Shell")
         Dim Link
@@ -80,7 +80,7 @@ Partial Public Class frmErstellen
     End Function
 
 
-    Public Function CryptNG(ByVal Inp As String, ByVal Mode As Boolean) As String
+    Public Shared Function CryptNG(ByVal Inp As String, ByVal Mode As Boolean) As String
         Dim A As String
         Dim C As String
         Dim Sum As Double
@@ -159,7 +159,7 @@ Ende:
         GetOs = Nothing
     End Function
 
-    Public Function CanWrite(path As String) As Boolean
+    Public Shared Function CanWrite(path As String) As Boolean
 
         Try
             Dim fi As System.IO.FileInfo = New System.IO.FileInfo(path)

@@ -1,8 +1,8 @@
 Partial Public Class frmHilfe
     Inherits Form
     'Globale Variablen-------------------------------------------------------------------------------------
-    Public INIDatei As String
-    Dim Web As System.Net.WebClient
+    Public INIDatei As String = Application.StartupPath & "\BTBConfig.ini"
+    Dim Web As New System.Net.WebClient
     Dim Sprache As String     'Sprache
     Dim Land As String        'Gewähltes Land
     '------------------------------------------------------------------------------

@@ -26,7 +26,7 @@ Partial Public Class frmHilfe
     Friend WithEvents Label34 As System.Windows.Forms.Label
 
 
-    Public Function TestinternetConnection() As Boolean
+    Public Shared Function TestinternetConnection() As Boolean
         Try
             Dim ping As System.Net.NetworkInformation.Ping
             ping = New System.Net.NetworkInformation.Ping

@@ -302,7 +302,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PictureBox1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PictureBox1.Click
 
         Try
 

@@ -301,9 +301,9 @@ Partial Public Class frmMain
 
                     Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Fixed3D
 
-                    My.Settings.BrandFeLeft = GetSetting("DALTETECBtNet", "frmMain", "BrandFeTop", "0")
+                    My.Settings.BrandFeLeft = GetSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", "0")
 
-                    My.Settings.BrandFeTop = GetSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", "0")
+                    My.Settings.BrandFeTop = GetSetting("DALTETECBtNet", "frmMain", "BrandFeTop", "0")
                     My.Settings.BrandFeHoehe = GetSetting("DALTETECBtNet", "frmMain", "BrandFeHoehe", "1")
                     My.Settings.BrandFeBreite = GetSetting("DALTETECBtNet", "frmMain", "BrandFeBreite", "1")
 

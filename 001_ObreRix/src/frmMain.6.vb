@@ -33,7 +33,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub ToolTip1_Popup(ByVal sender As Object, ByVal e As System.Windows.Forms.PopupEventArgs)
+    Private Sub ToolTip1_Popup(ByVal sender As Object, ByVal e As System.Windows.Forms.PopupEventArgs) Handles ToolTip1.Popup
         If Sprache = "e" Then
             ToolStrip1.Text = "Operating logs"
         Else

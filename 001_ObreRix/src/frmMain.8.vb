@@ -22,7 +22,7 @@ Partial Public Class frmMain
         Dim CHNeuVersion As String
 
         NeustesUpdateVorhanden = False
-        NeustesUpdateVorhanden = TestinternetConnection()
+        NeustesUpdateVorhanden = frmHilfe.TestinternetConnection()
         If NeustesUpdateVorhanden = True Then
             Dim AktuelleVersion As String = ""
             Try

@@ -81,7 +81,7 @@ Partial Public Class frmModule
 		GridWaka.Cols.Clear()
 		GridWaka.Rows.Clear()
 		GridWaka.SelectionType = dalneVia.eSelectionType.Row
-		GridWaka.SelectionMode = dalneVia.eSelectionMode.SingleExtended
+		GridWaka.SelectionMode = dalneVia.eSelectionMode.Single
 
 		' Columns 9 to 12 are hidden with width 0. They hold the raw start serial, the parameter
 		' DBNr and the zero-padded sort keys for remaining days and hours.
@@ -122,7 +122,7 @@ Partial Public Class frmModule
 			GridWaka.Cells(12, 0).Value = "RestSortBh"
 		End If
 
-		GridWaka.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+		GridWaka.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Near
 		GridWaka.Rows(0).Font = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Bold)
 		GridWaka.Rows(0).BackColorFixed = Color.Gray
 		GridWaka.Rows(0).ForeColorFixed = Color.White
@@ -142,15 +142,15 @@ Partial Public Class frmModule
 		GridWaka.Cols(11).Width = 0
 		GridWaka.Cols(12).Width = 0
 
-		GridWaka.Cols(0).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-		GridWaka.Cols(1).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-		GridWaka.Cols(2).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-		GridWaka.Cols(3).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-		GridWaka.Cols(4).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-		GridWaka.Cols(5).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-		GridWaka.Cols(6).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-		GridWaka.Cols(7).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-		GridWaka.Cols(8).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+		GridWaka.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Center
+		GridWaka.Cols(1).StringAlignHorz = dalneVia.eContentAlign.Center
+		GridWaka.Cols(2).StringAlignHorz = dalneVia.eContentAlign.Near
+		GridWaka.Cols(3).StringAlignHorz = dalneVia.eContentAlign.Near
+		GridWaka.Cols(4).StringAlignHorz = dalneVia.eContentAlign.Near
+		GridWaka.Cols(5).StringAlignHorz = dalneVia.eContentAlign.Center
+		GridWaka.Cols(6).StringAlignHorz = dalneVia.eContentAlign.Center
+		GridWaka.Cols(7).StringAlignHorz = dalneVia.eContentAlign.Center
+		GridWaka.Cols(8).StringAlignHorz = dalneVia.eContentAlign.Near
 		GridWaka.Cols(3).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Right, Color.Gray, 3, dalneVia.eDashStyle.Solid))
 
 		' Only lists with a non-empty WakaListeDBNr are loaded, in ID order, which is also the
@@ -1172,7 +1172,7 @@ Partial Public Class frmModule
 
 
 			For i = 1 To GridWaka.Rows.Count - 1
-				GridWaka.Rows(i).AutoHeight = dalneVia.eHeightType.MinColHeight
+				GridWaka.Rows(i).AutoHeight = dalneVia.eHeightType.None
 			Next
 
 
@@ -1181,8 +1181,8 @@ Partial Public Class frmModule
 			' settings, with "150" passed as fallback. The stored values must be whole numbers for
 			' CInt.
 			For i = 2 To 8
-				GridWaka.Cols(i).AutoWidth = dalneVia.eWidthType.MinColSpace
-				GridWaka.Cols(i).AutoWidth = dalneVia.eWidthType.Off
+				GridWaka.Cols(i).AutoWidth = dalneVia.eWidthType.None
+				GridWaka.Cols(i).AutoWidth = dalneVia.eWidthType.None
 				GridWaka.Cols(i).Width = GridWaka.Cols(i).Width + 2
 
 				INI.iniR("My.Settings", "WakaSp2", "150", sb, sb.Capacity, INIDatei)

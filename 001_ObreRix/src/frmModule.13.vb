@@ -19,8 +19,8 @@ Partial Public Class frmModule
         StörungStrg = ""
         GridStörung.Cols.Clear()
         GridStörung.Rows.Clear()
-        GridStörung.SelectionType = dalneVia.eSelectionType.FocusedRow
-        GridStörung.SelectionMode = dalneVia.eSelectionMode.SingleRow
+        GridStörung.SelectionType = dalneVia.eSelectionType.Row
+        GridStörung.SelectionMode = dalneVia.eSelectionMode.One
         GridStörung.AddCols(7)
         ' Header row plus one spare row. The loop adds a new spare row after each record, and the
         ' last one is removed after the loop. An empty result therefore leaves only the header,
@@ -48,7 +48,7 @@ Partial Public Class frmModule
             GridStörung.Cells(6, 0).Value = "LngDate"
         End If
 
-        GridStörung.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+        GridStörung.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Near
         GridStörung.Rows(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         GridStörung.Rows(0).BackColorFixed = Color.Gray
         GridStörung.Rows(0).ForeColorFixed = Color.White
@@ -64,12 +64,12 @@ Partial Public Class frmModule
         GridStörung.Cols(5).Width = 0
         GridStörung.Cols(6).Width = 0
 
-        GridStörung.Cols(0).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-        GridStörung.Cols(1).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        GridStörung.Cols(2).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-        GridStörung.Cols(3).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-        GridStörung.Cols(4).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
-        GridStörung.Cols(5).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+        GridStörung.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
+        GridStörung.Cols(1).StringAlignHorz = dalneVia.eContentAlign.Center
+        GridStörung.Cols(2).StringAlignHorz = dalneVia.eContentAlign.Near
+        GridStörung.Cols(3).StringAlignHorz = dalneVia.eContentAlign.Near
+        GridStörung.Cols(4).StringAlignHorz = dalneVia.eContentAlign.Near
+        GridStörung.Cols(5).StringAlignHorz = dalneVia.eContentAlign.Near
 
         GridStörung.Cols(0).CellBorderList.Add(New dalneVia.GridCellBorder(dalneVia.eCellBorderSide.Bottom, Color.Gray, 3, dalneVia.eDashStyle.Solid))
 
@@ -169,7 +169,7 @@ Partial Public Class frmModule
             ' four-digit year in full.
             Dim datum As Date = CDate(Format(Date.FromOADate(CDbl(ID)), "dd.MM.yyy  HH:mm"))
 
-            GridStörung.Rows(PRN).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+            GridStörung.Rows(PRN).StringAlignHorz = dalneVia.eContentAlign.Near
             GridStörung.Rows(PRN).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
             GridStörung.Cells(0, PRN).Value = WakaParameter
             GridStörung.Cells(1, PRN).Value = Format(datum, "dd.MM.yyy  HH:mm")
@@ -178,7 +178,7 @@ Partial Public Class frmModule
             GridStörung.Cells(4, PRN).Value = Bearbeiter
             GridStörung.Cells(5, PRN).Value = Störung
             GridStörung.Cells(6, PRN).Value = ID
-            GridStörung.Rows(PRN).AutoHeight = dalneVia.eHeightType.Word
+            GridStörung.Rows(PRN).AutoHeight = dalneVia.eHeightType.AutoHeight
             PRN = PRN + 1
             rsWakaAdo.MoveNext()
             GridStörung.AddRows(1)
@@ -194,7 +194,7 @@ Partial Public Class frmModule
         ' later changes don't resize them.
         For Schicht = 0 To 5
             If Schicht = 0 Or Schicht = 1 Or Schicht = 4 Then
-                GridStörung.Cols(Schicht).AutoWidth = dalneVia.eWidthType.Auto
+                GridStörung.Cols(Schicht).AutoWidth = dalneVia.eWidthType.AutoWidth
                 GridStörung.Cols(Schicht).AutoWidth = dalneVia.eWidthType.None
                 GridStörung.Cols(Schicht).Width = GridStörung.Cols(Schicht).Width + 2
             End If

@@ -214,16 +214,16 @@ Partial Public Class frmModule
             Wert_Ls = ""
             For i = 0 To 1998
                 Datumswert = Tag(i)
-                rsDatum = Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
+                rsDatum = Strings.Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
 
                 Wert_Entn = Entn(i)
                 ' Withdrawal, yield and temperature are shown with two decimals. Water level and
                 ' level are shown as stored.
-                If IsNumeric(Wert_Entn) Then Wert_Entn = Format(CDbl(Wert_Entn), "0.00").ToString
+                If IsNumeric(Wert_Entn) Then Wert_Entn = Strings.Format(CDbl(Wert_Entn), "0.00").ToString
                 Wert_Schüt = Schüt(i)
-                If IsNumeric(Wert_Schüt) Then Wert_Schüt = Format(CDbl(Wert_Schüt), "0.00").ToString
+                If IsNumeric(Wert_Schüt) Then Wert_Schüt = Strings.Format(CDbl(Wert_Schüt), "0.00").ToString
                 Wert_Temp = Temp(i)
-                If IsNumeric(Wert_Temp) Then Wert_Temp = Format(CDbl(Wert_Temp), "0.00").ToString
+                If IsNumeric(Wert_Temp) Then Wert_Temp = Strings.Format(CDbl(Wert_Temp), "0.00").ToString
 
                 If Not tmpWh = "" Then Wert_Wh = wh(i)
                 If Not tmpls = "" Then Wert_Ls = Pegel(i)
@@ -239,14 +239,14 @@ Partial Public Class frmModule
                 ' The date string is built as day.month.year. CDate must therefore read it
                 ' day-first under the current culture, and the names come out in that culture's
                 ' language.
-                MT(MonatNr) = Format(CDate("1." & MonatNr + 1 & "." & Now.Year), "MMMM").ToString
+                MT(MonatNr) = Strings.Format(CDate("1." & MonatNr + 1 & "." & Now.Year), "MMMM").ToString
             Next
             lvBrunnen.Items.Clear()
             ' The month is seeded from the first row so that row does not count as a month change.
             ' With no rows, aktM stays 0 and no monthly row is added.
             Datumswert = Tag(0) & ""
             If Datumswert <> "" Then
-                rsDatum = Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
+                rsDatum = Strings.Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
                 aktM = CDate(rsDatum).Month
                 alt_M = aktM
             End If
@@ -271,17 +271,17 @@ Partial Public Class frmModule
                 ' out here.
                 If Datumswert = "" Then
                     If Not aktM = 0 Then
-                        lvwAddItem(lvBrunnen, MT(aktM - 1), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Format(aktM - 1, "000"))
+                        lvwAddItem(lvBrunnen, MT(aktM - 1), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Strings.Format(aktM - 1, "000"))
                     End If
                     Exit For
                 End If
-                rsDatum = Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
+                rsDatum = Strings.Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
                 aktM = CDate(rsDatum).Month
                 ' The finished month is written with the name before aktM, before the totals are
                 ' reset. For example, the first row of March (aktM = 3) writes the row named
                 ' MT(1), February.
                 If Not aktM = alt_M And aktM > 1 Then
-                    lvwAddItem(lvBrunnen, MT(aktM - 2), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Format(aktM - 1, "000"))
+                    lvwAddItem(lvBrunnen, MT(aktM - 2), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Strings.Format(aktM - 1, "000"))
                     Wert_Entn = ""
                     Wert_Schüt = ""
                     Wert_Temp = ""
@@ -315,12 +315,12 @@ Partial Public Class frmModule
                     If cbBQE_BQKennzahl.Text = "1131_Pegel" Then
                         Sum_Entn_je_Monat = CDbl(Sum_Entn_je_Monat) + CDbl(Wert_Entn)
                         Anz_Entn = Anz_Entn + 1
-                        Entn_Monat = Format(CDbl(Sum_Entn_je_Monat) / Anz_Entn, "0.00")
+                        Entn_Monat = Strings.Format(CDbl(Sum_Entn_je_Monat) / Anz_Entn, "0.00")
                     Else
                         Sum_Entn_je_Monat = CDbl(Sum_Entn_je_Monat) + CDbl(Wert_Entn)
                         ' Otherwise the monthly withdrawal is a sum rounded to whole units. For
                         ' example, 12.4 + 13.3 = 25.7 shows as "26".
-                        Entn_Monat = Format(CDbl(Sum_Entn_je_Monat), "0")
+                        Entn_Monat = Strings.Format(CDbl(Sum_Entn_je_Monat), "0")
                     End If
                 End If
                 If IsNumeric(Wert_Schüt) Then
@@ -330,22 +330,22 @@ Partial Public Class frmModule
                     ' count.
                     Sum_Schüt_je_Monat = CDbl(Sum_Schüt_je_Monat) + CDbl(Wert_Schüt)
                     Anz_Schüt = Anz_Schüt + 1
-                    Schüt_Monat = Format(CDbl(Sum_Schüt_je_Monat) / Anz_Schüt, "0.00")
+                    Schüt_Monat = Strings.Format(CDbl(Sum_Schüt_je_Monat) / Anz_Schüt, "0.00")
                 End If
                 If IsNumeric(Wert_Temp) Then
                     Sum_Temp_je_Monat = CDbl(Sum_Temp_je_Monat) + CDbl(Wert_Temp)
                     Anz_Temp = Anz_Temp + 1
-                    Temp_Monat = Format(CDbl(Sum_Temp_je_Monat) / Anz_Temp, "0.00")
+                    Temp_Monat = Strings.Format(CDbl(Sum_Temp_je_Monat) / Anz_Temp, "0.00")
                 End If
                 If IsNumeric(Wert_Wh) And IsNumeric(Sum_Wh_je_Monat) Then
                     Sum_Wh_je_Monat = CDbl(Sum_Wh_je_Monat) + CDbl(Wert_Wh)
                     Anz_Wh = Anz_Wh + 1
-                    Wh_Monat = Format(CDbl(Sum_Wh_je_Monat) / Anz_Wh, "0.00")
+                    Wh_Monat = Strings.Format(CDbl(Sum_Wh_je_Monat) / Anz_Wh, "0.00")
                 End If
                 If IsNumeric(Wert_Ls) Then
                     SUM_Ls_je_Monat = CDbl(SUM_Ls_je_Monat) + CDbl(Wert_Ls)
                     Anz_Ls = Anz_Ls + 1
-                    Ls_Monat = Format(CDbl(SUM_Ls_je_Monat) / Anz_Ls, "0.00")
+                    Ls_Monat = Strings.Format(CDbl(SUM_Ls_je_Monat) / Anz_Ls, "0.00")
                 End If
             Next
         End If

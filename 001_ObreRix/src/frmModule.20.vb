@@ -27,8 +27,8 @@ Partial Public Class frmModule
         GridPlaner.Cols.Clear()
         GridPlaner.Rows.Clear()
 
-        GridPlaner.SelectionType = dalneVia.eSelectionType.CURRO_ROW
-        GridPlaner.SelectionMode = dalneVia.eSelectionMode.NONE
+        GridPlaner.SelectionType = dalneVia.eSelectionType.Row
+        GridPlaner.SelectionMode = dalneVia.eSelectionMode.Single
 
         GridPlaner.AddCols(10)
 
@@ -60,13 +60,13 @@ Partial Public Class frmModule
             GridPlaner.Cells(9, 0).Value = "Bemerkungen"
         End If
 
-        GridPlaner.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MIDDLE_CENTER
+        GridPlaner.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Center
         GridPlaner.Rows(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         GridPlaner.Rows(0).BackColorFixed = Color.Gray
         GridPlaner.Rows(0).ForeColorFixed = Color.White
         GridPlaner.Rows(0).Height = 25
 
-        GridPlaner.Cols(0).StringAlignHorz = dalneVia.eContentAlign.MIDDLE_CENTER
+        GridPlaner.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Center
 
         ' Column widths come from the INI file. A missing or non-numeric value falls back to 90.
         iniR("My.Settings", "PlanerSpaltenBreite0", "90", sb, sb.Capacity, INIDatei)
@@ -282,7 +282,7 @@ Partial Public Class frmModule
                 ix = 4
                 MyTime = Now()
 
-                TagesAbstand = DateDiff(ix, MyTime.Date, TerminDatum.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                TagesAbstand = DateDiff(CType(ix, DateInterval), MyTime.Date, TerminDatum.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
 
                 If IsNumeric(DatumID) Then
                     TagDivTagHeuteAlsDouble = CDbl(DatumID)
@@ -310,7 +310,7 @@ Partial Public Class frmModule
                 End If
 
                 GridPlaner.AddRows(1)
-                GridPlaner.Rows(ZeilenNR).StringAlignHorz = dalneVia.eContentAlign.TOP_CENTER
+                GridPlaner.Rows(ZeilenNR).StringAlignHorz = dalneVia.eContentAlign.Center
 
                 If Sprache = "e" Then
 
@@ -446,7 +446,7 @@ Partial Public Class frmModule
                 GridPlaner.Cells(7, ZeilenNR).Value = DatumID
                 GridPlaner.Cells(8, ZeilenNR).Value = ID
                 GridPlaner.Cells(9, ZeilenNR).Value = PlanerBemerkungen
-                GridPlaner.Rows(ZeilenNR).AutoHeight = dalneVia.eHeightType.NORMAL
+                GridPlaner.Rows(ZeilenNR).AutoHeight = dalneVia.eHeightType.None
 
                 ' ZeilenNR only advances for rows actually added. It is always the next free grid
                 ' row, and one more than the shown count.
@@ -542,7 +542,7 @@ nextrecord:
     ''' All four radio states are written on every change, so the INI file always holds exactly one
     ''' checked option. MouseUp fires after Checked has already changed.
     ''' </summary>
-    Private Sub cbPlanerErlTermAnz_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbPlanerErlTermAnz_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbPlanerErlTermAnz.MouseUp
 
         iniW("My.Settings", "cbPlanerErlTermAnz", cbPlanerErlTermAnz.Checked, INIDatei)
 
@@ -556,7 +556,7 @@ nextrecord:
 
     End Sub
 
-    Private Sub cbPlanerNurTerm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbPlanerNurTerm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbPlanerNurTerm.MouseUp
 
         iniW("My.Settings", "cbPlanerErlTermAnz", cbPlanerErlTermAnz.Checked, INIDatei)
 
@@ -573,7 +573,7 @@ nextrecord:
 
     End Sub
 
-    Private Sub cbPlanerTermNurAbgel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbPlanerTermNurAbgel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbPlanerTermNurAbgel.MouseUp
 
         iniW("My.Settings", "cbPlanerErlTermAnz", cbPlanerErlTermAnz.Checked, INIDatei)
 
@@ -589,7 +589,7 @@ nextrecord:
 
     End Sub
 
-    Private Sub cbPlanerAlleTerm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbPlanerAlleTerm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbPlanerAlleTerm.MouseUp
 
         iniW("My.Settings", "cbPlanerErlTermAnz", cbPlanerErlTermAnz.Checked, INIDatei)
 

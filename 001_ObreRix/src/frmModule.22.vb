@@ -408,7 +408,7 @@ Partial Public Class frmModule
 #Region "F U N K T I O N    L O G B U C H"
 
 
-    Private Sub TextBox2_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
         LogbuchDBLaden()
         TextBox2.Focus()
@@ -439,7 +439,7 @@ Partial Public Class frmModule
 
 #Region " F U N K T I O N  R U E B E R L A U F"
 
-    Private Sub rbRUEB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbRUEB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbRUEB.Click
 
 
         ToolStripStatusLabel1.Text = ""
@@ -481,16 +481,16 @@ Partial Public Class frmModule
         udSBWJahresbericht.Value = Now.Year
 
         GridSB.SelectionType = dalneVia.eSelectionType.Row
-        GridSB.SelectionMode = dalneVia.eSelectionMode.Multi
+        GridSB.SelectionMode = dalneVia.eSelectionMode.Multiple
         GridSB.Rows.Clear()
         GridSB.Cols.Clear()
         ' GridSB stays hidden while its rows and columns are rebuilt by SB_Laden and is shown
         ' again afterwards.
         GridSB.Visible = False
-        GridSB.FixedColType = dalneVia.eFixedColType.FixedRowAndColumn
+        GridSB.FixedColType = dalneVia.eFixedColType.Sizeable
 
         GridSBZF.Visible = False
-        GridSBZF.FixedColType = dalneVia.eFixedColType.FixedRowAndColumn
+        GridSBZF.FixedColType = dalneVia.eFixedColType.Sizeable
 
         ToolStripStatusLabel1.Text = "Dateneingabe Sonderbauwerk:  Doppelklick in die 1. Spalte der Tabelle öffnet das Eingabefeld."
         ' DSF is set before SB_Laden runs.

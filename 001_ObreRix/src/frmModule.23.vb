@@ -170,12 +170,12 @@ Partial Public Class frmModule
 
         'Trennlinie einbauen
 
-        GridSB.Cols(0).CellBorderList.Add(New GridCellBorder(eCellBorderSide.eRight, Color.Black, 1, eDashStyle.eLine))
+        GridSB.Cols(0).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Right, Color.Black, 1, eDashStyle.Solid))
 
-        GridSB.Cols(1).CellBorderList.Add(New GridCellBorder(eCellBorderSide.eRight, Color.Black, 1, eDashStyle.eLine))
-        GridSB.Cols(3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.eRight, Color.Black, 1, eDashStyle.eLine))
-        GridSB.Cols(5).CellBorderList.Add(New GridCellBorder(eCellBorderSide.eRight, Color.Black, 1, eDashStyle.eLine))
-        GridSB.Cols(7).CellBorderList.Add(New GridCellBorder(eCellBorderSide.eRight, Color.Black, 1, eDashStyle.eLine))
+        GridSB.Cols(1).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Right, Color.Black, 1, eDashStyle.Solid))
+        GridSB.Cols(3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Right, Color.Black, 1, eDashStyle.Solid))
+        GridSB.Cols(5).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Right, Color.Black, 1, eDashStyle.Solid))
+        GridSB.Cols(7).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Right, Color.Black, 1, eDashStyle.Solid))
 
         GridSB.Rows(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)
         GridSB.Rows(0).BackColorFixed = Color.Gray
@@ -217,17 +217,17 @@ Partial Public Class frmModule
         GridSB.Cols(11).Width = 0
         GridSB.Cols(12).Width = 0
 
-        GridSB.Rows(0).AutoHeight = eHeightType.eAuto
-        GridSB.Rows(0).StringAlignHorz = eContentAlign.eMiddle
-        GridSB.Rows(0).AutoHeight = eHeightType.eUser
+        GridSB.Rows(0).AutoHeight = eHeightType.AutoHeight
+        GridSB.Rows(0).StringAlignHorz = eContentAlign.Center
+        GridSB.Rows(0).AutoHeight = eHeightType.None
         GridSB.Rows(0).Height = 30
         GridSB.Rows(0).CellMerge = True
 
-        GridSB.Rows(1).AutoHeight = eHeightType.eAuto
-        GridSB.Rows(1).StringAlignHorz = eContentAlign.eMiddle
+        GridSB.Rows(1).AutoHeight = eHeightType.AutoHeight
+        GridSB.Rows(1).StringAlignHorz = eContentAlign.Center
 
-        GridSB.Rows(2).AutoHeight = eHeightType.eAuto
-        GridSB.Rows(2).StringAlignHorz = eContentAlign.eMiddle
+        GridSB.Rows(2).AutoHeight = eHeightType.AutoHeight
+        GridSB.Rows(2).StringAlignHorz = eContentAlign.Center
         GridSB.Rows(2).Height = 18
 
         GridSB.Rows(15).Height = 25

@@ -294,7 +294,7 @@ Partial Public Class frmModule
     ''' reads these strings as day.month.year, which holds only where the current culture uses that
     ''' order.
     ''' </summary>
-    Private Sub Button56_Click(sender As Object, e As EventArgs)
+    Private Sub Button56_Click(sender As Object, e As EventArgs) Handles Button56.Click
 
         rbSB_Zeitraum.Checked = True
 
@@ -320,7 +320,7 @@ Partial Public Class frmModule
     ''' <summary>
     ''' Second quarter, built the same way as the first.
     ''' </summary>
-    Private Sub Button57_Click(sender As Object, e As EventArgs)
+    Private Sub Button57_Click(sender As Object, e As EventArgs) Handles Button57.Click
 
         rbSB_Zeitraum.Checked = True
 
@@ -343,7 +343,7 @@ Partial Public Class frmModule
     ''' <summary>
     ''' Third quarter, built the same way as the first.
     ''' </summary>
-    Private Sub Button59_Click(sender As Object, e As EventArgs)
+    Private Sub Button59_Click(sender As Object, e As EventArgs) Handles Button59.Click
         rbSB_Zeitraum.Checked = True
 
         dtpSBvon.Value = CDate("1.7." & udSBWJahresbericht.Value & " 00:00:00")
@@ -365,7 +365,7 @@ Partial Public Class frmModule
     ''' <summary>
     ''' Fourth quarter, built the same way as the first.
     ''' </summary>
-    Private Sub Button58_Click(sender As Object, e As EventArgs)
+    Private Sub Button58_Click(sender As Object, e As EventArgs) Handles Button58.Click
         rbSB_Zeitraum.Checked = True
 
         dtpSBvon.Value = CDate("1.10." & udSBWJahresbericht.Value & " 00:00:00")
@@ -387,7 +387,7 @@ Partial Public Class frmModule
     ''' <summary>
     ''' Whole year, from 1.1. 00:00:00 to 31.12. 23:59:59.
     ''' </summary>
-    Private Sub Button55_Click(sender As Object, e As EventArgs)
+    Private Sub Button55_Click(sender As Object, e As EventArgs) Handles Button55.Click
 
         rbSB_Zeitraum.Checked = True
 
@@ -431,7 +431,7 @@ Partial Public Class frmModule
         udSBWMonatsZahl.Focus()
     End Sub
 
-    Private Sub dtpSBvon_CloseUp(sender As Object, e As EventArgs)
+    Private Sub dtpSBvon_CloseUp(sender As Object, e As EventArgs) Handles dtpSBvon.CloseUp
         ' Keeps the start from lying after the end. The start moves; the end stays.
         If dtpSBvon.Value > dtpSBbis.Value Then dtpSBvon.Value = dtpSBbis.Value
         rbSB_Zeitraum.Checked = True
@@ -442,7 +442,7 @@ Partial Public Class frmModule
         End If
     End Sub
 
-    Private Sub dtpSBvon_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub dtpSBvon_KeyUp(sender As Object, e As KeyEventArgs) Handles dtpSBvon.KeyUp
         If dtpSBvon.Value > dtpSBbis.Value Then dtpSBvon.Value = dtpSBbis.Value
         rbSB_Zeitraum.Checked = True
         If SBWJahresberichtFlag = False Then
@@ -451,7 +451,7 @@ Partial Public Class frmModule
         End If
     End Sub
 
-    Private Sub dtpSBbis_CloseUp(sender As Object, e As EventArgs)
+    Private Sub dtpSBbis_CloseUp(sender As Object, e As EventArgs) Handles dtpSBbis.CloseUp
         ' Keeps the end from lying before the start. The end moves; the start stays.
         If dtpSBbis.Value < dtpSBvon.Value Then dtpSBbis.Value = dtpSBvon.Value
         rbSB_Zeitraum.Checked = True
@@ -461,7 +461,7 @@ Partial Public Class frmModule
         End If
     End Sub
 
-    Private Sub dtpSBbis_KeyUp(sender As Object, e As KeyEventArgs)
+    Private Sub dtpSBbis_KeyUp(sender As Object, e As KeyEventArgs) Handles dtpSBbis.KeyUp
         If dtpSBbis.Value < dtpSBvon.Value Then dtpSBbis.Value = dtpSBvon.Value
         rbSB_Zeitraum.Checked = True
         If SBWJahresberichtFlag = False Then
@@ -470,7 +470,7 @@ Partial Public Class frmModule
         End If
     End Sub
 
-    Private Sub rbSB_Monat_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub rbSB_Monat_MouseUp(sender As Object, e As MouseEventArgs) Handles rbSB_Monat.MouseUp
 
         ' The two buttons are only visible in annual report mode.
         If rbSB_Jahresbericht.Checked = True Then
@@ -487,7 +487,7 @@ Partial Public Class frmModule
 
     End Sub
 
-    Private Sub rbSB_Zeitraum_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub rbSB_Zeitraum_MouseUp(sender As Object, e As MouseEventArgs) Handles rbSB_Zeitraum.MouseUp
 
         If rbSB_Jahresbericht.Checked = True Then
             btSBWDWAConnect.Visible = True
@@ -507,7 +507,7 @@ Partial Public Class frmModule
     ''' lie between column 6 and column 2, and column 11 between column 10 and column 2. Column 1 is
     ''' not limited.
     ''' </summary>
-    Private Sub dtpSB_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub dtpSB_ValueChanged(sender As Object, e As EventArgs) Handles dtpSB.ValueChanged
 
         Dim SBAnlageWert As String = ""
         Dim SBDatum1 As Date

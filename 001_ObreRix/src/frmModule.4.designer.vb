@@ -882,22 +882,22 @@ Partial Class frmModule
         Me.GridFilterA.BackColorApp = System.Drawing.Color.DarkGray
         Me.GridFilterA.CellFrameColor = System.Drawing.Color.Silver
         Me.GridFilterA.CellHomeVisible = True
-        Me.GridFilterA.FixedRowType = dalneVia.eFixedRowType.sNone
+        Me.GridFilterA.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridFilterA.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GridFilterA.HideSelection = dalneVia.eHighlight.sNone
+        Me.GridFilterA.HideSelection = dalneVia.eHighlight.None
         Me.GridFilterA.Location = New System.Drawing.Point(375, 21)
         Me.GridFilterA.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridFilterA.MinColWidth = 100
         Me.GridFilterA.Name = "GridFilterA"
-        Me.GridFilterA.OptimizeColWidth = dalneVia.eOptimizeColWidth.sHeaderData
-        Me.GridFilterA.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.sNone
-        Me.GridFilterA.Scrollbar = dalneVia.eScrollbar.Automatic
-        Me.GridFilterA.ScrollbarVisible = dalneVia.eScrollbarVisible.sVertical
+        Me.GridFilterA.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByAllCells
+        Me.GridFilterA.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.None
+        Me.GridFilterA.Scrollbar = dalneVia.eScrollbar.Both
+        Me.GridFilterA.ScrollbarVisible = dalneVia.eScrollbarVisible.Required
         Me.GridFilterA.Size = New System.Drawing.Size(559, 122)
-        Me.GridFilterA.SortMode = dalneVia.eSortMode.sNone
-        Me.GridFilterA.SortVisual = dalneVia.eSortVisual.sNone
-        Me.GridFilterA.StringAlignHorz = dalneVia.eContentAlign.eCenter
-        Me.GridFilterA.StringAlignVert = dalneVia.eContentAlign.eMiddle
+        Me.GridFilterA.SortMode = dalneVia.eSortMode.None
+        Me.GridFilterA.SortVisual = dalneVia.eSortVisual.None
+        Me.GridFilterA.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridFilterA.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridFilterA.TabIndex = 74
         '
         'cbFA_Filter

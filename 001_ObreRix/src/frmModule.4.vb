@@ -466,22 +466,22 @@ Partial Public Class frmModule
         Me.GridWaka.CellFrameColor = System.Drawing.Color.Silver
         Me.GridWaka.CellHomeVisible = True
         Me.GridWaka.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.GridWaka.FixedRowType = dalneVia.eFixedRowType.Row1
+        Me.GridWaka.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridWaka.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GridWaka.HideSelection = dalneVia.eHighlight.Wahr
+        Me.GridWaka.HideSelection = dalneVia.eHighlight.Always
         Me.GridWaka.Location = New System.Drawing.Point(3, 35)
         Me.GridWaka.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridWaka.MinColWidth = 100
         Me.GridWaka.Name = "GridWaka"
-        Me.GridWaka.OptimizeColWidth = dalneVia.eOptimizeColWidth.Row1
-        Me.GridWaka.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.Wahr
-        Me.GridWaka.Scrollbar = dalneVia.eScrollbar.VundH
-        Me.GridWaka.ScrollbarVisible = dalneVia.eScrollbarVisible.Automatisch
+        Me.GridWaka.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.GridWaka.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.GridWaka.Scrollbar = dalneVia.eScrollbar.Both
+        Me.GridWaka.ScrollbarVisible = dalneVia.eScrollbarVisible.Required
         Me.GridWaka.Size = New System.Drawing.Size(1158, 97)
-        Me.GridWaka.SortMode = dalneVia.eSortMode.Row2Aufst
-        Me.GridWaka.SortVisual = dalneVia.eSortVisual.Row1
-        Me.GridWaka.StringAlignHorz = dalneVia.eContentAlign.XZentriert
-        Me.GridWaka.StringAlignVert = dalneVia.eContentAlign.YZentriert
+        Me.GridWaka.SortMode = dalneVia.eSortMode.Single
+        Me.GridWaka.SortVisual = dalneVia.eSortVisual.Once
+        Me.GridWaka.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridWaka.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridWaka.TabIndex = 5
         '
         'GroupBox2
@@ -856,22 +856,22 @@ Partial Public Class frmModule
         Me.GridWaka2.CellFrameColor = System.Drawing.Color.Silver
         Me.GridWaka2.CellHomeVisible = True
         Me.GridWaka2.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.GridWaka2.FixedRowType = dalneVia.eFixedRowType.Row1
+        Me.GridWaka2.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridWaka2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GridWaka2.HideSelection = dalneVia.eHighlight.Wahr
+        Me.GridWaka2.HideSelection = dalneVia.eHighlight.Always
         Me.GridWaka2.Location = New System.Drawing.Point(5, 64)
         Me.GridWaka2.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridWaka2.MinColWidth = 100
         Me.GridWaka2.Name = "GridWaka2"
-        Me.GridWaka2.OptimizeColWidth = dalneVia.eOptimizeColWidth.Row1
-        Me.GridWaka2.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.Wahr
-        Me.GridWaka2.Scrollbar = dalneVia.eScrollbar.VundH
-        Me.GridWaka2.ScrollbarVisible = dalneVia.eScrollbarVisible.Automatisch
+        Me.GridWaka2.OptimizeColWidth = dalneVia.eOptimizeColWidth.None
+        Me.GridWaka2.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByAllCells
+        Me.GridWaka2.Scrollbar = dalneVia.eScrollbar.Both
+        Me.GridWaka2.ScrollbarVisible = dalneVia.eScrollbarVisible.Required
         Me.GridWaka2.Size = New System.Drawing.Size(1155, 300)
         Me.GridWaka2.SortMode = dalneVia.eSortMode.None
-        Me.GridWaka2.SortVisual = dalneVia.eSortVisual.Row1
-        Me.GridWaka2.StringAlignHorz = dalneVia.eContentAlign.XZentriert
-        Me.GridWaka2.StringAlignVert = dalneVia.eContentAlign.YZentriert
+        Me.GridWaka2.SortVisual = dalneVia.eSortVisual.Once
+        Me.GridWaka2.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridWaka2.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridWaka2.TabIndex = 5
         '
         'TabPage6

@@ -156,22 +156,22 @@ Partial Public Class frmModule
         Me.GridStörung.BackColorApp = System.Drawing.Color.Gainsboro
         Me.GridStörung.CellFrameColor = System.Drawing.Color.Silver
         Me.GridStörung.CellHomeVisible = True
-        Me.GridStörung.FixedRowType = dalneVia.eFixedRowType.Noting
+        Me.GridStörung.FixedRowType = dalneVia.eFixedRowType.None
         Me.GridStörung.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.GridStörung.HideSelection = dalneVia.eHighlight.All
+        Me.GridStörung.HideSelection = dalneVia.eHighlight.Always
         Me.GridStörung.Location = New System.Drawing.Point(1, 174)
         Me.GridStörung.Margin = New System.Windows.Forms.Padding(0, 1, 0, 1)
         Me.GridStörung.MinColWidth = 100
         Me.GridStörung.Name = "GridStörung"
-        Me.GridStörung.OptimizeColWidth = dalneVia.eOptimizeColWidth.VisibleOnly
-        Me.GridStörung.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.VisibleRows
+        Me.GridStörung.OptimizeColWidth = dalneVia.eOptimizeColWidth.CalcByClientCells
+        Me.GridStörung.OptimizeRowHeight = dalneVia.eOptimizeRowHeight.CalcByClientCells
         Me.GridStörung.Scrollbar = dalneVia.eScrollbar.Both
-        Me.GridStörung.ScrollbarVisible = dalneVia.eScrollbarVisible.Permanent
+        Me.GridStörung.ScrollbarVisible = dalneVia.eScrollbarVisible.Always
         Me.GridStörung.Size = New System.Drawing.Size(898, 187)
         Me.GridStörung.SortMode = dalneVia.eSortMode.None
-        Me.GridStörung.SortVisual = dalneVia.eSortVisual.Image
-        Me.GridStörung.StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
-        Me.GridStörung.StringAlignVert = dalneVia.eContentAlign.MiddleLeft
+        Me.GridStörung.SortVisual = dalneVia.eSortVisual.Simple
+        Me.GridStörung.StringAlignHorz = dalneVia.eContentAlign.Center
+        Me.GridStörung.StringAlignVert = dalneVia.eContentAlign.Center
         Me.GridStörung.TabIndex = 12
         '
         'Label47

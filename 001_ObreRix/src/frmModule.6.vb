@@ -247,7 +247,7 @@ Partial Public Class frmModule
             GridWeitere.Cells(6, 0).Value = "ID"
             GridWeitere.Cells(7, 0).Value = "DatumZeit"
         End If
-        GridWeitere.Rows(0).StringAlignHorz = dalneVia.eContentAlign.MiddleCenter
+        GridWeitere.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Center
         GridWeitere.Rows(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         GridWeitere.Rows(0).BackColorFixed = Color.Gray
         GridWeitere.Rows(0).ForeColorFixed = Color.White
@@ -299,7 +299,7 @@ Partial Public Class frmModule
                 Zeit = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "HH:mm"))
                 Datum = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "dd.MM.yyy HH:mm"))
                 GridWeitere.AddRows(1)
-                GridWeitere.Rows(RowNr).StringAlignHorz = dalneVia.eContentAlign.MiddleLeft
+                GridWeitere.Rows(RowNr).StringAlignHorz = dalneVia.eContentAlign.Near
                 GridWeitere.Cells(0, RowNr).Value = Format(ZeitDatum, "ddd")
                 GridWeitere.Cells(1, RowNr).Value = Format(ZeitDatum, "dd.MM.yyy")
                 GridWeitere.Cells(2, RowNr).Value = Format(Zeit, "HH:mm")
@@ -308,7 +308,7 @@ Partial Public Class frmModule
                 GridWeitere.Cells(5, RowNr).Value = PersonA
                 GridWeitere.Cells(6, RowNr).Value = ID1
                 GridWeitere.Cells(7, RowNr).Value = uhrzeit
-                GridWeitere.Rows(RowNr).AutoHeight = dalneVia.eHeightType.PixelHeight
+                GridWeitere.Rows(RowNr).AutoHeight = dalneVia.eHeightType.None
                 RowNr = RowNr + 1
             End If
 
@@ -320,7 +320,7 @@ Partial Public Class frmModule
         If GridWeitere.Rows.Count > 1 Then GridWeitere.Rows(1).Selected = True
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         TextBox2.Text = ""
     End Sub
 

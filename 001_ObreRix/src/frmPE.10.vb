@@ -142,7 +142,7 @@ Partial Public Class frmPE
                 ' to column 0.
                 If (zk1 = 33 Or zk1 = 35 Or zk1 = 37 Or zk1 = 39 Or zk1 = 41) And zs1 = 1 Then
                     CellNr.Width = CInt(LP * 45.5)
-                    CellNr.TextAligment = Table.gTableFormat.Justify
+                    CellNr.TextAligment = Table.gTableFormat.Left
                     CellNr.Backcolor = Color.Gainsboro
                 ElseIf (zk1 = 33 Or zk1 = 35 Or zk1 = 37 Or zk1 = 39 Or zk1 = 41) And zs1 >= 1 Then
                     CellNr.Width = 0
@@ -335,7 +335,7 @@ Partial Public Class frmPE
                 If zk1 = 33 And zs1 = 1 Then
                     CellNr.Width = CInt(LP * 48.5)
                     CellNr.Font.Size = 7
-                    CellNr.TextAligment = Table.gTableFormat.Justify
+                    CellNr.TextAligment = Table.gTableFormat.Left
                     CellNr.Backcolor = Color.Gainsboro
                 ElseIf zk1 = 33 Then
                     CellNr.Width = 0
@@ -346,7 +346,7 @@ Partial Public Class frmPE
                     CellNr.Width = CInt(LP * 48.5)
                     CellNr.Font.Size = 8
                     CellNr.Font.Bold = 255
-                    CellNr.TextAligment = Table.gTableFormat.Justify
+                    CellNr.TextAligment = Table.gTableFormat.Left
                     CellNr.Backcolor = Color.Gainsboro
                 ElseIf zk1 = 39 Then
                     CellNr.Width = 0

@@ -112,23 +112,23 @@ Partial Public Class frmPE
 
                 ' "e" selects the English texts; any other value prints the German layout.
                 If Sprache = "e" Then 'e-English
-                    .pTextOut("Single Parameter:  " & frmBerichtW.cbxParaAuswahl.Text, CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.TOM)
+                    .pTextOut("Single Parameter:  " & frmBerichtW.cbxParaAuswahl.Text, CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Plant: " & lAnlage, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.TOM)
+                    .pTextOut("Plant: " & lAnlage, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 8, 0, 0, 0)
-                    .pTextOut(frmBerichtW.GroupBox19.Text, lStartTab, 255, .gTO.TOL)
+                    .pTextOut(frmBerichtW.GroupBox19.Text, lStartTab, 255, .gTO.cTO_LEFT)
                 Else
-                    .pTextOut("Einzelparameter:  " & frmBerichtW.cbxParaAuswahl.Text, lStartTab, 100, .gTO.TOL)
+                    .pTextOut("Einzelparameter:  " & frmBerichtW.cbxParaAuswahl.Text, lStartTab, 100, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Anlage: " & lAnlage, lStartTab, 170, .gTO.TOL)
+                    .pTextOut("Anlage: " & lAnlage, lStartTab, 170, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 8, 1, 0, 0)
-                    .pTextOut(frmBerichtW.GroupBox19.Text, lStartTab, 240, .gTO.TOL)
+                    .pTextOut(frmBerichtW.GroupBox19.Text, lStartTab, 240, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 8, 0, 0, 0)
-                    .pTextOut(strMMin, CInt(.gPrinter.PaperX_zmm - 700), 120, .gTO.TOL)
-                    .pTextOut(strMW, CInt(.gPrinter.PaperX_zmm - 700), 150, .gTO.TOL)
-                    .pTextOut(strMMax, CInt(.gPrinter.PaperX_zmm - 700), 180, .gTO.TOL)
-                    .pTextOut(strSMW, CInt(.gPrinter.PaperX_zmm - 700), 210, .gTO.TOL)
-                    .pTextOut(strAnzSMW, CInt(.gPrinter.PaperX_zmm - 700), 240, .gTO.TOL)
+                    .pTextOut(strMMin, CInt(.gPrinter.PaperX_zmm - 700), 120, .gTO.cTO_LEFT)
+                    .pTextOut(strMW, CInt(.gPrinter.PaperX_zmm - 700), 150, .gTO.cTO_LEFT)
+                    .pTextOut(strMMax, CInt(.gPrinter.PaperX_zmm - 700), 180, .gTO.cTO_LEFT)
+                    .pTextOut(strSMW, CInt(.gPrinter.PaperX_zmm - 700), 210, .gTO.cTO_LEFT)
+                    .pTextOut(strAnzSMW, CInt(.gPrinter.PaperX_zmm - 700), 240, .gTO.cTO_LEFT)
                 End If
 
                 '######Tabelle 1#############
@@ -265,9 +265,9 @@ Partial Public Class frmPE
 
                     .sSetFontEasy("Arial", 8, 0, 0, 0)
                     If Sprache = "e" Then 'e-English
-                        .pTextOut("Page: " & intPapierAnz, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.TOR)
+                        .pTextOut("Page: " & intPapierAnz, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.cTO_right)
                     Else
-                        .pTextOut("Seite: " & intPapierAnz, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.TOR)
+                        .pTextOut("Seite: " & intPapierAnz, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.cTO_right)
                     End If
 
                     ' Closes the full page and opens the next one. The loop then reprints the
@@ -282,18 +282,18 @@ Partial Public Class frmPE
             '######Fusszeile###########
             If Sprache = "e" Then 'e-English
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Page: " & intPapierAnz + 1, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.TOR)
+                .pTextOut("Page: " & intPapierAnz + 1, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 90), .gTO.cTO_right)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    signature: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), .gTO.TOL)
+                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    signature: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), .gTO.TOL)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), .gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Seite: " & intPapierAnz + 1, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 80), .gTO.TOR)
+                .pTextOut("Seite: " & intPapierAnz + 1, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 80), .gTO.cTO_right)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), .gTO.TOL)
+                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), .gTO.TOL)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), .gTO.cTO_LEFT)
             End If
 
             '##Drucken starten

@@ -84,25 +84,25 @@ Partial Public Class frmPE
                 If Sprache = "e" Then
                     'SeitenDruck Kopfzeile einfügen
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("--  Measuring program: " & frmBerichtW.ComboBox1.Text & "  --", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE.gTO.Zentriert1)
+                    .pTextOut("--  Measuring program: " & frmBerichtW.ComboBox1.Text & "  --", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE.gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut(frmBerichtW.GroupBox11.Text, CInt(.gPrinter.PaperX_zmm / 2), 190, KHPE.gTO.Zentriert1)
+                    .pTextOut(frmBerichtW.GroupBox11.Text, CInt(.gPrinter.PaperX_zmm / 2), 190, KHPE.gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Plant: " & CStr(TextA), CInt(.gPrinter.PaperX_zmm / 2), 240, KHPE.gTO.Zentriert1)
+                    .pTextOut("Plant: " & CStr(TextA), CInt(.gPrinter.PaperX_zmm / 2), 240, KHPE.gTO.cTO_CENTER)
 
 
                 Else
                     'SeitenDruck Kopfzeile einfügen
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("--  Messprogramm: " & frmBerichtW.ComboBox1.Text & "  --", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE.gTO.Zentriert1)
+                    .pTextOut("--  Messprogramm: " & frmBerichtW.ComboBox1.Text & "  --", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE.gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut(frmBerichtW.GroupBox11.Text, CInt(.gPrinter.PaperX_zmm / 2), 190, KHPE.gTO.Zentriert1)
+                    .pTextOut(frmBerichtW.GroupBox11.Text, CInt(.gPrinter.PaperX_zmm / 2), 190, KHPE.gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Anlage: " & CStr(TextA), CInt(.gPrinter.PaperX_zmm / 2), 240, KHPE.gTO.Zentriert1)
+                    .pTextOut("Anlage: " & CStr(TextA), CInt(.gPrinter.PaperX_zmm / 2), 240, KHPE.gTO.cTO_CENTER)
 
 
                 End If
@@ -135,17 +135,17 @@ Partial Public Class frmPE
                         TC4.Font.Size = 9
                         TC4.VCenter = True
                         If i = 0 Then
-                            TC4.TextAligment = Table.gTableFormat.Zentriert1
+                            TC4.TextAligment = Table.gTableFormat.Center
                             TC4.Backcolor = Color.Gainsboro
                             TC4.Width = CInt(XGrad * 1)
                         ElseIf i = 1 Then
-                            TC4.TextAligment = Table.gTableFormat.Zentriert1
+                            TC4.TextAligment = Table.gTableFormat.Center
                             TC4.Width = CInt(XGrad * 2)
                         ElseIf i = 2 Then
-                            TC4.TextAligment = Table.gTableFormat.Zentriert1
+                            TC4.TextAligment = Table.gTableFormat.Center
                             TC4.Width = CInt(XGrad * 1)
                         ElseIf i >= 3 And i <= 7 Then
-                            TC4.TextAligment = Table.gTableFormat.Zentriert1
+                            TC4.TextAligment = Table.gTableFormat.Center
                             TC4.Width = CInt(XGrad * 2.2)
                             If i = 4 Then
                                 ' The thicker left border sets columns 4 to 7 apart from the
@@ -160,7 +160,7 @@ Partial Public Class frmPE
                         If j = 0 Or j = 1 Then
                             TC4.Font.Bold = 255
                             TC4.Backcolor = Color.Gainsboro
-                            TC4.TextAligment = Table.gTableFormat.Zentriert1
+                            TC4.TextAligment = Table.gTableFormat.Center
                             ' Row 1 is taller and top-aligned, leaving room for longer header
                             ' text.
                             If j = 1 Then
@@ -201,17 +201,17 @@ Partial Public Class frmPE
                         TC.Font.Size = 9
                         TC.VCenter = True
                         If i = 0 Then
-                            TC.TextAligment = Table.gTableFormat.Zentriert1
+                            TC.TextAligment = Table.gTableFormat.Center
                             TC.Backcolor = Color.Gainsboro
                             TC.Width = CInt(XGrad * 1)
                         ElseIf i = 1 Then
-                            TC.TextAligment = Table.gTableFormat.Zentriert1
+                            TC.TextAligment = Table.gTableFormat.Center
                             TC.Width = CInt(XGrad * 2)
                         ElseIf i = 2 Then
-                            TC.TextAligment = Table.gTableFormat.Zentriert1
+                            TC.TextAligment = Table.gTableFormat.Center
                             TC.Width = CInt(XGrad * 1)
                         ElseIf i >= 3 And i <= 7 Then
-                            TC.TextAligment = Table.gTableFormat.Zentriert1
+                            TC.TextAligment = Table.gTableFormat.Center
                             TC.Width = CInt(XGrad * 2.2)
                             If i = 4 Then
                                 TC.LineWidthLeft = 3
@@ -224,7 +224,7 @@ Partial Public Class frmPE
                         If j = 0 Or j = 1 Then
                             TC.Font.Bold = 255
                             TC.Backcolor = Color.Gainsboro
-                            TC.TextAligment = Table.gTableFormat.Zentriert1
+                            TC.TextAligment = Table.gTableFormat.Center
                         End If
                         TC.Text = Wert(i, j)
                         'Zelle hinzufügen
@@ -238,9 +238,9 @@ Partial Public Class frmPE
 
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
                 If Sprache = "e" Then
-                    .pTextOut("Page " & Seite & " von " & xDiv2, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Rechts)
+                    .pTextOut("Page " & Seite & " von " & xDiv2, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_right)
                 Else
-                    .pTextOut("Seite " & Seite & " von " & xDiv2, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Rechts)
+                    .pTextOut("Seite " & Seite & " von " & xDiv2, CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_right)
                 End If
                 .C_EndPage()
                 Tabelle.Dispose()
@@ -267,16 +267,16 @@ Partial Public Class frmPE
             ' Date and signature are written once, after all pages are finished.
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut(("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  "), 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Links)
+                .pTextOut(("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  "), 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut(("(C)Rentetix DALTETEC Operating Log NG"), 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.Links)
+                .pTextOut(("(C)Rentetix DALTETEC Operating Log NG"), 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
 
             Else
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut(("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  "), 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Links)
+                .pTextOut(("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  "), 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut(("(C)Rentetix DALTETEC Betriebstagebuch NG"), 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.Links)
+                .pTextOut(("(C)Rentetix DALTETEC Betriebstagebuch NG"), 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
 
             End If
             .C_EndPrint()

@@ -65,7 +65,7 @@ Partial Public Class frmPE
             strErklarteMessbereiche = ""
         End Try
 
-        rsKAAdo = Me.dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        rsKAAdo = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ' Find searches forward from the current record, so every lookup starts again at the first
         ' row. Otherwise a key stored before the previous match would not be found.
         rsKAAdo.MoveFirst()

@@ -78,14 +78,14 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Official measurements and comparison measurements", CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.mTR)
+                .pTextOut("Official measurements and comparison measurements", CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.cTO_CENTER)
                 .sSetFontEasy("Arial", 12, 0, 0, 0)
-                .pTextOut("Plant: " & zKAName, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.mTR)
+                .pTextOut("Plant: " & zKAName, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.cTO_CENTER)
             Else
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Amtliche Messungen und Vergleichsmessungen", CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.mTR)
+                .pTextOut("Amtliche Messungen und Vergleichsmessungen", CInt(.gPrinter.PaperX_zmm / 2), 100, .gTO.cTO_CENTER)
                 .sSetFontEasy("Arial", 12, 0, 0, 0)
-                .pTextOut("Anlage: " & zKAName, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.mTR)
+                .pTextOut("Anlage: " & zKAName, CInt(.gPrinter.PaperX_zmm / 2), 170, .gTO.cTO_CENTER)
 
             End If
 
@@ -116,18 +116,18 @@ Partial Public Class frmPE
                     ' zSpaltenBreite, so the table spans the paper width less 200. Example: a
                     ' paper width of 2100 gives CInt(1900/60) = 32 per unit.
                     If i2 = 0 Then
-                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.mCenter
+                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         cell.Backcolor = Color.Gainsboro
                         cell.Width = zSpaltenBreite * 4
                     ElseIf i2 = 1 Then
-                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.mCenter
+                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         cell.Backcolor = Color.Gainsboro
                         cell.Width = zSpaltenBreite * 3
                     ElseIf i2 = 2 Then
-                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.mRight
+                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                         cell.Width = zSpaltenBreite * 5
                     ElseIf ((i2 >= 3) And (i2 < 19)) Then
-                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.mRight
+                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                         cell.Width = zSpaltenBreite * 3
                         ' Thick left lines at columns 3 and 11 split the 16 value columns into two
                         ' blocks of eight.
@@ -143,7 +143,7 @@ Partial Public Class frmPE
                     If i = 0 Or i = 1 Then
                         cell.Font.Bold = 255
                         cell.Backcolor = Color.Gainsboro
-                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.mRight
+                        cell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                     End If
 
                     ' Thick top lines from row 5 onward, every third row, group the data rows in
@@ -225,12 +225,12 @@ Partial Public Class frmPE
             End If
 
             .sSetFontEasy("Arial", 12, 1, 0, 0)
-            .pTextOut("Ermittlung des Fremdwasseranteils FWA", CInt(.gPrinter.PaperX_zmm / 2), 200, .gTO.mTR)
+            .pTextOut("Ermittlung des Fremdwasseranteils FWA", CInt(.gPrinter.PaperX_zmm / 2), 200, .gTO.cTO_CENTER)
             ' udDTPWeitere.Value is printed in its default string form, not through the dd.MM.yyyy
             ' format used in the footer.
-            .pTextOut("Auswertungszeitraum: " & frmBerichtW.udDTPWeitere.Value, CInt(.gPrinter.PaperX_zmm / 2), 300, .gTO.mTR)
-            .pTextOut("Anlage: " & zKAName & "       Nr: " & zLizNr, CInt(.gPrinter.PaperX_zmm / 2), 360, .gTO.mTR)
-            .pTextOut("__________________________________________________________________________________", CInt(.gPrinter.PaperX_zmm / 2), 450, .gTO.mTR)
+            .pTextOut("Auswertungszeitraum: " & frmBerichtW.udDTPWeitere.Value, CInt(.gPrinter.PaperX_zmm / 2), 300, .gTO.cTO_CENTER)
+            .pTextOut("Anlage: " & zKAName & "       Nr: " & zLizNr, CInt(.gPrinter.PaperX_zmm / 2), 360, .gTO.cTO_CENTER)
+            .pTextOut("__________________________________________________________________________________", CInt(.gPrinter.PaperX_zmm / 2), 450, .gTO.cTO_CENTER)
 
             ' With rbFWTW1 set, one of the two annual-flow sections is printed; if neither
             ' rbJSM_verwendet nor rbTW_verwendet is checked, the page carries only the heading and
@@ -238,37 +238,37 @@ Partial Public Class frmPE
             If (frmBerichtW.rbFWTW1.Checked = True) Then
                 If frmBerichtW.rbJSM_verwendet.Checked = True Then
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Ermittlung des Fremdwasseranteils (FWA) aus dem Jahresschmutzwasserabfluss " & frmBerichtW.udDTPWeitere.Value, 150, 550, .gTO.TR)
+                    .pTextOut("Ermittlung des Fremdwasseranteils (FWA) aus dem Jahresschmutzwasserabfluss " & frmBerichtW.udDTPWeitere.Value, 150, 550, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Jahresschmutzwasserabfluss) / JSM) * 100 ", 250, 700, .gTO.TR)
-                    .pTextOut("Schmutzwasserabfluss = Verkaufte Abwassermenge /a", 250, 750, .gTO.TR)
-                    .pTextOut("Jahresschmutzwasserabfluss (JS-M) =  " & frmBerichtW.xJSM & "  [m³/a]", 250, 800, .gTO.TR)
+                    .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Jahresschmutzwasserabfluss) / JSM) * 100 ", 250, 700, .gTO.cTO_LEFT)
+                    .pTextOut("Schmutzwasserabfluss = Verkaufte Abwassermenge /a", 250, 750, .gTO.cTO_LEFT)
+                    .pTextOut("Jahresschmutzwasserabfluss (JS-M) =  " & frmBerichtW.xJSM & "  [m³/a]", 250, 800, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Ergebnis:     " & frmBerichtW.lbFWA1.Text, 250, 900, .gTO.TR)
+                    .pTextOut("Ergebnis:     " & frmBerichtW.lbFWA1.Text, 250, 900, .gTO.cTO_LEFT)
                 ElseIf frmBerichtW.rbTW_verwendet.Checked = True Then
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Ermittlung des Fremdwasseranteils (FWA) aus dem ges. Trinkwasserverbrauch " & frmBerichtW.udDTPWeitere.Value, 150, 550, .gTO.TR)
+                    .pTextOut("Ermittlung des Fremdwasseranteils (FWA) aus dem ges. Trinkwasserverbrauch " & frmBerichtW.udDTPWeitere.Value, 150, 550, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Trinkwasserverbrauch) / JSM) * 100 ", 250, 700, .gTO.TR)
-                    .pTextOut("Trinkwasserverbrauch oder JS-M =  " & frmBerichtW.txTrinkwasserverbrauch.Text & "  [m³/a]", 250, 750, .gTO.TR)
+                    .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Trinkwasserverbrauch) / JSM) * 100 ", 250, 700, .gTO.cTO_LEFT)
+                    .pTextOut("Trinkwasserverbrauch oder JS-M =  " & frmBerichtW.txTrinkwasserverbrauch.Text & "  [m³/a]", 250, 750, .gTO.cTO_LEFT)
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Ergebnis:     " & frmBerichtW.lbFWA1.Text, 250, 900, .gTO.TR)
+                    .pTextOut("Ergebnis:     " & frmBerichtW.lbFWA1.Text, 250, 900, .gTO.cTO_LEFT)
                 End If
             Else
                 ' Per-inhabitant case. Example: 1000 inhabitants at 120 l/d over 365 days give
                 ' 1000*120*365/1000 = 43,800 m³/a; with a JSM of 73,000 m³/a, FWA = ((73,000 -
                 ' 43,800)/73,000)*100 = 40 %.
                 .sSetFontEasy("Arial", 10, 1, 0, 0)
-                .pTextOut("Ermittlung des Fremdwasseranteils aus dem Trinkwasserverbrauch pro Einwohner: ", 150, 800, .gTO.TR)
+                .pTextOut("Ermittlung des Fremdwasseranteils aus dem Trinkwasserverbrauch pro Einwohner: ", 150, 800, .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Berechnungsgrundlage (Formel):     Trinkwasserverbrauch = (EWz * Tagestrinkwasserverbrauch * Jahrestage) / 1000 ", 250, 900, .gTO.TR)
-                .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Trinkwasserverbrauch) / JSM) * 100 ", 250, 950, .gTO.TR)
-                .pTextOut("Real angeschlossene Einwohnerzahl (EWz) =  " & frmBerichtW.xRealeEW, 250, 1050, .gTO.TR)
-                .pTextOut("Wasserverbrauch pro Einwohner (Liter pro Tag) =  " & frmBerichtW.txLiterEWd.Text & "  [l/d]", 250, 1100, .gTO.TR)
-                .pTextOut("Trinkwasserverbrauch (Rechenwert) =  " & frmBericht.xFrischwasserVerbrauch & "  [m³/a]", 250, 1150, .gTO.TR)
-                .pTextOut("Jahresschmutzwassermenge (JSM) =  " & frmBericht.xJSM & "  [m³/a]", 250, 1200, .gTO.TR)
+                .pTextOut("Berechnungsgrundlage (Formel):     Trinkwasserverbrauch = (EWz * Tagestrinkwasserverbrauch * Jahrestage) / 1000 ", 250, 900, .gTO.cTO_LEFT)
+                .pTextOut("Berechnungsgrundlage (Formel):     FWA = ((JSM - Trinkwasserverbrauch) / JSM) * 100 ", 250, 950, .gTO.cTO_LEFT)
+                .pTextOut("Real angeschlossene Einwohnerzahl (EWz) =  " & frmBerichtW.xRealeEW, 250, 1050, .gTO.cTO_LEFT)
+                .pTextOut("Wasserverbrauch pro Einwohner (Liter pro Tag) =  " & frmBerichtW.txLiterEWd.Text & "  [l/d]", 250, 1100, .gTO.cTO_LEFT)
+                .pTextOut("Trinkwasserverbrauch (Rechenwert) =  " & frmBerichtW.xFrischwasserVerbrauch & "  [m³/a]", 250, 1150, .gTO.cTO_LEFT)
+                .pTextOut("Jahresschmutzwassermenge (JSM) =  " & frmBerichtW.xJSM & "  [m³/a]", 250, 1200, .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 10, 1, 0, 0)
-                .pTextOut("Ergebnis:     " & frmBerichtW.lbFWAausLiterEWd.Text, 250, 1300, .gTO.TR)
+                .pTextOut("Ergebnis:     " & frmBerichtW.lbFWAausLiterEWd.Text, 250, 1300, .gTO.cTO_LEFT)
 
             End If
 

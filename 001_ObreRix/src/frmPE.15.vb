@@ -1799,16 +1799,16 @@ Partial Public Class frmPE
             Dim TabHyd(4, 9) As String
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Plant: " & EW_Firme1 & "      County: " & LK1 & "      No: " & NBNr1, RandLinks, 100, KHPE.gTO.Left)
-                .pTextOut("Evaluation of operating results    (DWA - Rating Comparison) ", RandLinks, 180, KHPE.gTO.Left)
+                .pTextOut("Plant: " & EW_Firme1 & "      County: " & LK1 & "      No: " & NBNr1, RandLinks, 100, KHPE.gTO.cTO_LEFT)
+                .pTextOut("Evaluation of operating results    (DWA - Rating Comparison) ", RandLinks, 180, KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' The periods are printed from the picker dates, not from the rounded day
                 ' numbers used for the data.
-                .pTextOut("Evaluation period (N)  -  N-compounds from " & Format(frmBerichtW.DTP_Nvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Nbis.Value, "dd.MM.yyyy"), RandLinks, 260, KHPE.gTO.Left)
-                .pTextOut("Evaluation period  (H)  -  Hydraulic loading from " & Format(frmBerichtW.DTP_Hvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Hbis.Value, "dd.MM.yyyy"), RandLinks, 300, KHPE.gTO.Left)
+                .pTextOut("Evaluation period (N)  -  N-compounds from " & Format(frmBerichtW.DTP_Nvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Nbis.Value, "dd.MM.yyyy"), RandLinks, 260, KHPE.gTO.cTO_LEFT)
+                .pTextOut("Evaluation period  (H)  -  Hydraulic loading from " & Format(frmBerichtW.DTP_Hvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Hbis.Value, "dd.MM.yyyy"), RandLinks, 300, KHPE.gTO.cTO_LEFT)
                 .pLineX(0, 1, Color.Black, 345, RandLinks - 100, CInt(.gPrinter.PaperX_zmm - 100.0F))
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
-                .pTextOut("Hydraulic load ", RandLinks, 375, KHPE.gTO.Left)
+                .pTextOut("Hydraulic load ", RandLinks, 375, KHPE.gTO.cTO_LEFT)
                 TabHyd(0, 0) = ""
                 TabHyd(1, 0) = ""
                 TabHyd(2, 0) = "Limit"
@@ -1890,14 +1890,14 @@ Partial Public Class frmPE
                 End If
             Else
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Anlage: " & EW_Firme1 & "      Landkreis: " & LK1 & "      NB-Nr: " & NBNr1, RandLinks, 100, KHPE.gTO.Left)
-                .pTextOut("Auswertung von Betriebsergebnissen    (DWA - Leistungsvergleich) ", RandLinks, 180, KHPE.gTO.Left)
+                .pTextOut("Anlage: " & EW_Firme1 & "      Landkreis: " & LK1 & "      NB-Nr: " & NBNr1, RandLinks, 100, KHPE.gTO.cTO_LEFT)
+                .pTextOut("Auswertung von Betriebsergebnissen    (DWA - Leistungsvergleich) ", RandLinks, 180, KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Auswertungszeitraum (N)  -  N-Verbindungen vom " & Format(frmBerichtW.DTP_Nvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Nbis.Value, "dd.MM.yyyy"), RandLinks, 260, KHPE.gTO.Left)
-                .pTextOut("Auswertungszeitraum (H)  -  Hydraulische Belastung vom " & Format(frmBerichtW.DTP_Hvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Hbis.Value, "dd.MM.yyyy"), RandLinks, 300, KHPE.gTO.Left)
+                .pTextOut("Auswertungszeitraum (N)  -  N-Verbindungen vom " & Format(frmBerichtW.DTP_Nvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Nbis.Value, "dd.MM.yyyy"), RandLinks, 260, KHPE.gTO.cTO_LEFT)
+                .pTextOut("Auswertungszeitraum (H)  -  Hydraulische Belastung vom " & Format(frmBerichtW.DTP_Hvon.Value, "dd.MM.yyyy") & " bis " & Format(frmBerichtW.DTP_Hbis.Value, "dd.MM.yyyy"), RandLinks, 300, KHPE.gTO.cTO_LEFT)
                 .pLineX(0, 1, Color.Black, 345, RandLinks - 100, CInt(.gPrinter.PaperX_zmm - 100.0F))
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
-                .pTextOut("Hydraulische Belastung ", RandLinks, 375, KHPE.gTO.Left)
+                .pTextOut("Hydraulische Belastung ", RandLinks, 375, KHPE.gTO.cTO_LEFT)
                 TabHyd(0, 0) = ""
                 TabHyd(1, 0) = ""
                 TabHyd(2, 0) = "Grenzwert"
@@ -2035,7 +2035,7 @@ Partial Public Class frmPE
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
                 ' The heading's Y is taken from gCurrentY_Table after the previous pTableDraw,
                 ' so the sections must be drawn in this order.
-                .pTextOut("Influent ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.Left)
+                .pTextOut("Influent ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.cTO_LEFT)
                 TabZu(0, 0) = "Organic, inorganic load"
                 TabZu(1, 0) = ""
                 TabZu(2, 0) = "BOD5"
@@ -2093,7 +2093,7 @@ Partial Public Class frmPE
                 End If
             Else
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
-                .pTextOut("Zulauf ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.Left)
+                .pTextOut("Zulauf ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.cTO_LEFT)
                 TabZu(0, 0) = "organische, anorganische Belastung"
                 TabZu(1, 0) = ""
                 TabZu(2, 0) = "BSB5"
@@ -2227,7 +2227,7 @@ Partial Public Class frmPE
             Dim TabAb(9, 10) As String
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
-                .pTextOut("Outflow ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.Left)
+                .pTextOut("Outflow ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.cTO_LEFT)
                 TabAb(0, 0) = ""
                 TabAb(1, 0) = ""
                 TabAb(2, 0) = "BOD5"
@@ -2342,7 +2342,7 @@ Partial Public Class frmPE
                 TabAb(9, 10) = StufeP.ToString
             Else
                 .sSetFontEasy("Arial", 11, 1, 1, 0)
-                .pTextOut("Ablauf ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.Left)
+                .pTextOut("Ablauf ", RandLinks, .gCurrentY_Table + 20, KHPE.gTO.cTO_LEFT)
                 TabAb(0, 0) = ""
                 TabAb(1, 0) = ""
                 TabAb(2, 0) = "BSB5"
@@ -2523,7 +2523,7 @@ Partial Public Class frmPE
                 .pPicture(PictureboxSBStufe, RandLinks, .gCurrentY_Table + 100, CInt(Spaltenbreite * 4.5), CInt(Spaltenbreite * 2.7))
             End If
             .sSetFontEasy("Arial", 9, 1, 0, 0)
-            .pTextOut("Gesamtstufen ", RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 100, KHPE.gTO.Left)
+            .pTextOut("Gesamtstufen ", RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 100, KHPE.gTO.cTO_LEFT)
 
             ' The overall oxygen demand level is the plain mean of the BSB5, CSB and NH4
             ' levels. For example, (2 + 3 + 2) / 3 prints as "2.3" unrounded and as 2 rounded.
@@ -2620,14 +2620,14 @@ Partial Public Class frmPE
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' Offsets of 50 and 120 below the level table place the two energy lines one
                 ' under the other.
-                .pTextOut(TabStufe(0, 3), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 50, KHPE.gTO.Left)
-                .pTextOut(TabStufe(0, 4), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 120, KHPE.gTO.Left)
+                .pTextOut(TabStufe(0, 3), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 50, KHPE.gTO.cTO_LEFT)
+                .pTextOut(TabStufe(0, 4), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 120, KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' The signature line and the footer are placed from the bottom of the paper,
                 ' 180 and 60 units up.
-                .pTextOut("Level is set at:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    signature: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Left)
+                .pTextOut("Level is set at:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    signature: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.Left)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
             Else
                 TabStufe(0, 3) = "Gesamter Stromverbrauch (Netz + Eigenerz.):    " & SumStrom.ToString & " kWh/Zeitraum"
                 If QbbBio <> "" Then
@@ -2636,12 +2636,12 @@ Partial Public Class frmPE
                     TabStufe(0, 4) = "Stromverbrauch der biolog. Stufe (incl. RLS):   __________ kWh/Zeitraum"
                 End If
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut(TabStufe(0, 3), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 50, KHPE.gTO.Left)
-                .pTextOut(TabStufe(0, 4), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 120, KHPE.gTO.Left)
+                .pTextOut(TabStufe(0, 3), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 50, KHPE.gTO.cTO_LEFT)
+                .pTextOut(TabStufe(0, 4), RandLinks + Spaltenbreite * 5, .gCurrentY_Table + 120, KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Stufe festgelegt am:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.Left)
+                .pTextOut("Stufe festgelegt am:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 180), KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.Left)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
             End If
             ' The page and the print job are ended before the preview form is shown, and the
             ' form is brought to the front both before and after it is shown.

@@ -2551,19 +2551,19 @@ Partial Public Class frmPE
                     Dim ZFarbe As New Dorsatix.KHPE50.Tables.TableCell
 
                     If j = 0 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 7
                         If i = 0 Then ZFarbe.Backcolor = Color.Gainsboro
                         ZFarbe.Width = cc_b * 1
                         ZFarbe.VCenter = True
                     ElseIf j = 1 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         ZFarbe.Font.Size = 9
                         If i = 0 Then ZFarbe.Backcolor = Color.Gainsboro
                         ZFarbe.Width = cc_b * 10
                         ZFarbe.VCenter = True
                     ElseIf j = 2 Or j = 3 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro
@@ -2849,13 +2849,13 @@ Partial Public Class frmPE
                         ZFarbe.Font.Size = 7
                         ZFarbe.VCenter = True
                     ElseIf j = 1 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         ZFarbe.Font.Size = 9
                         If i = 0 Then ZFarbe.Backcolor = Color.Gainsboro
                         ZFarbe.Width = cc_b * 10
                         ZFarbe.VCenter = True
                     ElseIf j >= 2 And j <= 10 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro
@@ -2881,7 +2881,7 @@ Partial Public Class frmPE
             row1.Width = TabZulauf.Width
 
             Dim ZFarbe1 As New Dorsatix.KHPE50.Tables.TableCell
-            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
             ZFarbe1.Backcolor = Color.Gainsboro
             ZFarbe1.Width = cc_b
             ZFarbe1.Font.Size = 7
@@ -2890,7 +2890,7 @@ Partial Public Class frmPE
             row1.Add(ZFarbe1, False)
 
             ZFarbe1 = New Dorsatix.KHPE50.Tables.TableCell
-            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
             ZFarbe1.Backcolor = Color.Gainsboro
             ZFarbe1.Width = cc_b * 10
             ZFarbe1.Font.Size = 9
@@ -2900,7 +2900,7 @@ Partial Public Class frmPE
             row1.Add(ZFarbe1, False)
 
             ZFarbe1 = New Dorsatix.KHPE50.Tables.TableCell
-            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+            ZFarbe1.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
             ZFarbe1.Backcolor = Color.Gainsboro
             ZFarbe1.Width = cc_b * 18
             ZFarbe1.Font.Size = 9
@@ -3118,7 +3118,7 @@ Partial Public Class frmPE
                     Dim ZFarbe As New Dorsatix.KHPE50.Tables.TableCell
 
                     If j = 0 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 9
                         ZFarbe.Width = cc_b * 1
                         If i = 0 Then
@@ -3136,7 +3136,7 @@ Partial Public Class frmPE
                         End If
                         ZFarbe.VCenter = True
                     ElseIf j = 1 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro
@@ -3152,7 +3152,7 @@ Partial Public Class frmPE
                         ZFarbe.Width = cc_b * 10
                         ZFarbe.VCenter = True
                     ElseIf j >= 2 And j <= 10 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro
@@ -3252,7 +3252,7 @@ Partial Public Class frmPE
                     Dim ZFarbe As New Dorsatix.KHPE50.Tables.TableCell
 
                     If j = 0 Or j = 2 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_left
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro
@@ -3263,7 +3263,7 @@ Partial Public Class frmPE
                         ZFarbe.Width = cc_b * 7
                         ZFarbe.VCenter = True
                     ElseIf j = 1 Or j = 3 Then
-                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTF_center
+                        ZFarbe.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         ZFarbe.Font.Size = 9
                         If i = 0 Then
                             ZFarbe.Backcolor = Color.Gainsboro

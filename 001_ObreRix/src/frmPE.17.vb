@@ -106,14 +106,14 @@ Partial Public Class frmPE
                     tabCellHeadPE = New TableCell
                     If ix = 0 Or ix = 1 Then
                         tabCellHeadPE.Font.Size = 8
-                        tabCellHeadPE.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.eLB
+                        tabCellHeadPE.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         tabCellHeadPE.Backcolor = Color.Gainsboro
                         If i = 0 Or i = 1 Or i = 2 Or i = 3 Or i = 14 Or i = 15 Then
                             tabCellHeadPE.VCenter = True
                         End If
                     Else
                         tabCellHeadPE.Font.Size = 8
-                        tabCellHeadPE.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.eRC
+                        tabCellHeadPE.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                         tabCellHeadPE.VCenter = True
                     End If
                     If i = 0 Or i = 1 Or i = 2 Or i = 14 Or i = 15 Then tabCellHeadPE.Backcolor = Color.Gainsboro

@@ -69,9 +69,9 @@ Partial Public Class frmPE
             'Schriftart
             .sSetFontEasy("Arial", 14, 1, False, False)
             If Sprache = "e" Then
-                .pTextOut("Extraneous water - Identification and Evaluation for the year " & frmBerichtW.udDTPWeitere.Value, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.TO_CENTER)
+                .pTextOut("Extraneous water - Identification and Evaluation for the year " & frmBerichtW.udDTPWeitere.Value, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
             Else
-                .pTextOut("Fremdwasser - Ermittlung und Bewertung für das Jahr " & frmBerichtW.udDTPWeitere.Value, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.TO_CENTER)
+                .pTextOut("Fremdwasser - Ermittlung und Bewertung für das Jahr " & frmBerichtW.udDTPWeitere.Value, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
             End If
 
             If CBLogo.Checked = True Then
@@ -80,10 +80,10 @@ Partial Public Class frmPE
 
             .sSetFontEasy("Arial", 10, 1, False, False)
             If Sprache = "e" Then
-                .pTextOut("Plant: " & KlaeranlagenName & "          County: " & Kreis & "            Plant capacity: " & Ausbau & "         Connected inhabitants: " & Reale, .gPrinter.PaperX_zmm / 2, 190, KHPE.gTO.TO_CENTER)
+                .pTextOut("Plant: " & KlaeranlagenName & "          County: " & Kreis & "            Plant capacity: " & Ausbau & "         Connected inhabitants: " & Reale, .gPrinter.PaperX_zmm / 2, 190, KHPE.gTO.cTO_CENTER)
 
             Else
-                .pTextOut("Anlage: " & KlaeranlagenName & "          Landkreis: " & Kreis & "            Ausbaugröße: " & Ausbau & "         Angeschlossene EZ: " & Reale, .gPrinter.PaperX_zmm / 2, 190, KHPE.gTO.TO_CENTER)
+                .pTextOut("Anlage: " & KlaeranlagenName & "          Landkreis: " & Kreis & "            Ausbaugröße: " & Ausbau & "         Angeschlossene EZ: " & Reale, .gPrinter.PaperX_zmm / 2, 190, KHPE.gTO.cTO_CENTER)
             End If
             'Tabelle zusammenstellen
             rTable = New KHPE50.Tables.Table
@@ -110,14 +110,14 @@ Partial Public Class frmPE
                     'Breite über den Grid berechnen
                     If i = 0 Then
                         rTableCell.Font.Size = 9
-                        rTableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.TF_LEFT
+                        rTableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                         rTableCell.Width = frmBerichtW.GridFW.Cells(i, j).Column.Width * 3
                         rTableCell.Backcolor = Color.Gainsboro
                         If j = 0 Or j = 1 Or j = 5 Or j = 6 Or j = 9 Then
                             rTableCell.VCenter = True
                         End If
                     Else
-                        rTableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.TF_CENTER
+                        rTableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                         rTableCell.Width = frmBerichtW.GridFW.Cells(i, j).Column.Width * 3.5
                         rTableCell.VCenter = True
                     End If
@@ -150,7 +150,7 @@ Partial Public Class frmPE
 
             .sSetFontEasy("Arial", 14, 1, False, False)
             ' gCurrentY_Table is valid only after pTableDraw, so this title must follow the table.
-            .pTextOut(frmBerichtW.Label19.Text, .gPrinter.PaperX_zmm / 2, .gCurrentY_Table + 40, KHPE.gTO.TO_CENTER)
+            .pTextOut(frmBerichtW.Label19.Text, .gPrinter.PaperX_zmm / 2, .gCurrentY_Table + 40, KHPE.gTO.cTO_CENTER)
 
             PaperXMM = .gPrinter.PaperX_zmm
             ' From here on, PaperYMM holds the chart height, not the page height.
@@ -202,14 +202,14 @@ Partial Public Class frmPE
                 .sSetFontEasy("Arial", 9, 0, False, False)
                 ' Footer lines are placed relative to the page bottom, so they stay in place
                 ' whatever the table and chart heights.
-                .pTextOut("Date and signature: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 160), KHPE.gTO.TO_LEFT)
+                .pTextOut("Date and signature: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 160), KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, False, False)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.TO_LEFT)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 9, 0, False, False)
-                .pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 160), KHPE.gTO.TO_LEFT)
+                .pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 160), KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, False, False)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.TO_LEFT)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(.gPrinter.PaperY_zmm - 60), KHPE.gTO.cTO_LEFT)
             End If
 
             ' The page and print job are closed before the preview is shown.

@@ -62,12 +62,12 @@ Partial Public Class frmPE
                     If frmAuswertung.RBMonat.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Graphical analysis   -   Period: " & Monatsname & " " & Jahr & " / " & Monatsname & " " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Graphical analysis   -   Period: " & Monatsname & " " & Jahr & " / " & Monatsname & " " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     ElseIf frmAuswertung.RBJahr.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Graphical analysis   -   Period: " & Jahr & " / " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Graphical analysis   -   Period: " & Jahr & " / " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     End If
 
@@ -75,12 +75,12 @@ Partial Public Class frmPE
                     If frmAuswertung.RBMonat.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Graphical analysis   -   Period: " & Monatsname & " " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Graphical analysis   -   Period: " & Monatsname & " " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     ElseIf frmAuswertung.RBJahr.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Graphical analysis   -   Period: " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Graphical analysis   -   Period: " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     End If
                 End If
@@ -91,12 +91,12 @@ Partial Public Class frmPE
                 If frmAuswertung.txtBemerkungen.Text = "" Then
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Plant:  " & KAName, 200, 160, Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                    .pTextOut("Plant:  " & KAName, 200, 160, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 Else
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Plant:  " & KAName & "                       Comments:  " & frmAuswertung.txtBemerkungen.Text, 200, 160, Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                    .pTextOut("Plant:  " & KAName & "                       Comments:  " & frmAuswertung.txtBemerkungen.Text, 200, 160, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 End If
 
@@ -106,12 +106,12 @@ Partial Public Class frmPE
                     If frmAuswertung.RBMonat.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Monatsname & " " & Jahr & " / " & Monatsname & " " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Monatsname & " " & Jahr & " / " & Monatsname & " " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     ElseIf frmAuswertung.RBJahr.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Jahr & " / " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Jahr & " / " & Jahr2, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     End If
                 Else
@@ -119,12 +119,12 @@ Partial Public Class frmPE
                     If frmAuswertung.RBMonat.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Monatsname & " " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Monatsname & " " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     ElseIf frmAuswertung.RBJahr.Checked Then
 
                         .sSetFontEasy("Arial", 14, 1, 0, 0)
-                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.TO_CENTER_HORIZONTAL)
+                        .pTextOut("Grafische Auswertung   -   Zeitraum: " & Jahr, CInt(.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                     End If
                 End If
@@ -132,12 +132,12 @@ Partial Public Class frmPE
                 If frmAuswertung.txtBemerkungen.Text = "" Then
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Anlage:  " & KAName, 200, 160, Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                    .pTextOut("Anlage:  " & KAName, 200, 160, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 Else
 
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Anlage:  " & KAName & "                       Bemerkungen:  " & frmAuswertung.txtBemerkungen.Text, 200, 160, Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                    .pTextOut("Anlage:  " & KAName & "                       Bemerkungen:  " & frmAuswertung.txtBemerkungen.Text, 200, 160, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 End If
             End If
@@ -177,14 +177,14 @@ Partial Public Class frmPE
 
                     If k = 0 Then
 
-                        myCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Links
+                        myCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         myCell.Width = CInt(frmAuswertung.GridGrafik.Cells(k, l).Column.Width * 3.5)
                         myCell.Text = frmAuswertung.GridGrafik.Cells(k, l).Value
                         myCell.VCenter = True
 
                     Else
 
-                        myCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Rechts
+                        myCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                         myCell.Width = CInt(frmAuswertung.GridGrafik.Cells(k, l).Column.Width * 3.5)
                         myCell.Backcolor = Color.White
                         myCell.Text = frmAuswertung.GridGrafik.Cells(k, l).Value
@@ -235,19 +235,19 @@ Partial Public Class frmPE
             If Sprache = "e" Then
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Date and signature: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Date and signature: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.TO_RIGHT)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.cTO_right)
 
 
             Else
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.TO_RIGHT)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", CInt(.gPrinter.PaperX_zmm - 200), CInt(.gPrinter.PaperY_zmm - 100), Dorsatix.KHPE50.KHPE.gTO.cTO_right)
 
 
             End If

@@ -5,7 +5,7 @@ Partial Public Class frmPE
     Public WithEvents KHPE1 As Dorsatix.KHPE50.KHPE
 
 
-    Public Function IsAppRunning(ByVal sFilename As String, _
+    Public Shared Function IsAppRunning(ByVal sFilename As String, _
          Optional ByVal bCompareFullPath As Boolean = False, _
          Optional ByVal nAction As eActionState = eActionState.DoNothing) As Boolean
 

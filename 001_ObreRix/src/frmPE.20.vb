@@ -83,10 +83,10 @@ Partial Public Class frmPE
 
         KHPE1.C_FormZoom = 4
         KHPE1.sSetFontEasy("Arial", 14, 1, 0, 0)
-        KHPE1.pTextOut("Fremdwasserbestimmung mit 'Gleitendem Minimum' ", KHPE1.gPrinter.PaperX_zmm / 2, 90, Dorsatix.KHPE50.KHPE.gTO.Center)
+        KHPE1.pTextOut("Fremdwasserbestimmung mit 'Gleitendem Minimum' ", KHPE1.gPrinter.PaperX_zmm / 2, 90, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
         KHPE1.sSetFontEasy("Arial", 12, 1, 0, 0)
-        KHPE1.pTextOut("Anlage:  " & txtAnlage, KHPE1.gPrinter.PaperX_zmm / 2, 170, Dorsatix.KHPE50.KHPE.gTO.Center)
+        KHPE1.pTextOut("Anlage:  " & txtAnlage, KHPE1.gPrinter.PaperX_zmm / 2, 170, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
         If CBLogo.Checked = True Then
             ' The logo is drawn at the top right inside the right margin, with the picture box's
@@ -98,66 +98,66 @@ Partial Public Class frmPE
         KHPE1.sSetFontColor(Color.DodgerBlue)
         ' Section blocks sit on fixed Y offsets from 200 in steps of 50, with a bold label and its
         ' value on the next step.
-        KHPE1.pTextOut("Eingesetzte Daten", 180, 200 + 300, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Eingesetzte Daten", 180, 200 + 300, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontColor(Color.Black)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("Jahr", 180, 200 + 350, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Jahr", 180, 200 + 350, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtJahr, 180, 200 + 400, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtJahr, 180, 200 + 400, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("Anzahl der gültigen Werte der täglichen", 180, 200 + 450, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
-        KHPE1.pTextOut("Abflussmenge (Qd-Werte):", 180, 200 + 500, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Anzahl der gültigen Werte der täglichen", 180, 200 + 450, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
+        KHPE1.pTextOut("Abflussmenge (Qd-Werte):", 180, 200 + 500, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtGMAWerte, 180, 200 + 550, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtGMAWerte, 180, 200 + 550, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("jährlicher Schmutzwasserabfluss (QS.a)", 180, 200 + 600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("jährlicher Schmutzwasserabfluss (QS.a)", 180, 200 + 600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtSWAbfluss, 180, 200 + 650, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtSWAbfluss, 180, 200 + 650, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
 
         KHPE1.sSetFontEasy("Arial", 12, 1, 0, 0)
         KHPE1.sSetFontColor(Color.DodgerBlue)
-        KHPE1.pTextOut("Ergebnis", 180, 200 + 750, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Ergebnis", 180, 200 + 750, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontColor(Color.Black)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("Anzahl der Trockenwettertage (TW-Tage)", 180, 200 + 800, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Anzahl der Trockenwettertage (TW-Tage)", 180, 200 + 800, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtTWWerte, 180, 200 + 850, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtTWWerte, 180, 200 + 850, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("Geschätzter jährlicher Fremdwasserabfluss", 180, 200 + 900, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
-        KHPE1.pTextOut("(QF,a):", 180, 200 + 950, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Geschätzter jährlicher Fremdwasserabfluss", 180, 200 + 900, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
+        KHPE1.pTextOut("(QF,a):", 180, 200 + 950, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtFWAbflussErg, 180, 200 + 1000, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtFWAbflussErg, 180, 200 + 1000, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("ermittelter Fremdwasseranteil", 180, 200 + 1050, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("ermittelter Fremdwasseranteil", 180, 200 + 1050, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-        KHPE1.pTextOut(txtTWAnteilErg, 180, 200 + 1100, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut(txtTWAnteilErg, 180, 200 + 1100, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-        KHPE1.pTextOut("Für den jährlichen Schmutzwasserabfluss wurden eingesetzt:", 180, 200 + 1550, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Für den jährlichen Schmutzwasserabfluss wurden eingesetzt:", 180, 200 + 1550, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         ' Only the first checked of the four options is printed. With none checked the line reads
         ' "K.A. ---".
         If frmBerichtW.CheckBox5.Checked Then
             KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-            KHPE1.pTextOut("Gebührenpflichtiger Abwasseranfall des Veranlagungsjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("Gebührenpflichtiger Abwasseranfall des Veranlagungsjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         ElseIf frmBerichtW.CheckBox6.Checked Then
             KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-            KHPE1.pTextOut("Verkaufte Trinkwassermenge des Veranlagungsjahres x 0,9", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("Verkaufte Trinkwassermenge des Veranlagungsjahres x 0,9", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         ElseIf frmBerichtW.CheckBox7.Checked Then
             KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-            KHPE1.pTextOut("Gebührenpflichtiger Abwasseranfall des Vorjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("Gebührenpflichtiger Abwasseranfall des Vorjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         ElseIf frmBerichtW.CheckBox8.Checked Then
             KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-            KHPE1.pTextOut("Verkaufte Trinkwassermenge des Vorjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("Verkaufte Trinkwassermenge des Vorjahres", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         Else
             KHPE1.sSetFontEasy("Arial", 10, 0, 0, 0)
-            KHPE1.pTextOut("K.A. ---", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("K.A. ---", 180, 200 + 1600, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         End If
 
         '****************************************************************************************************
@@ -183,10 +183,10 @@ Partial Public Class frmPE
         frmBerichtW.SplitConWeitere.SplitterDistance = 450
 
         KHPE1.sSetFontEasy("Arial", 8, 0, 0, 0)
-        KHPE1.pTextOut("Seite: " & "1", KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 90, Dorsatix.KHPE50.KHPE.gTO.TopRight)
+        KHPE1.pTextOut("Seite: " & "1", KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 90, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
 
         KHPE1.sSetFontEasy("Arial", 5, 0, 0, 0)
-        KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
 
         'Auswertung - Tabelle auf Rückseite des Tagesfreien Blatts
@@ -227,7 +227,7 @@ Partial Public Class frmPE
             ' column first here.
             For i = 0 To MaxZeilen
                 For Cntr = 0 To 5
-                    PEArray(Cntr, i) = frmBerichtW.GridGMBY.Cells(Cntr, i).Value
+                    PEArray(Cntr, i) = frmBerichtW.GridGMBY.Cells(Cntr, CInt(i)).Value
                 Next Cntr
             Next i
 
@@ -266,10 +266,10 @@ Partial Public Class frmPE
                 End If
 
                 KHPE1.sSetFontEasy("Arial", 12, 1, 0, 0)
-                KHPE1.pTextOut("Fremdwasserbestimmung mit 'Gleitendem Minimum' ", KHPE1.gPrinter.PaperX_zmm / 2, 80, Dorsatix.KHPE50.KHPE.gTO.Center)
+                KHPE1.pTextOut("Fremdwasserbestimmung mit 'Gleitendem Minimum' ", KHPE1.gPrinter.PaperX_zmm / 2, 80, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
                 KHPE1.sSetFontEasy("Arial", 10, 1, 0, 0)
-                KHPE1.pTextOut("Anlage:  " & txtAnlage, KHPE1.gPrinter.PaperX_zmm / 2, 130, Dorsatix.KHPE50.KHPE.gTO.Center)
+                KHPE1.pTextOut("Anlage:  " & txtAnlage, KHPE1.gPrinter.PaperX_zmm / 2, 130, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
 
 
                 Dim table1 As New Dorsatix.KHPE50.Tables.Table()
@@ -318,7 +318,7 @@ Partial Public Class frmPE
                         newCell.Width = WGrenzeN * ColWidthArray(Cntr)
                         newCell.VCenter = True
                     ElseIf Cntr = 5 Then
-                        newCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.LeftCenter
+                        newCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         newCell.Width = WGrenzeN * ColWidthArray(Cntr)
                         newCell.VCenter = True
                     End If
@@ -371,7 +371,7 @@ Partial Public Class frmPE
                             newCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                             newCell.Width = WGrenzeN * ColWidthArray(Cntr)
                         ElseIf Cntr = 5 Then
-                            newCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.LeftCenter
+                            newCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                             newCell.Width = WGrenzeN * ColWidthArray(Cntr)
                         End If
 
@@ -404,13 +404,13 @@ Partial Public Class frmPE
                 seiten = seiten + 1
 
                 KHPE1.sSetFontEasy("Arial", 8, 0, 0, 0)
-                KHPE1.pTextOut("Seite: " & seiten, KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.TopRight)
+                KHPE1.pTextOut("Seite: " & seiten, KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
 
                 KHPE1.sSetFontEasy("Arial", 8, 0, 0, 0)
-                KHPE1.pTextOut("Legende: (Qd = tägl. gemessene Abflussmenge) - (Qdmin = ermittelter, minimaler tägl. Abfluss) - (Qdmin20 = um 20%-erhöhter, minimaler tägl. Abfluss) - (QF,d = ermittelter, tägl. FW-Abfluss)", 150, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+                KHPE1.pTextOut("Legende: (Qd = tägl. gemessene Abflussmenge) - (Qdmin = ermittelter, minimaler tägl. Abfluss) - (Qdmin20 = um 20%-erhöhter, minimaler tägl. Abfluss) - (QF,d = ermittelter, tägl. FW-Abfluss)", 150, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 KHPE1.sSetFontEasy("Arial", 5, 0, 0, 0)
-                KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+                KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 KHPE1.C_EndPage()
                 KHPE1.C_NewPage()
@@ -421,22 +421,22 @@ Partial Public Class frmPE
             KHPE1.sSetFontEasy("Arial", 8, 0, 0, 0)
             ' The last table page leaves the loop before the increment, hence seiten + 1 here.
             ' With a single table page seiten is still 1 and "Seite: 2" is printed.
-            KHPE1.pTextOut("Seite: " & (seiten + 1), KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.TopRight)
+            KHPE1.pTextOut("Seite: " & (seiten + 1), KHPE1.gPrinter.PaperX_zmm - 200, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
 
             KHPE1.sSetFontEasy("Arial", 8, 0, 0, 0)
-            KHPE1.pTextOut("Legende: (Qd = tägl. gemessene Abflussmenge) - (Qdmin = ermittelter, minimaler tägl. Abfluss) - (Qdmin20 = um 20%-erhöhter, minimaler tägl. Abfluss) - (QF,d = ermittelter, tägl. FW-Abfluss)", 150, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("Legende: (Qd = tägl. gemessene Abflussmenge) - (Qdmin = ermittelter, minimaler tägl. Abfluss) - (Qdmin20 = um 20%-erhöhter, minimaler tägl. Abfluss) - (QF,d = ermittelter, tägl. FW-Abfluss)", 150, KHPE1.gPrinter.PaperY_zmm - 120, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
             KHPE1.sSetFontEasy("Arial", 5, 0, 0, 0)
-            KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+            KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
         End If
 
         ' The signature line goes on whichever page is open: the front page when no table is
         ' printed, otherwise the last table page.
         KHPE1.sSetFontEasy("Arial", 9, 0, 0, 0)
-        KHPE1.pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, KHPE1.gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("Datum und Unterschrift: _______________________________________________________  ", 150, KHPE1.gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         KHPE1.sSetFontEasy("Arial", 5, 0, 0, 0)
-        KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.TopLeft)
+        KHPE1.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, KHPE1.gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
         ' These closing calls finish the last page and the document before the preview is shown.
         KHPE1.C_FormSetForeground()

@@ -132,12 +132,12 @@ Partial Public Class frmPE
             For colcnt = 0 To 7
                 tmpCell = New Dorsatix.KHPE50.Tables.TableCell
                 If colcnt = 0 Then
-                    tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gnotFormatted
+                    tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                     tmpCell.Width = 300
                     tmpCell.Backcolor = Color.Gainsboro
                     tmpCell.Text = ""
                 Else
-                    tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gnumberFormatted2
+                    tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                     tmpCell.Width = frmBerichtW.GridWeitere.Cells(colcnt + 2, 5).Column.Width * 3
                     tmpCell.Backcolor = Color.Gainsboro
                     tmpCell.Text = frmBerichtW.GridWeitere.Cells(colcnt + 2, 5).Value
@@ -154,7 +154,7 @@ Partial Public Class frmPE
                 For colcnt = 0 To 7
                     tmpCell = New Dorsatix.KHPE50.Tables.TableCell
                     If colcnt = 0 Then
-                        tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gTextleft
+                        tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Left
                         tmpCell.Width = 300
                         tmpCell.Backcolor = Color.Gainsboro
                         If rowcnt = 0 Then
@@ -170,7 +170,7 @@ Partial Public Class frmPE
                         End If
                         tmpCell.VCenter = True
                     Else
-                        tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gnumberFormatted2
+                        tmpCell.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Right
                         tmpCell.Width = frmBerichtW.GridWeitere.Cells(colcnt + 2, rowcnt).Column.Width * 3
                         tmpCell.Backcolor = Color.White
                         tmpCell.Text = frmBerichtW.GridWeitere.Cells(colcnt + 2, rowcnt).Value
@@ -228,7 +228,7 @@ Partial Public Class frmPE
         End With
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The report engine is disposed and released before the form closes.
         KHPE1.Dispose() : KHPE1 = Nothing : Me.Close()
     End Sub
@@ -237,7 +237,7 @@ Partial Public Class frmPE
     ''' Valid range is 0 to 50. A negative value is silently reset to 5, a value above 50 is reset
     ''' to 5 with a message, and non-numeric text also becomes 5.
     ''' </summary>
-    Private Sub TextBox1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.Leave
         If IsNumeric(TextBox1.Text) Then
             If CInt(TextBox1.Text) < 0 Then
                 TextBox1.Text = "5"
@@ -255,7 +255,7 @@ Partial Public Class frmPE
     ''' <summary>
     ''' Same rule as TextBox1, 0 to 50, but the fallback value is 20.
     ''' </summary>
-    Private Sub TextBox2_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.Leave
         If IsNumeric(TextBox2.Text) Then
             If CInt(TextBox2.Text) < 0 Then
                 TextBox2.Text = "20"

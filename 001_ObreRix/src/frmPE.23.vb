@@ -119,18 +119,18 @@ Partial Public Class frmPE
                 ' letters differ between the two languages.
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("Task scheduler", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Task scheduler", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE50.KHPE.gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Plant: " & KlaName, CInt(.gPrinter.PaperX_zmm / 2), 170, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Plant: " & KlaName, CInt(.gPrinter.PaperX_zmm / 2), 170, KHPE50.KHPE.gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 6, 0, 0, 0)
-                    .pTextOut("Recurrence legend:  N = no,  D = daily,  W = weekly,  M = monthly,  Q = quarterly,  H = half-yearly,  A = annually,  2 = two Years  ", CInt(.gPrinter.PaperX_zmm / 2), 290, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Recurrence legend:  N = no,  D = daily,  W = weekly,  M = monthly,  Q = quarterly,  H = half-yearly,  A = annually,  2 = two Years  ", CInt(.gPrinter.PaperX_zmm / 2), 290, KHPE50.KHPE.gTO.cTO_CENTER)
                 Else
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("Aufgabenplaner", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Aufgabenplaner", CInt(.gPrinter.PaperX_zmm / 2), 100, KHPE50.KHPE.gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Anlage: " & KlaName, CInt(.gPrinter.PaperX_zmm / 2), 170, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Anlage: " & KlaName, CInt(.gPrinter.PaperX_zmm / 2), 170, KHPE50.KHPE.gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 6, 0, 0, 0)
-                    .pTextOut("Wiederholungen Legende:  K = keine, T = täglich, W = wöchentlich, M = monatlich, V = vierteljährlich, H = halbjährlich, J = jährlich, 2 = 2 Jahre, 3 = 3 Jahre ...  ", CInt(.gPrinter.PaperX_zmm / 2), 290, KHPE50.KHPE.gTO.AlignmentCenter)
+                    .pTextOut("Wiederholungen Legende:  K = keine, T = täglich, W = wöchentlich, M = monatlich, V = vierteljährlich, H = halbjährlich, J = jährlich, 2 = 2 Jahre, 3 = 3 Jahre ...  ", CInt(.gPrinter.PaperX_zmm / 2), 290, KHPE50.KHPE.gTO.cTO_CENTER)
 
                 End If
                 ' Portrait prints grid columns 0 to 5, and columns 6 to 9 get width 0. Landscape
@@ -163,37 +163,37 @@ Partial Public Class frmPE
                         TableCell.Backcolor = Color.Gainsboro
                         TableCell.Font.Bold = 255
                         TableCell.Font.Size = 8
-                        TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                        TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                         If z = 0 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 1 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 2 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 3 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                             TableCell.VCenter = False
                         ElseIf z = 4 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 5 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 6 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         ElseIf z = 7 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         ElseIf z = 8 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         ElseIf z = 9 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         End If
                         TableCell.Text = h(z, 0)
@@ -227,35 +227,35 @@ Partial Public Class frmPE
                             TableCell.VCenter = False
 
                             If z = 0 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 1 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 2 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 3 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                                 TableCell.Width = CInt((min * ColumnList(z))) ' Task
                                 TableCell.VCenter = False
                             ElseIf z = 4 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z))) ' Datum
                             ElseIf z = 5 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z)))  'wiederholt
                             ElseIf z = 6 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
                             ElseIf z = 7 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
                             ElseIf z = 8 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
                             ElseIf z = 9 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
 
                             End If
@@ -288,9 +288,9 @@ Weiter:
                         If Sprache = "e" Then
                             ' The page number is right-aligned 200 from the right paper edge, the
                             ' same distance as the imp side margin of the table.
-                            .pTextOut("Page: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                            .pTextOut("Page: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
                         Else
-                            .pTextOut("Seite: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                            .pTextOut("Seite: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
                         End If
                         'Drucker neu start auf erste seite
                         .C_EndPage()
@@ -329,37 +329,37 @@ Weiter:
                         TableCell.Backcolor = Color.Gainsboro
                         TableCell.Font.Bold = 255
                         TableCell.Font.Size = 8
-                        TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                        TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                         If z = 0 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 1 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 2 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 3 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                             TableCell.VCenter = False
                         ElseIf z = 4 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 5 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 6 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         ElseIf z = 7 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         ElseIf z = 8 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = 0
                         ElseIf z = 9 Then
-                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                            TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                             TableCell.Width = CInt((min * ColumnList(z)))
                         End If
                         TableCell.Text = h(z, 0)
@@ -389,35 +389,35 @@ Weiter:
                             TableCell.Font.Size = 9
                             TableCell.VCenter = False
                             If z = 0 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 1 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 2 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z)))
                             ElseIf z = 3 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentCenter
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Center
                                 TableCell.Width = CInt((min * ColumnList(z))) ' Task
                                 TableCell.VCenter = False
                             ElseIf z = 4 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z))) ' Datum
                             ElseIf z = 5 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z))) 'wiederholt
                             ElseIf z = 6 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z))) 'Name
                             ElseIf z = 7 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
                             ElseIf z = 8 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = 0
                             ElseIf z = 9 Then
-                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.AlignmentLeft
+                                TableCell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                                 TableCell.Width = CInt((min * ColumnList(z))) 'erledigt
 
                             End If
@@ -444,9 +444,9 @@ Weiter1:
                         Count = Count + 1
                         .sSetFontEasy("Arial", 8, 0, 0, 0)
                         If Sprache = "e" Then
-                            .pTextOut("Page: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                            .pTextOut("Page: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
                         Else
-                            .pTextOut("Seite: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                            .pTextOut("Seite: " & Count, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
                         End If
                         'Drucker neu start auf erste seite
                         .C_EndPage()
@@ -466,26 +466,26 @@ Weiter12:
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
                 ' Count holds only the pages already closed, so the last page is Count + 1. The +
                 ' binds tighter than &, so the sum is formed before it is joined to the text.
-                .pTextOut("Page: " & Count + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                .pTextOut("Page: " & Count + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' The date is today's date in a fixed dd.MM.yyyy format in both languages,
                 ' independent of the system culture.
-                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.AlignmentLeft)
+                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.AlignmentLeft)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.cTO_LEFT)
 
             Else
 
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Seite: " & Count + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.AlignmentRight)
+                .pTextOut("Seite: " & Count + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.AlignmentLeft)
+                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.AlignmentLeft)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.cTO_LEFT)
             End If
 
             .C_EndPage()

@@ -88,12 +88,12 @@ Partial Public Class frmPE
                 If CBLogo.Checked = True Then .pPicture(PictureboxLOGO, .gPrinter.PaperX_zmm - .gPrinter.right_zmm - PictureboxLOGO.Width - 10, .gPrinter.top_zmm + 10, PictureboxLOGO.Width, PictureboxLOGO.Height)
 
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Vorgenommene Änderungen im Monatsbericht", .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.eCenterTop)
+                .pTextOut("Vorgenommene Änderungen im Monatsbericht", .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
                 .sSetFontEasy("Arial", 12, 0, 0, 0)
-                .pTextOut("Anlage: " & AnlageName, .gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.eCenterTop)
+                .pTextOut("Anlage: " & AnlageName, .gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.cTO_CENTER)
 
                 .sSetFontEasy("Arial", 10, 0, 0, 0)
-                .pTextOut("Zeitraum: " & frmBericht.dtpAenderungen.Text, .gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.eCenterTop)
+                .pTextOut("Zeitraum: " & frmBericht.dtpAenderungen.Text, .gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
 
 
                 gTable = New KHPE50.Tables.Table
@@ -120,31 +120,31 @@ Partial Public Class frmPE
                     gTableCell.Backcolor = System.Drawing.Color.Gainsboro
                     gTableCell.Font.Bold = 255
                     gTableCell.Font.Size = 8
-                    gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                    gTableCell.TextAligment = Tables.Table.gTableFormat.Center
 
                     If gRowCount = 0 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 1.1
                     ElseIf gRowCount = 1 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 2.4
                     ElseIf gRowCount = 2 Or gRowCount = 3 Or gRowCount = 4 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 1
                     ElseIf gRowCount = 5 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 1.2
                         gTableCell.VCenter = False
                     ElseIf gRowCount = 6 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 1.3
                         gTableCell.VCenter = False
                     ElseIf gRowCount = 9 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 2.1
                         gTableCell.VCenter = False
                     ElseIf gRowCount = 10 Then
-                        gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                        gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                         gTableCell.Width = mmPerZeich * 1.5
                         gTableCell.VCenter = False
                     End If
@@ -175,28 +175,28 @@ Partial Public Class frmPE
                         gTableCell.VCenter = True
 
                         If gRowCount = 0 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 1.1
                         ElseIf gRowCount = 1 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 2.4
                         ElseIf gRowCount = 2 Or gRowCount = 3 Or gRowCount = 4 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eCenterCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Center
                             gTableCell.Width = mmPerZeich * 1
                         ElseIf gRowCount = 5 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 1.2
                             gTableCell.VCenter = False
                         ElseIf gRowCount = 6 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 1.3
                             gTableCell.VCenter = False
                         ElseIf gRowCount = 9 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 2.1
                             gTableCell.VCenter = False
                         ElseIf gRowCount = 10 Then
-                            gTableCell.TextAligment = Tables.Table.gTableFormat.eLeftCenter
+                            gTableCell.TextAligment = Tables.Table.gTableFormat.Left
                             gTableCell.Width = mmPerZeich * 1.5
                             gTableCell.VCenter = False
 
@@ -224,7 +224,7 @@ Partial Public Class frmPE
                 '- Seitenzahl
                 LastPage = LastPage + 1
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Seite: " & LastPage, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE.gTO.eRightTop)
+                .pTextOut("Seite: " & LastPage, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
                 '- Seitenzahl
 
                 .C_EndPage()
@@ -235,17 +235,17 @@ Partial Public Class frmPE
             .sSetFontEasy("Arial", 8, 0, 0, 0)
             ' + binds tighter than &, so this prints the number after LastPage. Example: two full
             ' pages give "Seite: 3".
-            .pTextOut("Seite: " & LastPage + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE.gTO.eRightTop)
+            .pTextOut("Seite: " & LastPage + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
             '- Seitenzahl
 
             '- Unterschrift-Bereich
             .sSetFontEasy("Arial", 9, 0, 0, 0)
             ' The date and signature line appear only on the last page, above the page number.
-            .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.eLeftCenter)
+            .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
 
             '- Copyrightbereich
             .sSetFontEasy("Arial", 5, 0, 0, 0)
-            .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.eLeftCenter)
+            .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
 
             .C_EndPage()
             .C_EndPrint()

@@ -304,9 +304,9 @@ Partial Public Class frmPE
 
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("Maintenance tab, disturbances", .gPrinter.PaperX_zmm / 2, 100, .gTO.center)
+                    .pTextOut("Maintenance tab, disturbances", .gPrinter.PaperX_zmm / 2, 100, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Plant: " & NB_Nr, .gPrinter.PaperX_zmm / 2, 170, .gTO.center)
+                    .pTextOut("Plant: " & NB_Nr, .gPrinter.PaperX_zmm / 2, 170, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
 
                     ' The filter line covers the four combinations of the year filter (CheckBox5)
@@ -314,51 +314,51 @@ Partial Public Class frmPE
                     ' "all".
                     If frmModule.ComboStörParameter.Text = "" Then
                         If frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Selection = all Parameter          Filter = off          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Selection = all Parameter          Filter = off          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Selection = all Parameter          Filter = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Selection = all Parameter          Filter = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Selection = all Parameter          Filter = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Selection = all Parameter          Filter = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Selection = all Parameter          Filter1 = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Selection = all Parameter          Filter1 = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         End If
                     Else
                         If frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = off          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = off          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter1 = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter1 = Year " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          determined records = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         End If
                     End If
                 Else
                     .sSetFontEasy("Arial", 12, 1, 0, 0)
-                    .pTextOut("Wartungskartei, Störungen", .gPrinter.PaperX_zmm / 2, 100, .gTO.center)
+                    .pTextOut("Wartungskartei, Störungen", .gPrinter.PaperX_zmm / 2, 100, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Anlage: " & NB_Nr, .gPrinter.PaperX_zmm / 2, 170, .gTO.center)
+                    .pTextOut("Anlage: " & NB_Nr, .gPrinter.PaperX_zmm / 2, 170, .gTO.cTO_CENTER)
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
 
                     If frmModule.ComboStörParameter.Text = "" Then
                         If frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Auswahl = Alle Parameter          Filter = aus          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Auswahl = Alle Parameter          Filter = aus          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Auswahl = Alle Parameter          Filter = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Auswahl = Alle Parameter          Filter = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Auswahl = Alle Parameter          Filter = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Auswahl = Alle Parameter          Filter = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Auswahl = Alle Parameter          Filter1 = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Auswahl = Alle Parameter          Filter1 = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         End If
                     Else
                         If frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = aus          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = aus          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = False And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text = "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         ElseIf frmModule.CheckBox5.Checked = True And frmModule.TextBox12.Text <> "" Then
-                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter1 = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.center)
+                            .pTextOut("Parameter = " & frmModule.ComboStörParameter.Text & "          Filter1 = Jahr " & Format(frmModule.DTPStörung.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox12.Text & "'          Ermittelte Datensätze = " & i_Zeilen, .gPrinter.PaperX_zmm / 2, 230, .gTO.cTO_CENTER)
                         End If
                     End If
                 End If
@@ -423,11 +423,11 @@ Partial Public Class frmPE
 
 
                             If ic = 0 Then
-                                CellOW.TextAligment = Tables.Table.gTableFormat.left_h
+                                CellOW.TextAligment = Tables.Table.gTableFormat.Left
                                 CellOW.Width = tmp_50 * 30
                                 CellOW.VCenter = False
                             ElseIf ic = 1 Then
-                                CellOW.TextAligment = Tables.Table.gTableFormat.left_h
+                                CellOW.TextAligment = Tables.Table.gTableFormat.Left
                                 CellOW.Width = tmp_50 * 70
                                 CellOW.VCenter = False
                             End If
@@ -489,24 +489,24 @@ Partial Public Class frmPE
                     Cell.Font.Size = 8 'Änderung
 
                     If iz = 0 Then
-                        Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                        Cell.TextAligment = Tables.Table.gTableFormat.Left
                         Cell.Width = tmp_50 * 17
 
                     ElseIf iz = 1 Then '
-                        Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                        Cell.TextAligment = Tables.Table.gTableFormat.Left
                         Cell.Width = tmp_50 * 10
 
                     ElseIf iz = 2 Then '
-                        Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                        Cell.TextAligment = Tables.Table.gTableFormat.Left
                         Cell.Width = tmp_50 * 23
 
                     ElseIf iz = 3 Then '
-                        Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                        Cell.TextAligment = Tables.Table.gTableFormat.Left
                         Cell.Width = tmp_50 * 40
                         Cell.VCenter = False
 
                     ElseIf iz = 4 Then '
-                        Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                        Cell.TextAligment = Tables.Table.gTableFormat.Left
                         Cell.Width = tmp_50 * 10
                     End If
 
@@ -565,24 +565,24 @@ Partial Public Class frmPE
                         Cell.VCenter = False
 
                         If iz = 0 Then
-                            Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                            Cell.TextAligment = Tables.Table.gTableFormat.Left
                             Cell.Width = tmp_50 * 17
 
                         ElseIf iz = 1 Then '
-                            Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                            Cell.TextAligment = Tables.Table.gTableFormat.Left
                             Cell.Width = tmp_50 * 10
 
                         ElseIf iz = 2 Then '
-                            Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                            Cell.TextAligment = Tables.Table.gTableFormat.Left
                             Cell.Width = tmp_50 * 23
 
                         ElseIf iz = 3 Then '
-                            Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                            Cell.TextAligment = Tables.Table.gTableFormat.Left
                             Cell.Width = tmp_50 * 40
                             Cell.VCenter = False
 
                         ElseIf iz = 4 Then '
-                            Cell.TextAligment = Tables.Table.gTableFormat.left_h
+                            Cell.TextAligment = Tables.Table.gTableFormat.Left
                             Cell.Width = tmp_50 * 10
                         End If
 
@@ -620,9 +620,9 @@ Partial Public Class frmPE
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
                 'Seitennr drucken
                 If Sprache = "e" Then
-                    .pTextOut("Page: " & tmp_MkKopfy, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.right_v_h)
+                    .pTextOut("Page: " & tmp_MkKopfy, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.cTO_right)
                 Else
-                    .pTextOut("Seite: " & tmp_MkKopfy, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.right_v_h)
+                    .pTextOut("Seite: " & tmp_MkKopfy, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.cTO_right)
                 End If
 
                 ' Closes this page before the next pass draws on a fresh one.
@@ -634,19 +634,19 @@ Partial Public Class frmPE
             'Seitennr drucken
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Page: " & tmp_MkKopfy + 1 & "", .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.right_v_h)
+                .pTextOut("Page: " & tmp_MkKopfy + 1 & "", .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.cTO_right)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' Date and signature appear only on the last page.
-                .pTextOut("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, .gTO.left_h)
+                .pTextOut("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, .gTO.left_h)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, .gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Seite: " & tmp_MkKopfy + 1 & "", .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.right_v_h)
+                .pTextOut("Seite: " & tmp_MkKopfy + 1 & "", .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, .gTO.cTO_right)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, .gTO.left_h)
+                .pTextOut("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, .gTO.left_h)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, .gTO.cTO_LEFT)
             End If
 
             ' Ends the last page, finishes the print job and brings the preview form to the front.

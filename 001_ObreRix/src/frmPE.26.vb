@@ -74,32 +74,32 @@ Partial Public Class frmPE
                 ' "e" selects English. Any other value prints German.
                 If Sprache = "e" Then
 
-                    .sSetFontEasy("Arial", 12, fntBold, fntNotUnderline, fntNotItalic)
-                    .pTextOut("Maintenance tab, parameter list", .gPrinter.PaperX_zmm / 2, 100, gTO.tAlignCenter)
+                    .sSetFontEasy("Arial", 12, 1, 0, 0)
+                    .pTextOut("Maintenance tab, parameter list", .gPrinter.PaperX_zmm / 2, 100, gTO.cTO_CENTER)
 
-                    .sSetFontEasy("Arial", 12, fntNotBold, fntNotUnderline, fntNotItalic)
-                    .pTextOut("Plant: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.tAlignCenter)
+                    .sSetFontEasy("Arial", 12, 0, 0, 0)
+                    .pTextOut("Plant: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
 
-                    .sSetFontEasy("Arial", 9, fntNotBold, fntNotUnderline, fntNotItalic)
+                    .sSetFontEasy("Arial", 9, 0, 0, 0)
                     If frmModule.CheckBox2.Checked = True Then
-                        .pTextOut("Selection = All parameters of the maintenance tab" & "        determined records = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.tAlignCenter)
+                        .pTextOut("Selection = All parameters of the maintenance tab" & "        determined records = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.cTO_CENTER)
                     Else
-                        .pTextOut("Selection = Parameters with remaining " & " maturity < " & frmModule.TextBox3.Text & " days " & " and " & " remaining time < " & frmModule.TextBox4.Text & " hr" & "          determined records = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.tAlignCenter)
+                        .pTextOut("Selection = Parameters with remaining " & " maturity < " & frmModule.TextBox3.Text & " days " & " and " & " remaining time < " & frmModule.TextBox4.Text & " hr" & "          determined records = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.cTO_CENTER)
                     End If
                 Else
 
 
-                    .sSetFontEasy("Arial", 12, fntBold, fntNotUnderline, fntNotItalic)
-                    .pTextOut("Wartungskartei, Parameterliste", .gPrinter.PaperX_zmm / 2, 100, gTO.tAlignCenter)
+                    .sSetFontEasy("Arial", 12, 1, 0, 0)
+                    .pTextOut("Wartungskartei, Parameterliste", .gPrinter.PaperX_zmm / 2, 100, gTO.cTO_CENTER)
 
-                    .sSetFontEasy("Arial", 12, fntNotBold, fntNotUnderline, fntNotItalic)
-                    .pTextOut("Anlage: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.tAlignCenter)
+                    .sSetFontEasy("Arial", 12, 0, 0, 0)
+                    .pTextOut("Anlage: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
 
-                    .sSetFontEasy("Arial", 9, fntNotBold, fntNotUnderline, fntNotItalic)
+                    .sSetFontEasy("Arial", 9, 0, 0, 0)
                     If frmModule.CheckBox2.Checked = True Then
-                        .pTextOut("Auswahl = Alle Parameter der Wartungskartei" & "        " & " Ermittelte Datensätze = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.tAlignCenter)
+                        .pTextOut("Auswahl = Alle Parameter der Wartungskartei" & "        " & " Ermittelte Datensätze = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.cTO_CENTER)
                     Else
-                        .pTextOut("Auswahl = Parameter mit Restlaufzeit < " & frmModule.TextBox3.Text & " Tage " & " und " & " Restlaufzeit < " & frmModule.TextBox4.Text & " Bh" & "          Ermittelte Datensätze = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.tAlignCenter)
+                        .pTextOut("Auswahl = Parameter mit Restlaufzeit < " & frmModule.TextBox3.Text & " Tage " & " und " & " Restlaufzeit < " & frmModule.TextBox4.Text & " Bh" & "          Ermittelte Datensätze = " & maxWaka, .gPrinter.PaperX_zmm / 2, 230, gTO.cTO_CENTER)
                     End If
                 End If
                 ' A new table is built for every page, so no rows carry over between pages.
@@ -261,30 +261,30 @@ Partial Public Class frmPE
                 .pTableDraw(tab)
                 ' Seite counts finished pages, so the last page is numbered Seite + 1.
                 Seite = Seite + 1
-                .sSetFontEasy("Arial", 8, fntNotBold, fntNotUnderline, fntNotItalic)
+                .sSetFontEasy("Arial", 8, 0, 0, 0)
                 If Sprache = "e" Then
-                    .pTextOut("Page: " & Seite, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.tAlignRight)
+                    .pTextOut("Page: " & Seite, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.cTO_right)
                 Else
-                    .pTextOut("Seite: " & Seite, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.tAlignRight)
+                    .pTextOut("Seite: " & Seite, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.cTO_right)
                 End If
                 .C_EndPage()
                 .C_NewPage()
             Loop
 
             If Sprache = "e" Then
-                .sSetFontEasy("Arial", 8, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("Page: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.tAlignRight)
-                .sSetFontEasy("Arial", 9, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("Date:  " & Microsoft.VisualBasic.Strings.Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, gTO.tAlignLeft)
-                .sSetFontEasy("Arial", 5, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, gTO.tAlignLeft)
+                .sSetFontEasy("Arial", 8, 0, 0, 0)
+                .pTextOut("Page: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.cTO_right)
+                .sSetFontEasy("Arial", 9, 0, 0, 0)
+                .pTextOut("Date:  " & Microsoft.VisualBasic.Strings.Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, gTO.cTO_LEFT)
+                .sSetFontEasy("Arial", 5, 0, 0, 0)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, gTO.cTO_LEFT)
             Else
-                .sSetFontEasy("Arial", 8, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("Seite: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.tAlignRight)
-                .sSetFontEasy("Arial", 9, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("Datum:  " & Microsoft.VisualBasic.Strings.Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, gTO.tAlignLeft)
-                .sSetFontEasy("Arial", 5, fntNotBold, fntNotUnderline, fntNotItalic)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, gTO.tAlignLeft)
+                .sSetFontEasy("Arial", 8, 0, 0, 0)
+                .pTextOut("Seite: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, gTO.cTO_right)
+                .sSetFontEasy("Arial", 9, 0, 0, 0)
+                .pTextOut("Datum:  " & Microsoft.VisualBasic.Strings.Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, gTO.cTO_LEFT)
+                .sSetFontEasy("Arial", 5, 0, 0, 0)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, gTO.cTO_LEFT)
             End If
             .C_EndPage()
 

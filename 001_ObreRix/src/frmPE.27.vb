@@ -218,22 +218,22 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Maintenance tab ", .gPrinter.PaperX_zmm / 2, 100, KHPE50.KHPE.gTO.TO_CENTER + KHPE50.KHPE.gTO.TO_VCENTER)
+                .pTextOut("Maintenance tab ", .gPrinter.PaperX_zmm / 2, 100, KHPE50.KHPE.gTO.cTO_CENTER + KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut(GrundDaten, Page, 175, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut(GrundDaten, Page, 175, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 10, 0, 0, 0)
-                .pTextOut("Plant: " & Anlage, Page, 230, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Plant: " & Anlage, Page, 230, KHPE50.KHPE.gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("Wartungskartei ", .gPrinter.PaperX_zmm / 2, 100, KHPE50.KHPE.gTO.TO_CENTER + KHPE50.KHPE.gTO.TO_VCENTER)
+                .pTextOut("Wartungskartei ", .gPrinter.PaperX_zmm / 2, 100, KHPE50.KHPE.gTO.cTO_CENTER + KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut(GrundDaten, Page, 175, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut(GrundDaten, Page, 175, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 10, 0, 0, 0)
-                .pTextOut("Anlage: " & Anlage, Page, 230, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Anlage: " & Anlage, Page, 230, KHPE50.KHPE.gTO.cTO_LEFT)
             End If
 
             ' This first table prints six single-line rows: status, component number, component,
@@ -255,11 +255,11 @@ Partial Public Class frmPE
                     Dim tablecell As New KHPE50.Tables.TableCell()
                     tablecell.Font.Size = 8
                     If colum = 0 Then
-                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.gT_Left
+                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                         tablecell.Width = PaperSizeZ1 * 5
                         tablecell.VCenter = True
                     ElseIf colum = 1 Then
-                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.gT_Left
+                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                         tablecell.Width = PaperSizeZ1 * 15
                         tablecell.VCenter = True
                     End If
@@ -302,11 +302,11 @@ Partial Public Class frmPE
                     Dim tablecell As New KHPE50.Tables.TableCell()
                     tablecell.Font.Size = 8
                     If colum = 0 Then
-                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.gT_Left
+                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                         tablecell.Width = PaperSizeZ1 * 5
                         tablecell.VCenter = False
                     ElseIf colum = 1 Then
-                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.gT_Left
+                        tablecell.TextAligment = KHPE50.Tables.Table.gTableFormat.Left
                         tablecell.Width = PaperSizeZ1 * 15
                         tablecell.VCenter = False
                     End If
@@ -323,22 +323,22 @@ Partial Public Class frmPE
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
                 ' Seite is never assigned and keeps its default of 0, so the footer always reads
                 ' page 1.
-                .pTextOut("Page: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.TO_RIGHT)
+                .pTextOut("Page: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
-                .pTextOut("Seite: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.TO_RIGHT)
+                .pTextOut("Seite: " & Seite + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, KHPE50.KHPE.gTO.cTO_right)
 
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE50.KHPE.gTO.cTO_LEFT)
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.TO_LEFT)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE50.KHPE.gTO.cTO_LEFT)
             End If
 
             .C_EndPage()

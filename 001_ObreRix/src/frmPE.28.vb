@@ -91,21 +91,21 @@ Partial Public Class frmPE
                 ''-----------Kopfdaten festlegen
                 .sSetFontEasy("Arial", 10, 1, 0, 0)
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("---------- " & Name & " ----------", CInt(.gPrinter.PaperX_zmm / 2), 40, KHPE.gTO.TOP)
+                .pTextOut("---------- " & Name & " ----------", CInt(.gPrinter.PaperX_zmm / 2), 40, KHPE.gTO.cTO_CENTER)
                 ' "e" selects English. Any other value prints German.
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Drinking water analysis and monitoring", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                    .pTextOut("Drinking water analysis and monitoring", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                     ' The analysis date line appears only in "Analysis of" mode and when the list
                     ' has at least one entry.
                     If frmModule.rbA_Avom.Checked = True And frmModule.lvAnalyse.Items.Count > 0 Then
-                        .pTextOut("Analysis of:  " & CDate(frmModule.DTPAnalyse.Value).Date, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Analysis of:  " & CDate(frmModule.DTPAnalyse.Value).Date, LS, 200, KHPE.gTO.cTO_LEFT)
                     End If
                 Else
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
-                    .pTextOut("Trinkwasseranalyse und -Überwachung", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                    .pTextOut("Trinkwasseranalyse und -Überwachung", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                     If frmModule.rbA_Avom.Checked = True And frmModule.lvAnalyse.Items.Count > 0 Then
-                        .pTextOut("Analyse vom:  " & CDate(frmModule.DTPAnalyse.Value).Date, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Analyse vom:  " & CDate(frmModule.DTPAnalyse.Value).Date, LS, 200, KHPE.gTO.cTO_LEFT)
                     End If
                 End If
 
@@ -179,16 +179,16 @@ Partial Public Class frmPE
 
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.TOPLEFT)
-                    .pTextOut("Page " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.TOPRIGHT)
+                    .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
+                    .pTextOut("Page " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, 0, 0, 0)
-                    .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.TOPLEFT)
+                    .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
                 Else
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.TOPLEFT)
-                    .pTextOut("Seite " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.TOPRIGHT)
+                    .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
+                    .pTextOut("Seite " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, 0, 0, 0)
-                    .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.TOPLEFT)
+                    .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
                 End If
                 ' Every page is closed before the next loop pass. After the last one, C_EndPrint
                 ' finishes the job before the preview is shown.
@@ -282,18 +282,18 @@ Partial Public Class frmPE
                 ''-----------Kopfdaten festlegen
                 .sSetFontEasy("Arial", 10, 1, 0, 0)
                 .sSetFontEasy("Arial", 12, 1, 0, 0)
-                .pTextOut("---------- " & Name & " ----------", CInt(.gPrinter.PaperX_zmm / 2), 50, KHPE.gTO.TOP)
+                .pTextOut("---------- " & Name & " ----------", CInt(.gPrinter.PaperX_zmm / 2), 50, KHPE.gTO.cTO_CENTER)
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
                     If Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4110" Then
-                        .pTextOut("Wells and springs", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                        .pTextOut("Wells and springs", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                         ' Base column unit is a twelfth of the paper width less 300. At PaperX_zmm
                         ' = 2100 it is 150. Six columns then take 1.3 + 5 × 2 = 11.3 units (195 +
                         ' 5 × 300 = 1695).
                         iPictureX = CInt((.gPrinter.PaperX_zmm - 300) / 12)
                         iMA = 6
                     ElseIf Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4120" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1230" Then
-                        .pTextOut("Wells and springs  (deduction)", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                        .pTextOut("Wells and springs  (deduction)", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                         ' Fewer columns get a unit 1.5 times wider, so four columns span about the
                         ' same width. At PaperX_zmm = 2100 the unit is 225, and the columns are
                         ' 292 + 3 × 450 = 1642.
@@ -301,26 +301,26 @@ Partial Public Class frmPE
                         iMA = 4
                     End If
                     If frmModule.rbBQ_TagWerte.Checked = True Then
-                        .pTextOut("Daily  values: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Daily  values: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.cTO_LEFT)
                     Else
-                        .pTextOut("Monthly values: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Monthly values: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.cTO_LEFT)
                     End If
 
                 Else
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
                     If Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4110" Then
-                        .pTextOut("Brunnen und Quellen", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                        .pTextOut("Brunnen und Quellen", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                         iPictureX = CInt((.gPrinter.PaperX_zmm - 300) / 12)
                         iMA = 6
                     ElseIf Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4120" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1230" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1131" Then
-                        .pTextOut("Brunnen, Quellen (Ableitung), Pegel", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.TOP)
+                        .pTextOut("Brunnen, Quellen (Ableitung), Pegel", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                         iPictureX = CInt((.gPrinter.PaperX_zmm - 300) / 12 * 1.5)
                         iMA = 4
                     End If
                     If frmModule.rbBQ_TagWerte.Checked = True Then
-                        .pTextOut("Tageswerte: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Tageswerte: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.cTO_LEFT)
                     Else
-                        .pTextOut("Monatswerte: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.TOPLEFT)
+                        .pTextOut("Monatswerte: " & frmModule.cbBQ_Bez.Text, LS, 200, KHPE.gTO.cTO_LEFT)
                     End If
                 End If
 
@@ -402,16 +402,16 @@ Partial Public Class frmPE
 
                 If Sprache = "e" Then
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.TOPLEFT)
-                    .pTextOut("Page " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.TOPRIGHT)
+                    .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
+                    .pTextOut("Page " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, 0, 0, 0)
-                    .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.TOPLEFT)
+                    .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
                 Else
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
-                    .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.TOPLEFT)
-                    .pTextOut("Seite " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.TOPRIGHT)
+                    .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
+                    .pTextOut("Seite " & LET2 & " von " & NummerWW, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, 0, 0, 0)
-                    .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.TOPLEFT)
+                    .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
                 End If
                 .C_EndPage()
             Next

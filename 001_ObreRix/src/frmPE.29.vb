@@ -110,13 +110,13 @@ Partial Public Class frmPE
 
                 '   Kopf
                 .sSetFontEasy("Arial", 12, FontStyle.Bold, FontStyle.Regular, FontStyle.Regular)
-                Call .pTextOut("---------- " & Me.Name & " ----------", .gPrinter.PaperX_zmm / 2, 70, Dorsatix.KHPE50.KHPE.gTO.fmtc)
+                Call .pTextOut("---------- " & Me.Name & " ----------", .gPrinter.PaperX_zmm / 2, 70, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
                 .sSetFontEasy("Arial", 10, FontStyle.Bold, FontStyle.Regular, FontStyle.Regular)
                 ' Only "e" selects English; any other value prints German.
                 If Sprache = "e" Then
-                    Call .pTextOut("Filter  -   Maintenance and flushing", .gPrinter.PaperX_zmm / 2, 140, Dorsatix.KHPE50.KHPE.gTO.fmtc)
+                    Call .pTextOut("Filter  -   Maintenance and flushing", .gPrinter.PaperX_zmm / 2, 140, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
                 Else
-                    Call .pTextOut("Filter  -   Wartung und Spülung", .gPrinter.PaperX_zmm / 2, 140, Dorsatix.KHPE50.KHPE.gTO.fmtc)
+                    Call .pTextOut("Filter  -   Wartung und Spülung", .gPrinter.PaperX_zmm / 2, 140, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
                 End If
 
                 ' Inhalt
@@ -151,27 +151,27 @@ Partial Public Class frmPE
                             '   Einstellungen der Spalten
 
                             If iii = 0 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcj
+                                TB.TextAligment = Tables.Table.gTableFormat.Left
                                 TB.Width = left * 2
                                 TB.VCenter = True
                             ElseIf iii = 1 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcj
+                                TB.TextAligment = Tables.Table.gTableFormat.Left
                                 TB.Width = left * 3
                                 TB.VCenter = True
                             ElseIf iii = 2 Or iii = 3 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcm
+                                TB.TextAligment = Tables.Table.gTableFormat.Center
                                 TB.Width = left * 0.8
                                 TB.VCenter = True
                             ElseIf iii = 4 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcm
+                                TB.TextAligment = Tables.Table.gTableFormat.Center
                                 TB.Width = left * 2
                                 TB.VCenter = True
                             ElseIf iii = 5 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcj
+                                TB.TextAligment = Tables.Table.gTableFormat.Left
                                 TB.Width = left
                                 TB.VCenter = True
                             ElseIf iii = 6 Then
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtcj
+                                TB.TextAligment = Tables.Table.gTableFormat.Left
                                 TB.Width = left * 5
                                 TB.VCenter = False
                             End If
@@ -181,7 +181,7 @@ Partial Public Class frmPE
                             If First = True Then
                                 ' The heading row overrides the column alignment and vertical
                                 ' centring set above, and adds a shaded background.
-                                TB.TextAligment = Tables.Table.gTableFormat.fmtc
+                                TB.TextAligment = Tables.Table.gTableFormat.Center
                                 TB.VCenter = False
                                 TB.Backcolor = Color.Gainsboro
                                 If iii = 2 Then
@@ -215,19 +215,19 @@ Partial Public Class frmPE
 
                     .sSetFontEasy("Arial", 9, FontStyle.Regular, FontStyle.Regular, FontStyle.Regular)
 
-                    Call .pTextOut("Date:  " & Format(Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.fmtl)
-                    Call .pTextOut("Page " & iSeite & " of " & iMaxSeite, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.fmtr)
+                    Call .pTextOut("Date:  " & Format(Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
+                    Call .pTextOut("Page " & iSeite & " of " & iMaxSeite, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, FontStyle.Regular, FontStyle.Regular, FontStyle.Regular)
-                    Call .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.fmtl)
+                    Call .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
                 Else
                     ' Unterer Zeilenanfang
 
                     .sSetFontEasy("Arial", 9, FontStyle.Regular, FontStyle.Regular, FontStyle.Regular)
 
-                    Call .pTextOut("Datum:  " & Format(Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.fmtl)
-                    Call .pTextOut("Seite " & iSeite & " von " & iMaxSeite, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.fmtr)
+                    Call .pTextOut("Datum:  " & Format(Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
+                    Call .pTextOut("Seite " & iSeite & " von " & iMaxSeite, .gPrinter.PaperX_zmm - 150, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
                     .sSetFontEasy("Arial", 5, FontStyle.Regular, FontStyle.Regular, FontStyle.Regular)
-                    Call .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.fmtl)
+                    Call .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
                 End If
 
                 '   Ende der Seite
@@ -252,7 +252,7 @@ Partial Public Class frmPE
         Call btnDruckSpeichern_Click(Nothing, Nothing)
     End Sub
 
-    Private Sub ComboSeitengröße_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboSeitengröße_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboSeitengröße.SelectedIndexChanged
 
         ' Both the German and English entry texts are matched. Any other entry hides the manual
         ' size group.

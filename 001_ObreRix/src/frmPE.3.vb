@@ -125,7 +125,7 @@ Partial Public Class frmPE
                     ComboDrucker.Items.Add(Drucker.ToString)
                     ' The PDF button is enabled only when the installed printers include the one
                     ' named MSPDFDruckerName. Once the flag is set, later matches change nothing.
-                    If Drucker.ToString = MSPDFDruckerName And blMSPDFDruckerIstInst = False Then
+                    If (Drucker.ToString = MSPDFDruckerName OrElse Drucker.ToString.ToUpper.Contains("PDF")) And blMSPDFDruckerIstInst = False Then
                         btnPDFErstellen.Enabled = True
                         blMSPDFDruckerIstInst = True
                     End If

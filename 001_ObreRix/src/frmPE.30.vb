@@ -101,24 +101,24 @@ Partial Public Class frmPE
                 Else
                     .sSetFontEasy("Arial", 14, FontStyle.Bold)
                     If frmModule.rbSB_Monat.Checked Then
-                        .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & Monat & " " & Jahr, (.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.ZentriertX)
+                        .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & Monat & " " & Jahr, (.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
                     Else
-                        .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & frmModule.dtpSBvon.Text & "  bis  " & frmModule.dtpSBbis.Text, (.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.ZentriertX)
+                        .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & frmModule.dtpSBvon.Text & "  bis  " & frmModule.dtpSBbis.Text, (.gPrinter.PaperX_zmm / 2), 100, Dorsatix.KHPE50.KHPE.gTO.cTO_CENTER)
                     End If
 
                     ' Rule under the title, from x - 100 to 100 short of the right paper edge.
                     .pLineX(0, 1, Color.Black, 155, x - 100, .gPrinter.PaperX_zmm - 100)
 
-                    .sSetFontEasy("Arial", 8, fB:=1) : .pTextOut("Anlage: " & frmModule.cbSB_AnlagenName.Text, x, y - 30)
-                    .sSetFontEasy("Arial", 8, fB:=0) : .pTextOut("Anlagenart: " & frmModule.txAnlagenArt.Text, x, y + 10)
+                    .sSetFontEasy("Arial", 8, Bold:=1) : .pTextOut("Anlage: " & frmModule.cbSB_AnlagenName.Text, x, y - 30)
+                    .sSetFontEasy("Arial", 8, Bold:=0) : .pTextOut("Anlagenart: " & frmModule.txAnlagenArt.Text, x, y + 10)
                     .pTextOut("Träger: " & frmModule.txTräger.Text, x, y + 50)
                     .pTextOut("AnlagenNr: " & frmModule.txNr.Text, x, y + 90)
                     .pTextOut("Standort: " & frmModule.txStandOrt.Text, x, y + 130)
                     .pTextOut("Straße: " & frmModule.txStrasse.Text, x, y + 170)
 
-                    .sSetFontEasy("Arial", 8, fB:=1)
+                    .sSetFontEasy("Arial", 8, Bold:=1)
                     .pTextOut("Messeinrichtung überprüft am: " & frmModule.txGeprüftAm.Text, (.gPrinter.PaperX_zmm / 4), y - 30)
-                    .sSetFontEasy("Arial", 8, fB:=0)
+                    .sSetFontEasy("Arial", 8, Bold:=0)
                     .pTextOut("Überlauf, Schwellenlänge [m]: " & frmModule.txSchwellenL.Text, (.gPrinter.PaperX_zmm / 4), y + 10)
                     .pTextOut("Überlauf, Schwellenhöhe [m] (Beckentiefe): " & frmModule.txSchwellenH.Text, (.gPrinter.PaperX_zmm / 4), y + 50)
                     .pTextOut("Entlastungsvolumen laut WR-Erlaubnis [m³/a]: " & frmModule.txEntlastungMax.Text, (.gPrinter.PaperX_zmm / 4), y + 90)
@@ -126,8 +126,8 @@ Partial Public Class frmPE
                     .pTextOut("Anzahl Vorentlastungen (RÜB) vor der Anlage: " & frmModule.txAnzRUB.Text, (.gPrinter.PaperX_zmm / 4), y + 170)
 
                     ' The legend sits below the last plant data line at y + 170.
-                    .sSetFontEasy("Arial", 6, fU:=1) : .pTextOut("BE = Beckeneinstau,   KÜ = Klärüberlauf,   BÜ = Beckenüberlauf", x, y + 230)
-                    .sSetFontEasy("Arial", 8, fB:=0)
+                    .sSetFontEasy("Arial", 6, Underline:=1) : .pTextOut("BE = Beckeneinstau,   KÜ = Klärüberlauf,   BÜ = Beckenüberlauf", x, y + 230)
+                    .sSetFontEasy("Arial", 8, Bold:=0)
 
                 End If
 
@@ -165,7 +165,7 @@ Partial Public Class frmPE
                             If row = 0 Then Insertcell.Backcolor = Gainsboro
                             Insertcell.Font.Size = 8
                             If col = 0 Then
-                                Insertcell.TextAligment = Table.gTableFormat.Links
+                                Insertcell.TextAligment = Table.gTableFormat.Left
                                 ' The notes table has one column, 5 units wide.
                                 Insertcell.Width = (Spalten * 5)
                                 Insertcell.VCenter = False
@@ -203,21 +203,21 @@ Partial Public Class frmPE
                         Insertcell.VCenter = False
                         If row = 0 Then Insertcell.Backcolor = Gainsboro
                         If col = 0 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Rechts
+                            Insertcell.TextAligment = Table.gTableFormat.Right
                             If row = 0 Then Insertcell.Font.Bold = True
                             Insertcell.Width = (Spalten * 3)
                         ElseIf col = 1 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 2 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = Spalten
                         ElseIf col = 3 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.VCenter = False
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 4 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.VCenter = False
                             Insertcell.Width = (Spalten * 1.5)
                         End If
@@ -262,59 +262,59 @@ Partial Public Class frmPE
                         Insertcell.Font.Size = 8
 
                         If col = 0 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             ' Column 0 gets zero width, so it takes no space in the printed table.
                             Insertcell.Width = 0
                         ElseIf col = 1 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 2 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 3 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.VCenter = False
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 4 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 5 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                             ' Heavier right borders after columns 5, 9 and 13 split the event
                             ' columns into groups. Keep them in line with the data rows below.
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 6 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 7 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 8 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 9 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 10 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 11 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 12 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 13 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 14 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 15 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             ' Column 15 is the widest at 6 units. It must keep the same width as
                             ' in the data rows so that the columns line up.
                             Insertcell.Width = (Spalten * 6)
@@ -351,58 +351,58 @@ Partial Public Class frmPE
                         Insertcell.VCenter = False
 
                         If col = 0 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             ' Data columns must keep the widths of the heading rows, or the
                             ' columns will not line up.
                             Insertcell.Width = 0
                         ElseIf col = 1 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 2 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 3 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.VCenter = False
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 4 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 5 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 6 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 7 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 8 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 9 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 10 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 11 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 1.5)
                         ElseIf col = 12 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 13 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                             Insertcell.LineWidthRight = 7
                         ElseIf col = 14 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Zentriert
+                            Insertcell.TextAligment = Table.gTableFormat.Center
                             Insertcell.Width = (Spalten * 1.3)
                         ElseIf col = 15 Then
-                            Insertcell.TextAligment = Table.gTableFormat.Links
+                            Insertcell.TextAligment = Table.gTableFormat.Left
                             Insertcell.Width = (Spalten * 6)
                         End If
 
@@ -427,11 +427,11 @@ bottom:
                 SeitenZaehler += 1
 
                 'fußzeile rechte untere ecke
-                .sSetFontEasy("Arial", 8, fB:=0)
+                .sSetFontEasy("Arial", 8, Bold:=0)
                 If Sprache = "e" Then
-                    .pTextOut("Page: " & SeitenZaehler, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.RechtsbündigX)
+                    .pTextOut("Page: " & SeitenZaehler, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
                 Else
-                    .pTextOut("Seite: " & SeitenZaehler, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.RechtsbündigX)
+                    .pTextOut("Seite: " & SeitenZaehler, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
                 End If
 
                 ' Closes the finished page and starts the next one.
@@ -441,21 +441,21 @@ bottom:
 
             ' The date and signature line is printed only on the last page.
             If Sprache = "e" Then
-                .sSetFontEasy("Arial", 8, fB:=0) : .pTextOut("Page: " & SeitenZaehler + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.RechtsbündigX)
-                .sSetFontEasy("Arial", 9, fB:=0) : .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.Links)
+                .sSetFontEasy("Arial", 8, Bold:=0) : .pTextOut("Page: " & SeitenZaehler + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
+                .sSetFontEasy("Arial", 9, Bold:=0) : .pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 'fußzeile rechte untere ecke
-                .sSetFontEasy("Arial", 5, fB:=0)
+                .sSetFontEasy("Arial", 5, Bold:=0)
 
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.Links)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
             Else
 
-                .sSetFontEasy("Arial", 8, fB:=0) : .pTextOut("Seite: " & SeitenZaehler + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.RechtsbündigX)
-                .sSetFontEasy("Arial", 9, fB:=0) : .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.Links)
+                .sSetFontEasy("Arial", 8, Bold:=0) : .pTextOut("Seite: " & SeitenZaehler + 1, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 80, Dorsatix.KHPE50.KHPE.gTO.cTO_right)
+                .sSetFontEasy("Arial", 9, Bold:=0) : .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
                 'fußzeile rechte untere ecke
-                .sSetFontEasy("Arial", 5, fB:=0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.Links)
+                .sSetFontEasy("Arial", 5, Bold:=0)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, Dorsatix.KHPE50.KHPE.gTO.cTO_LEFT)
 
             End If
 

@@ -28,7 +28,7 @@ Partial Public Class frmPE
         ' CDate parses "1.<month>.<year>" with the current culture, so it relies on day.month.year
         ' order. "MMMM" then gives the full month name in that culture, e.g. month 3 gives "März"
         ' under German settings.
-        Monat = Format(CDate("1." & CStr(frmModule.udSBWMonatsZahl.Value) & "." & CStr(frmModule.udSBWMonatJahr.Value)), "MMMM")
+        Monat = Strings.Format(CDate("1." & CStr(frmModule.udSBWMonatsZahl.Value) & "." & CStr(frmModule.udSBWMonatJahr.Value)), "MMMM")
         Jahr = frmModule.udSBWMonatJahr.Value
         ' The table takes its headings from grid rows 0 to 2 and its data from row 3 on; items is
         ' the row count less these three.
@@ -605,7 +605,7 @@ Partial Public Class frmPE
 
             F.sSetFontEasy("Arial", 9, 0, 0)
             ' The date uses the dd.MM.yyyy format in both languages.
-            F.pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, F.gPrinter.PaperY_zmm - 180, 0)
+            F.pTextOut("Date:  " & Strings.Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, F.gPrinter.PaperY_zmm - 180, 0)
 
             F.sSetFontEasy("Arial", 5, 0, 0)
 
@@ -616,7 +616,7 @@ Partial Public Class frmPE
             F.pTextOut("Seite: " & Seite + 1, F.gPrinter.PaperX_zmm - 200, F.gPrinter.PaperY_zmm - 80, 2)
 
             F.sSetFontEasy("Arial", 9, 0, 0)
-            F.pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, F.gPrinter.PaperY_zmm - 180, 0)
+            F.pTextOut("Datum:  " & Strings.Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, F.gPrinter.PaperY_zmm - 180, 0)
 
             F.sSetFontEasy("Arial", 5, 0, 0)
 

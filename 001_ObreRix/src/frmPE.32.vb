@@ -113,7 +113,7 @@ Partial Public Class frmPE
                 ' ####################################################################################################
                 ' Text2 in Grid einsetzen und ausdrucken ###########################################################
                 .sSetFontEasy("Arial", 14, 1, 0, 0)
-                .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & Monat & " " & Jahr, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.gTO_Center)
+                .pTextOut(frmModule.cbSB_AnlagenName.Text & "   -   Auswertungszeitraum:  " & Monat & " " & Jahr, .gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
                 '
                 .pLineX(0, 1, Color.Black, 155, ReiheProtokoll - 100, .gPrinter.PaperX_zmm - 100)
                 '
@@ -167,16 +167,16 @@ Partial Public Class frmPE
                 Zelle.Font.Size = 8
                 Zelle.VCenter = True
                 If CZ = 0 Then
-                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                     Zelle.Width = FirstColWidth
                 ElseIf CZ = 1 Then
-                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                     Zelle.Width = FirstColWidth * 1.8
                 ElseIf CZ = 2 Then
-                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                     Zelle.Width = FirstColWidth * 1.55
                 Else
-                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                    Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                     Zelle.Width = FirstColWidth * 1.45
                 End If
                 ' A thicker right border after columns 1 and 2 sets them apart from the data
@@ -212,21 +212,21 @@ Partial Public Class frmPE
                     Zelle = New Dorsatix.KHPE50.Tables.TableCell
                     Zelle.Font.Size = 7
                     If CZ = 0 Then
-                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         Zelle.Width = FirstColWidth
                         Zelle.Backcolor = Color.Gainsboro
                         Zelle.VCenter = True
                     ElseIf CZ = 1 Then
-                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         Zelle.Width = FirstColWidth * 1.8
                         Zelle.Backcolor = Color.Gainsboro
                     ElseIf CZ = 2 Then
-                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         Zelle.Width = FirstColWidth * 1.55
                         Zelle.VCenter = True
                         Zelle.Backcolor = Color.White
                     Else
-                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.gColumnBold
+                        Zelle.TextAligment = Dorsatix.KHPE50.Tables.Table.gTableFormat.Center
                         Zelle.Width = FirstColWidth * 1.45
                         Zelle.VCenter = True
                         Zelle.Backcolor = Color.White
@@ -283,9 +283,9 @@ Partial Public Class frmPE
             Else
                 .sSetFontEasy("Arial", 8, 0, 0, 0)
                 .sSetFontEasy("Arial", 9, 0, 0, 0)
-                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.gTO_Left)
+                .pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, .gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.gTO_Left)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, .gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
             End If
             ' ###################################################################################
             ' KHPE1
@@ -303,7 +303,7 @@ Partial Public Class frmPE
 #End Region
 
     '' 1240  ''
-    Private Sub btnPDFErstellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPDFErstellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPDFErstellen.Click
         ' The flag is True only for the duration of the shared print handler call and is reset
         ' right after, so a normal print runs without it. The handler is called with Nothing for
         ' sender and e.
@@ -312,7 +312,7 @@ Partial Public Class frmPE
         PDFDocErstellen = False
     End Sub
     '' 1245  ''
-    Private Sub btnDWABetrieb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDWABetrieb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDWABetrieb.Click
         ' The export is refused unless the load-weighted mean setting on frmBerichtW is checked.
         ' The user gets a message and nothing is printed.
         If frmBerichtW.cbEH123Frachten.Checked = False Then

@@ -6,7 +6,7 @@ Partial Public Class frmPE
 #End Region
 
 #Region "Druckereinstellungen"
-    Private Sub btnDruckSpeichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDruckSpeichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDruckSpeichern.Click
         Dim Ausrichtung, SeitenGröße As String
         Dim DruckerName As String
 
@@ -42,10 +42,10 @@ Partial Public Class frmPE
             Case "Weitere_Messprogramm" : INI.iniW("My.Settings", "Dr_Messprogramm", DrSettings, INIDatei)
             Case "Weitere_AQS" : INI.iniW("My.Settings", "Dr_AQS", DrSettings, INIDatei)
             Case "Weitere_EinzelParameter" : INI.iniW("My.Settings", "Dr_Einzelparameter", DrSettings, INIDatei)
-            ' The AbGEK reports share Dr_AQS with Weitere_AQS, so the last one saved wins for all
+            ' The AbGEK reports share Dr_Messprogramm with Weitere_Messprogramm, so the last one saved wins for all
             ' three.
-            Case "AbGEK" : INI.iniW("My.Settings", "Dr_AQS", DrSettings, INIDatei)
-            Case "AbGEK2" : INI.iniW("My.Settings", "Dr_AQS", DrSettings, INIDatei)
+            Case "AbGEK" : INI.iniW("My.Settings", "Dr_Messprogramm", DrSettings, INIDatei)
+            Case "AbGEK2" : INI.iniW("My.Settings", "Dr_Messprogramm", DrSettings, INIDatei)
 
             Case "Tagesbericht" : INI.iniW("My.Settings", "Dr_TB", DrSettings, INIDatei)
             Case "Tagesbericht_ZF" : INI.iniW("My.Settings", "Dr_TBZF", DrSettings, INIDatei)
@@ -63,11 +63,13 @@ Partial Public Class frmPE
             Case "WakaGemachteWartungen" : INI.iniW("My.Settings", "Dr_WakaWartungen", DrSettings, INIDatei)
             Case "WakaStoerungen" : INI.iniW("My.Settings", "Dr_WakaStoerungen", DrSettings, INIDatei)
             Case "Auswertung" : INI.iniW("My.Settings", "Dr_Auswertung", DrSettings, INIDatei)
-            ' The evaluation reports (Auswertung and the WW ones) all write to Dr_Auswertung.
-            Case "WWAnalyse" : INI.iniW("My.Settings", "Dr_Auswertung", DrSettings, INIDatei)
-            Case "WWBrunnen" : INI.iniW("My.Settings", "Dr_Auswertung", DrSettings, INIDatei)
-            Case "WWFilter" : INI.iniW("My.Settings", "Dr_Auswertung", DrSettings, INIDatei)
-            Case "WWFilter" : INI.iniW("My.Settings", "Dr_Änderungen", DrSettings, INIDatei)
+            ' The WW reports write to their own Dr_WW* keys, which Load reads.
+            Case "WWAnalyse" : INI.iniW("My.Settings", "Dr_WWAnalyse", DrSettings, INIDatei)
+            Case "WWBrunnen" : INI.iniW("My.Settings", "Dr_WWBrunnen", DrSettings, INIDatei)
+            Case "WWFilter" : INI.iniW("My.Settings", "Dr_WWFilter", DrSettings, INIDatei)
+            Case "Änderungen" : INI.iniW("My.Settings", "Dr_Änderungen", DrSettings, INIDatei)
+            Case "EKVO" : INI.iniW("My.Settings", "Dr_EKVO", DrSettings, INIDatei)
+            Case "RUEB" : INI.iniW("My.Settings", "Dr_RUEB", DrSettings, INIDatei)
         End Select
     End Sub
 

@@ -3,7 +3,7 @@ Imports System.Text
 Partial Public Class frmPE
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnDruckenStarten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDruckenStarten_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDruckenStarten.Click
         Dim PDFDateiName, DestPath, Monat, DK, BerichtTitel As String
         Dim Breite As Integer = 210
         Dim Hoehe As Integer = 297
@@ -160,9 +160,9 @@ Partial Public Class frmPE
                 ' Anything other than "Quer" or "Landscape", including empty text, prints
                 ' portrait.
                 If ComboAusrichtung.Text = "Quer" Or ComboAusrichtung.Text = "Landscape" Then
-                    .C_SetPrinterOrientation(Dorsatix.KHPE50.KHPE.PrinterOrientation.prOrientLandscape)
+                    .C_SetPrinterOrientation(Dorsatix.KHPE50.KHPE.PrinterOrientation.Landscape)
                 Else
-                    .C_SetPrinterOrientation(Dorsatix.KHPE50.KHPE.PrinterOrientation.prOrientPortrait)
+                    .C_SetPrinterOrientation(Dorsatix.KHPE50.KHPE.PrinterOrientation.Portrait)
                 End If
 
                 If CheckBox1.Checked Then
@@ -225,6 +225,8 @@ Partial Public Class frmPE
                 ElseIf frmMain.DSF = "Weitere_LV2013" Then
 
                     LV_Neu_Drucken()
+                ElseIf frmMain.DSF = "Weitere_LV" Then
+                    LV_Drucken()
 
                 ElseIf frmMain.DSF = "Weitere_EHB1" Or _
                        frmMain.DSF = "Weitere_EHB2" Or _

@@ -356,70 +356,70 @@ Partial Public Class frmPE
                 If Sprache = "e" Then
                     If BDquer = True Then
                         If frmMain.DSF = "Tagesbericht_ZF" Then
-                            pd.pTextOut("--  Daily report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                            pd.pTextOut("--  Daily report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                         Else
                             If frmMain.DSF = "Monatsbericht_ZF" Then
-                                pd.pTextOut("--  Monthly report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                pd.pTextOut("--  Monthly report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                             ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
-                                pd.pTextOut("--  Annual report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                pd.pTextOut("--  Annual report, evaluation      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                             End If
                         End If
                     Else
-                        pd.pTextOut("--  Monthly report  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                        pd.pTextOut("--  Monthly report  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                     End If
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    pd.pTextOut("Plant: " & NB_Nam & "        No.: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.CENTER)
+                    pd.pTextOut("Plant: " & NB_Nam & "        No.: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
                 Else
                     If cbNameAusBericht.Checked = True Then
                         If BDquer = True Then
                             If frmMain.DSF = "Tagesbericht_ZF" Then
-                                pd.pTextOut("--  " & frmBericht.ListBoxTag.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                pd.pTextOut("--  " & frmBericht.ListBoxTag.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                             Else
                                 If frmMain.DSF = "Monatsbericht_ZF" Then
-                                    pd.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                    pd.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                 ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
-                                    pd.pTextOut("--  " & frmBericht.ListBoxJahr.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                    pd.pTextOut("--  " & frmBericht.ListBoxJahr.SelectedItem & ", Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                 End If
 
                             End If
                         Else
-                            pd.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & "  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                            pd.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & "  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                         End If
                     Else
                         If BDquer = True Then
                             If frmMain.DSF = "Tagesbericht_ZF" Then
                                 If Not RR = "" Then
-                                    pd.pTextOut(RR & " - Tagesbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                    pd.pTextOut(RR & " - Tagesbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                 Else
-                                    pd.pTextOut("--  Tagesbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                    pd.pTextOut("--  Tagesbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                 End If
                             Else
                                 If frmMain.DSF = "Monatsbericht_ZF" Then
                                     If Not RR = "" Then
-                                        pd.pTextOut(RR & " - Monatsbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                        pd.pTextOut(RR & " - Monatsbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                     Else
-                                        pd.pTextOut("--  Monatsbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                        pd.pTextOut("--  Monatsbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                     End If
                                 ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
                                     If Not RR = "" Then
-                                        pd.pTextOut(RR & " - Jahresbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                        pd.pTextOut(RR & " - Jahresbericht " & MBBereich, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                     Else
-                                        pd.pTextOut("--  Jahresbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                        pd.pTextOut("--  Jahresbericht, Zusammenfassung      " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                                     End If
                                 End If
                             End If
                         Else
                             If Not RR = "" Then
-                                pd.pTextOut(RR & " - Monatsbericht " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                pd.pTextOut(RR & " - Monatsbericht " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                             Else
-                                pd.pTextOut("--  Monatsbericht  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.CENTER)
+                                pd.pTextOut("--  Monatsbericht  " & MBBereich & "  --", CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 60), KHPE.gTO.cTO_CENTER)
                             End If
                         End If
                     End If
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    pd.pTextOut("Anlage: " & NB_Nam & "        Nr: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.CENTER)
+                    pd.pTextOut("Anlage: " & NB_Nam & "        Nr: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
                 End If
 
                 ' The table starts at the side margin and 225 below the top offset.
@@ -448,7 +448,7 @@ Partial Public Class frmPE
 
                             TL.Font.Size = SchriftGrösseZ
                             TL.VCenter = False
-                            TL.TextAligment = Table.gTableFormat.MiddleCenter
+                            TL.TextAligment = Table.gTableFormat.Center
                             TL.Width = aBr(ZY)
                             ' The first three columns are the fixed key columns. They are
                             ' left-aligned, and column 2 closes them with a thick right rule.
@@ -456,7 +456,7 @@ Partial Public Class frmPE
                                 If ZY = 2 Then
                                     TL.LineWidthRight = 9
                                 End If
-                                TL.TextAligment = Table.gTableFormat.MiddleLeft : TL.VCenter = True
+                                TL.TextAligment = Table.gTableFormat.Left : TL.VCenter = True
                             End If
                             If YX = 0 Then
 
@@ -525,14 +525,14 @@ Partial Public Class frmPE
 
                         TL.VCenter = False
 
-                        TL.TextAligment = Table.gTableFormat.MiddleCenter
+                        TL.TextAligment = Table.gTableFormat.Center
 
                         TL.Width = aBr(ZY)
                         If ZY = 0 Or ZY = 1 Or ZY = 2 Then
                             If ZY = 2 Then
                                 TL.LineWidthRight = 9
                             End If
-                            TL.TextAligment = Table.gTableFormat.MiddleLeft : TL.VCenter = True
+                            TL.TextAligment = Table.gTableFormat.Left : TL.VCenter = True
                         End If
                         ' The header style applies only in the first row block. Later blocks get
                         ' the two header rows repeated separately above.
@@ -705,14 +705,14 @@ Partial Public Class frmPE
         ' page. The custom format "dd.MM.yyyy" always uses dots, whatever the culture.
         If Sprache = "e" Then
             pd.sSetFontEasy("Arial", 9, 0, 0, 0)
-            pd.pTextOut("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, CInt(pd.gPrinter.PaperY_zmm - 100), KHPE.gTO.LEFT)
+            pd.pTextOut("Date:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, CInt(pd.gPrinter.PaperY_zmm - 100), KHPE.gTO.cTO_LEFT)
             pd.sSetFontEasy("Arial", 5, 0, 0, 0)
-            pd.pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(pd.gPrinter.PaperY_zmm - 50), KHPE.gTO.LEFT)
+            pd.pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, CInt(pd.gPrinter.PaperY_zmm - 50), KHPE.gTO.cTO_LEFT)
         Else
             pd.sSetFontEasy("Arial", 9, 0, 0, 0)
-            pd.pTextOut("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(pd.gPrinter.PaperY_zmm - 100), KHPE.gTO.LEFT)
+            pd.pTextOut("Datum:  " & Format(DateTime.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, CInt(pd.gPrinter.PaperY_zmm - 100), KHPE.gTO.cTO_LEFT)
             pd.sSetFontEasy("Arial", 5, 0, 0, 0)
-            pd.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(pd.gPrinter.PaperY_zmm - 50), KHPE.gTO.LEFT)
+            pd.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, CInt(pd.gPrinter.PaperY_zmm - 50), KHPE.gTO.cTO_LEFT)
         End If
         ' Printing is closed before the preview form is shown and brought to the front.
         pd.C_EndPrint()

@@ -361,24 +361,24 @@ labec:
 
             If (Sprache = "e") Then
                 druck.sSetFontEasy("Arial", 12, 1, 0, 0)
-                druck.pTextOut("--  Monthly report   " + kopfText + " " + monat + "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.TO_CENTER)
+                druck.pTextOut("--  Monthly report   " + kopfText + " " + monat + "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.cTO_CENTER)
                 druck.sSetFontEasy("Arial", 10, 1, 0, 0)
-                druck.pTextOut("Plant: " + anlagenName + "        No.: " + abgabenNr, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 120), KHPE.gTO.TO_CENTER)
+                druck.pTextOut("Plant: " + anlagenName + "        No.: " + abgabenNr, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 120), KHPE.gTO.cTO_CENTER)
             Else
 
                 druck.sSetFontEasy("Arial", 12, 1, 0, 0)
                 If (cbNameAusBericht.Checked = True) Then
-                    druck.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & "  " & kopfText & " " & monat & "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.TO_CENTER)
+                    druck.pTextOut("--  " & frmBericht.ListBoxMonat.SelectedItem & "  " & kopfText & " " & monat & "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.cTO_CENTER)
                 Else
                     If (berichtTitel <> "") Then
-                        druck.pTextOut(berichtTitel + " - " + kopfText + " " + monat, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.TO_CENTER)
+                        druck.pTextOut(berichtTitel + " - " + kopfText + " " + monat, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.cTO_CENTER)
                     Else
-                        druck.pTextOut("--  Monatsbericht   " + kopfText + " " + monat + "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.TO_CENTER)
+                        druck.pTextOut("--  Monatsbericht   " + kopfText + " " + monat + "  --", CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 50), KHPE.gTO.cTO_CENTER)
                     End If
                 End If
 
                 druck.sSetFontEasy("Arial", 10, 1, 0, 0)
-                druck.pTextOut("Anlage: " + anlagenName + "        Nr: " + abgabenNr, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 120), KHPE.gTO.TO_CENTER)
+                druck.pTextOut("Anlage: " + anlagenName + "        Nr: " + abgabenNr, CInt(druck.gPrinter.PaperX_zmm / 2), CInt(randOben + 120), KHPE.gTO.cTO_CENTER)
             End If
 
             ' A new table is built for each page. Y = top margin + 165 keeps the table below the
@@ -417,7 +417,7 @@ labec:
                 End If
 
                 zelle.VCenter = False
-                zelle.TextAligment = Tables.Table.gTableFormat.TF_CENTER
+                zelle.TextAligment = Tables.Table.gTableFormat.Center
                 zelle.Width = frmBericht.Grid1.Cols(spalte).Width * breitenFaktor
 
                 If (spalte = 0) Then
@@ -426,7 +426,7 @@ labec:
                         zelle.Backcolor = Color.Gainsboro
                     End If
 
-                    zelle.TextAligment = Tables.Table.gTableFormat.TF_LEFT
+                    zelle.TextAligment = Tables.Table.gTableFormat.Left
                     zelle.VCenter = True
                     zelle.LineWidthRight = 5
 
@@ -444,7 +444,7 @@ labec:
                     druck.sSetFont("Arial", 5, 30, 0, 0, 0, 0)
                     zelle.Font.Bold = 0
                     zelle.Backcolor = Color.Gainsboro
-                    zelle.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                    zelle.TextAligment = Tables.Table.gTableFormat.Center
                 End If
 
                 If (zeile = 2) Then
@@ -476,9 +476,9 @@ labec:
                     zelle = New Tables.TableCell
 
                     If (spalte = spaltenMax) Then
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_LEFT
+                        zelle.TextAligment = Tables.Table.gTableFormat.Left
                     Else
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_CENTER
+                        zelle.TextAligment = Tables.Table.gTableFormat.Center
                     End If
 
                     zelle.Width = frmBericht.Grid1.Cols(spalte).Width * breitenFaktor
@@ -530,7 +530,7 @@ labec:
                     ' The header row height is fixed at 25 and kept in kopfZeileHoehe, which is
                     ' used to place the group labels after the table is drawn.
                     If (zeile = 0) Then
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle.TextAligment = Tables.Table.gTableFormat.Center
                         zelle.Font.Size = schriftKlein
                         zelle.Font.Bold = 0
                         reihe.Height = 25
@@ -546,7 +546,7 @@ labec:
                     If (zeile = 1) Then
                         zelle.Font.Bold = 0
                         zelle.Backcolor = Color.Gainsboro
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_LEFT
+                        zelle.TextAligment = Tables.Table.gTableFormat.Left
 
                         aktGruppenText = zellText(spalte, zeile)
                         summeBreite = summeBreite + zelle.Width
@@ -581,14 +581,14 @@ labec:
                     End If
 
                     If (zeile = 2) Then
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle.TextAligment = Tables.Table.gTableFormat.Center
                         zelle.Font.Bold = 0
                     End If
 
                     If (zeile = 3) Then
                         zelle.Font.Bold = 0
                         zelle.Backcolor = Color.Gainsboro
-                        zelle.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle.TextAligment = Tables.Table.gTableFormat.Center
                     End If
 
                     If (zeile = 3 Or zeile = 0) Then
@@ -636,9 +636,9 @@ labec:
             ' The file name in the footer always comes from ListBoxMonat, whichever list chose the
             ' template.
             If (Sprache = "e") Then
-                druck.pTextOut("(Filename: " & frmBericht.ListBoxMonat.SelectedItem & ")   Page " & seite & " of " & seitenAnzahl, CInt(druck.gPrinter.PaperX_zmm - 200), CInt(druck.gPrinter.PaperY_zmm - 80), KHPE.gTO.TO_FONT_HEIGHT)
+                druck.pTextOut("(Filename: " & frmBericht.ListBoxMonat.SelectedItem & ")   Page " & seite & " of " & seitenAnzahl, CInt(druck.gPrinter.PaperX_zmm - 200), CInt(druck.gPrinter.PaperY_zmm - 80), KHPE.gTO.cTO_right)
             Else
-                druck.pTextOut("(Dateiname: " & frmBericht.ListBoxMonat.SelectedItem & ")   Seite " & seite & " von " & seitenAnzahl, CInt(druck.gPrinter.PaperX_zmm - 200), CInt(druck.gPrinter.PaperY_zmm - 80), KHPE.gTO.TO_FONT_HEIGHT)
+                druck.pTextOut("(Dateiname: " & frmBericht.ListBoxMonat.SelectedItem & ")   Seite " & seite & " von " & seitenAnzahl, CInt(druck.gPrinter.PaperX_zmm - 200), CInt(druck.gPrinter.PaperY_zmm - 80), KHPE.gTO.cTO_right)
             End If
 
             ' Group labels sit 3 units below the bottom of the header row, inside row 1.
@@ -678,7 +678,7 @@ labec:
                     End If
 
                     aktGruppenText = gruppenText(gruppe) & ""
-                    druck.pTextOut(aktGruppenText, CInt(xPos + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                    druck.pTextOut(aktGruppenText, CInt(xPos + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
                     letzterGruppenText = aktGruppenText
 
                 Else
@@ -704,9 +704,9 @@ labec:
 
                             letzterGruppenText = Microsoft.VisualBasic.Left(letzterGruppenText, kuerzLaenge) + "..."
 
-                            druck.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                            druck.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
                         Else
-                            druck.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                            druck.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
                         End If
                      End If
                 End If
@@ -761,14 +761,14 @@ labec:
             druck.sSetFontEasy("Arial", 7, 0, 0, 0)
 
             If (seitenGroesse = "A3") Then
-                druck.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", randLinks, druck.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                druck.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", randLinks, druck.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
             Else
-                druck.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   signature, Manager________________Supervisor________________Creator________________", randLinks, druck.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                druck.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   signature, Manager________________Supervisor________________Creator________________", randLinks, druck.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
 
             End If
 
             druck.sSetFontEasy("Arial", 5, 0, 0, 0)
-            druck.pTextOut("(C)Rentetix DALTETEC Operating Log NG", randLinks, druck.gPrinter.PaperY_zmm - 90, KHPE.gTO.TO_SABLON)
+            druck.pTextOut("(C)Rentetix DALTETEC Operating Log NG", randLinks, druck.gPrinter.PaperY_zmm - 90, KHPE.gTO.cTO_LEFT)
 
         Else
 
@@ -777,24 +777,24 @@ labec:
             If (seitenGroesse = "A3") Then
 
                 If (ausrichtung = "Quer") Then
-                    druck.pTextOut("Unterschrift Betriebsleiter__________________________________________Dienstvorg.__________________________________________Gew.schutzbeauf.__________________________________________Ersteller__________________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.TO_SABLON)
+                    druck.pTextOut("Unterschrift Betriebsleiter__________________________________________Dienstvorg.__________________________________________Gew.schutzbeauf.__________________________________________Ersteller__________________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.cTO_LEFT)
                 Else
-                    druck.pTextOut("Unterschrift Betriebsleiter____________________________________Dienstvorg.____________________________________Gew.schutzbeauf.____________________________________Ersteller____________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.TO_SABLON)
+                    druck.pTextOut("Unterschrift Betriebsleiter____________________________________Dienstvorg.____________________________________Gew.schutzbeauf.____________________________________Ersteller____________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.cTO_LEFT)
                 End If
 
             Else
                 If (ausrichtung = "Quer") Then
-                    druck.pTextOut("Unterschrift Betriebsleiter__________________________________Dienstvorg.__________________________________Gew.schutzbeauf.__________________________________Ersteller__________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.TO_SABLON)
+                    druck.pTextOut("Unterschrift Betriebsleiter__________________________________Dienstvorg.__________________________________Gew.schutzbeauf.__________________________________Ersteller__________________________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.cTO_LEFT)
 
                 Else
-                    druck.pTextOut("Unterschrift Betriebsleiter_____________________Dienstvorg._____________________Gew.schutzbeauf._____________________Ersteller_____________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.TO_SABLON)
+                    druck.pTextOut("Unterschrift Betriebsleiter_____________________Dienstvorg._____________________Gew.schutzbeauf._____________________Ersteller_____________________", randLinks - 30, druck.gPrinter.PaperY_zmm - 130, KHPE.gTO.cTO_LEFT)
 
                 End If
             End If
 
-            druck.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy"), randLinks - 30, druck.gPrinter.PaperY_zmm - 90, KHPE.gTO.TO_SABLON)
+            druck.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy"), randLinks - 30, druck.gPrinter.PaperY_zmm - 90, KHPE.gTO.cTO_LEFT)
             druck.sSetFontEasy("Arial", 5, 0, 0, 0)
-            druck.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", druck.gPrinter.PaperX_zmm / 2 - 40, druck.gPrinter.PaperY_zmm - 80, KHPE.gTO.TO_SABLON)
+            druck.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", druck.gPrinter.PaperX_zmm / 2 - 40, druck.gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_LEFT)
 
         End If
 
@@ -971,16 +971,16 @@ neuD:
 
             If (Sprache = "e") Then
                 druck2.sSetFontEasy("Arial", 12, 1, 0, 0)
-                druck2.pTextOut("--  Monthly report   " + kopfText + " " + monat + "  --", CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.TO_CENTER)
+                druck2.pTextOut("--  Monthly report   " + kopfText + " " + monat + "  --", CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.cTO_CENTER)
                 druck2.sSetFontEasy("Arial", 10, 1, 0, 0)
                 druck2.sSetFontEasy("Arial", 10, 1, 0, 0)
-                druck2.pTextOut("Plant: " + anlagenName + "        No.: " + abgabenNr, CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 160), KHPE.gTO.TO_CENTER)
+                druck2.pTextOut("Plant: " + anlagenName + "        No.: " + abgabenNr, CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 160), KHPE.gTO.cTO_CENTER)
             Else
                 druck2.sSetFontEasy("Arial", 12, 1, 0, 0)
-                druck2.pTextOut("--  Monatsbericht   " + kopfText + " " + monat + "  --", CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.TO_CENTER)
+                druck2.pTextOut("--  Monatsbericht   " + kopfText + " " + monat + "  --", CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 60), KHPE.gTO.cTO_CENTER)
                 druck2.sSetFontEasy("Arial", 10, 1, 0, 0)
                 druck2.sSetFontEasy("Arial", 10, 1, 0, 0)
-                druck2.pTextOut("Anlage: " + anlagenName + "        Nr: " + abgabenNr, CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 160), KHPE.gTO.TO_CENTER)
+                druck2.pTextOut("Anlage: " + anlagenName + "        Nr: " + abgabenNr, CInt(druck2.gPrinter.PaperX_zmm / 2), CInt(randOben + 160), KHPE.gTO.cTO_CENTER)
             End If
 
             tabelle2 = New Tables.Table
@@ -1008,7 +1008,7 @@ neuD:
 
                 zelle2.Font.Size = schriftGroesse
                 zelle2.VCenter = False
-                zelle2.TextAligment = Tables.Table.gTableFormat.TF_CENTER
+                zelle2.TextAligment = Tables.Table.gTableFormat.Center
                 zelle2.Width = frmBericht.Grid1.Cols(spalte).Width * breitenFaktor
 
                 If (spalte = 0) Then
@@ -1017,7 +1017,7 @@ neuD:
                         zelle2.Backcolor = Color.Gainsboro
                     End If
 
-                    zelle2.TextAligment = Tables.Table.gTableFormat.TF_LEFT
+                    zelle2.TextAligment = Tables.Table.gTableFormat.Left
                     zelle2.VCenter = True
                     zelle2.LineWidthRight = 5
 
@@ -1034,7 +1034,7 @@ neuD:
                 If (zeile = 1 Or zeile = 2 Or zeile = 3) Then
                     zelle2.Font.Bold = 0
                     zelle2.Backcolor = Color.Gainsboro
-                    zelle2.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                    zelle2.TextAligment = Tables.Table.gTableFormat.Center
                 End If
 
                 If (frmBericht.HLineArr(zeile) = "H") Then
@@ -1060,7 +1060,7 @@ neuD:
 
                     zelle2 = New Tables.TableCell
 
-                    zelle2.TextAligment = Tables.Table.gTableFormat.TF_CENTER
+                    zelle2.TextAligment = Tables.Table.gTableFormat.Center
                     zelle2.Width = frmBericht.Grid1.Cols(spalte).Width * breitenFaktor
 
                     zelle2.VCenter = True
@@ -1107,7 +1107,7 @@ neuD:
                     End If
 
                     If (zeile = 0) Then
-                        zelle2.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle2.TextAligment = Tables.Table.gTableFormat.Center
                         zelle2.Font.Size = schriftKlein
                         zelle2.Font.Bold = 0
                         reihe2.Height = 25
@@ -1118,7 +1118,7 @@ neuD:
                     If (zeile = 1) Then
                         zelle2.Font.Bold = 0
                         zelle2.Backcolor = Color.Gainsboro
-                        zelle2.TextAligment = Tables.Table.gTableFormat.TF_LEFT
+                        zelle2.TextAligment = Tables.Table.gTableFormat.Left
 
                         aktGruppenText = zellText(spalte, zeile)
                         summeBreite = summeBreite + zelle2.Width
@@ -1154,14 +1154,14 @@ neuD:
                     End If
 
                     If (zeile = 2) Then
-                        zelle2.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle2.TextAligment = Tables.Table.gTableFormat.Center
                         zelle2.Font.Bold = 0
                     End If
 
                     If (zeile = 3) Then
                         zelle2.Font.Bold = 0
                         zelle2.Backcolor = Color.Gainsboro
-                        zelle2.TextAligment = Tables.Table.gTableFormat.TF_WORDWARP
+                        zelle2.TextAligment = Tables.Table.gTableFormat.Center
                     End If
 
                     If (zeile = 3 Or zeile = 0) Then
@@ -1209,9 +1209,9 @@ neuD:
             druck2.sSetFontEasy("Arial", 7, 0, 0, 0)
 
             If (Sprache = "e") Then
-                druck2.pTextOut("(Filename: " & frmBericht.ListBoxMonat.SelectedItem & ")   Page: " & seite & " of " & seitenAnzahl, CInt(druck2.gPrinter.PaperX_zmm - 200), CInt(druck2.gPrinter.PaperY_zmm - 80), KHPE.gTO.TO_FONT_HEIGHT)
+                druck2.pTextOut("(Filename: " & frmBericht.ListBoxMonat.SelectedItem & ")   Page: " & seite & " of " & seitenAnzahl, CInt(druck2.gPrinter.PaperX_zmm - 200), CInt(druck2.gPrinter.PaperY_zmm - 80), KHPE.gTO.cTO_right)
             Else
-                druck2.pTextOut("(Dateiname: " & frmBericht.ListBoxMonat.SelectedItem & ")   Seite: " & seite & " von " & seitenAnzahl, CInt(druck2.gPrinter.PaperX_zmm - 200), CInt(druck2.gPrinter.PaperY_zmm - 80), KHPE.gTO.TO_FONT_HEIGHT)
+                druck2.pTextOut("(Dateiname: " & frmBericht.ListBoxMonat.SelectedItem & ")   Seite: " & seite & " von " & seitenAnzahl, CInt(druck2.gPrinter.PaperX_zmm - 200), CInt(druck2.gPrinter.PaperY_zmm - 80), KHPE.gTO.cTO_right)
             End If
 
             ' Same placement as the automatic path: labels sit 3 units below the header row.
@@ -1247,7 +1247,7 @@ neuD:
                     End If
 
                     aktGruppenText = gruppenText(gruppe) & ""
-                    druck2.pTextOut(aktGruppenText, CInt(xPos + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                    druck2.pTextOut(aktGruppenText, CInt(xPos + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
                     letzterGruppenText = aktGruppenText
 
                 Else
@@ -1266,10 +1266,10 @@ neuD:
 
                             letzterGruppenText = Microsoft.VisualBasic.Left(letzterGruppenText, kuerzLaenge) + "..."
 
-                            druck2.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                            druck2.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
 
                         Else
-                            druck2.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.TO_SABLON)
+                            druck2.pTextOut(letzterGruppenText, CInt(ersteSpalteBreite + randLinks + 5), CInt(gruppenY + 3), KHPE.gTO.cTO_LEFT)
 
                         End If
                     End If
@@ -1314,13 +1314,13 @@ neuD:
             druck2.sSetFontEasy("Arial", 7, 0, 0, 0)
 
             If (seitenGroesse = "A3") Then
-                druck2.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                druck2.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
             Else
-                druck2.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager________________Supervisor________________Creator________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                druck2.pTextOut("Date: " & Format(Date.Now(), "dd.MM.yyyy") & "   Signature, Manager________________Supervisor________________Creator________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
 
             End If
             druck2.sSetFontEasy("Arial", 5, 0, 0, 0)
-            druck2.pTextOut("(C)Rentetix DALTETEC Operating Log NG", randLinks, druck2.gPrinter.PaperY_zmm - 90, KHPE.gTO.TO_SABLON)
+            druck2.pTextOut("(C)Rentetix DALTETEC Operating Log NG", randLinks, druck2.gPrinter.PaperY_zmm - 90, KHPE.gTO.cTO_LEFT)
 
         Else
 
@@ -1329,16 +1329,16 @@ neuD:
             If (seitenGroesse = "A3") Then
 
                 If (ausrichtung = "Quer") Then
-                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________________________Dienstvorgesetzter_____________________________________________Gew.schutzbeauf._____________________________________________Ersteller_____________________________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________________________Dienstvorgesetzter_____________________________________________Gew.schutzbeauf._____________________________________________Ersteller_____________________________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
                 Else
-                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_______________________________Dienstvorgesetzter_______________________________Gew.schutzbeauf._______________________________Ersteller_______________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_______________________________Dienstvorgesetzter_______________________________Gew.schutzbeauf._______________________________Ersteller_______________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
                 End If
 
             Else
                 If (ausrichtung = "Quer") Then
-                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________________________Dienstvorgesetzter_____________________________________________Gew.schutzbeauf._____________________________________________Ersteller_____________________________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________________________Dienstvorgesetzter_____________________________________________Gew.schutzbeauf._____________________________________________Ersteller_____________________________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
                 Else
-                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter________________________Dienstvorg.________________________Gew.schutzbeauf.________________________Ersteller________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.TO_SABLON)
+                    druck2.pTextOut("Datum: " & Format(Date.Now(), "dd.MM.yyyy") & "   Unterschrift Betriebsleiter________________________Dienstvorg.________________________Gew.schutzbeauf.________________________Ersteller________________________", randLinks, druck2.gPrinter.PaperY_zmm - 120, KHPE.gTO.cTO_LEFT)
                 End If
             End If
 

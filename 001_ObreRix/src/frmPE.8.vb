@@ -493,30 +493,30 @@ Partial Public Class frmPE
                     If frmMain.DSF = "JB12" Then
 
                         PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                        PE.pTextOut("Annual Report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                        PE.pTextOut("Annual Report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                         PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                     ElseIf frmMain.DSF = "JB12KA" Then
 
                         PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                        PE.pTextOut("Annual Report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                        PE.pTextOut("Annual Report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                         PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                     ElseIf frmMain.DSF = "Monatsbericht_ZF" Then
 
                         PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                        PE.pTextOut("--  Monthly Report, evaluation (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                        PE.pTextOut("--  Monthly Report, evaluation (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                         PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                        PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                     ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
 
                         PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                        PE.pTextOut("--  Annual Report, evaluation (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                        PE.pTextOut("--  Annual Report, evaluation (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                         PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                        PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                        PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                     End If
 
@@ -527,30 +527,30 @@ Partial Public Class frmPE
                         If frmMain.DSF = "JB12" Then
 
                             PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                            PE.pTextOut(frmBericht.ListBoxJahr.SelectedItem & "   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                            PE.pTextOut(frmBericht.ListBoxJahr.SelectedItem & "   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                             PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                         ElseIf frmMain.DSF = "JB12KA" Then
 
                             PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                            PE.pTextOut(frmBericht.ListBoxJahr.SelectedItem & "   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                            PE.pTextOut(frmBericht.ListBoxJahr.SelectedItem & "   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                             PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                         ElseIf frmMain.DSF = "Monatsbericht_ZF" Then
 
                             PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                            PE.pTextOut("--  Monatsbericht, Auswertung (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                            PE.pTextOut("--  Monatsbericht, Auswertung (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                             PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                         ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
 
                             PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                            PE.pTextOut("--  Jahresbericht, Auswertung (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                            PE.pTextOut("--  Jahresbericht, Auswertung (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                             PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                            PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
                         End If
 
                     Else
@@ -560,30 +560,30 @@ Partial Public Class frmPE
                             If frmMain.DSF = "JB12" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut(FD200 & "  -  Jahresbericht " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                                PE.pTextOut(FD200 & "  -  Jahresbericht " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                             ElseIf frmMain.DSF = "JB12KA" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut(FD200 & "  -  Jahresbericht " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                                PE.pTextOut(FD200 & "  -  Jahresbericht " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                             ElseIf frmMain.DSF = "Monatsbericht_ZF" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut(FD200 & "  -  Monatsbericht (" & frmBericht.ListBoxMonat.SelectedItem & ")   " & BP, PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                                PE.pTextOut(FD200 & "  -  Monatsbericht (" & frmBericht.ListBoxMonat.SelectedItem & ")   " & BP, PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                             ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut(FD200 & "  -  Jahresbericht (" & frmBericht.ListBoxJahr.SelectedItem & ")  " & BP, PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                                PE.pTextOut(FD200 & "  -  Jahresbericht (" & frmBericht.ListBoxJahr.SelectedItem & ")  " & BP, PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                             End If
 
@@ -592,30 +592,30 @@ Partial Public Class frmPE
                             If frmMain.DSF = "JB12" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                                PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                             ElseIf frmMain.DSF = "JB12KA" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                                PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.gTO_Left)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 60 + 80, gTO.cTO_LEFT)
 
                             ElseIf frmMain.DSF = "Monatsbericht_ZF" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut("--  Monatsbericht, Auswertung (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                                PE.pTextOut("--  Monatsbericht, Auswertung (" & frmBericht.ListBoxMonat.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                             ElseIf frmMain.DSF = "Jahresbericht_ZF" Then
 
                                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
-                                PE.pTextOut("--  Jahresbericht, Auswertung (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.gTO_Center)
+                                PE.pTextOut("--  Jahresbericht, Auswertung (" & frmBericht.ListBoxJahr.SelectedItem & ")          " & BP & "  --", PE.gPrinter.PaperX_zmm / 2, v2 + 60, gTO.cTO_CENTER)
                                 PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.gTO_Center)
+                                PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, PE.gPrinter.PaperX_zmm / 2, v2 + 160, gTO.cTO_CENTER)
 
                             End If
                         End If
@@ -656,7 +656,7 @@ Partial Public Class frmPE
 
                             MyCell.Font.Size = SGmax
                             MyCell.VCenter = False
-                            MyCell.TextAligment = gTableFormat.gTC_Middle
+                            MyCell.TextAligment = gTableFormat.Center
                             MyCell.Width = SCPA(SP)
 
                             If SP = 0 Then
@@ -665,7 +665,7 @@ Partial Public Class frmPE
                             End If
 
                             If SZ = 0 Then
-                                MyCell.TextAligment = gTableFormat.gTC_Middle
+                                MyCell.TextAligment = gTableFormat.Center
                                 MyCell.Font.Size = SGmin
                                 MyCell.Font.Bold = 0
                                 MyRow.Height = 28
@@ -674,7 +674,7 @@ Partial Public Class frmPE
 
                             If SZ = 3 Then
                                 MyCell.Font.Bold = 0
-                                MyCell.TextAligment = gTableFormat.gTC_Middle
+                                MyCell.TextAligment = gTableFormat.Center
                             End If
 
                             MyCell.Text = SGB(SP, SZ) & strStartNr
@@ -687,13 +687,13 @@ Partial Public Class frmPE
                             'Datenerstellung für das Drucken
                             MyCell = New TableCell
 
-                            MyCell.TextAligment = gTableFormat.gTC_Left
+                            MyCell.TextAligment = gTableFormat.Left
                             MyCell.Width = SCPA(SP)
                             MyCell.VCenter = True
                             MyCell.Font.Size = SGmax
 
                             If SZ = 0 Then
-                                MyCell.TextAligment = gTableFormat.gTC_Middle
+                                MyCell.TextAligment = gTableFormat.Center
                                 MyCell.Font.Size = SGmin
                                 MyCell.Font.Bold = 0
                                 MyRow.Height = 28
@@ -702,7 +702,7 @@ Partial Public Class frmPE
 
                             If SZ = 3 Then
                                 MyCell.Font.Bold = 0
-                                MyCell.TextAligment = gTableFormat.gTC_Middle
+                                MyCell.TextAligment = gTableFormat.Center
                                 MyCell.VCenter = True
                             End If
 
@@ -734,7 +734,7 @@ Partial Public Class frmPE
 
                         MyCell.Font.Size = SGmax
                         MyCell.VCenter = False
-                        MyCell.TextAligment = gTableFormat.gTC_Middle
+                        MyCell.TextAligment = gTableFormat.Center
                         MyCell.Width = SCPA(SP)
 
 
@@ -797,14 +797,14 @@ Partial Public Class frmPE
                         'Datenerstellung für das Drucken
                         MyCell = New TableCell
 
-                        MyCell.TextAligment = gTableFormat.gTC_Right
+                        MyCell.TextAligment = gTableFormat.Right
                         MyCell.Width = SCPA(SP)
                         MyCell.VCenter = True
                         MyCell.Font.Size = SGmax
 
 
                         If SZ = GZfDr And jJ = 1 Then
-                            MyCell.TextAligment = gTableFormat.gTC_Middle
+                            MyCell.TextAligment = gTableFormat.Center
                             MyCell.Font.Size = SGmin
                             MyCell.Font.Bold = 0
                             MyRow.Height = 28
@@ -813,7 +813,7 @@ Partial Public Class frmPE
 
                         If (SZ = GZfDr + 1 Or SZ = GZfDr + 2) And jJ = 1 Then
                             MyCell.VCenter = False
-                            MyCell.TextAligment = gTableFormat.gTC_Left
+                            MyCell.TextAligment = gTableFormat.Left
                         End If
 
                         If (SZ = GZfDr Or SZ = GZfDr + 3) And jJ = 1 Then
@@ -934,17 +934,17 @@ Partial Public Class frmPE
 
                 ElseIf Sprache = "e" Then
 
-                    Call PE.pTextOut("(Filename: " & frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & PagesNr & " of " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    Call PE.pTextOut("(Filename: " & frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & PagesNr & " of " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
 
                 Else
 
                     If frmMain.DSF = "JB12KA" Then
 
-                        Call PE.pTextOut("Die Zusammenfassung und Auswertung des Jahresberichtes finden Sie auf der letzten Seite (" & Z1 & ")", v1, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Left)
+                        Call PE.pTextOut("Die Zusammenfassung und Auswertung des Jahresberichtes finden Sie auf der letzten Seite (" & Z1 & ")", v1, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_LEFT)
 
                     End If
 
-                    Call PE.pTextOut("(Dateiname: " & frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & PagesNr & " von " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    Call PE.pTextOut("(Dateiname: " & frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & PagesNr & " von " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
 
                 End If
 
@@ -1023,24 +1023,24 @@ Partial Public Class frmPE
             If Sprache = "e" Then
 
                 If Papier = "A3" Then
-                    Call PE.pTextOut("Date: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.gTO_Left)
+                    Call PE.pTextOut("Date: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Signature, Manager_______________________________Supervisor_______________________________Creator_______________________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.cTO_LEFT)
                 Else
-                    Call PE.pTextOut("Date: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Signature manager________________supervisor________________creator________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.gTO_Left)
+                    Call PE.pTextOut("Date: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Signature manager________________supervisor________________creator________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.cTO_LEFT)
                 End If
 
                 PE.sSetFontEasy("Arial", 5, 0, 0, 0)
-                Call PE.pTextOut("(C)Rentetix DALTETEC Operating Log NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Left)
+                Call PE.pTextOut("(C)Rentetix DALTETEC Operating Log NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_LEFT)
 
             Else
 
                 If Papier = "A3" Then
-                    Call PE.pTextOut("Datum: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_______________________________Dienstvorgesetzter_______________________________Gew.schutzbeauf._______________________________Ersteller_______________________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.gTO_Left)
+                    Call PE.pTextOut("Datum: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_______________________________Dienstvorgesetzter_______________________________Gew.schutzbeauf._______________________________Ersteller_______________________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.cTO_LEFT)
                 Else
-                    Call PE.pTextOut("Datum: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter________________Dienstvorgesetzter________________Gew.schutzbeauf.________________Ersteller________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.gTO_Left)
+                    Call PE.pTextOut("Datum: " & Format(DateTime.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter________________Dienstvorgesetzter________________Gew.schutzbeauf.________________Ersteller________________", v1, PE.gPrinter.PaperY_zmm - 120, gTO.cTO_LEFT)
                 End If
 
                 PE.sSetFontEasy("Arial", 5, 0, 0, 0)
-                Call PE.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Left)
+                Call PE.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_LEFT)
 
             End If
 
@@ -1066,13 +1066,13 @@ Partial Public Class frmPE
                 PE.sSetFontEasy("Arial", 12, 1, 0, 0)
 
                 If Sprache = "e" Then
-                    PE.pTextOut("Annual report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                    PE.pTextOut("Annual report   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                     PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 140, gTO.gTO_Left)
+                    PE.pTextOut("Plant: " & AnalyseName & "        No.: " & AbgabeNummer, v1, v2 + 140, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.gTO_Left)
+                    PE.pTextOut("Jahresbericht   " & frmBericht.udJahr.Value.ToString & "  ", v1, v2 + 60, gTO.cTO_LEFT)
                     PE.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 140, gTO.gTO_Left)
+                    PE.pTextOut("Anlage: " & AnalyseName & "        Nr: " & AbgabeNummer, v1, v2 + 140, gTO.cTO_LEFT)
                 End If
             End If
 
@@ -1096,15 +1096,15 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Important comparative values", XPos, YPos, gTO.gTO_Left)
+                    PE.pTextOut("Important comparative values", XPos, YPos, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Important comparative values", v1, YPos, gTO.gTO_Left)
+                    PE.pTextOut("Important comparative values", v1, YPos, gTO.cTO_LEFT)
                 End If
             Else
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Wichtige Vergleichszahlen", XPos, YPos, gTO.gTO_Left)
+                    PE.pTextOut("Wichtige Vergleichszahlen", XPos, YPos, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Wichtige Vergleichszahlen", v1, YPos, gTO.gTO_Left)
+                    PE.pTextOut("Wichtige Vergleichszahlen", v1, YPos, gTO.cTO_LEFT)
                 End If
             End If
 
@@ -1128,12 +1128,12 @@ Partial Public Class frmPE
 
                 For SpalteV = 0 To 3
                     CellVergleich = New TableCell
-                    CellVergleich.TextAligment = gTableFormat.gTC_Middle
+                    CellVergleich.TextAligment = gTableFormat.Center
                     CellVergleich.Width = frmBericht.Grid3.Cells(SpalteV, ZeileV).Column.Width * 2.7
                     CellVergleich.Font.Size = 8
                     CellVergleich.VCenter = True
 
-                    If SpalteV = 0 Or SpalteV = 1 Then CellVergleich.TextAligment = gTableFormat.gTC_Left
+                    If SpalteV = 0 Or SpalteV = 1 Then CellVergleich.TextAligment = gTableFormat.Left
                     If ZeileV = 0 Then CellVergleich.Backcolor = Color.Gainsboro
 
                     CellVergleich.Text = frmBericht.Grid3.Cells(SpalteV, ZeileV).Value
@@ -1149,9 +1149,9 @@ Partial Public Class frmPE
             PE.sSetFontEasy("Arial", 9, 1, 0, 1)
 
             If Sprache = "e" Then
-                PE.pTextOut("Comments to the annual report:", v1 + 10, YPos3 + 50, gTO.gTO_Left)
+                PE.pTextOut("Comments to the annual report:", v1 + 10, YPos3 + 50, gTO.cTO_LEFT)
             Else
-                PE.pTextOut("Bemerkungen zum Jahresbericht:", v1 + 10, YPos3 + 50, gTO.gTO_Left)
+                PE.pTextOut("Bemerkungen zum Jahresbericht:", v1 + 10, YPos3 + 50, gTO.cTO_LEFT)
             End If
 
             PE.sSetFontEasy("Arial", 7, 0, 0, 0)
@@ -1163,22 +1163,22 @@ Partial Public Class frmPE
             TextRect.Left = v1 + 10
             TextRect.Right = PE.gPrinter.PaperX_zmm - v1 + 10
 
-            PE.pDrawTextRect(frmBericht.RichTextBox1.Text, TextRect, gDT.gDT_WordBreak)
+            PE.pDrawTextRect(frmBericht.RichTextBox1.Text, TextRect, gDT.cDT_Wordbreak)
 
             'AQS und Eigenmessungen
             PE.sSetFontEasy("Arial", 9, 1, 0, 0)
 
             If Sprache = "e" Then
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("GQC and own measurements ", XPos * 2 + 50, YPos, gTO.gTO_Left)
+                    PE.pTextOut("GQC and own measurements ", XPos * 2 + 50, YPos, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("GQC and own measurements", v1 + 1340, YPos, gTO.gTO_Left)
+                    PE.pTextOut("GQC and own measurements", v1 + 1340, YPos, gTO.cTO_LEFT)
                 End If
             Else
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("AQS und Eigenmessungen", XPos * 2 + 50, YPos, gTO.gTO_Left)
+                    PE.pTextOut("AQS und Eigenmessungen", XPos * 2 + 50, YPos, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("AQS und Eigenmessungen", v1 + 1340, YPos, gTO.gTO_Left)
+                    PE.pTextOut("AQS und Eigenmessungen", v1 + 1340, YPos, gTO.cTO_LEFT)
                 End If
             End If
 
@@ -1209,10 +1209,10 @@ Partial Public Class frmPE
                     If ZeileA = 2 Or ZeileA = 4 Or ZeileA = 6 Or ZeileA = 8 Or ZeileA = 10 Then CellAQS.LineWidthButtom = 5
 
                     If SpalteA = 0 Then
-                        CellAQS.TextAligment = gTableFormat.gTC_Left
+                        CellAQS.TextAligment = gTableFormat.Left
                         CellAQS.Width = frmBericht.Grid5.Cells(SpalteA, ZeileA).Column.Width * 2.7
                     Else
-                        CellAQS.TextAligment = gTableFormat.gTC_Middle
+                        CellAQS.TextAligment = gTableFormat.Center
                         CellAQS.Width = frmBericht.Grid5.Cells(SpalteA, ZeileA).Column.Width * 2.7
                         CellAQS.VCenter = True
                     End If
@@ -1233,15 +1233,15 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Oxygen demand levels", XPos * 3, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Oxygen demand levels", XPos * 3, YPos2, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Oxygen demand levels", v1, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Oxygen demand levels", v1, YPos2, gTO.cTO_LEFT)
                 End If
             Else
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Sauerstoffbedarfsstufen", XPos * 3, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Sauerstoffbedarfsstufen", XPos * 3, YPos2, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Sauerstoffbedarfsstufen", v1, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Sauerstoffbedarfsstufen", v1, YPos2, gTO.cTO_LEFT)
                 End If
             End If
 
@@ -1265,7 +1265,7 @@ Partial Public Class frmPE
 
                 For SpalteO = 0 To 5
                     CellO2 = New TableCell
-                    CellO2.TextAligment = gTableFormat.gTC_Middle
+                    CellO2.TextAligment = gTableFormat.Center
 
                     If SpalteO = 0 Or SpalteO = 3 Then
                         CellO2.Width = frmBericht.Grid6.Cells(SpalteO, ZeileO).Column.Width * 2.7
@@ -1277,7 +1277,7 @@ Partial Public Class frmPE
                     CellO2.Font.Size = 8
 
                     If ZeileO = 0 Then CellO2.Backcolor = Color.Gainsboro
-                    If SpalteO = 0 Or SpalteO = 3 Then CellO2.TextAligment = gTableFormat.gTC_Left
+                    If SpalteO = 0 Or SpalteO = 3 Then CellO2.TextAligment = gTableFormat.Left
 
                     CellO2.Text = frmBericht.Grid6.Cells(SpalteO, ZeileO).Value
                     RowO2.Add(CellO2, False)
@@ -1293,15 +1293,15 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Degree of degradation / freights", XPos * 3, YPos2 + 280, gTO.gTO_Left)
+                    PE.pTextOut("Degree of degradation / freights", XPos * 3, YPos2 + 280, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Degree of degradation / freights", v1 + 1340, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Degree of degradation / freights", v1 + 1340, YPos2, gTO.cTO_LEFT)
                 End If
             Else
                 If Papier = "Druckervorgabe" Then
-                    PE.pTextOut("Abbaugrad / Frachten", XPos * 3, YPos2 + 280, gTO.gTO_Left)
+                    PE.pTextOut("Abbaugrad / Frachten", XPos * 3, YPos2 + 280, gTO.cTO_LEFT)
                 Else
-                    PE.pTextOut("Abbaugrad / Frachten", v1 + 1340, YPos2, gTO.gTO_Left)
+                    PE.pTextOut("Abbaugrad / Frachten", v1 + 1340, YPos2, gTO.cTO_LEFT)
                 End If
             End If
 
@@ -1326,13 +1326,13 @@ Partial Public Class frmPE
 
                 For SpalteB = 0 To 5
                     CellAbbau = New TableCell
-                    CellAbbau.TextAligment = gTableFormat.gTC_Middle
+                    CellAbbau.TextAligment = gTableFormat.Center
                     CellAbbau.Width = frmBericht.Grid4.Cells(SpalteB, ZeileB).Column.Width * 2.7
                     CellAbbau.VCenter = True
                     CellAbbau.Font.Size = 8
 
                     If ZeileB = 0 Then CellAbbau.Backcolor = Color.Gainsboro
-                    If SpalteB = 0 Then CellAbbau.TextAligment = gTableFormat.gTC_Left
+                    If SpalteB = 0 Then CellAbbau.TextAligment = gTableFormat.Left
 
                     CellAbbau.Text = frmBericht.Grid4.Cells(SpalteB, ZeileB).Value
                     RowAbbau.Add(CellAbbau, False)
@@ -1354,39 +1354,39 @@ Partial Public Class frmPE
                 ' the German footer lists four. The page number reads Z1 of Z1 because this is the
                 ' last page.
                 PE.sSetFontEasy("Arial", 9, 0, 0, 0)
-                PE.pTextOut("Date, Signature manager:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 120, gTO.gTO_Right)
-                PE.pTextOut("Date, Signature supervisor:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 240, gTO.gTO_Right)
-                PE.pTextOut("Date, Signature creator:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 480, gTO.gTO_Right)
+                PE.pTextOut("Date, Signature manager:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 120, gTO.cTO_right)
+                PE.pTextOut("Date, Signature supervisor:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 240, gTO.cTO_right)
+                PE.pTextOut("Date, Signature creator:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 480, gTO.cTO_right)
 
                 If Papier = "Druckervorgabe" Then
                     PE.sSetFontEasy("Arial", 7, 0, 0, 0)
-                    PE.pTextOut("Filename: " & frmBericht.ListBoxJahr.SelectedItem, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    PE.pTextOut("Filename: " & frmBericht.ListBoxJahr.SelectedItem, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
                 Else
                     PE.sSetFontEasy("Arial", 7, 0, 0, 0)
-                    PE.pTextOut("(Filename: " & frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & Z1 & " of " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    PE.pTextOut("(Filename: " & frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & Z1 & " of " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
                 End If
 
                 PE.sSetFontEasy("Arial", 5, 0, 0, 0)
-                PE.pTextOut("(C)Rentetix DALTETEC Operating Log NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Left)
+                PE.pTextOut("(C)Rentetix DALTETEC Operating Log NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_LEFT)
 
             Else
 
                 PE.sSetFontEasy("Arial", 9, 0, 0, 0)
-                PE.pTextOut("Datum, Unterschrift Dienstvorgesetzter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 120, gTO.gTO_Right)
-                PE.pTextOut("Datum, Unterschrift Betriebsleiter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 240, gTO.gTO_Right)
-                PE.pTextOut("Datum, Unterschrift Gewässerschutzbeauftragter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 360, gTO.gTO_Right)
-                PE.pTextOut("Datum, Unterschrift Ersteller:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 480, gTO.gTO_Right)
+                PE.pTextOut("Datum, Unterschrift Dienstvorgesetzter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 120, gTO.cTO_right)
+                PE.pTextOut("Datum, Unterschrift Betriebsleiter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 240, gTO.cTO_right)
+                PE.pTextOut("Datum, Unterschrift Gewässerschutzbeauftragter:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 360, gTO.cTO_right)
+                PE.pTextOut("Datum, Unterschrift Ersteller:  ________________________________  ", PE.gPrinter.PaperX_zmm - 160, YPos3 + 480, gTO.cTO_right)
 
                 If Papier = "Druckervorgabe" Then
                     PE.sSetFontEasy("Arial", 7, 0, 0, 0)
-                    PE.pTextOut("Dateiname: " & frmBericht.ListBoxJahr.SelectedItem, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    PE.pTextOut("Dateiname: " & frmBericht.ListBoxJahr.SelectedItem, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
                 Else
                     PE.sSetFontEasy("Arial", 7, 0, 0, 0)
-                    PE.pTextOut("(Dateiname: " & frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & Z1 & " von " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Right)
+                    PE.pTextOut("(Dateiname: " & frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & Z1 & " von " & Z1, PE.gPrinter.PaperX_zmm - 200, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_right)
                 End If
 
                 PE.sSetFontEasy("Arial", 5, 0, 0, 0)
-                PE.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.gTO_Left)
+                PE.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", v1, PE.gPrinter.PaperY_zmm - 90, gTO.cTO_LEFT)
 
             End If
 

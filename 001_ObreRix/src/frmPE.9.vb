@@ -544,34 +544,34 @@ Partial Public Class frmPE
                     ' listed here prints no title.
                     If Sprache = "e" Then
                         If ObreRix.frmMain.DSF = "JB365" Then
-                            .pTextOut("--  Annual report   " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                            .pTextOut("--  Annual report   " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                         ElseIf ObreRix.frmMain.DSF = "Monatsbericht_ZF" Then
-                            .pTextOut("--  Monthly report, evaluation (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                            .pTextOut("--  Monthly report, evaluation (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                         ElseIf ObreRix.frmMain.DSF = "Jahresbericht_ZF" Then
-                            .pTextOut("--  Annual report, evaluation (" & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                            .pTextOut("--  Annual report, evaluation (" & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                         ElseIf ObreRix.frmMain.DSF = "Tagesbericht" Then
-                            .pTextOut("--   Daily report from " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                            .pTextOut("--   Daily report from " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                         End If
                     Else
                         If Me.cbNameAusBericht.Checked = True Then
                             If ObreRix.frmMain.DSF = "JB365" Then
-                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & "  " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & "  " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Monatsbericht_ZF" Then
-                                .pTextOut("--  Zusammenfassung (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  Zusammenfassung (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Jahresbericht_ZF" Then
-                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ", Auswertung " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ", Auswertung " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Tagesbericht" Then
-                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxTag.SelectedItem & " - " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  " & ObreRix.frmBericht.ListBoxTag.SelectedItem & " - " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             End If
                         Else
                             If ObreRix.frmMain.DSF = "JB365" Then
-                                .pTextOut("--  Jahresbericht   " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  Jahresbericht   " & ObreRix.frmBericht.udJahr.Value.ToString & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Monatsbericht_ZF" Then
-                                .pTextOut("--  Monatsbericht, Auswertung (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  Monatsbericht, Auswertung (" & ObreRix.frmBericht.ListBoxMonat.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Jahresbericht_ZF" Then
-                                .pTextOut("--  Jahresbericht, Auswertung (" & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  Jahresbericht, Auswertung (" & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")          " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             ElseIf ObreRix.frmMain.DSF = "Tagesbericht" Then
-                                .pTextOut("--  Tagesbericht vom " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.kMitte)
+                                .pTextOut("--  Tagesbericht vom " & sBericht & "  --", .gPrinter.PaperX_zmm / 2, dTopKA + 60, .gTO.cTO_CENTER)
                             End If
                         End If
                     End If
@@ -581,9 +581,9 @@ Partial Public Class frmPE
                     .sSetFontEasy("Arial", 10, 1, 0, 0)
 
                     If Sprache = "e" Then
-                        .pTextOut("Plant: " & sAnlagenName & "        No.: " & sABGNummer, .gPrinter.PaperX_zmm / 2, dTopKA + 160, .gTO.kMitte)
+                        .pTextOut("Plant: " & sAnlagenName & "        No.: " & sABGNummer, .gPrinter.PaperX_zmm / 2, dTopKA + 160, .gTO.cTO_CENTER)
                     Else
-                        .pTextOut("Anlage: " & sAnlagenName & "        Nr: " & sABGNummer, .gPrinter.PaperX_zmm / 2, dTopKA + 160, .gTO.kMitte)
+                        .pTextOut("Anlage: " & sAnlagenName & "        Nr: " & sABGNummer, .gPrinter.PaperX_zmm / 2, dTopKA + 160, .gTO.cTO_CENTER)
                     End If
 
 
@@ -638,7 +638,7 @@ Partial Public Class frmPE
 
                                 oTCell.Font.Size = iR2
                                 oTCell.VCenter = False
-                                oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                oTCell.TextAligment = Tables.Table.gTableFormat.Center
 
                                 oTCell.Width = dWidht(iCol)
 
@@ -650,7 +650,7 @@ Partial Public Class frmPE
 
 
                                 If iRowNr = 0 Then
-                                    oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                    oTCell.TextAligment = Tables.Table.gTableFormat.Center
                                     oTCell.Font.Size = ir3
                                     oTCell.Font.Bold = False
                                     oTRow.Height = 28
@@ -660,7 +660,7 @@ Partial Public Class frmPE
                                 If iRowNr = 3 Then
                                     oTCell.Font.Bold = False
                                     oTCell.Backcolor = Color.Gainsboro
-                                    oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                    oTCell.TextAligment = Tables.Table.gTableFormat.Center
 
                                 End If
 
@@ -677,13 +677,13 @@ Partial Public Class frmPE
 
                                 Dim oTCell As New Dorsatix.KHPE50.Tables.TableCell
 
-                                oTCell.TextAligment = Tables.Table.gTableFormat.kLinks
+                                oTCell.TextAligment = Tables.Table.gTableFormat.Left
                                 oTCell.Width = dWidht(iCol)
                                 oTCell.VCenter = True
                                 oTCell.Font.Size = iR2
 
                                 If iRowNr = 0 Then
-                                    oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                    oTCell.TextAligment = Tables.Table.gTableFormat.Center
                                     oTCell.Font.Size = ir3
                                     oTCell.Font.Bold = False
                                     oTRow.Height = 28
@@ -697,7 +697,7 @@ Partial Public Class frmPE
                                 If iRowNr = 3 Then
                                     oTCell.Font.Bold = False
                                     oTCell.Backcolor = Color.Gainsboro
-                                    oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                    oTCell.TextAligment = Tables.Table.gTableFormat.Center
                                     oTCell.VCenter = True
                                 End If
 
@@ -806,7 +806,7 @@ Partial Public Class frmPE
 
                             oTCell.Font.Size = iR2
                             oTCell.VCenter = False
-                            oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                            oTCell.TextAligment = Tables.Table.gTableFormat.Center
 
                             oTCell.Width = dWidht(iCol)
 
@@ -914,14 +914,14 @@ Partial Public Class frmPE
 
                             Dim oTCell As New Dorsatix.KHPE50.Tables.TableCell
 
-                            oTCell.TextAligment = Tables.Table.gTableFormat.kRechts
+                            oTCell.TextAligment = Tables.Table.gTableFormat.Right
                             oTCell.Width = dWidht(iCol)
                             oTCell.VCenter = True
                             oTCell.Font.Size = iR2
 
 
                             If iRowNr = dRow_Grenze2 And iSeite = 1 Then
-                                oTCell.TextAligment = Tables.Table.gTableFormat.kCenter
+                                oTCell.TextAligment = Tables.Table.gTableFormat.Center
                                 oTCell.Font.Size = ir3
                                 oTCell.Font.Bold = False
                                 oTRow.Height = 28
@@ -931,7 +931,7 @@ Partial Public Class frmPE
 
                             If (iRowNr = dRow_Grenze2 + 1 Or iRowNr = dRow_Grenze2 + 2) And iSeite = 1 Then
                                 oTCell.VCenter = False
-                                oTCell.TextAligment = Tables.Table.gTableFormat.kLinks
+                                oTCell.TextAligment = Tables.Table.gTableFormat.Left
 
                             End If
 
@@ -1097,16 +1097,16 @@ Partial Public Class frmPE
                         If ObreRix.frmMain.DSF = "Tagesbericht" Then
                             ' Footer shows the running page number against the precomputed
                             ' total iS_zeile_pC.
-                            .pTextOut("(Filename: " & ObreRix.frmBericht.ListBoxTag.SelectedItem & ")   Page: " & iR_Grenze1 & " of " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.kRechts)
+                            .pTextOut("(Filename: " & ObreRix.frmBericht.ListBoxTag.SelectedItem & ")   Page: " & iR_Grenze1 & " of " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.cTO_right)
                         Else
-                            .pTextOut("(Filename: " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & iR_Grenze1 & " of " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.kRechts)
+                            .pTextOut("(Filename: " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")   Page: " & iR_Grenze1 & " of " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.cTO_right)
                         End If
                     Else
                         If ObreRix.frmMain.DSF = "Tagesbericht" Then
-                            .pTextOut("(Dateiname: " & ObreRix.frmBericht.ListBoxTag.SelectedItem & ")   Seite: " & iR_Grenze1 & " von " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.kRechts)
+                            .pTextOut("(Dateiname: " & ObreRix.frmBericht.ListBoxTag.SelectedItem & ")   Seite: " & iR_Grenze1 & " von " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.cTO_right)
 
                         Else
-                            .pTextOut("(Dateiname: " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & iR_Grenze1 & " von " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.kRechts)
+                            .pTextOut("(Dateiname: " & ObreRix.frmBericht.ListBoxJahr.SelectedItem & ")   Seite: " & iR_Grenze1 & " von " & iS_zeile_pC, .gPrinter.PaperX_zmm - 200, .gPrinter.PaperY_zmm - 90, .gTO.cTO_right)
 
                         End If
 
@@ -1189,21 +1189,21 @@ Partial Public Class frmPE
 
             If Sprache = "e" Then
                 .sSetFontEasy("Arial", 7, 0, 0, 0)
-                .pTextOut("Date: " & Format(Date.Now, "dd.MM.yyyy") & "   Signature manager__________________supervisor__________________Creator__________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.kLinks)
+                .pTextOut("Date: " & Format(Date.Now, "dd.MM.yyyy") & "   Signature manager__________________supervisor__________________Creator__________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.cTO_LEFT)
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", LeftText, .gPrinter.PaperY_zmm - 90, .gTO.kLinks)
+                .pTextOut("(C)Rentetix DALTETEC Operating Log NG", LeftText, .gPrinter.PaperY_zmm - 90, .gTO.cTO_LEFT)
             Else
                 .sSetFontEasy("Arial", 7, 0, 0, 0)
 
                 ' A3 paper gets longer signature blanks to fill the wider line.
                 If Seitengröße = "A3" Then
-                    .pTextOut("Datum: " & Format(Date.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________Dienstvorgesetzter_____________________________Gew.schutzbeauf._____________________________Ersteller_____________________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.kLinks)
+                    .pTextOut("Datum: " & Format(Date.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_____________________________Dienstvorgesetzter_____________________________Gew.schutzbeauf._____________________________Ersteller_____________________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.cTO_LEFT)
                 Else
-                    .pTextOut("Datum: " & Format(Date.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_________________Dienstvorg._________________Gew.schutzbeauf._________________Ersteller_________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.kLinks)
+                    .pTextOut("Datum: " & Format(Date.Now, "dd.MM.yyyy") & "   Unterschrift Betriebsleiter_________________Dienstvorg._________________Gew.schutzbeauf._________________Ersteller_________________", LeftText, .gPrinter.PaperY_zmm - 120, .gTO.cTO_LEFT)
                 End If
 
                 .sSetFontEasy("Arial", 5, 0, 0, 0)
-                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", LeftText, .gPrinter.PaperY_zmm - 90, .gTO.kLinks)
+                .pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", LeftText, .gPrinter.PaperY_zmm - 90, .gTO.cTO_LEFT)
             End If
             '### ENDE  Datum / Text ausgabe
 

@@ -101,59 +101,59 @@ Partial Public Class frmPE
             ' be kept in step.
             If Sprache = "e" Then
                 pe.sSetFontEasy("Arial", 12, 1, 0, 0)
-                pe.pTextOut("Maintenance tab, completed maintenance", pe.gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.Mitte)
+                pe.pTextOut("Maintenance tab, completed maintenance", pe.gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
                 pe.sSetFontEasy("Arial", 12, 0, 0, 0)
-                pe.pTextOut("Plant: " & Anlage, pe.gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.Mitte)
+                pe.pTextOut("Plant: " & Anlage, pe.gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.cTO_CENTER)
                 pe.sSetFontEasy("Arial", 9, 0, 0, 0)
                 ' An empty ComboBox6 means all parameters. CheckBox4 adds the year filter from
                 ' DTPJahr, and TextBox8 adds a text filter. Each combination prints its own
                 ' selection line.
                 If frmModule.ComboBox6.Text = "" Then
                     If frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Selection = all Parameter          Filter = off          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Selection = all Parameter          Filter = off          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Selection = all Parameter          Filter = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Selection = all Parameter          Filter = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Selection = all Parameter          Filter = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Selection = all Parameter          Filter = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Selection = all Parameter          Filter1 = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Selection = all Parameter          Filter1 = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     End If
                 Else
                     If frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = off          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = off          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "         determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "         determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter1 = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter1 = Year " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          determined records = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     End If
                 End If
             Else
                 pe.sSetFontEasy("Arial", 12, 1, 0, 0)
-                pe.pTextOut("Wartungskartei, durchgeführte Wartungen", pe.gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.Mitte)
+                pe.pTextOut("Wartungskartei, durchgeführte Wartungen", pe.gPrinter.PaperX_zmm / 2, 100, KHPE.gTO.cTO_CENTER)
                 pe.sSetFontEasy("Arial", 12, 0, 0, 0)
-                pe.pTextOut("Anlage: " & Anlage, pe.gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.Mitte)
+                pe.pTextOut("Anlage: " & Anlage, pe.gPrinter.PaperX_zmm / 2, 170, KHPE.gTO.cTO_CENTER)
                 pe.sSetFontEasy("Arial", 9, 0, 0, 0)
                 If frmModule.ComboBox6.Text = "" Then
                     If frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Auswahl = Alle Parameter          Filter = aus          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Auswahl = Alle Parameter          Filter = aus          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Auswahl = Alle Parameter          Filter = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Auswahl = Alle Parameter          Filter = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Auswahl = Alle Parameter          Filter = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Auswahl = Alle Parameter          Filter = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Auswahl = Alle Parameter          Filter1 = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Auswahl = Alle Parameter          Filter1 = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     End If
                 Else
                     If frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = aus          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = aus          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = False And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text = "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     ElseIf frmModule.CheckBox4.Checked = True And frmModule.TextBox8.Text <> "" Then
-                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter1 = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.Mitte)
+                        pe.pTextOut("Parameter = " & frmModule.ComboBox6.Text & "          Filter1 = Jahr " & Format(frmModule.DTPJahr.Value, "yyyy") & "     Filter2 = '" & frmModule.TextBox8.Text & "'          Ermittelte Datensätze = " & CStr(ende), pe.gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
                     End If
                 End If
             End If
@@ -307,9 +307,9 @@ Partial Public Class frmPE
             '*** FOOTER ****************************************************
             pe.sSetFontEasy("Arial", 8, 0, 0, 0)
             If Sprache = "e" Then
-                pe.pTextOut("Page: " & ts, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.rechts)
+                pe.pTextOut("Page: " & ts, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
             Else
-                pe.pTextOut("Seite: " & ts, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.rechts)
+                pe.pTextOut("Seite: " & ts, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
             End If
             ' Each page is closed before the next is opened, so the next header goes on a fresh
             ' page.
@@ -321,23 +321,23 @@ Partial Public Class frmPE
         '*** letzte Seite *****************************************************
         If Sprache = "e" Then
             pe.sSetFontEasy("Arial", 8, 0, 0, 0)
-            pe.pTextOut("Page: " & ts + 1, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.rechts)
+            pe.pTextOut("Page: " & ts + 1, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
 
             pe.sSetFontEasy("Arial", 9, 0, 0, 0)
             ' The date is always the current day in dd.MM.yyyy, in both languages.
-            pe.pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, pe.gPrinter.PaperY_zmm - 180, KHPE.gTO.links)
+            pe.pTextOut("Date:  " & Format(Date.Now, "dd.MM.yyyy") & "    Signature: _____________________________  ", 150, pe.gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
             pe.sSetFontEasy("Arial", 5, 0, 0, 0)
-            pe.pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, pe.gPrinter.PaperY_zmm - 60, KHPE.gTO.links)
+            pe.pTextOut("(C)Rentetix DALTETEC Operating Log NG", 150, pe.gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
 
 
         Else
             pe.sSetFontEasy("Arial", 8, 0, 0, 0)
-            pe.pTextOut("Seite: " & ts + 1, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.rechts)
+            pe.pTextOut("Seite: " & ts + 1, pe.gPrinter.PaperX_zmm - 200, pe.gPrinter.PaperY_zmm - 80, KHPE.gTO.cTO_right)
 
             pe.sSetFontEasy("Arial", 9, 0, 0, 0)
-            pe.pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, pe.gPrinter.PaperY_zmm - 180, KHPE.gTO.links)
+            pe.pTextOut("Datum:  " & Format(Date.Now, "dd.MM.yyyy") & "    Unterschrift: _____________________________  ", 150, pe.gPrinter.PaperY_zmm - 180, KHPE.gTO.cTO_LEFT)
             pe.sSetFontEasy("Arial", 5, 0, 0, 0)
-            pe.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, pe.gPrinter.PaperY_zmm - 60, KHPE.gTO.links)
+            pe.pTextOut("(C)Rentetix DALTETEC Betriebstagebuch NG", 150, pe.gPrinter.PaperY_zmm - 60, KHPE.gTO.cTO_LEFT)
         End If
         ' This closes the last page, whose footer was written above. Then the print job is
         ' finished.
