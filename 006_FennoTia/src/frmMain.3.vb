@@ -38,10 +38,10 @@ Partial Public Class frmMain
     Private bolNextAusgabeStartFlagMB As Boolean = False
     Private bolNextAusgabeStartFlagSB As Boolean = False
 
-    Dim OPCServerArrL As New ArrayList
-    Dim OPCItemArrL As New ArrayList
+    Friend OPCServerArrL As New ArrayList
+    Friend OPCItemArrL As New ArrayList
     Dim OPCItemArrL2 As New ArrayList
-    Dim OPCUpdateRate As Integer = 1000
+    Friend OPCUpdateRate As Integer = 1000
     Dim GesAnz As Integer = 0
 
     Dim OPC_LoggerNeustartErforderlich As Boolean = False
