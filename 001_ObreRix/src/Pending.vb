@@ -14,16 +14,6 @@ Partial Class frmPE
     End Sub
 End Class
 
-' issue 17
-Partial Class frmAuswertung
-    Sub Grafik()
-        Throw New NotImplementedException("001_ObreRix frmAuswertung and frmKurve: the missing chart routines Grafik/GrafikTB and the curve view's caller")
-    End Sub
-    Sub GrafikTB()
-        Throw New NotImplementedException("001_ObreRix frmAuswertung and frmKurve: the missing chart routines Grafik/GrafikTB and the curve view's caller")
-    End Sub
-End Class
-
 ' issue 18
 Partial Class frmBericht
     Sub JB_Laden12()
@@ -34,7 +24,7 @@ End Class
 ' issue 18
 Public Class frmDaBay
     Inherits Form
-    Sub New()
+    Protected Overrides Sub OnLoad(e As EventArgs) ' shown, not made: frmBerichtW's reset closes it
         Throw New NotImplementedException("001_ObreRix frmBericht: its lost Load/Shown/FormClosed, the 92 unjoined events and the missing report code, so that the day, month and year reports load, take input and export")
     End Sub
 End Class

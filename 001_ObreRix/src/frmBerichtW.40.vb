@@ -74,6 +74,7 @@ Partial Public Class frmBerichtW
     End Sub
 
     Private Sub GridAmt_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridAmt.MouseDown, GridAmt.CellClick, GridAmt.ClientSizeChanged
+        If GridAmt.Rows.Count = 0 Then Exit Sub ' no cells yet (InitializeComponent, frmBerichtReset)
         GridAmt.EndEdit()
         GridAmt.ControlEditInfo.Control = Nothing
         tbGridAmt.Text = ""
@@ -94,8 +95,7 @@ Partial Public Class frmBerichtW
         Dim TypenE() As String = {"Auth.", "Certif.", "Self"}
         Dim c, m, t, r As Integer
 
-        GridAmt.EndEdit()
-        GridAmt.ControlEditInfo.Control = Nothing
+        GridAmt_MouseDown(Nothing, Nothing) ' ends an open edit (none on the emptied grid)
         GridAmt.Rows.Clear()
         GridAmt.Cols.Clear()
         GridAmt.AddCols(20)

@@ -100,6 +100,7 @@ Partial Public Class frmModule
             End Try
 
 
+            LoggerBereitstellen(DatenloggerPfad, OPCDatenloggerName, "FennoTia")
             'Ist die Datei FennoTia.exe auch wirklich vorhanden ?
             Try
                 Dim fiOPC As System.IO.FileInfo
@@ -153,6 +154,7 @@ Partial Public Class frmModule
             Catch ex As Exception
             End Try
 
+            LoggerBereitstellen(DatenloggerPfad, OPCDatenloggerName, "ZendaVex")
             'Ist die Datei ZendaVex.exe auch wirklich vorhanden ?
             Try
                 Dim fiTempOPC As System.IO.FileInfo
@@ -247,6 +249,8 @@ Partial Public Class frmModule
 
         Me.Cursor = Cursors.Default
 
+        ' Under Mono a path with "/" only, so the started logger finds its own folder (StartupPath, libraries).
+        DatenloggerPath = DatenloggerPath.Replace("\"c, Path.DirectorySeparatorChar)
         ' An empty path skips the start and falls through to the not-found message.
         If DatenloggerPath = "" Then
         Else
@@ -280,5 +284,19 @@ Partial Public Class frmModule
         Me.Cursor = Cursors.Default
     End Sub
 
+    ' No logger next to the program (a build, e.g. on Linux): take the built one from the folder of
+    ' setting OPC/LoggerOrdner_<Name> (default: the suite's 005/006 build folder), with its libraries.
+    Private Sub LoggerBereitstellen(ByVal Programmordner As String, ByVal Ziel As String, ByVal Name As String)
+        If File.Exists(Path.Combine(Programmordner, Name & ".exe")) Then Exit Sub
+        Dim Quelle As String = GetSetting("DALTETECBtNet", "OPC", "LoggerOrdner_" & Name, Path.GetFullPath(Path.Combine(Programmordner, "../../../../..", If(Name = "FennoTia", "006_FennoTia", "005_ZendaVex"), "src/bin/Debug/net48")))
+        If Not File.Exists(Path.Combine(Quelle, Name & ".exe")) Then Exit Sub
+        For Each f As String In Directory.GetFiles(Quelle)
+            Dim z As String = Path.Combine(Ziel, Path.GetFileName(f))
+            Try
+                If Not File.Exists(z) OrElse File.GetLastWriteTimeUtc(f) > File.GetLastWriteTimeUtc(z) Then File.Copy(f, z, True)
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
 #End Region
 End Class

@@ -14,7 +14,7 @@ Public Class ModuleTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Db = IO.Path.Combine(Dir, "Anlage.mdb")
         ObreRix.Datenbanken.DatenbankErstellen(Db, "Schema.sql")
-        Sql("ALTER TABLE tblSBWSetup ADD COLUMN AnlagenName TEXT", "ALTER TABLE tblSBWSetup ADD COLUMN DBNr TEXT",
+        Sql("ALTER TABLE tblSBWSetup ADD COLUMN DBNr TEXT",
             "INSERT INTO tblSBWSetup (AnlagenName, DBNr) VALUES ('RÜB Nord', '7')")
     End Sub
 
