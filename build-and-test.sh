@@ -9,13 +9,19 @@ passed=0; failed=0; rc=0
 for proj in $(dotnet sln Suite.sln list | grep '^tests/'); do
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
-  out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -parallel none 2>&1) || rc=1
-  echo "$out"
-  sum=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
-  [ -z "$sum" ] && { echo "$name: no result"; rc=1; continue; }
-  t=$(echo "$sum" | sed -E 's/.*Total: ([0-9]+).*/\1/'); f=$(echo "$sum" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
-  e=$(echo "$sum" | sed -E 's/.*Errors: ([0-9]+).*/\1/'); s=$(echo "$sum" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
-  passed=$((passed + t - f - s)); failed=$((failed + f + e))
+  # A VB test class drives the programs' forms (their default instances, the registry): each runs in
+  # its own process; the C# grid tests run as one assembly.
+  classes=$(grep -l -E "<(Fact|Theory)" "$(dirname "$proj")"/*.vb 2>/dev/null | xargs -r sed -n -E "s/^Public Class ([A-Za-z0-9_]+).*/$name.\1/p")
+  for cls in ${classes:-all}; do
+    [ "$cls" = all ] && cls=""
+    out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -noappdomain -parallel none ${cls:+-class $cls} 2>&1) || rc=1
+    echo "$out"
+    sum=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
+    [ -z "$sum" ] && { echo "$name $cls: no result"; rc=1; continue; }
+    t=$(echo "$sum" | sed -E 's/.*Total: ([0-9]+).*/\1/'); f=$(echo "$sum" | sed -E 's/.*Failed: ([0-9]+).*/\1/')
+    e=$(echo "$sum" | sed -E 's/.*Errors: ([0-9]+).*/\1/'); s=$(echo "$sum" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+    passed=$((passed + t - f - s)); failed=$((failed + f + e))
+  done
 done
 echo "$passed passed, $failed failed"
 [ "$failed" -eq 0 ] && [ "$rc" -eq 0 ]

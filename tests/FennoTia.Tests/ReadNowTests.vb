@@ -16,7 +16,7 @@ Public Class ReadNowTests
         Environment.SetEnvironmentVariable("HOME", Path.Combine(T, "home"))
         For Each db In {"Demo_Datenbank.mdb", "DemoTB_.mdb"}
             Exec(db, If(db.StartsWith("DemoTB"), "CREATE TABLE [11] (ID INTEGER PRIMARY KEY AUTOINCREMENT, dblDatumUhrzeit TEXT, DatumWert TEXT, DatumZeit TEXT, DBNr TEXT, Wert TEXT); CREATE TABLE [12] (ID INTEGER PRIMARY KEY AUTOINCREMENT, dblDatumUhrzeit TEXT, DatumWert TEXT, DatumZeit TEXT, DBNr TEXT, Wert TEXT);",
-                File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "plant.sql"))))
+                File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(ReadNowTests).Assembly.Location), "plant.sql"))))
         Next
         Dim csv = Path.Combine(T, "werte.csv")
         File.WriteAllLines(csv, {"Datum;Zulauf;pH", Tag.AddDays(-1).ToString("dd.MM.yyyy") & ";11,5;7,1", Tag.ToString("dd.MM.yyyy") & ";12,25;7,3"})
