@@ -9,12 +9,13 @@ passed=0; failed=0; rc=0
 for proj in $(dotnet sln Suite.sln list | grep '^tests/'); do
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')
   dll=$(dirname "$proj")/bin/Debug/net48/$name.dll
+  # The counts come from the summary line: Mono may still fail in a finalizer once the run has ended.
   # A VB test class drives the programs' forms (their default instances, the registry): each runs in
   # its own process; the C# grid tests run as one assembly.
   classes=$(grep -l -E "<(Fact|Theory)" "$(dirname "$proj")"/*.vb 2>/dev/null | xargs -r sed -n -E "s/^Public Class ([A-Za-z0-9_]+).*/$name.\1/p")
   for cls in ${classes:-all}; do
     [ "$cls" = all ] && cls=""
-    out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -noappdomain -parallel none ${cls:+-class $cls} 2>&1) || rc=1
+    out=$(HOME=$(mktemp -d) MONO_IOMAP=all timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow -noappdomain -parallel none ${cls:+-class $cls} 2>&1)
     echo "$out"
     sum=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
     [ -z "$sum" ] && { echo "$name $cls: no result"; rc=1; continue; }

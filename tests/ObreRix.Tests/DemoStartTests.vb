@@ -7,8 +7,7 @@ Public Class DemoStartTests
     <Fact>
     Public Sub DemoStartWritesTheLicenceSlotForThePlantDatabase()
         Environment.SetEnvironmentVariable("HOME", IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-demo-" & Guid.NewGuid.ToString("N"))).FullName)
-        Datenbanken.DemoDatenbankenErstellen(Global.ObreRix.My.MyProject.Application.Info.DirectoryPath)
-        Dim m As frmMain = Global.ObreRix.My.MyProject.Forms.frmMain
+        Dim m As frmMain = DemoStart.NeuerNutzer()
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -37,3 +36,57 @@ Public Class DemoStartTests
         cn.Close()
     End Sub
 End Class
+
+' The way in for frmPE and frmBerichtW (their Load reads the plant from the licence entries): the program's
+' own demo start (sewage plant), message boxes closed. The registry is one per test process (Mono reads
+' HOME once), so the demo start runs once; each test then starts frmMain again, as the program asks.
+Friend Module DemoStart
+    Friend Function MsgBoxenSchliessen() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If o.GetType().Name = "MessageBoxForm" Then o.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Friend Function Haupt() As frmMain
+        Return Global.ObreRix.My.MyProject.Forms.frmMain
+    End Function
+
+    ' A new frmMain; the one before is closed (its FormClosed closes ErrorLogDatei.txt, which each instance holds open).
+    Friend Function Neu() As frmMain
+        Dim m = Haupt()
+        If m.Visible Then m.Close() Else m.swErrorDatei.Close() : m.Dispose()
+        Return Haupt()
+    End Function
+
+    ' A new user: no licence entries and a new demo database; frmMain not yet shown.
+    Friend Function NeuerNutzer() As frmMain
+        Dim m = Neu()
+        For Each a In {"DALTETECBtNet", "Euro Add-in"}
+            If GetAllSettings(a, "Liz0") IsNot Nothing OrElse GetAllSettings(a, "DEM") IsNot Nothing Then DeleteSetting(a)
+        Next
+        Dim Ordner = Global.ObreRix.My.MyProject.Application.Info.DirectoryPath
+        IO.File.Delete(IO.Path.Combine(Ordner, "Demo_DB_KA.mdb"))
+        Datenbanken.DemoDatenbankenErstellen(Ordner)
+        Return m
+    End Function
+
+    Friend Function Demo(Dir As String) As String
+        Environment.SetEnvironmentVariable("HOME", Dir)
+        Dim t = MsgBoxenSchliessen()
+        If GetSetting("DALTETECBtNet", "Liz0", "NameAnlage", "") = "" Then
+            Dim m = NeuerNutzer()
+            m.Show() ' no licence yet: Load shows the demo chooser
+            m.cbDemoTyp.SelectedIndex = 0
+            m.btDemoStart.PerformClick() ' closes frmMain: to be started again
+        End If
+        Neu().Show()
+        Application.DoEvents()
+        t.Stop()
+        Return GetSetting("DALTETECBtNet", "Liz0", "DBPfad", "")
+    End Function
+End Module
