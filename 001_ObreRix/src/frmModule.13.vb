@@ -445,7 +445,7 @@ Partial Public Class frmModule
         End If
     End Sub
 
-    Private Sub GridWaka2_CellDoubleClick(sender As Object, e As dalneVia.CellClickEventArgs)
+    Private Sub GridWaka2_CellDoubleClick(sender As Object, e As dalneVia.CellClickEventArgs) Handles GridWaka2.CellDoubleClick
         Dim Row As Integer
         Row = Me.GridWaka2.FocusCell.Y
         Dim txtParameter As String = Me.GridWaka2.Cells(0, Row).Value

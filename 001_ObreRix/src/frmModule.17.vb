@@ -89,9 +89,9 @@ Partial Public Class frmModule
         sAusgabe = ""
 
         If rbA_Avom.Checked = True Then
-            ' Row 0 is not exported. Its first column holds the analysis date used in the export
-            ' file name.
-            For i = 1 To lvAnalyse.Items.Count - 1
+            ' Every row is exported (the list counts from 0). The first row's first column holds
+            ' the analysis date used in the export file name.
+            For i = 0 To lvAnalyse.Items.Count - 1
 
                 AParameter = lvAnalyse.Items(i).SubItems(1).Text
                 ' Each line holds the first four characters of the parameter, the value, the limit
@@ -106,7 +106,7 @@ Partial Public Class frmModule
             Next
             Clipboard.Clear()
 
-            ' After the loop, i equals the item count. Slots 0 and i were never filled and add
+            ' After the loop, i equals the item count. Slot i was never filled and adds
             ' nothing.
             For i2 = 0 To i
                 sAusgabe = sAusgabe & Listitem(i2)
@@ -406,7 +406,7 @@ Partial Public Class frmModule
         sAusgabe = ""
 
         If rbA_Avom.Checked = True Then
-            For i = 1 To lvAnalyse.Items.Count - 1
+            For i = 0 To lvAnalyse.Items.Count - 1
 
                 AParameter = lvAnalyse.Items(i).SubItems(1).Text
                 AParameter = Microsoft.VisualBasic.Left(AParameter, 4)
@@ -417,8 +417,8 @@ Partial Public Class frmModule
 
                 Listitem(i) = AParameter & vbTab & AWert & vbTab & AGrenzwert & vbTab & ASonder & vbCrLf
             Next
-            ' Starting at 1 skips the empty slot 0. Slot i is empty.
-            For i2 = 1 To i
+            ' Slot i is empty.
+            For i2 = 0 To i
                 sAusgabe = sAusgabe & Listitem(i2)
             Next
 

@@ -84,6 +84,7 @@ Partial Public Class frmModule
     End Sub
 
     Sub LogbuchDBLaden()
+        frmMain.DSF = "Logbuch" ' the printout frmPE makes of the list (nothing else names it)
         TextBox2_TextChanged(Nothing, Nothing)
     End Sub
 
@@ -103,8 +104,9 @@ Partial Public Class frmModule
         GridWeitere.Cols(3).Width = 380
         GridWeitere.Cols(6).Width = 0
         GridWeitere.Cols(7).Width = 0
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblTagebuch WHERE Stichwort = '" & Replace(Kat, "'", "''") & "' ORDER by Uhrzeit desc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblTagebuch ORDER by Uhrzeit desc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         Do While Not rs.EOF
+            If rs.Fields("Stichwort").Value & "" <> Kat Then rs.MoveNext() : Continue Do
             Dim z As String = Replace(rs.Fields("Uhrzeit").Value & "", ",", ".")
             Dim r As Integer = GridWeitere.Rows.Count
             GridWeitere.AddRows(1)
@@ -128,7 +130,8 @@ Partial Public Class frmModule
     Sub RTFBoxenLaden()
         RTBTypenschild.Text = "" : RTBHerstellerdaten.Text = "" : RTBArbeitsanweisung.Text = ""
         If WakaParameter = "" Then Exit Sub
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBt WHERE Parameter = '" & Replace(WakaParameter, "'", "''") & "'", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.Find("Parameter = '" & Replace(WakaParameter, "'", "''") & "'")
         If Not rs.EOF Then
             RtfSetzen(RTBTypenschild, rs.Fields("WakaMemo").Value & "")
             RtfSetzen(RTBHerstellerdaten, rs.Fields("Anschrift").Value & "")
@@ -151,13 +154,13 @@ Partial Public Class frmModule
     ''' <summary>Tab 1 lists the maintenances done, tab 2 the faults.</summary>
     Private Sub TabControl2_Click(sender As Object, e As EventArgs) Handles TabControl2.Click
         If TabControl2.SelectedIndex = 1 Then
-            frmMain.DSF = "WakaGemacht"
+            frmMain.DSF = "WakaGemachteWartungen"
             GemachteWartungen()
         ElseIf TabControl2.SelectedIndex = 2 Then
-            frmMain.DSF = "Störung"
-            StörungLaden()
+            StörungBaumFüllen()
+            StörungLaden() ' sets DSF "WakaStoerungen"
         Else
-            frmMain.DSF = "WakaListe"
+            CheckBox3_MouseUp(Nothing, Nothing) ' DSF: the list or the chosen parameter's card
         End If
     End Sub
 
@@ -169,6 +172,10 @@ Partial Public Class frmModule
             cb.Checked = (sb.ToString = "True" OrElse sb.ToString = "-1" OrElse sb.ToString = "1")
         Next
         If frmMain.ZugangPerson <> "" Then cbErsteller.Text = frmMain.ZugangPerson
+        ' the recurrences whose first letter Button42 stores (Button48 shows them again)
+        If cbPlanerWhg.Items.Count = 0 Then cbPlanerWhg.Items.AddRange(If(Sprache = "e", New Object() {"N = no", "D = daily", "W = weekly", "M = monthly", "Q = quarterly", "H = half-yearly", "A = annually", "2 = two Years"},
+                                                                           New Object() {"K = keine", "T = täglich", "W = wöchentlich", "M = monatlich", "V = vierteljährlich", "H = halbjährlich", "J = jährlich", "Z = 2 Jahre"}))
+        If cbPlanerWhg.SelectedIndex < 0 Then cbPlanerWhg.SelectedIndex = 0
         dtpPlanerTermin.Value = Now
         PanelPlaner.Visible = True
         PanelPlaner.Dock = DockStyle.Fill
@@ -178,12 +185,21 @@ Partial Public Class frmModule
     Private Sub rbPlaner_CheckedChanged(sender As Object, e As EventArgs) Handles rbPlaner.CheckedChanged
     End Sub
 
+    ' The module selectors stand in different group boxes: one chosen clears the others.
+    Private Sub Modul_CheckedChanged(sender As Object, e As EventArgs) Handles RBLogbuch.CheckedChanged, rbWaka.CheckedChanged, rbStörung.CheckedChanged, rbPlaner.CheckedChanged, RBWasserWerk.CheckedChanged, RB_IQK.CheckedChanged, rbRUEB.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        For Each rb As RadioButton In New RadioButton() {RBLogbuch, rbWaka, rbStörung, rbPlaner, RBWasserWerk, RB_IQK, rbRUEB}
+            If rb IsNot sender Then rb.Checked = False
+        Next
+    End Sub
+
     ''' <summary>Marks the focused planner row done: SchichtID 1, DatumWert = now, done by, notes.</summary>
     Private Sub btnErledigt_Click(sender As Object, e As EventArgs) Handles btnErledigt.Click
         Dim y As Integer = GridPlaner.FocusCell.Y
         If y < 1 Then Exit Sub
         Dim ID As String = GridPlaner.Cells(8, y).Value & ""
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * from tblArbeit WHERE ID = " & CLng(Val(ID)) & " ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblArbeit", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.Find("ID = " & CLng(Val(ID)))
         If Not rs.EOF Then
             rs.Fields("SchichtID").Value = "1"
             rs.Fields("DatumWert").Value = Replace(Now.ToOADate.ToString, ".", ",")
@@ -272,7 +288,8 @@ Partial Public Class frmModule
     ''' <summary>Loads the well's setup row (tblBrunnenSetup, by bName); also called with Nothing by TabControl4_Click.</summary>
     Private Sub cbBQE_BQBez_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbBQE_BQBez.SelectedIndexChanged
         If cbBQE_BQBez.Text = "" Then Exit Sub
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBrunnenSetup WHERE bName = '" & Replace(cbBQE_BQBez.Text, "'", "''") & "'", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblBrunnenSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.Find("bName = '" & Replace(cbBQE_BQBez.Text, "'", "''") & "'")
         If Not rs.EOF Then
             cbBQE_BQKennzahl.Text = FeldOderLeer(rs, "bKennzahl")
             cbBQE_Entnahme.Text = FeldOderLeer(rs, "bEntnahme")
@@ -302,7 +319,8 @@ Partial Public Class frmModule
 
     Private Sub butBQE_Speichern_Click(sender As Object, e As EventArgs) Handles butBQE_Speichern.Click
         If cbBQE_BQBez.Text = "" Then Exit Sub
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBrunnenSetup WHERE bName = '" & Replace(cbBQE_BQBez.Text, "'", "''") & "'", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblBrunnenSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.Find("bName = '" & Replace(cbBQE_BQBez.Text, "'", "''") & "'")
         If rs.EOF Then rs.AddNew() : rs.Fields("bName").Value = cbBQE_BQBez.Text
         For Each f In New Object()() {New Object() {"bKennzahl", cbBQE_BQKennzahl}, New Object() {"bEntnahme", cbBQE_Entnahme}, New Object() {"bSchuettung", cbBQE_Schüttung}, New Object() {"bTemp", cbBQE_Temp}, New Object() {"bWasserstand", cbBQE_Wasserstand}, New Object() {"bls", cbBQE_ls}, New Object() {"bBem", txBQE_Bem}}
             Try

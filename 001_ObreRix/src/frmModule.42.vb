@@ -36,8 +36,23 @@ Partial Public Class frmModule
         If cbSBAnlage.Items.Count > 0 Then cbSBAnlage.SelectedIndex = 0
     End Sub
 
+    ''' <summary>A new structure: its name goes to tblSBWSetup and is chosen.</summary>
+    Private Sub SB_btnAnlagenNameNeu_Click(sender As Object, e As EventArgs) Handles SB_btnAnlagenNameNeu.Click
+        Dim Name As String = Trim(InputBox(If(Sprache = "e", "Name of the new structure", "Name der neuen Anlage"), If(Sprache = "e", "New structure", "Neue Anlage")))
+        If Name = "" OrElse cbSBAnlage.Items.Contains(Name) Then Exit Sub
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblSBWSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        rs.AddNew()
+        rs.Fields("AnlagenName").Value = Name
+        rs.Update()
+        rs.Close()
+        SBCombosFullen()
+        cbSBAnlage.SelectedItem = Name
+        cbSBAnlage_SelectionChangeCommitted(Nothing, Nothing)
+    End Sub
+
     ''' <summary>Builds the entry grid, then loads the chosen structure.</summary>
     Sub SB_Laden()
+        udSBWMonatJahr.Value = udSBWJahresbericht.Value ' the entry month's year: rbRUEB_Click sets the month and this year
         SBGridKopf()
         If cbSBAnlage.Text <> "" Then cbSBAnlage_SelectionChangeCommitted(Nothing, Nothing)
     End Sub
@@ -64,12 +79,14 @@ Partial Public Class frmModule
     ''' <summary>Takes the structure's setup row (ID, DBNr) and loads its events.</summary>
     Sub cbSBAnlage_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cbSBAnlage.SelectionChangeCommitted
         If cbSBAnlage.Text = "" Then Exit Sub
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblSBWSetup WHERE AnlagenName = '" & Replace(cbSBAnlage.Text, "'", "''") & "'", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblSBWSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.Find("AnlagenName = '" & Replace(cbSBAnlage.Text, "'", "''") & "'")
         If Not rs.EOF Then
             SBSetupID = rs.Fields("ID").Value & ""
             SBDBNr = FeldOderLeer(rs, "DBNr")
         End If
         rs.Close()
+        cbSB_AnlagenName.SelectedItem = cbSBAnlage.Text ' the settings tab and frmPE's printout name the same structure
         If rbSB_Jahresbericht.Checked Then
             SBWJahresberichtFlag = True
             GridSB.Rows.Clear()
@@ -108,11 +125,11 @@ Partial Public Class frmModule
         SBGridKopf()
         Dim Von, Bis As Double
         SBZeitraum(Von, Bis)
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblSBW WHERE SetupID = '" & Replace(SBSetupID, "'", "''") & "'", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblSBW", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         Dim Zeilen As New List(Of Object())
         Do While Not rs.EOF
             Dim Beginn As Double = SBZahl(rs.Fields("EinstauzeitEin").Value)
-            If Beginn >= Von AndAlso Beginn < Bis Then
+            If FeldOderLeer(rs, "SetupID") = SBSetupID AndAlso Beginn >= Von AndAlso Beginn < Bis Then
                 Dim z(17) As Object
                 For c As Integer = 1 To 17
                     z(c) = FeldOderLeer(rs, SBFelder(c))
@@ -167,7 +184,9 @@ Partial Public Class frmModule
             Next
         Next
         GridSBAuswertung.Cols(0).Width = 130
+        GridSBAuswertung.Cols(1).Width = 45
         GridSBAuswertung.Cols(2).Width = 150
+        GridSBAuswertung.Cols(3).Width = 85
     End Sub
 
     ''' <summary>Month summary: one row per day of the month with the day's event sums (GridSBZF).</summary>

@@ -111,6 +111,47 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
+    Public Sub MaintenanceDoneRestartsIntervalAndIsListed()
+        Sql("INSERT INTO tblBt (Parameter, Kategorien, KatID, DBNr, eTyp, Waka1, Waka1Tage) VALUES ('Gebläse 1', 'Maschinen', 'tblDaten', '50', '0', 'Keilriemen', '30')",
+            "INSERT INTO tblWartungSetup (WakaListeDBNr) VALUES ('50')")
+        Dim f = Modul()
+        Rufe(f, "rbWaka_Click")
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridWaka")
+        Assert.Equal("2", g.Cells(0, 1).Value & "") ' not started yet
+        g.FocusCell = New Drawing.Point(2, 1)
+        Feld(Of TextBox)(f, "TextBox6").Text = "Riemen gespannt"
+        Rufe(f, "Button23_Click")
+        Dim Heute = CStr(CLng(Int(Now.ToOADate)))
+        Assert.Equal(Heute, Wert("SELECT * FROM tblBt WHERE DBNr = '50'", "Waka1StartDatum"))
+        Assert.Equal("Riemen gespannt", Wert("SELECT * FROM tblWartung WHERE DBNr = '50'", "TagTextMemo"))
+        Assert.Equal("3", g.Cells(0, 1).Value & "") ' interval runs
+        Feld(Of TabControl)(f, "TabControl2").SelectedIndex = 1
+        Rufe(f, "TabControl2_Click")
+        Assert.Equal("Gebläse 1", Feld(Of dalneVia.Grid)(f, "GridWaka2").Cells(0, 1).Value & "")
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FilterEntryStoredAndEvaluated()
+        Dim f = Modul()
+        Rufe(f, "RBWasserWerk_Click")
+        Feld(Of TabControl)(f, "TabControl4").SelectedIndex = 2
+        Rufe(f, "TabControl4_Click")
+        Feld(Of ComboBox)(f, "cbFE_Filter").Text = "Filter 1"
+        Rufe(f, "butFE_Speichern_Click")
+        Feld(Of ComboBox)(f, "cbF_Filter").SelectedIndex = 0
+        For Each w In {"1,2", "0,8"}
+            Feld(Of TextBox)(f, "txF_Trübung").Text = w
+            Rufe(f, "butF_Speichern_Click")
+        Next
+        Assert.Equal("Filter 1", Wert("SELECT * FROM tblFilter WHERE fTruebung = '0,8'", "fFilter"))
+        Dim a = Feld(Of dalneVia.Grid)(f, "GridFilterA") ' this year's evaluation of the chosen filter
+        Assert.Equal("2", a.Cells(1, 4).Value & "")
+        Assert.Equal("1,0", a.Cells(1, 1).Value & "") ' mean turbidity
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub StormOverflowEventSaved()
         Dim f = Modul()
         Rufe(f, "rbRUEB_Click")
