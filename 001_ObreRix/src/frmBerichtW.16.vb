@@ -160,7 +160,7 @@ Partial Public Class frmBerichtW
         ' TopMost was only needed to bring the form to the front; it is reset so the form does not
         ' stay above other windows.
         frmErstellen.Visible = True
-        OptionenFensterFlag = True
+        frmBericht.OptionenFensterFlag = True
         frmErstellen.TopMost = False
 
     End Sub

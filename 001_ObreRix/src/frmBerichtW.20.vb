@@ -189,18 +189,21 @@ Partial Public Class frmBerichtW
     ''' that handler must not use sender or e.
     ''' </summary>
     Private Sub BtnTag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnTag.Click
+        BerichtAndocken()
         Me.Close()
         frmBericht.Show()
         frmBericht.BtnTag_Click(Nothing, Nothing)
     End Sub
 
     Private Sub BtnMonat_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnMonat.Click
+        BerichtAndocken()
         Me.Close()
         frmBericht.Show()
         frmBericht.BtnMonat_Click(Nothing, Nothing)
     End Sub
 
     Private Sub BtnJahr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnJahr.Click
+        BerichtAndocken()
         Me.Close()
         frmBericht.Show()
         frmBericht.BtnJahr_Click(Nothing, Nothing)

@@ -15,6 +15,13 @@ Partial Public Class frmBerichtW
         End If
     End Sub
 
+    ' frmBericht takes this window's place in frmMain, docked as frmMain.10.vb:511-517 shows it (the
+    ' mirror of frmBericht's BtnWeitere).
+    Private Sub BerichtAndocken()
+        If MdiParent IsNot Nothing Then frmBericht.MdiParent = MdiParent : frmBericht.FormBorderStyle = FormBorderStyle.None
+        frmBericht.Dock = DockStyle.Fill
+    End Sub
+
     ' Settings panel of the official measurements / measuring programme; BtnSpeichern saves the Amt_* keys.
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         Weitere_Ladensteuerung()
@@ -27,19 +34,19 @@ Partial Public Class frmBerichtW
         GBAmt.BringToFront()
     End Sub
 
-    ' Opens the settings module on the plant's calculation page, which holds the sampling options.
+    ' Opens the settings module on the plant's sampling page (the Probenahme* keys, frmErstellen.17.vb:856-895).
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         If Sprache = "e" Then
-            MsgBox("The module 'settings' is now open: the sampling settings are on the page 'calculation'.")
+            MsgBox("The module 'settings' is now open: the sampling settings are on the page 'sampling type'.")
         Else
-            MsgBox("Es wird nun das Modul 'Einstellungen' geladen: die Probenahmeeinstellungen stehen auf der Seite 'Berechnungsverfahren'.")
+            MsgBox("Es wird nun das Modul 'Einstellungen' geladen: die Probenahmeeinstellungen stehen auf der Seite 'Probenahmeart'.")
         End If
         frmErstellen.Show()
         frmErstellen.TabControl1.SelectedTab = frmErstellen.TabOptionen
         frmErstellen.TabControl3.SelectedTab = frmErstellen.TabKA
-        frmErstellen.TabControl5.SelectedTab = frmErstellen.TabBerechnungsverfahren
+        frmErstellen.TabControl5.SelectedTab = frmErstellen.TabProbenahme
         frmErstellen.BringToFront()
-        OptionenFensterFlag = True
+        frmBericht.OptionenFensterFlag = True
     End Sub
 
     ' Editing the official measurements: column 2 (date) through dtpGridAmt, the others through tbGridAmt;

@@ -1,6 +1,29 @@
 ' Written for issue 20: the handlers of frmErstellen's unjoined events.
 Partial Public Class frmErstellen
 
+    ' A new category: a tblKAT row (KatID is its AutoNumber) and the category's data table, named by
+    ' the KatID, with the two date columns DBUmstellen gives it (14.vb:955-969). The tree shows it
+    ' with its first parameter (TreeviewFüllen); CBKategorien offers it at once.
+    Private Sub btKatNeu_Click(sender As Object, e As EventArgs) Handles btKatNeu.Click
+        Dim Kat As String = InputBox(IIf(Sprache = "e", "Please enter the name of the new category.", "Geben Sie bitte den Namen der neuen Kategorie ein."), IIf(Sprache = "e", "New category", "Neue Kategorie"))
+        If Kat = "" Or Kat.IndexOfAny(""";':[]{}".ToCharArray) >= 0 Then Exit Sub
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblKAT", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        If Not rs.EOF Then rs.MoveFirst()
+        rs.Find("KategorieName = '" & Kat & "' ")
+        Dim Neu As Boolean = rs.EOF
+        If Neu Then rs.AddNew() : rs.Fields("KategorieName").Value = Kat : rs.Fields("KatSort").Value = "900" : rs.Update()
+        rs.Close()
+        If Not Neu Then MsgBox(IIf(Sprache = "e", "This category already exists.", "Diese Kategorie ist schon vorhanden."), MsgBoxStyle.Information) : Exit Sub
+        Dim cat As New ADOX.Catalog
+        cat.ActiveConnection = Cn
+        Dim tbl As New ADOX.Table With {.Name = getKatID(Kat), .ParentCatalog = cat}
+        tbl.Columns.Append("Datum", ADOX.DataTypeEnum.adWChar, 20)
+        tbl.Columns.Append("DatumWert", ADOX.DataTypeEnum.adWChar, 20)
+        cat.Tables.Append(tbl)
+        KatListefüllen()
+        CBKategorien.Text = Kat
+    End Sub
+
     Private Sub Button24_Click(sender As Object, e As EventArgs) Handles Button24.Click
         ParameterEinstellungenKopieren()
     End Sub
@@ -101,6 +124,7 @@ Partial Public Class frmErstellen
     Private Sub ComboBox8_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox8.SelectedIndexChanged
         If KlickWegFlag = 1 Then Exit Sub
         Dim S As String = LizSektion()
+        If GetSetting("DALTETECBtNet", S, "NameAnlage", "") <> ComboBox8.Text Then Exit Sub ' a new name (Button16): no licence yet
         txtLizenzNr.Text = GetSetting("DALTETECBtNet", S, "LizenzNr", "")
         txtPfadZurDB.Text = GetSetting("DALTETECBtNet", S, "DBPfad", "")
         txtPfadZurDBTB.Text = GetSetting("DALTETECBtNet", S, "DBPfadTB", "")
@@ -151,8 +175,9 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub btFarbenSchriftSpeichern_Click(sender As Object, e As EventArgs) Handles btFarbenSchriftSpeichern.Click
-        INI.iniW("My.Settings", "Menüfarbe", MenuFarben(Math.Max(cbFarben.SelectedIndex, 0)).Name, INIDatei)
-        INI.iniW("My.Settings", "MenüfarbeIcons", IIf(cbFarbenIcons.SelectedIndex = 1, "Farbe", "SW"), INIDatei)
+        ' frmMain.MainFarbe reads the scheme "0".."8" and the icon style "0"/"1" (frmMain.4.vb:29-113).
+        INI.iniW("My.Settings", "Menüfarbe", CStr(Math.Max(cbFarben.SelectedIndex, 0)), INIDatei)
+        INI.iniW("My.Settings", "MenüfarbeIcons", CStr(Math.Max(cbFarbenIcons.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüSchriftGr", CStr(udGridSchrift.Value), INIDatei)
         frmMain.MainFarbe()
     End Sub

@@ -62,29 +62,69 @@ Partial Public Class frmErstellen
         System.IO.File.WriteAllBytes(TBNeuDatei, My.Resources.TBTemp)
     End Sub
 
-    ' Copies the rows of the old daily-report database into the new one, then binds the plant to it.
+    ' Copies the day readings into the new daily-report database, one table per parameter (named by its
+    ' DBNr, columns as Button7 makes them): those of the old daily-report database and those an older
+    ' plant database kept in its own tblTB (same columns, 23.vb:912); then binds the plant to the new file.
     Sub TB_AlteDatenInNeueTBDatenbankKopieren()
         If TBNeuDatei = "" Then Exit Sub
         Dim CnNeu As New ADODB.Connection
         CnNeu.Provider = "Microsoft.Jet.OLEDB.4.0" : CnNeu.CursorLocation = 3
         CnNeu.Properties("Data Source").Value = TBNeuDatei : CnNeu.Open()
-        If CnTB IsNot Nothing AndAlso System.IO.File.Exists(NeuerDBNameTB & "") Then
-            Dim rsAlt As ADODB.Recordset = dbOpenRs(CnTB, "SELECT * FROM tblTB", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-            Dim rsNeu As ADODB.Recordset = dbOpenRs(CnNeu, "SELECT * FROM tblTB", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-            Do Until rsAlt.EOF
-                rsNeu.AddNew()
-                For Each f In {"AccessDatum", "AccessParameter", "AccessTabelle", "Datum", "DatumWert", "DatumZeit", "DBNr", "Parameter", "Störung", "TagText", "TagTextMemo", "Wert"}
-                    rsNeu.Fields(f).Value = rsAlt.Fields(f).Value
-                Next
-                rsNeu.Update()
-                rsAlt.MoveNext()
-            Loop
-            rsAlt.Close() : rsNeu.Close()
-            CnTB.Close()
-        End If
+        Dim Alt As Boolean = CnTB IsNot Nothing AndAlso System.IO.File.Exists(NeuerDBNameTB & "")
+        Dim rsBt As ADODB.Recordset = dbOpenRs(Cn, "SELECT DBNr FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Do Until rsBt.EOF
+            Dim Nr As String = rsBt.Fields("DBNr").Value & ""
+            Dim cat As New ADOX.Catalog
+            cat.ActiveConnection = CnNeu
+            Dim tbl As New ADOX.Table With {.Name = Nr, .ParentCatalog = cat}
+            tbl.Columns.Append("ID", ADOX.DataTypeEnum.adInteger)
+            tbl.Columns("ID").Properties("Autoincrement").Value = True
+            For Each f In {"dblDatumUhrzeit", "DatumWert", "DatumZeit", "DBNr", "Wert"}
+                tbl.Columns.Append(f, ADOX.DataTypeEnum.adVarWChar, 50)
+            Next
+            cat.Tables.Append(tbl)
+            Dim rsNeu As ADODB.Recordset = dbOpenRsTBL(CnNeu, Nr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            For Each rsAlt As ADODB.Recordset In {If(Alt AndAlso IstTabelleInDBAdo("[" & Nr & "]", CnTB), dbOpenRsTBL(CnTB, Nr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing),
+                                                  If(IstTabelleInDBAdo("tblTB", Cn), dbOpenRs(Cn, "SELECT * FROM tblTB WHERE DBNr = '" & Nr & "'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing)}
+                Do While rsAlt IsNot Nothing AndAlso Not rsAlt.EOF
+                    rsNeu.AddNew()
+                    For Each f In {"dblDatumUhrzeit", "DatumWert", "DatumZeit", "DBNr", "Wert"}
+                        rsNeu.Fields(f).Value = rsAlt.Fields(f).Value
+                    Next
+                    rsNeu.Update()
+                    rsAlt.MoveNext()
+                Loop
+            Next
+            rsNeu.Close()
+            rsBt.MoveNext()
+        Loop
+        rsBt.Close()
+        If Alt Then CnTB.Close()
         CnTB = CnNeu
         NeuerDBNameTB = TBNeuDatei
         SaveSetting("DALTETECBtNet", LizSektion(), "DBPfadTB", TBNeuDatei)
+    End Sub
+
+    ' The last repair of DBreparieren: in each category's data table (named by its KatID) the text
+    ' date Datum gets the dd.MM.yyyy of its day number DatumWert, as the reports write it
+    ' (frmBericht.10.vb:545, frmErstellen.14.vb:1029), where the two disagree.
+    Sub DatumInDBkorrigieren()
+        Dim rsK As ADODB.Recordset = dbOpenRs(Cn, "SELECT KatID FROM tblKAT", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Do Until rsK.EOF
+            If Not IstTabelleInDBAdo(rsK.Fields("KatID").Value & "", Cn) Then rsK.MoveNext() : Continue Do ' Intern_Data has none
+            Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT Datum, DatumWert FROM [" & rsK.Fields("KatID").Value & "]", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            Do Until rs.EOF
+                Dim W As String = rs.Fields("DatumWert").Value & ""
+                If IsNumeric(W) AndAlso rs.Fields("Datum").Value & "" <> Format(Date.FromOADate(CDbl(W)), "dd.MM.yyyy") Then
+                    rs.Fields("Datum").Value = Format(Date.FromOADate(CDbl(W)), "dd.MM.yyyy")
+                    rs.Update()
+                End If
+                rs.MoveNext()
+            Loop
+            rs.Close()
+            rsK.MoveNext()
+        Loop
+        rsK.Close()
     End Sub
 
 End Class

@@ -2,37 +2,61 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmErstellen (the settings window) on a plant database made from the shipped schema, through the
-' form's own handlers. Message boxes the handlers show are closed by a timer.
+' frmErstellen (the settings window) on the demo plant (the program's demo start), through the form's
+' own handlers. Message boxes the handlers show are closed by a timer.
 Public Class ErstellenTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-erstellen-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly Db As String
+    Private ReadOnly DbReg, Db As String ' the demo plant's database as the licence slot names it, and as a path here
+    Private ReadOnly Ordner As String = Global.ObreRix.My.MyProject.Application.Info.DirectoryPath
     Private WithEvents Schliesser As New Timer With {.Interval = 300}
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
-        Environment.SetEnvironmentVariable("HOME", Dir)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Db = IO.Path.Combine(Dir, "Anlage.mdb")
-        ObreRix.Datenbanken.DatenbankErstellen(Db, "Schema.sql")
+        DbReg = DemoStart.Demo(Dir)
+        Db = Replace(DbReg, "\", "/")
         Schliesser.Start()
     End Sub
 
+    ' What the InputBoxes of the handlers are answered with, in turn.
+    Private ReadOnly Antworten As New Queue(Of String)
+
+    ' Message boxes are answered Yes/OK; an InputBox (a plain Form under Mono) gets the next answer.
     Private Sub Schliesser_Tick(sender As Object, e As EventArgs) Handles Schliesser.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name.Contains("MessageBox") Then f.Close()
+            Dim Knopf = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"OK", "Yes", "Ja"}.Contains(b.Text.Replace("&", "")))
+            If f.GetType().Name.Contains("MessageBox") Then
+                If Knopf IsNot Nothing Then Knopf.PerformClick() Else f.Close()
+            ElseIf f.GetType() Is GetType(Form) And Antworten.Count > 0 Then
+                f.Controls.OfType(Of TextBox).First().Text = Antworten.Dequeue()
+                Knopf.PerformClick()
+            End If
         Next
     End Sub
 
+    Private Function Db_(Sql As String) As ADODB.Recordset
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        If Not Sql.StartsWith("SELECT") Then cn.Execute(Sql) : cn.Close() : Return Nothing
+        Return ObreRix.dbOpenRs(cn, Sql, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+    End Function
+
+    ' A new category (btKatNeu) and in it a new parameter (Button7), both named through their InputBox.
+    Private Sub ParameterAnlegen(f As ObreRix.frmErstellen, Kat As String, Para As String)
+        If Not f.CBKategorien.Items.Contains(Kat) Then Antworten.Enqueue(Kat) : Rufe(f, "btKatNeu_Click")
+        f.CBKategorien.Text = Kat
+        Antworten.Enqueue(Para) : Rufe(f, "Button7_Click")
+    End Sub
+
+    ' The parameter's node chosen in the tree, as a click on it does (its settings are loaded).
+    Private Shared Sub Waehlen(f As ObreRix.frmErstellen, Para As String)
+        f.TreeView1.SelectedNode = f.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = Para)
+        f.GetType().GetMethod("TreeView1_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.TreeView1, New KeyEventArgs(Keys.Down)})
+    End Sub
+
     Private Function Erstellen() As ObreRix.frmErstellen
-        Dim pp = GetType(ObreRix.frmMain).Assembly.GetType("ObreRix.My.MyProject")
-        Dim forms = pp.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Public).GetValue(Nothing)
-        Dim m = CType(forms.GetType().GetProperty("frmMain").GetValue(forms), ObreRix.frmMain)
-        m.ArrNameAnlage(0) = "Testanlage"
-        m.ArrDBPfad(0) = Db
-        Dim cb = m.cbMainAnlage
-        cb.DropDownStyle = ComboBoxStyle.DropDown
-        cb.Text = "Testanlage"
         Dim f As New ObreRix.frmErstellen
         f.Show()
         Application.DoEvents()
@@ -69,5 +93,97 @@ Public Class ErstellenTests
         Assert.Same(t.TabPages("TabPage3"), Feld(Of Button)(f, "btDBreparieren").Parent)
         Assert.Equal("TabControl4", Feld(Of TabPage)(f, "TabMenu").Parent.Name)
         f.Close()
+    End Sub
+
+    ' A category and a parameter in it: the tblKAT/tblBt rows, the category's data table with the
+    ' parameter's column (ADOX); then the parameter's limit and formula saved into its row.
+    <Fact>
+    Public Sub ParameterCreatedWithSettingsAndFormula()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Belebung", "Sauerstoff")
+        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
+        Assert.Equal("Belebung", rs.Fields("Kategorien").Value)
+        Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
+        Dim Daten = Db_("SELECT Datum, DatumWert, [" & DBNr & "] FROM [" & KatID & "]") ' the category's table and the parameter's column
+        Assert.Equal(3, Daten.Fields.Count)
+        Assert.Contains("Sauerstoff", f.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Belebung").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+
+        Waehlen(f, "Sauerstoff")
+        f.TextBox4.Text = "2.5"
+        f.ComboBox5.SelectedIndex = 1 ' Faktor anwenden
+        f.TextBox14.Text = "1.2"
+        Rufe(f, "Button10_Click")
+        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
+        Assert.Equal("2,5", rs.Fields("eGrenzwertMax").Value)
+        Assert.Equal("Faktor anwenden", rs.Fields("eFormel").Value)
+        Assert.Equal("1,2", rs.Fields("eFormelFaktor").Value)
+        Assert.Equal("1", rs.Fields("CK9").Value) ' a limit set shows the limits
+        f.Close()
+    End Sub
+
+    ' One parameter's settings copied (Button24) onto another (Button25, then saved); then the first deleted
+    ' (Button3): its row and its column in the category table are gone.
+    <Fact>
+    Public Sub ParameterSettingsCopiedPastedAndParameterDeleted()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Zulauf", "Menge")
+        ParameterAnlegen(f, "Zulauf", "Temperatur")
+        Waehlen(f, "Menge")
+        f.TextBox3.Text = "7"
+        f.ComboBox10.Text = "m3"
+        Rufe(f, "Button10_Click")
+        Rufe(f, "Button24_Click")
+        Waehlen(f, "Temperatur")
+        Rufe(f, "Button25_Click")
+        Assert.Equal("7", f.TextBox3.Text)
+        Rufe(f, "Button10_Click")
+        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'")
+        Assert.Equal("7", rs.Fields("eGrenzwertMin").Value)
+        Assert.Equal("m3", rs.Fields("eEinheit").Value)
+
+        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Menge'")
+        Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
+        f.CBKategorien.Text = "Zulauf"
+        f.CBParameter.Text = "Menge"
+        Rufe(f, "Button3_Click")
+        Assert.True(Db_("SELECT * FROM tblBt WHERE Parameter = 'Menge'").EOF)
+        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT [" & DBNr & "] FROM [" & KatID & "]"))
+        Assert.False(Db_("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'").EOF)
+        f.Close()
+    End Sub
+
+    ' DBreparieren (btDBreparieren, answered Yes) puts back a dropped column (tblWartung.DBNr), makes
+    ' the missing tblTB, and gives a category table's rows the date text of their day number.
+    <Fact>
+    Public Sub DBreparierenAddsDroppedColumnAndMissingTable()
+        Db_("ALTER TABLE tblWartung DROP COLUMN DBNr")
+        Db_("INSERT INTO tblKat (KategorieName, KatSort) VALUES ('Ablauf', '1')")
+        Dim KatID As String = Db_("SELECT KatID FROM tblKat WHERE KategorieName = 'Ablauf'").Fields("KatID").Value
+        Db_("CREATE TABLE [" & KatID & "] (Datum TEXT, DatumWert TEXT)")
+        Db_("INSERT INTO [" & KatID & "] (Datum, DatumWert) VALUES ('', '45292')")
+        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT DBNr FROM tblWartung"))
+        Dim f = Erstellen()
+        Rufe(f, "btDBreparieren_Click")
+        Assert.True(Db_("SELECT DBNr FROM tblWartung").EOF)
+        Assert.True(Db_("SELECT * FROM tblTB").EOF)
+        Assert.Equal("01.01.2024", Db_("SELECT Datum FROM [" & KatID & "]").Fields("Datum").Value)
+        f.Close()
+    End Sub
+
+    ' The compaction (Button11, answered OK) is noted for the next start, whose DBPress writes a
+    ' compacted copy (JRO) over the plant database: the space of deleted rows is gone, the rows stay.
+    <Fact>
+    Public Sub CompactionAtNextStartWritesACompactedCopy()
+        Db_("INSERT INTO tblKA (Grunddaten, GdWerte) VALUES ('Notiz', '" & New String("x"c, 200000) & "')")
+        Db_("DELETE FROM tblKA WHERE Grunddaten = 'Notiz'")
+        Dim Vorher As Long = New FileInfo(Db).Length
+        Dim f = Erstellen()
+        Rufe(f, "Button11_Click")
+        Assert.Equal(DbReg, GetSetting("DALTETECBtNet", "frmMain", "AktuDBPress", ""))
+        Global.ObreRix.My.MyProject.Forms.frmMain.DBPress()
+        Assert.True(New FileInfo(Db).Length < Vorher / 2)
+        Assert.Equal("", GetSetting("DALTETECBtNet", "frmMain", "AktuDBPress", ""))
+        Assert.False(Db_("SELECT * FROM tblKat WHERE KategorieName = 'Intern_Data'").EOF)
+        Assert.Empty(Directory.GetFiles(Ordner, "*new6234*").Concat(Directory.GetFiles(Ordner, "Backup*")))
     End Sub
 End Class
