@@ -47,19 +47,23 @@ Partial Public Class frmAuswertung
         Dim Letzter As Double? = Nothing
         Try
             If TB Then
-                rs = dbOpenRs(CnTB, "SELECT * FROM " & DBNr & " WHERE DatumWert = '" & CLng(Von.ToOADate) & "' ORDER BY DatumZeit")
+                rs = dbOpenRs(CnTB, "SELECT * FROM " & DBNr & " ORDER BY DatumZeit")
             Else
-                rs = dbOpenRs(Cn, "SELECT DatumWert, [" & DBNr & "] FROM " & lvi.SubItems(2).Text & " WHERE DatumWert >= '" & CLng(Von.ToOADate) &
-                              "' AND DatumWert < '" & CLng(Bis.ToOADate) & "' ORDER BY DatumWert")
+                rs = dbOpenRs(Cn, "SELECT DatumWert, [" & DBNr & "] FROM " & lvi.SubItems(2).Text & " ORDER BY DatumWert")
             End If
         Catch ex As Exception
             Return Liste ' no data table for this parameter (yet)
         End Try
         Do While Not rs.EOF
+            ' the days from Von to before Bis (DatumWert: the day as OA date)
+            x = Zahl(rs.Fields("DatumWert").Value & "")
+            If Not x.HasValue OrElse x.Value < CLng(Von.ToOADate) OrElse x.Value >= CLng(Bis.ToOADate) Then rs.MoveNext() : Continue Do
             If TB Then
-                x = Zahl(rs.Fields("DatumZeit").Value & "") : y = Zahl(rs.Fields("Wert").Value & "")
+                ' DatumZeit: the time of the reading as date text
+                Dim Zeit As String = rs.Fields("DatumZeit").Value & ""
+                x = If(IsDate(Zeit), CDate(Zeit).ToOADate, Zahl(Zeit)) : y = Zahl(rs.Fields("Wert").Value & "")
             Else
-                x = Zahl(rs.Fields("DatumWert").Value & "") : y = Zahl(rs.Fields(DBNr).Value & "")
+                y = Zahl(rs.Fields(DBNr).Value & "")
             End If
             ' "0 = letzter Wert": an empty or zero value takes the last value there was
             If CBNullWert.Checked AndAlso (Not y.HasValue OrElse y.Value = 0) Then y = Letzter
@@ -75,8 +79,9 @@ Partial Public Class frmAuswertung
 
     ' A limit of the parameter from tblBt (eGrenzwertMax, eGrenzwertMin, eGrenzwertMaxTW).
     Private Function Grenzwert(ByVal DBNr As String, ByVal Feld As String) As Double?
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBt WHERE DBNr = '" & Replace(DBNr, "'", "''") & "'")
+        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBt")
         Dim g As Double? = Nothing
+        If Not rs.EOF Then rs.Find("DBNr = '" & DBNr & "'")
         If Not rs.EOF Then g = Zahl(rs.Fields(Feld).Value & "")
         rs.Close()
         Return g
@@ -117,13 +122,17 @@ Partial Public Class frmAuswertung
         a.AxisX.MajorGrid.LineColor = Color.Gainsboro
         a.AxisY.MajorGrid.LineColor = Color.Gainsboro
         a.AxisX.LabelStyle.Format = If(TB, "HH:mm", If(RBJahr.Checked, "MMM", "dd."))
-        a.AxisX.Minimum = Von.ToOADate
-        a.AxisX.Maximum = Bis.ToOADate
+        ' a day's value in the middle of its day (the columns of the first and last day whole)
+        a.AxisX.Minimum = Von.ToOADate - If(TB, 0, 0.5)
+        a.AxisX.Maximum = Bis.ToOADate - If(TB, 0, 0.5)
         If TB AndAlso Not cbGanzenTagTB.Checked Then a.AxisX.Minimum = Double.NaN : a.AxisX.Maximum = Double.NaN
         ' Zoom (year view): a slider above 1 shows 30 days from that day of the year on
         If RBJahr.Checked AndAlso Not TB AndAlso TrackBarZoom.Value > 1 Then
             a.AxisX.Minimum = Von.AddDays(TrackBarZoom.Value - 1).ToOADate
             a.AxisX.Maximum = a.AxisX.Minimum + 30
+            a.AxisX.LabelStyle.Format = "dd.MM."
+        ElseIf RBJahr.Checked AndAlso Not TB Then
+            a.AxisX.IntervalType = DateTimeIntervalType.Months : a.AxisX.Interval = 1
         End If
         a.CursorX.IsUserSelectionEnabled = True
 
@@ -141,6 +150,7 @@ Partial Public Class frmAuswertung
             s.Legend = "Legend1"
             s.LegendText = lvi.Text & If(lvi.SubItems(3).Text <> "", " [" & lvi.SubItems(3).Text & "]", "")
             s.ChartType = Typen(Math.Max(0, Math.Min(7, ComboDiaTyp.SelectedIndex)))
+            s.XValueType = If(TB, ChartValueType.DateTime, ChartValueType.Date)
             s.BorderWidth = 2
             s.IsValueShownAsLabel = CBWerteAnzeigen.Checked
             s.ToolTip = lvi.Text & ": #VALY"
@@ -206,7 +216,7 @@ Partial Public Class frmAuswertung
         GridGrafik.AddRows(Params.Count + 1)
         GridGrafik.Rows(0).Fixed = True
         For k = 0 To 9
-            GridGrafik.Cols(k).Width = If(k = 0, 200, 100)
+            GridGrafik.Cols(k).Width = If(k = 0, 150, 65) ' frmPE prints 3.5 times as wide: the ten columns fit an A4 page across
             GridGrafik.Cells(k, 0).Value = Kopf(k)
         Next
         For l = 1 To Params.Count

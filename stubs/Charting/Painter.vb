@@ -9,6 +9,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Private Class Scale
             Public Min, Max, Interval As Double, IsLog As Boolean, LogBase As Double = 10
+            Public Months As Integer ' a date axis with IntervalType Months: ticks on the first of every n-th month
             Public Function T(v As Double) As Double
                 If Not IsLog Then Return v
                 Return If(v > 0, Math.Log(v) / Math.Log(LogBase), Min)
@@ -51,6 +52,14 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Private Shared Function Ticks(s As Scale, interval As Double) As List(Of Double)
             Dim l As New List(Of Double)
+            If s.Months > 0 Then
+                Dim m = DateTime.FromOADate(s.Min).Date
+                m = New DateTime(m.Year, m.Month, 1).AddMonths(If(m.Day = 1, 0, 1))
+                Do While m.ToOADate() <= s.Max
+                    l.Add(m.ToOADate()) : m = m.AddMonths(s.Months)
+                Loop
+                Return l
+            End If
             If interval <= 0 Then Return l
             Dim first = Math.Ceiling(s.Min / interval - 0.000001) * interval
             If (s.Max - first) / interval > 2000 Then Return l
@@ -111,6 +120,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim pad = If(area.AxisX.IsMarginVisible AndAlso xs.Count > 0, If(hasCol, minStep * 0.5, If(isDate, 0, minStep)), 0)
             Dim xsc = MakeScale(area.AxisX, xMin, xMax, p.Width, pad, False)
             If isDate AndAlso area.AxisX.Interval <= 0 AndAlso xsc.Max - xsc.Min > 2 Then xsc.Interval = Math.Max(1, NiceStep(xsc.Max - xsc.Min, CInt(p.Width / 70)))
+            If isDate AndAlso area.AxisX.Interval <= 0 AndAlso xsc.Max - xsc.Min <= 2 Then xsc.Interval = {1, 2, 3, 4, 6, 12, 24}.Select(Function(h) h / 24.0).Where(Function(st) (xsc.Max - xsc.Min) / st <= p.Width / 70).DefaultIfEmpty(1).First()
+            If isDate AndAlso area.AxisX.IntervalType = DateTimeIntervalType.Months Then xsc.Months = Math.Max(1, CInt(area.AxisX.Interval))
             ys = MakeScale(area.AxisY, yMin, yMax, p.Height, 0, True)
 
             Dim px As Func(Of Double, Single) = Function(x) CSng(p.Left + (xsc.T(x) - xsc.Min) / (xsc.Max - xsc.Min) * p.Width)
@@ -181,7 +192,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                         End If
                         If sl.Text <> "" Then
                             Using b As New SolidBrush(sl.ForeColor)
-                                g.DrawString(sl.Text, sl.Font, b, band.Left + 2, band.Bottom - g.MeasureString(sl.Text, sl.Font).Height - 1)
+                                Dim th = g.MeasureString(sl.Text, sl.Font).Height ' above the line, or below it at the top of the plot
+                                g.DrawString(sl.Text, sl.Font, b, band.Left + 2, If(band.Bottom - th - 1 < p.Top, band.Bottom + 1, band.Bottom - th - 1))
                             End Using
                         End If
                     Next

@@ -7,11 +7,12 @@ Imports Xunit
 ' month chart (Grafik) whose series hold the entered values, and GridGrafik holds their figures.
 Public Class AuswertungTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-auswertung-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly Db As String
+    Private Shared Db As String ' the demo plant and its month of data: once per test process (one registry)
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        If Db IsNot Nothing Then Return
         Db = DemoStart.Demo(Dir)
         Dim cn As New ADODB.Connection
         cn.Provider = "Microsoft.Jet.OLEDB.4.0"
@@ -55,10 +56,45 @@ Public Class AuswertungTests
         Dim g = Feld(Of dalneVia.Grid)(f, "GridGrafik")
         Assert.Equal("Zulaufmenge", g.Cells(0, 1).Value)
         Assert.Equal("131", g.Cells(4, 1).Value & "") ' max
-        Using bmp As New Drawing.Bitmap(ch.Width, ch.Height)
-            ch.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, ch.Width, ch.Height))
+        ' the picture the evaluation printout takes (frmPE: Screenshot(Chart1)) shows the series in colour
+        Using bmp = ObreRix.Screenshot(ch)
             bmp.Save(IO.Path.Combine(Dir, "Monat.png"))
+            Dim Bunt = 0
+            For x = 0 To bmp.Width - 1 Step 2
+                For y = 0 To bmp.Height - 1 Step 2
+                    Dim c = bmp.GetPixel(x, y)
+                    ' coloured, but not the red of the limit line
+                    If Math.Max(c.R, Math.Max(c.G, c.B)) - Math.Min(c.R, Math.Min(c.G, c.B)) > 60 AndAlso (c.G > 80 OrElse c.B > 80) Then Bunt += 1
+                Next
+            Next
+            Assert.True(Bunt > 200, "no series drawn: " & Bunt)
         End Using
+        f.Close()
+    End Sub
+
+    ' The day view (GrafikTB) takes the readings of that day from the daily-report database, where
+    ' DatumWert is the day and DatumZeit the time of the reading as date text (as frmBericht writes it).
+    <Fact>
+    Public Sub DayViewShowsTheReadingsOfTheDayFromTheDailyDatabase()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = DemoStart.Haupt().AuswDBPfadTB
+        cn.Open()
+        cn.Execute("CREATE TABLE IF NOT EXISTS AW1 (ID INTEGER PRIMARY KEY AUTOINCREMENT, dblDatumUhrzeit TEXT, DatumWert TEXT, DatumZeit TEXT, DBNr TEXT, Wert TEXT)")
+        For Each z In {"14.03.2024 08:00:00;12,5", "14.03.2024 16:00:00;7,5", "15.03.2024 08:00:00;99"}
+            cn.Execute("INSERT INTO AW1 (DatumWert, DatumZeit, DBNr, Wert) VALUES ('" & CLng(CDate(Split(z, ";")(0)).Date.ToOADate) & "', '" & Split(z, ";")(0) & "', 'AW1', '" & Split(z, ";")(1) & "')")
+        Next
+        cn.Close()
+        Dim f As New ObreRix.frmAuswertung
+        f.Show()
+        Application.DoEvents()
+        Feld(Of RadioButton)(f, "RBTag").Checked = True
+        Feld(Of DateTimePicker)(f, "DTPTag").Value = New Date(2024, 3, 14)
+        Feld(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "AW1").Checked = True
+
+        Dim s = Feld(Of Chart)(f, "Chart1").Series("Zulaufmenge")
+        Assert.Equal({12.5, 7.5}, s.Points.Select(Function(p) p.YValues(0)))
+        Assert.Equal(New Date(2024, 3, 14, 16, 0, 0).ToOADate, s.Points(1).XValue, 6)
         f.Close()
     End Sub
 End Class
