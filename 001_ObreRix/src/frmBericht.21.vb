@@ -8,7 +8,7 @@ Partial Public Class frmBericht
     ''' 1 to AnzahlFehler. A key with neither adds 2: one for the assignment and one for the column.
     ''' The log opens at the end only if AnzahlFehler is above zero.
     ''' </summary>
-    Private Sub btDaBayKorrektur_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btDaBayKorrektur_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDaBayKorrektur.Click
         Dim ParameterGefunden As Integer = 0
         Dim AnzahlFehler As Integer = 0
         Dim DatenAnzahlGefunden As Integer = 0

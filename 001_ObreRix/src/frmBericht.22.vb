@@ -11,7 +11,7 @@ Partial Public Class frmBericht
     ''' The three buttons open the same dialog and differ only in the report key stored in
     ''' frmMain.DSF.
     ''' </summary>
-    Private Sub btDaBayStart_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btDaBayStart_Click(sender As System.Object, e As System.EventArgs) Handles btDaBayStart.Click
 
         ' Show(Me) is modeless and runs the dialog's first Load before returning, so DSF still
         ' holds the previous key there.
@@ -20,14 +20,14 @@ Partial Public Class frmBericht
 
     End Sub
 
-    Private Sub btExterneBerichte_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btExterneBerichte_Click(sender As System.Object, e As System.EventArgs) Handles btExterneBerichte.Click
 
         Call frmDaBay.Show(Me)
         frmMain.DSF = "SachsenAnhaltJB"
 
     End Sub
 
-    Private Sub btnSÜVO_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSÜVO_Click_1(sender As System.Object, e As System.EventArgs) Handles btnSÜVO.Click
 
         Call frmDaBay.Show(Me)
         frmMain.DSF = "SachsenAnhaltSUEVO"

@@ -231,6 +231,7 @@ Partial Public Class frmBericht
         If ListBoxJahr.SelectedIndex < 0 Then Exit Sub
         frmBerichtReset()
         AktuJahr = CInt(udJahr.Value)
+        DTPickerJahr_ValueChanged(Nothing, Nothing) ' the year loaded is the one Load restores (JBAktuJahrLaden)
         If RB12JB.Checked Or RB12KAJB.Checked Then
             frmMain.DSF = If(RB12KAJB.Checked, "JB12KA", "JB12")
             JB_LadenSteuerung12KA()
@@ -261,21 +262,18 @@ Partial Public Class frmBericht
             If CnTB Is Nothing Or ListBoxTag.SelectedIndex < 0 Then Exit Try
             Dim Von As Integer = CInt(DateAdd(DateInterval.Month, -1, MonthCalendar1.SelectionStart).ToOADate)
             Dim Bis As Integer = Von + 100
-            Dim rs = dbOpenRs(Cn, "SELECT DISTINCT FDDBNr FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(ListBoxTag.SelectedItem & "", "'", "''") & "'", 2, 3, 3)
-            Do While Not rs.EOF
+            For Each DBNr In TBVorlageDBNr()
                 Try
-                    Dim rd = dbOpenRs(CnTB, "SELECT DISTINCT DatumWert FROM " & rs.Fields("FDDBNr").Value & " WHERE Wert <> ''", 2, 3, 3)
+                    Dim rd = dbOpenRsTBL(CnTB, DBNr, 2, 3, 3)
                     Do While Not rd.EOF
                         Dim d As Integer = Val(rd.Fields("DatumWert").Value & "")
-                        If d >= Von And d <= Bis AndAlso Not Fett.Contains(Date.FromOADate(d)) Then Fett.Add(Date.FromOADate(d))
+                        If rd.Fields("Wert").Value & "" <> "" And d >= Von And d <= Bis AndAlso Not Fett.Contains(Date.FromOADate(d)) Then Fett.Add(Date.FromOADate(d))
                         rd.MoveNext()
                     Loop
                     rd.Close()
                 Catch ex As Exception ' a parameter without its day table yet
                 End Try
-                rs.MoveNext()
-            Loop
-            rs.Close()
+            Next
         Catch ex As Exception
         End Try
         TB_FehlerDBNrFehltInTblFD = False
@@ -433,7 +431,8 @@ Partial Public Class frmBericht
         Dim DatumZeit As String = CStr(Zeitpunkt)
         If Zeitpunkt.TimeOfDay.Ticks = 0 Then DatumZeit = CStr(Zeitpunkt) & " 00:00:00" ' as TBLaden looks it up
         Dim DatumWert As String = CInt(Zeitpunkt.Date.ToOADate).ToString
-        Dim rs = dbOpenRs(CnTB, "SELECT * FROM " & DBNr & " WHERE DatumWert = '" & DatumWert & "' and DatumZeit = '" & DatumZeit & "'", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(CnTB, DBNr, 2, 3, 3)
+        If Not rs.EOF Then rs.Find("DatumZeit = '" & DatumZeit & "' ")
         Dim Alt As String = ""
         If rs.EOF Then
             rs.AddNew()
@@ -458,13 +457,19 @@ Partial Public Class frmBericht
     ' The DBNr of GridTB column x: the x-th row of the day template (TBLaden fills the columns in FDIndex order).
     Private Function TBDBNr(ByVal x As Integer) As String
         If x < 1 Then Return ""
-        Dim rs = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(ListBoxTag.SelectedItem & "", "'", "''") & "' order by FDIndex ", 2, 3, 3)
-        TBDBNr = ""
-        For n As Integer = 2 To x
-            If Not rs.EOF Then rs.MoveNext()
-        Next
-        If Not rs.EOF Then TBDBNr = rs.Fields("FDDBNr").Value & ""
+        Dim Vorlage = TBVorlageDBNr()
+        Return If(x <= Vorlage.Count, Vorlage(x - 1), "")
+    End Function
+
+    ' The DBNr of the chosen day template's rows in FDIndex order.
+    Private Function TBVorlageDBNr() As List(Of String)
+        Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3), Vorlage As New List(Of String())
+        Do While Not rs.EOF
+            If rs.Fields("FDBericht").Value & "" = "T" And rs.Fields("FDVorlagenName").Value & "" = ListBoxTag.SelectedItem & "" Then Vorlage.Add({rs.Fields("FDIndex").Value & "", rs.Fields("FDDBNr").Value & ""})
+            rs.MoveNext()
+        Loop
         rs.Close()
+        Return Vorlage.OrderBy(Function(v) v(0), StringComparer.Ordinal).Select(Function(v) v(1)).ToList
     End Function
 
     Private Sub Aenderung_Protokollieren(ByVal Datum As Date, ByVal DBNr As String, ByVal Parameter As String, ByVal Alt As String, ByVal Neu As String, ByVal Bericht As String)

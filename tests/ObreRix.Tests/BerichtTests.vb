@@ -1,0 +1,199 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+
+' frmBericht through its own handlers: day readings -> day value -> month report (Button2); a month entry
+' whose formula parameter computes itself; the 12-month year report's sums; the CSV export of the context menu.
+Public Class BerichtTests
+    Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-bericht-" & Guid.NewGuid().ToString("N"))
+    Private Shared Db As String
+
+    Public Sub New()
+        IO.Directory.CreateDirectory(Dir)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        DemoStart.Demo(Dir)
+        If Vorbereitet Then Exit Sub
+        Vorbereitet = True ' the database lives on through the class's tests
+        ' a plant database of its own, made as the demo ones are: the demo start leaves its database in the test
+        ' runner's folder, where other test processes make it new; frmMain started again checks this one
+        Db = IO.Path.Combine(Dir, "Demo_DB_KA.mdb")
+        Datenbanken.DatenbankErstellen(Db, "Schema.sql", "Demo-Kläranlage")
+        SaveSetting("DALTETECBtNet", "Liz0", "DBPfad", Db)
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        DemoStart.Neu().Show()
+        Application.DoEvents()
+        t.Stop()
+        ' "Zulauf" and "Ablauf" (one decimal; data table tblDaten, fields HZ1/HZ2) and "Summe ZA" = a + b (an own formula);
+        ' a day template "TB1", a month template "MB1" and a year template "JB1" (Summe and Min columns)
+        Sql(Db, "INSERT INTO tblKA (Grunddaten, GdWerte) VALUES ('EingZumAnfang', 'False')", ' as the settings page writes it
+            "ALTER TABLE tblDaten ADD COLUMN HZ1 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ2 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ3 TEXT",
+            "INSERT INTO tblBt (DBNr, KatID, Parameter, TBFilter, eTyp, eEinheit, CK28, CK36) VALUES ('HZ1','tblDaten','Zulauf','Summe','0','m3','1','1')",
+            "INSERT INTO tblBt (DBNr, KatID, Parameter, eTyp, eEinheit, eKommaStellen) VALUES ('HZ2','tblDaten','Ablauf','0','m3','1')",
+            "INSERT INTO tblBt (DBNr, KatID, Parameter, eTyp, eEinheit, eKommaStellen, eFormel, eEigeneFormel, eEigeneFormelVar) VALUES ('HZ3','tblDaten','Summe ZA','0','m3','1','Eigene Formel','a+b','a = Zulauf;b = Ablauf')",
+            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('T','TB1','1','HZ1','Zulauf','Zulauf')",
+            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('M','MB1','1','HZ1','Daten','Zulauf'), ('M','MB1','2','HZ2','Daten','Ablauf'), ('M','MB1','3','HZ3','Daten','Summe ZA')",
+            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('J','JB1','1','HZ1','Daten','Zulauf')")
+        ' the plant's day database (frmMain's database check makes it on the next start; here a copy of the empty one);
+        ' the day table HZ1 is made by the day report itself
+        Dim TB = IO.Path.Combine(Dir, "TB_Demo_DB_KA.mdb")
+        Datenbanken.DatenbankErstellen(TB, "SchemaTB.sql")
+        SaveSetting("DALTETECBtNet", "Liz0", "DBPfadTB", TB)
+    End Sub
+    Private Shared Vorbereitet As Boolean
+
+    Private Shared Function Verbindung(Pfad As String) As ADODB.Connection
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Pfad
+        cn.Open()
+        Return cn
+    End Function
+
+    Private Shared Sub Sql(Pfad As String, ParamArray s() As String)
+        Dim cn = Verbindung(Pfad)
+        For Each x In s
+            cn.Execute(x)
+        Next
+        cn.Close()
+    End Sub
+
+    Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
+        ' by the form's field: the grid renames a control it edits with (ControlEditInfo), so Controls.Find misses it
+        Return CType(f.GetType().GetProperty(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    Private Shared Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
+        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, a)
+    End Sub
+
+    Private Shared Sub Ablesung(f As ObreRix.frmBericht, g As dalneVia.Grid, Zeile As Integer, Zeit As Date, Wert As String)
+        g.FocusCell = New Drawing.Point(0, Zeile)
+        Rufe(f, "GridTB_CellDoubleClick", g, Nothing)
+        Feld(Of DateTimePicker)(f, "DTP_TB").Value = Zeit
+        Rufe(f, "DTP_TB_KeyPress", Nothing, New KeyPressEventArgs(ChrW(13)))
+        Feld(Of TextBox)(f, "TextEditBoxTB").Text = Wert
+        Rufe(f, "TextEditBoxTB_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub DayReadingsGiveTheDayValueWhichGoesIntoTheMonthReport()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Bericht("Tag", "TB1")
+        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(New Date(2024, 3, 14))
+        Feld(Of RadioButton)(f, "RB1TB").Checked = True
+        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridTB")
+        Ablesung(f, g, 4, New Date(2024, 3, 14, 8, 0, 0), "12,5")
+        Ablesung(f, g, 5, New Date(2024, 3, 14, 16, 0, 0), "7,5")
+
+        Dim Zeile = Enumerable.Range(4, g.Rows.Count - 4).First(Function(r) g.Cells(0, r).Value & "" = "Tageswert")
+        Assert.Equal("08:00:00", g.Cells(0, 4).Value)
+        Assert.Equal(20.0, CDbl(g.Cells(1, Zeile).Value))
+
+        Feld(Of CheckBox)(f, "CheckBox4").Checked = True ' all without asking
+        Rufe(f, "ButtonTBinMB_Click", Nothing, EventArgs.Empty)
+        f.Close()
+
+        Dim cn = Verbindung(Db)
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblDaten WHERE DatumWert = '45365'")
+        Assert.False(rs.EOF)
+        Assert.Equal(20.0, CDbl(rs.Fields("HZ1").Value))
+        rs = dbOpenRs(cn, "SELECT * FROM tblÄnderungen WHERE cDBNr = 'HZ1' and cDatum = '14.03.2024'")
+        Assert.Equal(3, rs.RecordCount) ' two readings and the transfer
+        cn.Close()
+        t.Stop()
+    End Sub
+
+    ' frmBericht on show at the report type (its BtnTag/BtnMonat/BtnJahr) with a template chosen.
+    Private Shared Function Bericht(Art As String, Vorlage As String) As ObreRix.frmBericht
+        Dim f As New ObreRix.frmBericht
+        f.Show()
+        Application.DoEvents()
+        Rufe(f, "Btn" & Art & "_Click", Nothing, Nothing)
+        Feld(Of ListBox)(f, "ListBox" & Art).SelectedItem = Vorlage
+        Return f
+    End Function
+
+    ' The month report "MB1" for March 2024, standard layout, with message boxes closed.
+    Private Shared Function Monatsbericht() As ObreRix.frmBericht
+        Dim f = Bericht("Monat", "MB1")
+        Feld(Of NumericUpDown)(f, "udMonat").Value = 2024
+        Rufe(f, "btnMonatX_Click", CType(f.GetType().GetProperty("btnMonat3", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Object), EventArgs.Empty)
+        Return f
+    End Function
+
+    ' Typing a value into a month cell (double-click, Enter); the formula column prefills itself on the double-click.
+    Private Shared Sub Eingabe(f As ObreRix.frmBericht, g As dalneVia.Grid, Spalte As Integer, Tag As Integer, Wert As String)
+        g.FocusCell = New Drawing.Point(Spalte, Tag + 3)
+        Rufe(f, "Grid1_CellDoubleClick", g, New dalneVia.CellClickEventArgs(MouseButtons.Left, Spalte, Tag + 3))
+        If Wert IsNot Nothing Then Feld(Of TextBox)(f, "TextEditBox").Text = Wert
+        Rufe(f, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    <Fact>
+    Public Sub MonthEntryComputesTheFormulaParameter()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Monatsbericht()
+        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
+        Assert.Equal("Summe ZA", g.Cells(3, 2).Value)
+        Eingabe(f, g, 1, 20, "12")
+        Eingabe(f, g, 2, 20, "7,5")
+        Eingabe(f, g, 3, 20, Nothing) ' a + b
+        f.Close()
+        t.Stop()
+        Dim cn = Verbindung(Db)
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblDaten WHERE DatumWert = '45371'")
+        Assert.Equal(19.5, CDbl(rs.Fields("HZ3").Value))
+        cn.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TwelveMonthYearReportSumsTheMonths()
+        Sql(Db, "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('44927','10'), ('44928','5'), ('44958','7'), ('45291','1')") ' 1+2 Jan, 1 Feb, 31 Dec 2023
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Bericht("Jahr", "JB1")
+        Feld(Of NumericUpDown)(f, "udJahr").Value = 2023
+        Feld(Of RadioButton)(f, "RB12JB").Checked = True
+        Rufe(f, "RBJB_Click", Nothing, EventArgs.Empty)
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridJB")
+        t.Stop()
+        Assert.Equal({"Zulauf", "Summe", "m3"}, {g.Cells(1, 1).Value, g.Cells(1, 2).Value, g.Cells(1, 3).Value})
+        Assert.Equal({"15", "7", "1", "23"}, {g.Cells(1, 4).Value, g.Cells(1, 5).Value, g.Cells(1, 15).Value, g.Cells(1, 16).Value}) ' Jan, Feb, Dec, year
+        Assert.Equal({"Min", "5", "1"}, {g.Cells(2, 2).Value, g.Cells(2, 4).Value, g.Cells(2, 16).Value})
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CsvExportWritesTheShownReport()
+        Dim Datei = IO.Path.Combine(Dir, "Maerz.csv")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Monatsbericht()
+        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
+        Eingabe(f, g, 2, 9, "3,5")
+        ' Mono's save dialog: the file name typed, then Save
+        Dim d As New Timer With {.Interval = 300}
+        AddHandler d.Tick, Sub()
+                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If o.GetType().Name = "DialogForm" Then
+                                       d.Stop()
+                                       AlleCombos(o).First(Function(c) c.Text = "").Text = Datei ' the empty one: the file name
+                                       CType(o.AcceptButton, Button).PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        d.Start()
+        Dim m = CType(f.GetType().GetProperty("ContextMenuStrip1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), ContextMenuStrip)
+        m.Items("ExportCSV").Select()
+        Rufe(f, "ContextMenuStrip1_Click", m, EventArgs.Empty)
+        f.Close()
+        t.Stop()
+        Dim Zeilen = IO.File.ReadAllLines(Datei)
+        Assert.StartsWith("09.03.2024", Zeilen(9 + 3))
+        Assert.Equal("3,5", Zeilen(9 + 3).Split(";"c)(2))
+        Assert.Contains("Ablauf", Zeilen(2))
+    End Sub
+
+    Private Shared Function AlleCombos(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) If(TypeOf k Is ComboBox, {k}, {}).Concat(AlleCombos(k)))
+    End Function
+End Class
