@@ -50,6 +50,7 @@ Partial Public Class frmMain
         Dim SummeTB As Double = 0
 
         Dim WertTB As String = ""
+        TBParameterSetzen()
 
         ' solange Marked leeren  = Zuweisung aus BT
         Parameter1 = MarkParameter

@@ -55,7 +55,7 @@ Namespace Excel
 
         Private Shared Sub ShowWorkbook(wb As Workbook)
             If wb.FullName Is Nothing Then
-                Dim dir = AppDomain.CurrentDomain.BaseDirectory
+                Dim dir = IO.Path.GetDirectoryName(GetType(Application).Assembly.Location)
                 Dim stamp = "Mappe_" & DateTime.Now.ToString("yyyyMMdd_HHmmss")
                 Dim path = IO.Path.Combine(dir, stamp & ".xls"), n = 1
                 While File.Exists(path)
@@ -68,7 +68,7 @@ Namespace Excel
             Dim text = "Excel: " & wb.FullName
             Console.WriteLine(text)
             For Each f As Form In System.Windows.Forms.Application.OpenForms
-                Dim strip = f.Controls.OfType(Of StatusStrip)().FirstOrDefault()
+                Dim strip = FindStrip(f)
                 Dim lbl = strip?.Items.OfType(Of ToolStripStatusLabel)().LastOrDefault()
                 If lbl IsNot Nothing Then
                     lbl.Text = text
@@ -76,6 +76,14 @@ Namespace Excel
                 End If
             Next
         End Sub
+
+        Private Shared Function FindStrip(c As Control) As StatusStrip
+            For Each x As Control In c.Controls
+                Dim s = If(TryCast(x, StatusStrip), FindStrip(x))
+                If s IsNot Nothing Then Return s
+            Next
+            Return Nothing
+        End Function
 
     End Class
 

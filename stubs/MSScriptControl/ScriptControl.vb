@@ -135,7 +135,15 @@ Namespace MSScriptControl
                     sb.Append(" " & CStr(x) & " ")
                 End If
             Next
-            Dim res = New DataTable().Compute(sb.ToString(), "")
+            ' Compute's CONVERT reads the numbers in the thread's culture: they are written invariant.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+            Dim res As Object
+            Try
+                res = New DataTable().Compute(sb.ToString(), "")
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
             If TypeOf res Is Boolean Then Return res
             If res Is Nothing OrElse IsDBNull(res) Then Return Nothing
             Dim dr = Num(res)
