@@ -123,8 +123,8 @@ Partial Public Class frmPE
             If DefPrinter <> "" Then
                 For Each Drucker As String In PrinterSettings.InstalledPrinters
                     ComboDrucker.Items.Add(Drucker.ToString)
-                    ' The PDF button is enabled only when the installed printers include the one
-                    ' named MSPDFDruckerName. Once the flag is set, later matches change nothing.
+                    ' The PDF button is enabled when the installed printers include the one named
+                    ' MSPDFDruckerName or another PDF printer. Once the flag is set, later matches change nothing.
                     If (Drucker.ToString = MSPDFDruckerName OrElse Drucker.ToString.ToUpper.Contains("PDF")) And blMSPDFDruckerIstInst = False Then
                         btnPDFErstellen.Enabled = True
                         blMSPDFDruckerIstInst = True

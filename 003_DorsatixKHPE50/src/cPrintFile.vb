@@ -146,6 +146,10 @@ Friend Class cPrintFile
             ' Must be set before Print, which raises QueryPageSettings and PrintPage for every
             ' page before it returns.
             mvarAktSeite = 1
+            ' Mono makes the print surface from DefaultPageSettings and leaves QueryPageSettings' orientation
+            ' unused: the first page's orientation goes there.
+            mvarKhrRead.SetPageSize(mvarCollSeiten.GetValueName(1))
+            mvarPrintDocument.DefaultPageSettings.Landscape = (mvarKhrRead.PaperOrientation = KHPE.PrinterOrientation.Landscape)
             mvarPrintDocument.Print()
         End If
     End Sub

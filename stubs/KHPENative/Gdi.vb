@@ -466,19 +466,34 @@ Public NotInheritable Class Gdi
         If (flags And &H10) = 0 Then sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.NoWrap
         sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.None
         Dim sz = CType(Measure(hdc, Function(g) g.MeasureString(s, f, New SizeF(r - l, b - t), sf)), SizeF)
-        Dim px = l + If(sf.Alignment = StringAlignment.Center, (r - l - sz.Width) / 2, If(sf.Alignment = StringAlignment.Far, r - l - sz.Width, 0))
         Dim py = t + If(sf.LineAlignment = StringAlignment.Center, (b - t - sz.Height) / 2, If(sf.LineAlignment = StringAlignment.Far, b - t - sz.Height, 0))
+        ' Mono's printer Graphics lays a rectangle's text out on one line: the lines are broken here, on the
+        ' measuring Graphics, and the printer draws each line from a point.
+        Dim lines As New List(Of String), wid As New List(Of Single)
+        Dim lw = Function(x As String) CSng(Measure(hdc, Function(g) g.MeasureString(x, f, New PointF(0, 0), TypoFormat).Width))
+        For Each para In s.Replace(vbCr, "").Split(ControlChars.Lf)
+            Dim ln = ""
+            For Each w In para.Split(" "c)
+                If ln <> "" AndAlso (flags And &H10) <> 0 AndAlso lw(ln & " " & w) > r - l Then lines.Add(ln) : ln = w Else ln = If(ln = "", w, ln & " " & w)
+            Next
+            lines.Add(ln)
+        Next
+        For Each ln In lines : wid.Add(lw(ln)) : Next
+        Dim lh = sz.Height / Math.Max(1, lines.Count)
         Draw(hdc, Sub(g)
-                      Dim st = g.Save()
                       Using br As New SolidBrush(c)
                           If TextScale = 1 Then
                               g.DrawString(s, f, br, New RectangleF(l, t, r - l, b - t), sf)
-                          Else ' Mono's printer Graphics lays out a rectangle wrongly: placed here, drawn from a point
-                              g.TranslateTransform(px, py) : g.ScaleTransform(TextScale, TextScale)
-                              g.DrawString(s, f, br, New RectangleF(0, 0, sz.Width / TextScale + 1, sz.Height / TextScale + 1), TypoFormat)
+                          Else
+                              For i = 0 To lines.Count - 1
+                                  Dim st = g.Save()
+                                  g.TranslateTransform(l + If(sf.Alignment = StringAlignment.Center, (r - l - wid(i)) / 2, If(sf.Alignment = StringAlignment.Far, r - l - wid(i), 0)), py + i * lh)
+                                  g.ScaleTransform(TextScale, TextScale)
+                                  g.DrawString(lines(i), f, br, 0, 0, TypoFormat)
+                                  g.Restore(st)
+                              Next
                           End If
                       End Using
-                      g.Restore(st)
                   End Sub)
         Return 1
     End Function

@@ -15,6 +15,8 @@ Public Class ReportTests
     Private Function Record(khr As String) As KHPE
         Dim k As New KHPE
         Assert.True(k.C_HavePrinter, "a printer (CUPS queue) is needed")
+        k.C_SetPrinterName("PDF")
+        k.C_SetPrinterOrientation(KHPE.PrinterOrientation.Landscape) ' as frmPE sets it for the monthly report
         Assert.True(k.C_Open(False, khr, False))
         k.sSetFontEasy("Arial", 14, 1, 0, 0)
         k.pTextOut("Betriebstagebuch Kläranlage", k.gPrinter.PaperX_zmm / 2, 200, KHPE.gTO.cTO_CENTER)
@@ -35,6 +37,7 @@ Public Class ReportTests
         Next
         k.pTableDraw(t)
         k.pLineX(0, 3, Color.Black, 700, 200, 1800)
+        k.pDrawTextRect("Der Zulauf wurde den ganzen Monat beprobt, alle Werte lagen unter den Grenzwerten", New KHPE.RECT With {.Left = 200, .Top = 800, .Right = 900, .Bottom = 1200}, KHPE.gDT.cDT_Wordbreak)
         k.C_EndPage()
         k.C_EndPrint()
         Return k
@@ -78,6 +81,11 @@ Public Class ReportTests
             Threading.Thread.Sleep(500)
         Next
         Assert.True(found <> "", "printed PDF with the report's text in " & String.Join(", ", outs))
+        Dim info = Process.Start(New ProcessStartInfo("pdfinfo", """" & found & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+        Assert.Matches("Page size:\s+841[.0-9]* x 595", info) ' a landscape page
+        Dim zeilen = PdfToText(found).Split(ControlChars.Lf)
+        Assert.Contains(zeilen, Function(z) z.Contains("Grenzwerten"))
+        Assert.DoesNotContain(zeilen, Function(z) z.Contains("Der Zulauf") AndAlso z.Contains("Grenzwerten")) ' the wrapped text printed on several lines
         k.Dispose()
     End Sub
 

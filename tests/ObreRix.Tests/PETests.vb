@@ -61,5 +61,111 @@ Public Class PETests
         g.Dispose()
         Assert.Null(g.KHPE1) ' Me.Disposed released the print engine
     End Sub
-End Class
 
+    ' Plant data for the print tests (the data table tblDaten) and the plant's archive folder (frmMain's archive
+    ' button makes it), which the INI file of the dialog names.
+    Private Sub Daten(ParamArray Befehle() As String)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        For Each x In Befehle
+            cn.Execute(x)
+        Next
+        cn.Close()
+        INI.iniW("My.Settings", "ArchivPfad", Dir, IO.Path.Combine(Dir, "BTBConfig.ini"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, DemoStart.Haupt().ArchivAnlagenName))
+    End Sub
+
+    ' The text of the PDF that the dialog's PDF button (KHPE's own PDF writer) writes into the archive folder.
+    Private Function PdfText(Schluessel As String) As String
+        Dim f = Dialog(Schluessel)
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Klick(Feld(Of Button)(f, "btnPDFErstellen"))
+        f.Close()
+        t.Stop()
+        Dim pdf = IO.Directory.GetFiles(Dir, "*.pdf", IO.SearchOption.AllDirectories).Single()
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return p.StandardOutput.ReadToEnd()
+    End Function
+
+    ' The monthly report on screen (frmBericht, template MB1 with one parameter and two days of data)
+    ' goes through frmPE's PDF button.
+    <Fact>
+    Public Sub MonthlyReportPdfHoldsTheReportsText()
+        Daten("ALTER TABLE tblDaten ADD COLUMN HZ1 TEXT",
+              "INSERT INTO tblBt (DBNr, KatID, Parameter, eTyp, eEinheit) VALUES ('HZ1','tblDaten','Zulaufmenge','0','m3')",
+              "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('M','MB1','1','HZ1','Zulauf','Zulaufmenge')",
+              "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('45366', '1234,5')", "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('45367', '987,6')")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim b = Global.ObreRix.My.MyProject.Forms.frmBericht
+        b.Show()
+        b.BtnMonat_Click(Nothing, Nothing)
+        b.ListBoxMonat.SelectedItem = "MB1"
+        b.udMonat.Value = 2024
+        b.AktuMonat = 3
+        b.MB_LadenSteuerung()
+        t.Stop()
+
+        Dim text = PdfText("Monatsbericht_Standard")
+        Assert.Contains("Monatsbericht März 2024", text)
+        Assert.Contains("Zulaufmenge", text)
+        Assert.Matches("15\.03\.2024 Fr\s+1235", text)
+        t = DemoStart.MsgBoxenSchliessen()
+        b.Close()
+        t.Stop()
+    End Sub
+
+    ' Survey sheet 1: the influent COD of the year as the plain mean of the days (100 and 400 mg/l) or,
+    ' with frmBerichtW's load-weighted means, weighted by the day's flow (1000 and 3000 m3/d).
+    <Fact>
+    Public Sub SurveySheetMeansPlainOrLoadWeighted()
+        Daten("ALTER TABLE tblDaten ADD COLUMN HZ7 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ8 TEXT",
+              "INSERT INTO tblBt (DBNr, KatID, Parameter, Parameterzuweisung) VALUES ('HZ7','tblDaten','Zufluss','Tagesabwasserdurchfluss_m3/d')",
+              "INSERT INTO tblBt (DBNr, KatID, Parameter, Parameterzuweisung) VALUES ('HZ8','tblDaten','CSB Zulauf','Zulauf_CSB')",
+              "INSERT INTO tblDaten (DatumWert, HZ7, HZ8) VALUES ('45366', '1000', '100')", "INSERT INTO tblDaten (DatumWert, HZ7, HZ8) VALUES ('45367', '3000', '400')")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        w.Show()
+        w.udDTPWeitere.Value = 2024
+        t.Stop()
+
+        w.cbEH123Frachten.Checked = False
+        Dim text = PdfText("Weitere_EHB1")
+        Assert.Matches("Erhebungsbogen 1\s+-\s+2024", text)
+        Assert.Matches("Zulauf CSB \[mg/l\]\s+250,0", text)
+        w.cbEH123Frachten.Checked = True
+        Assert.Matches("Zulauf CSB \[mg/l\]\s+325,0", PdfText("Weitere_EHB1"))
+        t = DemoStart.MsgBoxenSchliessen()
+        w.Close()
+        t.Stop()
+    End Sub
+
+    ' Survey sheet 2 through btnDWABetrieb into a new book from the DWA Excel template (INI DWABetrieb): the
+    ' template's rows stay, the sheet's rows follow them.
+    <Fact>
+    Public Sub SurveySheetGoesIntoTheDwaExcelTemplate()
+        Daten()
+        Dim xl As New Excel.Application
+        xl.Workbooks.Add()
+        xl.Cells(1, 1).Value = "DWA Betrieb Import"
+        xl.Visible = True
+        INI.iniW("My.Settings", "DWABetrieb", Excel.Application.LastShownFile, IO.Path.Combine(Dir, "BTBConfig.ini"))
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        w.Show()
+        w.udDTPWeitere.Value = 2024
+        w.cbEH123Frachten.Checked = True
+        Dim f = Dialog("Weitere_EHB2")
+        Klick(Feld(Of Button)(f, "btnDWABetrieb"))
+        f.Close()
+        w.Close()
+        t.Stop()
+        Dim x2 As New Excel.Application
+        x2.Workbooks.Open(Excel.Application.LastShownFile)
+        Assert.Equal("DWA Betrieb Import", x2.Cells(1, 1).Value)
+        Assert.Equal("Ablauf CSB [mg/l]", x2.Cells(2, 1).Value)
+        Assert.Equal("Abbaugrad CSB [%]", x2.Cells(3, 1).Value)
+    End Sub
+End Class
