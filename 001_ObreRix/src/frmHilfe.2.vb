@@ -158,7 +158,7 @@ Partial Public Class frmHilfe
             If MsgBoxResult.No = MsgBox("Update für das Betriebstagebuch herunterladen?" & vbCrLf & "Downloaddatei:   'BtNG2_Update.exe' ", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Beispiel Software") Then
                 Exit Sub
             End If
-            Process.Start("https://www.hersteller.example/downloadNG/BtNG2_Update.exe")
+            Process.Start(My.Settings.UpdateDownloadURL)
         Catch
             MsgBox("Update konnte nicht geladen werden.", MsgBoxStyle.OkOnly, "Fehler")
         End Try
@@ -182,7 +182,7 @@ Partial Public Class frmHilfe
         Dim CurrentVer As String
         Dim nameOfFileAndPath As String = ""
         Try
-            currentVersion = Web.DownloadString("https://www.hersteller.example/downloadNG/CurrentNG_Version.txt")
+            currentVersion = Web.DownloadString(My.Settings.HilfeVersionURL)
             NV = Split(frmMain.VersionsNr, ".")                                'Versionsnr
             CV = Split(currentVersion, ".")                                    'aktuelle Versionsnr
             CurrentVer = NV(1)                                                  'version 
@@ -205,13 +205,14 @@ Partial Public Class frmHilfe
                         End If
                         Me.Cursor = Cursors.WaitCursor
                         Dim address As String
-                        address = "https://www.hersteller.example/downloadNG/BtNG2_Update.exe"
+                        address = My.Settings.UpdateDownloadURL
                         nameOfFileAndPath = Application.StartupPath & "\Downloads\BtNG2_Update.exe"
                         Dim info As IO.FileInfo = New IO.FileInfo(nameOfFileAndPath)
                         If info.Exists Then
                             Dim File As New IO.FileInfo(nameOfFileAndPath)
                             File.Delete()
                         End If
+                        IO.Directory.CreateDirectory(Application.StartupPath & "\Downloads") ' .NET's DownloadFile makes the folder, Mono's does not
                         My.Computer.Network.DownloadFile(address, nameOfFileAndPath)                     'Datei im Verzeichnis Downloads  (läuft schon)
                         Dim info1 As IO.FileInfo = New IO.FileInfo(nameOfFileAndPath)
                         If info1.Exists Then
@@ -269,7 +270,7 @@ Partial Public Class frmHilfe
             If MsgBoxResult.No = MsgBox("Update für das Betriebstagebuch herunterladen?" & vbCrLf & "Downloaddatei:   'BtNG2_Update.exe' ", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Beispiel Software") Then
                 Exit Sub
             End If
-            Process.Start("https://www.hersteller.example/downloadNG/BtNG2_Update.exe")
+            Process.Start(My.Settings.UpdateDownloadURL)
         Catch
             MsgBox("Update konnte nicht geladen werden.", MsgBoxStyle.OkOnly, "Fehler")
         End Try

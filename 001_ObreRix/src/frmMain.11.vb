@@ -368,7 +368,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub LinkLabel2_LinkClicked_1(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        Process.Start("https://www.daltetec-datentechnik.de/download.html")
+        Process.Start(My.Settings.DownloadPageURL)
     End Sub
 
     Private Sub lbSeitenMenuInfo_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lbSeitenMenuInfo.MouseLeave

@@ -27,7 +27,7 @@ Partial Public Class frmMain
             Dim AktuelleVersion As String = ""
             Try
                 'URL
-                AktuelleVersion = Web.DownloadString("http://www.softwarehaus.example/downloadNG/CurrentNG_Version.txt")
+                AktuelleVersion = Web.DownloadString(My.Settings.UpdateVersionURL)
 
                 AktVersArr = Strings.Split(VersionsNr, ".")
                 NeuVersArr = Strings.Split(AktuelleVersion, ".")

@@ -27,6 +27,7 @@ Namespace WScript
         Public Sub Save()
             Dim p = FullName
             If Path.DirectorySeparatorChar <> "\"c Then p = p.Replace("\"c, Path.DirectorySeparatorChar)
+            Directory.CreateDirectory(Path.GetDirectoryName(p)) ' a new HOME under Xvfb has no desktop folder yet
             File.WriteAllLines(p, {"[Shortcut]", "TargetPath=" & TargetPath, "WorkingDirectory=" & WorkingDirectory,
                                    "IconLocation=" & IconLocation, "WindowStyle=" & WindowStyle})
         End Sub

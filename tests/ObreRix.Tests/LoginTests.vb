@@ -1,83 +1,69 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' The login dialog (frmPW) as frmMain.PWZugang shows it: it reads the chosen plant from frmMain's
-' default instance, checks tblKA and sets frmMain's access flags.
+' The login as frmMain.PWZugang runs it on the demo plant: once tblKA holds login rows, PWZugang shows the
+' login dialog (frmPW); a timer answers it as a user would. PWZugangFreigabeSperre then opens or locks Settings.
 Public Class LoginTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-login-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly Eingaben As New Queue(Of String()) ' name and password per try; Nothing = Cancel
     Private MsgBoxen As Integer = 0
+    Private WithEvents Antworter As New Timer With {.Interval = 200}
 
+    ' Login rows added to the demo database after the demo start; "0_Adm" is the old form PWZugang renames.
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
-        Environment.SetEnvironmentVariable("HOME", Dir)
-    End Sub
-
-    ' frmMain's default instance (My.Forms.frmMain, Friend in ObreRix) with one plant whose DB holds login rows.
-    Private Function Haupt() As ObreRix.frmMain
-        Dim pp = GetType(ObreRix.frmMain).Assembly.GetType("ObreRix.My.MyProject")
-        Dim forms = pp.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Public).GetValue(Nothing)
-        Dim m = CType(forms.GetType().GetProperty("frmMain").GetValue(forms), ObreRix.frmMain)
-        Dim db = IO.Path.Combine(Dir, "Anlage.mdb")
-        IO.File.WriteAllBytes(db, New Byte() {}) ' an empty file is an empty SQLite database
         Dim cn As New ADODB.Connection
         cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = db
+        cn.Properties("Data Source").Value = Replace(DemoStart.Demo(Dir), "\", "/")
         cn.Open()
-        cn.Execute("CREATE TABLE tblKA (ID INTEGER PRIMARY KEY AUTOINCREMENT, GdBemerkungen TEXT, GdWerte TEXT, Grunddaten TEXT)")
-        cn.Execute("INSERT INTO tblKA (Grunddaten, GdWerte, GdBemerkungen) VALUES ('Chef', 'geheim', 'Adm'), ('Leser', 'lesen', 'Les'), ('Meister', 'mp1', 'MP')")
+        Dim rs = ObreRix.dbOpenRs(cn, "SELECT * FROM tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        For Each z In {({"Chef", "geheim", "0_Adm"}), ({"Leser", "lesen", "Les"})}
+            rs.AddNew()
+            rs.Fields("Grunddaten").Value = z(0) : rs.Fields("GdWerte").Value = z(1) : rs.Fields("GdBemerkungen").Value = z(2)
+            rs.Update()
+        Next
+        rs.Close()
         cn.Close()
-        m.ArrNameAnlage(0) = "Testanlage"
-        m.ArrDBPfad(0) = db
-        ' DropDown so the plant name can stand without firing the plant switch.
-        Dim cb = CType(m.GetType().GetProperty("cbMainAnlage", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(m), ToolStripComboBox) ' on the tool strip
-        cb.DropDownStyle = ComboBoxStyle.DropDown
-        cb.Text = "Testanlage"
-        Return m
-    End Function
+    End Sub
 
-    Private Function Anmelden(m As ObreRix.frmMain, Name As String, Pw As String) As ObreRix.frmPW
-        Dim f As New ObreRix.frmPW
-        f.Show()
-        Dim cb = CType(f.Controls.Find("cbBenutzer", True)(0), ComboBox)
-        Assert.Equal(2, cb.Items.Count) ' Chef, Leser; the master password row is not listed
-        cb.Text = Name
-        f.Controls.Find("txPasswort", True)(0).Text = Pw
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.GetType().Name = "MessageBoxForm" Then MsgBoxen += 1 : o.Close()
-                               Next
-                           End Sub
-        t.Start()
-        CType(f.Controls.Find("btOK", True)(0), Button).PerformClick()
-        t.Stop()
-        Return f
-    End Function
+    Private Sub Antworter_Tick(sender As Object, e As EventArgs) Handles Antworter.Tick
+        Dim Offen = Application.OpenForms.Cast(Of Form).ToList()
+        Dim Box = Offen.FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+        If Box IsNot Nothing Then MsgBoxen += 1 : Box.Close() : Exit Sub
+        Dim Pw = Offen.OfType(Of ObreRix.frmPW).FirstOrDefault(Function(f) f.Visible)
+        If Pw Is Nothing OrElse Eingaben.Count = 0 Then Exit Sub
+        Dim z = Eingaben.Dequeue()
+        If z IsNot Nothing Then Pw.cbBenutzer.Text = z(0) : Pw.txPasswort.Text = z(1)
+        ' Posted, as a click comes: closing the modal dialog from inside the timer's tick ends Mono's test process.
+        Dim Knopf = If(z Is Nothing, Pw.btAbbrechen, Pw.btOK)
+        Pw.BeginInvoke(Sub() Knopf.PerformClick())
+    End Sub
 
-    ' One frmMain for the three logins (the form holds its error log file open).
     <Fact>
     Public Sub LoginAdminReadOnlyWrongPassword()
-        Dim m = Haupt()
-        Dim f = Anmelden(m, "Chef", "geheim")
+        Dim m = DemoStart.Haupt()
+        Antworter.Start()
+        Eingaben.Enqueue({"Chef", "geheim"})
+        m.PWZugang()
         Assert.True(m.ZugangAdmin)
         Assert.False(m.ZugangNurLesen)
         Assert.Equal("Chef", m.ZugangPerson)
-        Assert.False(m.PasswortZugangAbgebrochen)
-        Assert.Equal(DialogResult.OK, f.DialogResult)
+        Assert.True(m.ToolStripButton1.Enabled) ' Settings
 
-        Anmelden(m, "Leser", "lesen")
+        Eingaben.Enqueue({"Leser", "lesen"})
+        m.PWZugang()
         Assert.False(m.ZugangAdmin)
         Assert.True(m.ZugangNurLesen)
-        Assert.Equal("Leser", m.ZugangPerson)
+        Assert.False(m.ToolStripButton1.Enabled)
 
         m.ZugangAdmin = True
-        f = Anmelden(m, "Chef", "falsch")
+        Eingaben.Enqueue({"Chef", "falsch"}) : Eingaben.Enqueue(Nothing) ' a wrong password, then Cancel
+        m.PWZugang()
+        Antworter.Stop()
         Assert.Equal(1, MsgBoxen)
-        Assert.True(f.Visible) ' the dialog stays open for another try
-        CType(f.Controls.Find("btAbbrechen", True)(0), Button).PerformClick()
         Assert.True(m.PasswortZugangAbgebrochen)
         Assert.False(m.ZugangAdmin)
         Assert.True(m.ZugangNurLesen)
+        Assert.False(m.ToolStripButton1.Enabled)
     End Sub
 End Class

@@ -231,6 +231,42 @@ Namespace My
             End Set
         End Property
         
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://www.softwarehaus.example/downloadNG/CurrentNG_Version.txt")>  _
+        Public ReadOnly Property UpdateVersionURL() As String
+            Get
+                Return CType(Me("UpdateVersionURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.hersteller.example/downloadNG/CurrentNG_Version.txt")>  _
+        Public ReadOnly Property HilfeVersionURL() As String
+            Get
+                Return CType(Me("HilfeVersionURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.hersteller.example/downloadNG/BtNG2_Update.exe")>  _
+        Public ReadOnly Property UpdateDownloadURL() As String
+            Get
+                Return CType(Me("UpdateDownloadURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://www.daltetec-datentechnik.de/download.html")>  _
+        Public ReadOnly Property DownloadPageURL() As String
+            Get
+                Return CType(Me("DownloadPageURL"),String)
+            End Get
+        End Property
+        
     End Class
 End Namespace
 
