@@ -65,6 +65,10 @@ Partial Public Class frmBericht
 
     ' The start view: the side link that opened the form (frmMain.StartSeitenMenuBericht), else the last one.
     Private Sub frmBericht_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        BeginInvoke(New MethodInvoker(AddressOf StartBerichtOeffnen)) ' posted as .NET posts Shown: frmMain names the view after Show returns
+    End Sub
+
+    Private Sub StartBerichtOeffnen()
         BtnTag.Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr + 2, FontStyle.Bold)
         BtnMonat.Font = BtnTag.Font : BtnJahr.Font = BtnTag.Font : BtnWeitere.Font = BtnTag.Font
         If BtnFlag <> "" Then BtnMen() : Exit Sub ' a caller (frmMain, frmBerichtW) already chose the view

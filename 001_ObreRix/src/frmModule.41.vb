@@ -23,6 +23,10 @@ Partial Public Class frmModule
 
     ''' <summary>Opens the module that frmMain asked for (frmModuleStartModul), else the INI autostart module, else the log book.</summary>
     Private Sub frmModule_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        BeginInvoke(New MethodInvoker(AddressOf StartModulOeffnen)) ' posted as .NET posts Shown: frmMain names the module after Show returns
+    End Sub
+
+    Private Sub StartModulOeffnen()
         frmMain.xAktiveForm = "frmModule"
         Dim Start As String = frmMain.frmModuleStartModul
         frmMain.frmModuleStartModul = ""
