@@ -176,11 +176,11 @@ Partial Public Class frmModule
                                    {"Niederschlag [mm]", Format(Summe(5), "0.0"), "Entlastung gesamt [m³]", Format(Summe(2) + Summe(4), "0.0")}}
         GridSBAuswertung.Rows.Clear()
         GridSBAuswertung.Cols.Clear()
-        GridSBAuswertung.AddCols(4)
-        GridSBAuswertung.AddRows(4)
+        GridSBAuswertung.AddCols(5) ' frmPE.RUEB prints 5 x 5: a heading row 0 above the four rows
+        GridSBAuswertung.AddRows(5)
         For r As Integer = 0 To 3
             For c As Integer = 0 To 3
-                GridSBAuswertung.Cells(c, r).Value = Zeilen(r, c)
+                GridSBAuswertung.Cells(c, r + 1).Value = Zeilen(r, c)
             Next
         Next
         GridSBAuswertung.Cols(0).Width = 130

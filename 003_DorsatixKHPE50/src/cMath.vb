@@ -63,6 +63,8 @@ Friend Class cMath
     ''' Resolution is in pixels per inch, so 300 px at 300 gives 25.4 mm.
     ''' </summary>
     Public Shared Function GetMMFromPixel(ByVal Pixel As Int32, ByVal Resolution As Int32) As Single
+        ' Mono reads a JPEG without density (as Mono writes them) as 0 dpi, where GDI+ takes 96.
+        If Resolution = 0 Then Resolution = 96
         Return ((Pixel / Resolution) * 25.4!)
     End Function
 

@@ -702,7 +702,7 @@ Friend Class cPdf
                 Case ".JPG"
                     '
                     'read jpeg header only to extracts image size
-                    If Not (ParseJPG(aIMAGE(mvarIMGCount).Filename)) Then
+                    If Not (ParseJPG(Filename)) Then ' the upper-cased key names no file on a case-sensitive file system
 
                         'invalid image, return...
                         mvarIMGCount = mvarIMGCount - 1
@@ -2704,7 +2704,7 @@ Friend Class cPdf
 
 
             'update image resources list
-            aIMAGE(mvarIMGCount).Filename = FileName
+            aIMAGE(mvarIMGCount).Filename = UCase(FileName)
             aIMAGE(mvarIMGCount).Height = ImgHeight
             aIMAGE(mvarIMGCount).Width = ImgWidth
 

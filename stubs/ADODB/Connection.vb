@@ -132,12 +132,13 @@ Namespace Global.ADODB
             Return Regex.Replace(sb.ToString(), "(\bFROM\s+)([0-9][^\s\[\],;()]*)", "$1[$2]", RegexOptions.IgnoreCase)
         End Function
 
-        ' Read: integers as Integer where they fit (Jet's Long), DATETIME text as Date.
+        ' Read: integers as Integer where they fit (Jet's Long), DATETIME text as Date (read as Jet reads
+        ' date text: in the user's culture, so the reports' dd.MM.yyyy keeps its day and month).
         Friend Shared Function FromDb(v As Object, decl As String) As Object
             If TypeOf v Is Long AndAlso CLng(v) >= Integer.MinValue AndAlso CLng(v) <= Integer.MaxValue Then Return CInt(v)
             Dim dt As Date
             If TypeOf v Is String AndAlso (decl.Contains("DATE") OrElse decl.Contains("TIME")) AndAlso
-               Date.TryParse(CStr(v), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then Return dt
+               Date.TryParse(CStr(v), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, dt) Then Return dt
             Return v
         End Function
 

@@ -175,7 +175,7 @@ Public Class ModuleTests
         f.GetType().GetMethod("txGridSB_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {tx, New KeyEventArgs(Keys.Enter)})
         Assert.Equal("120", Wert("SELECT * FROM tblSBW WHERE ID = " & id, "KlärÜberlaufMengeM3"))
         Assert.Equal(Wert("SELECT * FROM tblSBWSetup WHERE AnlagenName = 'RÜB Nord'", "ID"), Wert("SELECT * FROM tblSBW WHERE ID = " & id, "SetupID"))
-        Assert.Equal("1", Feld(Of dalneVia.Grid)(f, "GridSBAuswertung").Cells(1, 1).Value & "") ' one clarifier overflow
+        Assert.Equal("1", Feld(Of dalneVia.Grid)(f, "GridSBAuswertung").Cells(1, 2).Value & "") ' one clarifier overflow
         f.Close()
     End Sub
 End Class

@@ -117,6 +117,94 @@ Public Class PETests
         t.Stop()
     End Sub
 
+    ' The evaluation printout (frmAuswertung's month chart of a ticked parameter) holds the chart's picture.
+    <Fact>
+    Public Sub EvaluationPrintoutHoldsTheChartPicture()
+        Daten("ALTER TABLE tblDaten ADD COLUMN AW1 TEXT",
+              "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, ParKatSort) VALUES ('AW1','tblDaten','Zulauf','Zulaufmenge','m3','1')",
+              "INSERT INTO tblDaten (DatumWert, AW1) VALUES ('45397', '120')", "INSERT INTO tblDaten (DatumWert, AW1) VALUES ('45398', '140')")
+        Dim a = Global.ObreRix.My.MyProject.Forms.frmAuswertung
+        a.Show()
+        Application.DoEvents() ' Shown lists the parameters
+        a.RBMonat.Checked = True
+        a.udJahrAW.Value = 2024
+        a.udMonatsZahl.Value = 4
+        a.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "AW1").Checked = True ' ItemChecked draws
+        Assert.Contains("Zulaufmenge", PdfText("Auswertung"))
+        a.Close()
+        Dim pdf = IO.Directory.GetFiles(Dir, "*.pdf", IO.SearchOption.AllDirectories).Single()
+        Dim p = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("jpeg", p.StandardOutput.ReadToEnd())
+    End Sub
+
+    Private Shared Sub Rufe(f As Form, Name As String)
+        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+    End Sub
+
+    ' Closes a form inside the message-box timer (its closing may ask).
+    Private Shared Sub Zu(f As Form)
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        f.Close()
+        t.Stop()
+    End Sub
+
+    ' The performance comparison reads the size-class limits that frmErstellen's Button22 stores in tblKA.
+    <Fact>
+    Public Sub PerformanceComparisonPrintsWithTheLimitsEnteredInFrmErstellen()
+        Daten()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim er = Global.ObreRix.My.MyProject.Forms.frmErstellen
+        er.Show()
+        For Each p In {"BSB5", "CSB", "NH4-N", "Nges", "Pges"}
+            For i = 1 To 4
+                er.ComboBox11.Text = p : er.ComboBox12.Text = "Wert" & i : er.TextBox70.Text = CStr(10 * i)
+                Rufe(er, "Button22_Click")
+            Next
+        Next
+        er.Close()
+        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        w.Show()
+        w.udDTPWeitere.Value = 2024
+        t.Stop()
+        Assert.Contains("Sauerstoffbedarfsstufe", PdfText("Weitere_LV"))
+        Zu(w)
+    End Sub
+
+    ' The single-parameter report lists each reading under the day of its date text (Datum, dd.MM.yyyy).
+    <Fact>
+    Public Sub SingleParameterReportListsTheReadingsDay()
+        Daten("ALTER TABLE tblDaten ADD COLUMN EP1 TEXT",
+              "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, eKommaStellen) VALUES ('EP1','tblDaten','Ablauf','Nitrat','mg/l','1')",
+              "INSERT INTO tblDaten (Datum, DatumWert, EP1) VALUES ('02.01.2024', '45293', '7,5')")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        w.Show()
+        w.udDTPWeitere.Value = 2024
+        w.rbEinzelParameter.Checked = True
+        Rufe(w, "rbEinzelParameter_Click")
+        w.cbxParaAuswahl.Text = "Nitrat"
+        Rufe(w, "Button43_Click") ' Jahr
+        t.Stop()
+        Assert.Matches("02\.01\.2024\s+7,5", PdfText("Weitere_EinzelParameter"))
+        Zu(w)
+    End Sub
+
+    ' The storm overflow printout of frmModule's structure: the summary table (GridSBAuswertung) above the events.
+    <Fact>
+    Public Sub StormOverflowPrintoutHoldsTheSummary()
+        Daten("INSERT INTO tblSBWSetup (AnlagenName) VALUES ('RÜB Süd')")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
+        m.Show()
+        Application.DoEvents() ' Shown opens the log book
+        Rufe(m, "rbRUEB_Click")
+        t.Stop()
+        Dim text = PdfText("RUEB")
+        Assert.Contains("Auswertung (Summen)", text)
+        Assert.Matches("Einstauereignisse\s+0", text)
+        Zu(m)
+    End Sub
+
     ' Survey sheet 1: the influent COD of the year as the plain mean of the days (100 and 400 mg/l) or,
     ' with frmBerichtW's load-weighted means, weighted by the day's flow (1000 and 3000 m3/d).
     <Fact>

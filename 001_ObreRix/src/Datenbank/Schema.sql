@@ -140,3 +140,5 @@ CREATE TRIGGER tblBt_DBNr AFTER INSERT ON tblBt WHEN NEW.DBNr IS NULL BEGIN UPDA
 -- in the internal category that the reports leave out.
 INSERT INTO tblKat (KategorieName, KatSort) VALUES ('Intern_Data', '999');
 INSERT INTO tblBt (Parameter, Kategorien, KatID, ParKatSort) SELECT 'ParameterKopieren', 'Intern_Data', KatID, '999' FROM tblKat WHERE KategorieName = 'Intern_Data';
+-- The size-class limits of the performance comparison, which frmErstellen's Button22 (20.vb) fills and LV_Drucken reads.
+INSERT INTO tblKA (Grunddaten) VALUES ('SB_BSB1'), ('SB_BSB2'), ('SB_BSB3'), ('SB_BSB4'), ('SB_CSB1'), ('SB_CSB2'), ('SB_CSB3'), ('SB_CSB4'), ('SB_NH41'), ('SB_NH42'), ('SB_NH43'), ('SB_NH44'), ('SB_Nges1'), ('SB_Nges2'), ('SB_Nges3'), ('SB_Nges4'), ('SB_Pges1'), ('SB_Pges2'), ('SB_Pges3'), ('SB_Pges4');
