@@ -61,12 +61,13 @@ Partial Public Class frmModule
         GridSB.Rows.Clear()
         GridSB.Cols.Clear()
         GridSB.AddCols(18)
-        GridSB.AddRows(1)
-        GridSB.Rows(0).Fixed = True
+        GridSB.AddRows(3) ' frmPE.RUEB's layout, as the year view: rows 1-2 the headings, events from row 3
+        For r As Integer = 0 To 2 : GridSB.Rows(r).Fixed = True : Next
         GridSB.Cols(0).Fixed = True
         Dim Kopf() As String = {"Nr.", "Einstau Beginn", "Einstau Ende", "Einstau Dauer [h]", "Einstau Höhe [m]", "Zeitpunkt Hmax", "KÜ Beginn", "KÜ Ende", "KÜ Dauer [h]", "KÜ [m³]", "BÜ Beginn", "BÜ Ende", "BÜ Dauer [h]", "BÜ [m³]", "Niederschlag [mm]", "Bemerkungen", "ID", "DBNr"}
         For c As Integer = 0 To 17
-            GridSB.Cells(c, 0).Value = Kopf(c)
+            GridSB.Cells(c, 1).Value = Split(Kopf(c), " [")(0)
+            If InStr(Kopf(c), "[") > 0 Then GridSB.Cells(c, 2).Value = Mid(Kopf(c), InStr(Kopf(c), "["))
             GridSB.Cols(c).Width = If(Array.IndexOf(SBDatumSpalten, c) >= 0, 110, 75)
         Next
         GridSB.Cols(0).Width = 35
@@ -143,14 +144,14 @@ Partial Public Class frmModule
         rs.Close()
         Zeilen.Sort(Function(a, b) CDbl(a(0)).CompareTo(CDbl(b(0))))
         GridSB.AddRows(Zeilen.Count + 1)
-        For r As Integer = 1 To Zeilen.Count
+        For r As Integer = 3 To Zeilen.Count + 2
             For c As Integer = 1 To 17
-                GridSB.Cells(c, r).Value = Zeilen(r - 1)(c)
+                GridSB.Cells(c, r).Value = Zeilen(r - 3)(c)
             Next
-            GridSB.Cells(0, r).Value = r
+            GridSB.Cells(0, r).Value = r - 2
         Next
-        GridSB.Cells(0, Zeilen.Count + 1).Value = "*"
-        GridSB.Cells(16, Zeilen.Count + 1).Value = ""
+        GridSB.Cells(0, Zeilen.Count + 3).Value = "*"
+        GridSB.Cells(16, Zeilen.Count + 3).Value = ""
         GridAuswertungBerechnen()
     End Sub
 
@@ -158,7 +159,7 @@ Partial Public Class frmModule
     Sub GridAuswertungBerechnen()
         Dim Anz(4) As Integer
         Dim Summe(6) As Double
-        For r As Integer = 1 To GridSB.Rows.Count - 1
+        For r As Integer = 3 To GridSB.Rows.Count - 1
             If GridSB.Cells(16, r).Value & "" = "" Then Continue For
             Anz(0) += 1
             Summe(0) += SBZahl(GridSB.Cells(3, r).Value)
@@ -213,7 +214,7 @@ Partial Public Class frmModule
         For t As Integer = 1 To Tage
             GridSBZF.Cells(0, t).Value = Format(New Date(Start.Year, Start.Month, t), "dd.MM.yyyy")
             Dim Tag(6) As Double
-            For r As Integer = 1 To GridSB.Rows.Count - 1
+            For r As Integer = 3 To GridSB.Rows.Count - 1
                 If GridSB.Cells(16, r).Value & "" = "" OrElse Not IsDate(GridSB.Cells(1, r).Value) Then Continue For
                 If CDate(GridSB.Cells(1, r).Value).Day <> t Then Continue For
                 For c As Integer = 1 To 6
@@ -238,7 +239,7 @@ Partial Public Class frmModule
         Dim p As Point = GridSB.FocusCell
         SBColz = p.X
         SBRowz = p.Y
-        If SBColz < 1 OrElse SBColz > 15 OrElse SBRowz < 1 Then Exit Sub
+        If SBColz < 1 OrElse SBColz > 15 OrElse SBRowz < 3 Then Exit Sub
         Dim Ort As Point = PanelRUEB.PointToClient(Cursor.Position)
         AlterSBWert = GridSB.Cells(SBColz, SBRowz).Value & ""
         If Array.IndexOf(SBDatumSpalten, SBColz) >= 0 Then
@@ -270,7 +271,7 @@ Partial Public Class frmModule
         SBinDatenbankSpeichern()
         ' a new event got its ID: give it a number and open the next free row
         If Neu AndAlso GridSB.Cells(16, SBRowz).Value & "" <> "" AndAlso SBRowz = GridSB.Rows.Count - 1 Then
-            GridSB.Cells(0, SBRowz).Value = SBRowz
+            GridSB.Cells(0, SBRowz).Value = SBRowz - 2
             GridSB.AddRows(1)
             GridSB.Cells(0, SBRowz + 1).Value = "*"
             GridSB.Cells(16, SBRowz + 1).Value = ""

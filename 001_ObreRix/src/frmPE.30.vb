@@ -37,7 +37,7 @@ Partial Public Class frmPE
         Jahr = frmModule.udSBWMonatJahr.Value
 
         'Zeilenanzahl bestimmen ########################################################################################################################
-        rowEnde = frmModule.GridSB.Rows.Count - 3
+        rowEnde = frmModule.GridSB.Rows.Count - 2 ' the last event: only the entry row follows it (Count - 3 dropped that event)
         ' Grid holds rows 0 to 5000, so rowEnde is capped to stay inside the array.
         If rowEnde > 5000 Then
             rowEnde = 4995

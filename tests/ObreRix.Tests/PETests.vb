@@ -192,7 +192,9 @@ Public Class PETests
     ' The storm overflow printout of frmModule's structure: the summary table (GridSBAuswertung) above the events.
     <Fact>
     Public Sub StormOverflowPrintoutHoldsTheSummary()
-        Daten("INSERT INTO tblSBWSetup (AnlagenName) VALUES ('RÜB Süd')")
+        Dim Beginn = New Date(Now.Year, Now.Month, 2, 6, 0, 0) ' an event of the month view's month, stored as SBinDatenbankSpeichern does
+        Daten("INSERT INTO tblSBWSetup (AnlagenName) VALUES ('RÜB Süd')",
+              "INSERT INTO tblSBW (SetupID, EinstauZeitEin, Bemerkungen) SELECT ID, '" & Beginn.ToOADate().ToString(Globalization.CultureInfo.InvariantCulture) & "', 'Gewitter' FROM tblSBWSetup")
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
         m.Show()
@@ -201,7 +203,8 @@ Public Class PETests
         t.Stop()
         Dim text = PdfText("RUEB")
         Assert.Contains("Auswertung (Summen)", text)
-        Assert.Matches("Einstauereignisse\s+0", text)
+        Assert.Matches("Einstauereignisse\s+1", text)
+        Assert.Matches(Format(Beginn, "d") & "\s+Gewitter", text) ' the event's row: its start (the time wraps below) and remark
         Zu(m)
     End Sub
 
