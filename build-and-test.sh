@@ -4,7 +4,9 @@
 set -uo pipefail
 cd "$(dirname "$0")"
 dotnet build Suite.sln -nologo -v q -clp:ErrorsOnly || exit 1
-runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+# The programs' folder is the runner's folder under xunit.console: each run takes a private copy of it.
+rdir=$(mktemp -d); cp ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.* "$rdir"/
+runner=$rdir/xunit.console.exe
 passed=0; failed=0; rc=0
 for proj in $(dotnet sln Suite.sln list | grep '^tests/'); do
   name=$(basename "$proj" | sed 's/\.[a-z]*proj$//')

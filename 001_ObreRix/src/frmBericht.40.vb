@@ -1,4 +1,4 @@
-' Written for issue 18: frmBericht's lost Load/Shown/FormClosed, the report-type buttons, the loaders'
+' frmBericht's lost Load/Shown/FormClosed, the report-type buttons, the loaders'
 ' control (MB_LadenSteuerung), the day and month data entry, the transfer of day values into the month
 ' report and the navigation/settings handlers. Bodies that frmBerichtW keeps for this form are called there.
 Imports ADODB

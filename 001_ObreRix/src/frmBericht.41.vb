@@ -1,4 +1,4 @@
-' Written for issue 18: the 12-month and plant year report (JB_Laden12), the change log view, the grid
+' The 12-month and plant year report (JB_Laden12), the change log view, the grid
 ' context menu, the scroll pictures, the quarter summaries and frmBericht's own dbOpenRs.
 Imports ADODB
 

@@ -1,4 +1,4 @@
-' Written for issue 19: the unjoined events of the further reports and AmtLaden, the loader of GridAmt
+' The unjoined events of the further reports and AmtLaden, the loader of GridAmt
 ' (the inverse of the save in TBGridAmt_KeyDown, frmBerichtW.12.vb).
 Partial Public Class frmBerichtW
 

@@ -1,4 +1,4 @@
-' frmDaBay, written for issue 18 from its callers: frmBericht's year-report export buttons (DaBay, the
+' frmDaBay, from its callers: frmBericht's year-report export buttons (DaBay, the
 ' Saxony-Anhalt Excel export and SÜVO; frmMain.DSF, set right after Show, says which) and frmBerichtW's
 ' measuring-program lists (ArrDaBayListeCSB/Nges/Pges, "in das DaBay-Modul übernommen"). It lists what goes
 ' out - the year report's columns (parameter, column, unit, year value, the 12 months) and the lists - and

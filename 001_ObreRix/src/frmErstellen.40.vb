@@ -1,4 +1,4 @@
-' Written for issue 20: the handlers of frmErstellen's unjoined events.
+' The handlers of frmErstellen's unjoined events.
 Partial Public Class frmErstellen
 
     ' A new category: a tblKAT row (KatID is its AutoNumber) and the category's data table, named by

@@ -1,4 +1,4 @@
-' Written for issue 20: the missing methods of frmErstellen.
+' The missing methods of frmErstellen.
 Partial Public Class frmErstellen
 
     Private TBNeuErzwingen As Boolean

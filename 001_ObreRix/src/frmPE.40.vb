@@ -1,4 +1,4 @@
-' Written for issue 16: the handler of Me.Disposed, releasing what FormClosed releases.
+' The handler of Me.Disposed, releasing what FormClosed releases.
 Partial Public Class frmPE
     Private Sub frmPE_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         If KHPE1 IsNot Nothing Then
