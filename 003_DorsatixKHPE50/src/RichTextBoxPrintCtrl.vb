@@ -59,9 +59,10 @@ Friend Class RichTextBoxPrintCtrl
         rectEMF.Bottom = cMath.GetMMFrom100Inch(mvarPrintPageEventArgs.PageBounds.Bottom) * 100
 
         Dim hEMF As New System.IntPtr
+        Dim hdc As System.IntPtr = mvarPrintPageEventArgs.Graphics.GetHdc
 
 
-        hEMF = cMetafile.NewMetafileOpen(mvarPrintPageEventArgs.Graphics.GetHdc, EmfFile, rectEMF)
+        hEMF = cMetafile.NewMetafileOpen(hdc, EmfFile, rectEMF)
 
         cMetafile.HintergrundWeiß(hEMF, rectEMF)
 
@@ -72,7 +73,7 @@ Friend Class RichTextBoxPrintCtrl
         Dim rc As Integer
         rc = API.RtfToEmf(hEMF, Me.Handle)
         rc = cMetafile.NewMetafileClose(hEMF)
-        mvarPrintPageEventArgs.Graphics.ReleaseHdc(hEMF)
+        mvarPrintPageEventArgs.Graphics.ReleaseHdc(hdc)
         mvarPrintPageEventArgs.Graphics.Dispose()
 
     End Function
