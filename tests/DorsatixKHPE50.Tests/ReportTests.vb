@@ -89,6 +89,24 @@ Public Class ReportTests
         k.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub RtfTextInExportedPdf()
+        Dim rtf = Path.Combine(Dir, "text.rtf"), khr = Path.Combine(Dir, "rtf.khr"), pdf = Path.Combine(Dir, "rtf.pdf")
+        File.WriteAllText(rtf, "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs24 Zulauf normal beprobt.\par \b Ablauf fett markiert.\b0\par }")
+        Dim k As New KHPE
+        k.C_SetPrinterName("PDF")
+        Assert.True(k.C_Open(False, khr, False))
+        k.pRtf(rtf, 200, 300, 1500, 400)
+        k.C_EndPage()
+        k.C_EndPrint()
+        Assert.True(k.C_Export(khr, pdf, KHPE.ExportFormat.Pdf))
+        Dim zeilen = PdfToText(pdf).Split(ControlChars.Lf)
+        Assert.Contains(zeilen, Function(z) z.Contains("Zulauf normal beprobt."))
+        Assert.Contains(zeilen, Function(z) z.Contains("Ablauf fett markiert.") AndAlso Not z.Contains("Zulauf")) ' a paragraph of its own
+        Assert.Contains("/Helvetica-Bold", File.ReadAllText(pdf)) ' the bold paragraph
+        k.Dispose()
+    End Sub
+
     Private Shared Function PdfToText(pdf As String) As String
         Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Dim s = p.StandardOutput.ReadToEnd()
