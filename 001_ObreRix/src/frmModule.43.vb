@@ -43,6 +43,12 @@ Partial Public Class frmModule
         WakaLaden()
     End Sub
 
+    ''' <summary>A click on a task row selects it as the arrow keys do, so Button23/24 save the row whose
+    ''' work text WakaSelekt put into TextBox5.</summary>
+    Private Sub GridWaka_CellClick(sender As Object, e As dalneVia.CellClickEventArgs) Handles GridWaka.CellClick
+        WakaSelekt()
+    End Sub
+
     ''' <summary>Lists the maintenances done in GridWaka2 (newest first), for the parameter of ComboBox6 (empty: all),
     ''' the year of DTPJahr when CheckBox4 is set, and the text of TextBox8. Column 9 holds the row's ID.</summary>
     Sub GemachteWartungen()

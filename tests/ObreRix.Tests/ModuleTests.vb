@@ -112,7 +112,7 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub MaintenanceDoneRestartsIntervalAndIsListed()
-        Sql("INSERT INTO tblBt (Parameter, Kategorien, KatID, DBNr, eTyp, Waka1, Waka1Tage) VALUES ('Gebläse 1', 'Maschinen', 'tblDaten', '50', '0', 'Keilriemen', '30')",
+        Sql("INSERT INTO tblBt (Parameter, Kategorien, KatID, DBNr, eTyp, Waka1, Waka1Tage, Waka2, Waka2Tage) VALUES ('Gebläse 1', 'Maschinen', 'tblDaten', '50', '0', 'Keilriemen', '30', 'Lager schmieren', '90')",
             "INSERT INTO tblWartungSetup (WakaListeDBNr) VALUES ('50')")
         Dim f = Modul()
         Rufe(f, "rbWaka_Click")
@@ -125,6 +125,14 @@ Public Class ModuleTests
         Assert.Equal(Heute, Wert("SELECT * FROM tblBt WHERE DBNr = '50'", "Waka1StartDatum"))
         Assert.Equal("Riemen gespannt", Wert("SELECT * FROM tblWartung WHERE DBNr = '50'", "TagTextMemo"))
         Assert.Equal("3", g.Cells(0, 1).Value & "") ' interval runs
+        ' a mouse click on the second task's row selects it: its maintenance gets its own work text
+        Dim Klick As New MouseEventArgs(MouseButtons.Left, 1, g.Cols(0).Width + 5, g.Rows(0).Height + g.Rows(1).Height + g.Rows(2).Height \ 2, 0)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            g.GetType().GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, New Object() {Klick})
+            Threading.Thread.Sleep(SystemInformation.DoubleClickTime + 50)
+        Next
+        Rufe(f, "Button23_Click")
+        Assert.Equal("Lager schmieren", Wert("SELECT * FROM tblWartung WHERE Wert = '2'", "TagText"))
         Feld(Of TabControl)(f, "TabControl2").SelectedIndex = 1
         Rufe(f, "TabControl2_Click")
         Assert.Equal("Gebläse 1", Feld(Of dalneVia.Grid)(f, "GridWaka2").Cells(0, 1).Value & "")
@@ -178,4 +186,5 @@ Public Class ModuleTests
         Assert.Equal("1", Feld(Of dalneVia.Grid)(f, "GridSBAuswertung").Cells(1, 2).Value & "") ' one clarifier overflow
         f.Close()
     End Sub
+
 End Class
