@@ -97,9 +97,9 @@ Partial Public Class frmModule
                 ' Each line holds the first four characters of the parameter, the value, the limit
                 ' and the first character of the special mark, e.g. "NO3-Nitrat" becomes "NO3-".
                 AParameter = Microsoft.VisualBasic.Left(AParameter, 4)
-                AWert = lvAnalyse.Items(i).SubItems(2).Text
-                AGrenzwert = lvAnalyse.Items(i).SubItems(3).Text
-                ASonder = lvAnalyse.Items(i).SubItems(6).Text
+                AWert = lvAnalyse.Items(i).SubItems(3).Text
+                AGrenzwert = lvAnalyse.Items(i).SubItems(5).Text
+                ASonder = lvAnalyse.Items(i).SubItems(2).Text
                 ASonder = Microsoft.VisualBasic.Left(ASonder, 1)
 
                 Listitem(i) = AParameter & vbTab & AWert & vbTab & AGrenzwert & vbTab & ASonder & vbCrLf
@@ -410,9 +410,9 @@ Partial Public Class frmModule
 
                 AParameter = lvAnalyse.Items(i).SubItems(1).Text
                 AParameter = Microsoft.VisualBasic.Left(AParameter, 4)
-                AWert = lvAnalyse.Items(i).SubItems(2).Text
-                AGrenzwert = lvAnalyse.Items(i).SubItems(3).Text
-                ASonder = lvAnalyse.Items(i).SubItems(6).Text
+                AWert = lvAnalyse.Items(i).SubItems(3).Text
+                AGrenzwert = lvAnalyse.Items(i).SubItems(5).Text
+                ASonder = lvAnalyse.Items(i).SubItems(2).Text
                 ASonder = Microsoft.VisualBasic.Left(ASonder, 1)
 
                 Listitem(i) = AParameter & vbTab & AWert & vbTab & AGrenzwert & vbTab & ASonder & vbCrLf

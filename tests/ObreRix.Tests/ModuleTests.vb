@@ -187,4 +187,25 @@ Public Class ModuleTests
         f.Close()
     End Sub
 
+    ' An analysis entered through the water works' setup and entry handlers; the SEBAM export of that day
+    ' gives parameter code, value, limit and special mark.
+    <Fact>
+    Public Sub AnalysisExportHasValueLimitAndSpecialMark()
+        Dim f = Modul()
+        Rufe(f, "RBWasserWerk_Click") ' opens the analysis tab
+        Feld(Of ComboBox)(f, "cbAE_Parameter").Text = "1060 Nitrat"
+        Feld(Of TextBox)(f, "txAE_Einheit").Text = "mg/l"
+        Feld(Of TextBox)(f, "txAE_Grenzwert").Text = "50"
+        Rufe(f, "butAE_ParAnlegen_Click")
+        Feld(Of ComboBox)(f, "cbAE_ProbenortBQ").Text = "Brunnen 1"
+        Rufe(f, "butAE_OrtBQ_Click")
+        Feld(Of ComboBox)(f, "cbA_Parameter").SelectedItem = "1060 Nitrat"
+        Feld(Of ComboBox)(f, "cbA_ProbenOrtBQ").SelectedItem = "Brunnen 1"
+        Feld(Of ComboBox)(f, "cbA_SZ").SelectedItem = "<"
+        Feld(Of TextBox)(f, "txA_Messwert").Text = "7,4"
+        Rufe(f, "butA_Speichern_Click")
+        Rufe(f, "butA_ExportSEBAM_Click")
+        Assert.Equal("1060" & vbTab & "7,4" & vbTab & "50" & vbTab & "<" & vbCrLf, Clipboard.GetText())
+        f.Close()
+    End Sub
 End Class
