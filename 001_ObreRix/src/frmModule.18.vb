@@ -192,7 +192,7 @@ Partial Public Class frmModule
 
 
         ' Ist der Datenlogger schon gestartet ?
-        If IsAppRunning(DatenloggerPath, True, eActionState.DoNothing) = False Then
+        If IsDataLoggerRunning() = False Then
             OPCDatenloggerIstAktiv = False
             SaveSetting("DALTETECBtNet", AktuBTB, "_LoggerIstAktiv", CStr(False))
         Else

@@ -367,8 +367,8 @@ Partial Public Class frmModule
     Private Function IsDataLoggerRunning() As Boolean
         For Each n As String In New String() {"ZendaVex", "FennoTia"}
             If Process.GetProcessesByName(n).Length > 0 Then Return True
-            ' under Mono the logger runs as "mono ... ZendaVex.exe"
-            For Each p As Process In Process.GetProcessesByName("mono")
+            ' under Mono the logger runs as "mono ... ZendaVex.exe" (Debian: mono-sgen)
+            For Each p As Process In Process.GetProcessesByName("mono").Concat(Process.GetProcessesByName("mono-sgen"))
                 Try
                     If System.IO.File.Exists("/proc/" & p.Id & "/cmdline") AndAlso System.IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(n & ".exe") Then Return True
                 Catch ex As Exception
