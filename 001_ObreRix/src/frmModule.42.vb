@@ -123,6 +123,7 @@ Partial Public Class frmModule
     Sub SBAnlageLaden()
         If SBSetupID = "" Then Exit Sub
         SBWJahresberichtFlag = False
+        GridSBZF.Visible = False ' the month view's day summary (SB_MB_ZF) shows it again
         SBGridKopf()
         Dim Von, Bis As Double
         SBZeitraum(Von, Bis)
