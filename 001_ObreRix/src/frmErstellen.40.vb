@@ -238,11 +238,33 @@ Partial Public Class frmErstellen
         If CheckBox38.Checked Then CheckBox37.Checked = False
     End Sub
 
-    ' P5/P6 are read-only: the parameter picker ComboBox6 is shown over the clicked field.
-    Private Sub TextBox8_9_MouseUp(sender As Object, e As MouseEventArgs) Handles TextBox8.MouseUp, TextBox9.MouseUp
+    ' P1-P6 are read-only where they take a parameter: the parameter picker ComboBox6 is shown over the clicked field.
+    Private Sub ParameterFeld_MouseUp(sender As Object, e As MouseEventArgs) Handles TextBox19.MouseUp, TextBox15.MouseUp, TextBox17.MouseUp, TextBox43.MouseUp, TextBox8.MouseUp, TextBox9.MouseUp
         Dim t As TextBox = sender
-        ComboBox6.Location = t.Location : ComboBox6.Width = Math.Max(t.Width, 150)
+        If Not t.ReadOnly Then Exit Sub
+        ComboBox6.Location = t.Location : ComboBox6.Width = Math.Max(t.Width, 150) : ComboBox6.SelectedIndex = -1
         ComboBox6.Tag = t.Name : ComboBox6.Visible = True : ComboBox6.BringToFront()
+    End Sub
+
+    ' The picked parameter goes into its field; in an own formula (P1) and in the 'Dann' field of Wenn-Dann
+    ' it also becomes the next placeholder of ListBox2 ("a = Parameter", in frmBericht's letter order).
+    Private Sub ComboBox6_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles ComboBox6.SelectionChangeCommitted
+        Dim t As TextBox = GroupBox3.Controls(ComboBox6.Tag & "")
+        If t Is Nothing Then Exit Sub
+        t.Text = ComboBox6.Text
+        If ComboBox6.Text <> "" And ((t Is TextBox19 And ComboBox5.SelectedIndex = 21) Or (t Is TextBox17 And ComboBox5.SelectedIndex = 23)) Then
+            ListBox2.Items.Add("abcdefghiklmnopqrstuvwxyz".Chars(ListBox2.Items.Count) & " = " & ComboBox6.Text)
+        End If
+        ComboBox6.Visible = False
+    End Sub
+
+    ' A double-click on a placeholder puts its letter into the formula field at the cursor.
+    Private Sub ListBox2_DoubleClick(sender As Object, e As EventArgs) Handles ListBox2.DoubleClick
+        If ListBox2.SelectedIndex >= 0 Then TextBox42.SelectedText = Strings.Left(ListBox2.SelectedItem.ToString, 1)
+    End Sub
+
+    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox5.SelectedIndexChanged
+        FormelnEinstellen()
     End Sub
 
     Private Sub cbPW_BerStufe_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbPW_BerStufe.SelectedIndexChanged

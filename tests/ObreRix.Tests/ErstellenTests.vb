@@ -63,8 +63,8 @@ Public Class ErstellenTests
         Return f
     End Function
 
-    Private Shared Sub Rufe(f As Object, Name As String)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+    Private Shared Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
+        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))
     End Sub
 
     Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
@@ -119,6 +119,69 @@ Public Class ErstellenTests
         Assert.Equal("1,2", rs.Fields("eFormelFaktor").Value)
         Assert.Equal("1", rs.Fields("CK9").Value) ' a limit set shows the limits
         f.Close()
+    End Sub
+
+    ' A parameter's input picked on screen: a click on the field shows the picker ComboBox6, a choice fills it
+    ' (the controls' events raised as a click and a choice raise them).
+    Private Shared Sub Picken(f As ObreRix.frmErstellen, Feld As TextBox, Para As String)
+        Rufe(Feld, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Assert.True(f.ComboBox6.Visible)
+        f.ComboBox6.SelectedItem = Para
+        Rufe(f.ComboBox6, "OnSelectionChangeCommitted", EventArgs.Empty)
+    End Sub
+
+    ' A "Fracht" parameter (P1 * P2 / 1000) and an own formula (a + b), their inputs picked on screen (the
+    ' own formula's placeholders put into its formula by double-click), saved, put into a month template;
+    ' the inputs typed into the month report: both results computed into the database.
+    <Fact>
+    Public Sub FormulaInputsPickedOnScreenComputeInTheMonthReport()
+        Dim f = Erstellen()
+        For Each p In {"Menge", "CSB", "CSB-Fracht", "Summe MC"}
+            ParameterAnlegen(f, "Zulauf", p)
+        Next
+        f.TabControl2.SelectedTab = f.TabPage7
+        Waehlen(f, "CSB-Fracht")
+        f.ComboBox5.SelectedIndex = 5 ' Fracht
+        Assert.True(f.TextBox19.Visible And f.TextBox15.Visible)
+        Picken(f, f.TextBox19, "Menge")
+        Picken(f, f.TextBox15, "CSB")
+        Rufe(f, "Button10_Click")
+        Waehlen(f, "Summe MC")
+        f.ComboBox5.SelectedIndex = 21 ' Eigene Formel
+        Picken(f, f.TextBox19, "Menge")
+        Picken(f, f.TextBox19, "CSB")
+        f.ListBox2.SelectedIndex = 0 : Rufe(f.ListBox2, "OnDoubleClick", EventArgs.Empty)
+        f.TextBox42.AppendText("+")
+        f.ListBox2.SelectedIndex = 1 : Rufe(f.ListBox2, "OnDoubleClick", EventArgs.Empty)
+        Assert.Equal("a+b", f.TextBox42.Text)
+        Rufe(f, "Button10_Click")
+        f.Close()
+
+        Dim b As New ObreRix.frmBericht ' the month template "MB1" with all parameters, made in the report window
+        b.Show()
+        Application.DoEvents()
+        b.BtnMonat_Click(Nothing, Nothing)
+        Rufe(b, "btKatNeu_Click")
+        Rufe(b, "Button6_Click")
+        Rufe(b, "Button4_Click")
+        b.txtMoBeName.Text = "MB1"
+        Rufe(b, "Button10_Click")
+        b.ListBoxMonat.SelectedItem = "MB1"
+        b.udMonat.Value = 2024
+        Rufe(b, "btnMonatX_Click", b.btnMonat3, EventArgs.Empty)
+        Dim g = b.Grid1
+        Dim Spalte = Function(Para As String) Enumerable.Range(1, g.Cols.Count - 1).First(Function(c) g.Cells(c, 2).Value & "" = Para)
+        For Each w In {({"Menge", "100"}), ({"CSB", "250"}), ({"CSB-Fracht", Nothing}), ({"Summe MC", Nothing})} ' a formula column fills itself
+            g.FocusCell = New Drawing.Point(Spalte(w(0)), 23)
+            Rufe(b, "Grid1_CellDoubleClick", g, New dalneVia.CellClickEventArgs(MouseButtons.Left, Spalte(w(0)), 23))
+            If w(1) IsNot Nothing Then b.TextEditBox.Text = w(1)
+            Rufe(b, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Next
+        b.Close()
+        For Each w In {({"CSB-Fracht", 25.0}), ({"Summe MC", 350.0})}
+            Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = '" & w(0) & "'")
+            Assert.Equal(w(1), CDbl(Db_("SELECT [" & rs.Fields("DBNr").Value & "] FROM [" & rs.Fields("KatID").Value & "] WHERE DatumWert = '45371'").Fields(0).Value)) ' 20.03.2024
+        Next
     End Sub
 
     ' One parameter's settings copied (Button24) onto another (Button25, then saved); then the first deleted
