@@ -202,16 +202,10 @@ Partial Public Class frmErstellen
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeBreite", frmMain.Width)
     End Sub
 
-    ' Branding opens with a master or administrator password (tblKA), or freely where none is set.
+    ' Branding opens with the developer password, as the data logger's developer area (ZendaVex btAdministrator).
     Private Sub btnBrandEntwickler_Click(sender As Object, e As EventArgs) Handles btnBrandEntwickler.Click
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblKA WHERE GDBemerkungen = 'MP' or GDBemerkungen = 'Adm'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Ok As Boolean = rs.EOF
-        Do Until rs.EOF
-            If tbPWAdminZugang.Text <> "" And rs.Fields("GdWerte").Value & "" = tbPWAdminZugang.Text Then Ok = True
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        If Not Ok Then MsgBox(IIf(Sprache = "e", "Wrong password.", "Falsches Passwort."), MsgBoxStyle.Critical) : Exit Sub
+        If Not tbPWAdminZugang.Text = "ADMIN_PASSWORD_PLACEHOLDER" Then MsgBox(IIf(Sprache = "e", "Wrong password.", "Falsches Passwort."), MsgBoxStyle.Critical) : Exit Sub
+        tbPWAdminZugang.Clear()
         gbEntwickler.Enabled = True
         cbBrandAktivieren.Checked = CBool(GetSetting("DALTETECBtNet", "frmMain", "BrandAktivieren", False))
         txBrandZ1.Text = GetSetting("DALTETECBtNet", "frmMain", "BrandZ1", "")

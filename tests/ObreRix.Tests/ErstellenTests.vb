@@ -184,6 +184,16 @@ Public Class ErstellenTests
         Next
     End Sub
 
+    ' The developer tab opens only with the developer password that ZendaVex's developer area takes.
+    <Fact>
+    Public Sub DeveloperTabRefusesAWrongPassword()
+        Dim f = Erstellen()
+        f.tbPWAdminZugang.Text = "falsch123"
+        Rufe(f, "btnBrandEntwickler_Click")
+        Assert.False(f.gbEntwickler.Enabled)
+        f.Close()
+    End Sub
+
     ' One parameter's settings copied (Button24) onto another (Button25, then saved); then the first deleted
     ' (Button3): its row and its column in the category table are gone.
     <Fact>
