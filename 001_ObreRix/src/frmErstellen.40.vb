@@ -60,11 +60,11 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
-        Process.Start(Application.StartupPath)
+        Process.Start("explorer.exe", Application.StartupPath)
     End Sub
 
     Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
-        If DBDatei <> "" Then Process.Start(System.IO.Path.GetDirectoryName(DBDatei))
+        If DBDatei <> "" Then Process.Start("explorer.exe", System.IO.Path.GetDirectoryName(DBDatei))
     End Sub
 
     Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
@@ -153,8 +153,12 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
-        Dim f As String = Application.StartupPath & "\" & "Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf"
-        If System.IO.File.Exists(f) Then Process.Start(f) Else MsgBox("'" & System.IO.Path.GetFileName(f) & "'", MsgBoxStyle.Exclamation, "Pflegevertrag (*.pdf)")
+        Try
+            Process.Start(Application.StartupPath & "\" & "Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf")
+        Catch ex As Exception
+            MsgBox("Das Dokument konnte nicht geladen werden." & vbCrLf & "Den Pflegevertrag finden Sie auch im Programmverzeichnis" & vbCrLf & "Dateiname = " & vbCrLf &
+                   "'Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf'", MsgBoxStyle.Exclamation, "Pflegevertrag (*.pdf)")
+        End Try
     End Sub
 
     Private Sub btHauptMenuOL_Click(sender As Object, e As EventArgs) Handles btHauptMenuOL.Click
