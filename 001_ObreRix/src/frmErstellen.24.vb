@@ -303,8 +303,10 @@ Partial Public Class frmErstellen
 
         btMenu_Muster.BackColor = frmMain.ToolStrip1.BackColor
         btMenu_Muster.Image = frmMain.ToolStripButton1.Image
-        cbFarben.SelectedIndex = 0
-        cbFarbenIcons.SelectedIndex = 0
+        INI.iniR("My.Settings", "Menüfarbe", "0", sb, sb.Capacity, INIDatei)
+        cbFarben.SelectedIndex = Val(sb.ToString)
+        INI.iniR("My.Settings", "MenüfarbeIcons", "0", sb, sb.Capacity, INIDatei)
+        cbFarbenIcons.SelectedIndex = Val(sb.ToString)
         CheckBox28.Checked = GetSetting("DALTETECBtNet", "frmMain", "LetzterBerichtAutostart", CStr(False))
 
         If frmMain.LizenzierungsQuelle = "LizenzBackup.ini" Then
