@@ -11,7 +11,6 @@ Partial Class frmErstellen
         'cbPW_BerStufe
         '
         Me.cbPW_BerStufe.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cbPW_BerStufe.Items.AddRange(New Object() {"Masterpasswort", "Administrator", "Benutzer", "Benutzer-Tagesbericht", "Benutzer-Wartungskartei", "NurLesen"})
         Me.cbPW_BerStufe.Location = New System.Drawing.Point(126, 88)
         Me.cbPW_BerStufe.Name = "cbPW_BerStufe"
         Me.cbPW_BerStufe.Size = New System.Drawing.Size(286, 21)
