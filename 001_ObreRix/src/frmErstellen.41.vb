@@ -47,7 +47,8 @@ Partial Public Class frmErstellen
     Sub SBStufeAuslesen()
         If ComboBox11.Text = "" Or ComboBox12.Text = "" Then Exit Sub
         Dim p As String = Replace(Replace(Replace(Replace(Replace(ComboBox11.Text, "BSB5", "BSB"), "BOD5", "BSB"), "COD", "CSB"), "NH4-N", "NH4"), " ", "")
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblKA WHERE Grunddaten = 'SB_" & p & Strings.Right(ComboBox12.Text, 1) & "'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        rs.Find("Grunddaten = 'SB_" & p & Strings.Right(ComboBox12.Text, 1) & "' ")
         TextBox70.Text = If(rs.EOF, "", rs.Fields("GdWerte").Value & "")
         rs.Close()
     End Sub
@@ -84,15 +85,16 @@ Partial Public Class frmErstellen
             Next
             cat.Tables.Append(tbl)
             Dim rsNeu As ADODB.Recordset = dbOpenRsTBL(CnNeu, Nr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-            For Each rsAlt As ADODB.Recordset In {If(Alt AndAlso IstTabelleInDBAdo("[" & Nr & "]", CnTB), dbOpenRsTBL(CnTB, Nr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing),
-                                                  If(IstTabelleInDBAdo("tblTB", Cn), dbOpenRs(Cn, "SELECT * FROM tblTB WHERE DBNr = '" & Nr & "'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing)}
+            Dim rsTB As ADODB.Recordset = If(IstTabelleInDBAdo("tblTB", Cn), dbOpenRsTBL(Cn, "tblTB", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing)
+            If rsTB IsNot Nothing Then rsTB.Find("DBNr = '" & Nr & "' ")
+            For Each rsAlt As ADODB.Recordset In {If(Alt AndAlso IstTabelleInDBAdo("[" & Nr & "]", CnTB), dbOpenRsTBL(CnTB, Nr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Nothing), rsTB}
                 Do While rsAlt IsNot Nothing AndAlso Not rsAlt.EOF
                     rsNeu.AddNew()
                     For Each f In {"dblDatumUhrzeit", "DatumWert", "DatumZeit", "DBNr", "Wert"}
                         rsNeu.Fields(f).Value = rsAlt.Fields(f).Value
                     Next
                     rsNeu.Update()
-                    rsAlt.MoveNext()
+                    If rsAlt Is rsTB Then rsAlt.Find("DBNr = '" & Nr & "' ", 1) Else rsAlt.MoveNext()
                 Loop
             Next
             rsNeu.Close()
