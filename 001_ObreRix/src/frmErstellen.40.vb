@@ -60,11 +60,11 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
-        Process.Start(Application.StartupPath)
+        Process.Start("explorer.exe", Application.StartupPath)
     End Sub
 
     Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
-        If DBDatei <> "" Then Process.Start(System.IO.Path.GetDirectoryName(DBDatei))
+        If DBDatei <> "" Then Process.Start("explorer.exe", System.IO.Path.GetDirectoryName(DBDatei))
     End Sub
 
     Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
@@ -153,8 +153,12 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
-        Dim f As String = Application.StartupPath & "\" & "Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf"
-        If System.IO.File.Exists(f) Then Process.Start(f) Else MsgBox("'" & System.IO.Path.GetFileName(f) & "'", MsgBoxStyle.Exclamation, "Pflegevertrag (*.pdf)")
+        Try
+            Process.Start(Application.StartupPath & "\" & "Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf")
+        Catch ex As Exception
+            MsgBox("Das Dokument konnte nicht geladen werden." & vbCrLf & "Den Pflegevertrag finden Sie auch im Programmverzeichnis" & vbCrLf & "Dateiname = " & vbCrLf &
+                   "'Vertrag zur Pflege Rentetix_DALTETEC_Betriebstagebuch.pdf'", MsgBoxStyle.Exclamation, "Pflegevertrag (*.pdf)")
+        End Try
     End Sub
 
     Private Sub btHauptMenuOL_Click(sender As Object, e As EventArgs) Handles btHauptMenuOL.Click
@@ -202,16 +206,10 @@ Partial Public Class frmErstellen
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeBreite", frmMain.Width)
     End Sub
 
-    ' Branding opens with a master or administrator password (tblKA), or freely where none is set.
+    ' Branding opens with the developer password, as the data logger's developer area (ZendaVex btAdministrator).
     Private Sub btnBrandEntwickler_Click(sender As Object, e As EventArgs) Handles btnBrandEntwickler.Click
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblKA WHERE GDBemerkungen = 'MP' or GDBemerkungen = 'Adm'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Ok As Boolean = rs.EOF
-        Do Until rs.EOF
-            If tbPWAdminZugang.Text <> "" And rs.Fields("GdWerte").Value & "" = tbPWAdminZugang.Text Then Ok = True
-            rs.MoveNext()
-        Loop
-        rs.Close()
-        If Not Ok Then MsgBox(IIf(Sprache = "e", "Wrong password.", "Falsches Passwort."), MsgBoxStyle.Critical) : Exit Sub
+        If Not tbPWAdminZugang.Text = "ADMIN_PASSWORD_PLACEHOLDER" Then MsgBox(IIf(Sprache = "e", "Wrong password.", "Falsches Passwort."), MsgBoxStyle.Critical) : Exit Sub
+        tbPWAdminZugang.Clear()
         gbEntwickler.Enabled = True
         cbBrandAktivieren.Checked = CBool(GetSetting("DALTETECBtNet", "frmMain", "BrandAktivieren", False))
         txBrandZ1.Text = GetSetting("DALTETECBtNet", "frmMain", "BrandZ1", "")
@@ -238,11 +236,33 @@ Partial Public Class frmErstellen
         If CheckBox38.Checked Then CheckBox37.Checked = False
     End Sub
 
-    ' P5/P6 are read-only: the parameter picker ComboBox6 is shown over the clicked field.
-    Private Sub TextBox8_9_MouseUp(sender As Object, e As MouseEventArgs) Handles TextBox8.MouseUp, TextBox9.MouseUp
+    ' P1-P6 are read-only where they take a parameter: the parameter picker ComboBox6 is shown over the clicked field.
+    Private Sub ParameterFeld_MouseUp(sender As Object, e As MouseEventArgs) Handles TextBox19.MouseUp, TextBox15.MouseUp, TextBox17.MouseUp, TextBox43.MouseUp, TextBox8.MouseUp, TextBox9.MouseUp
         Dim t As TextBox = sender
-        ComboBox6.Location = t.Location : ComboBox6.Width = Math.Max(t.Width, 150)
+        If Not t.ReadOnly Then Exit Sub
+        ComboBox6.Location = t.Location : ComboBox6.Width = Math.Max(t.Width, 150) : ComboBox6.SelectedIndex = -1
         ComboBox6.Tag = t.Name : ComboBox6.Visible = True : ComboBox6.BringToFront()
+    End Sub
+
+    ' The picked parameter goes into its field; in an own formula (P1) and in the 'Dann' field of Wenn-Dann
+    ' it also becomes the next placeholder of ListBox2 ("a = Parameter", in frmBericht's letter order).
+    Private Sub ComboBox6_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles ComboBox6.SelectionChangeCommitted
+        Dim t As TextBox = GroupBox3.Controls(ComboBox6.Tag & "")
+        If t Is Nothing Then Exit Sub
+        t.Text = ComboBox6.Text
+        If ComboBox6.Text <> "" And ((t Is TextBox19 And ComboBox5.SelectedIndex = 21) Or (t Is TextBox17 And ComboBox5.SelectedIndex = 23)) Then
+            ListBox2.Items.Add("abcdefghiklmnopqrstuvwxyz".Chars(ListBox2.Items.Count) & " = " & ComboBox6.Text)
+        End If
+        ComboBox6.Visible = False
+    End Sub
+
+    ' A double-click on a placeholder puts its letter into the formula field at the cursor.
+    Private Sub ListBox2_DoubleClick(sender As Object, e As EventArgs) Handles ListBox2.DoubleClick
+        If ListBox2.SelectedIndex >= 0 Then TextBox42.SelectedText = Strings.Left(ListBox2.SelectedItem.ToString, 1)
+    End Sub
+
+    Private Sub ComboBox5_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox5.SelectedIndexChanged
+        FormelnEinstellen()
     End Sub
 
     Private Sub cbPW_BerStufe_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbPW_BerStufe.SelectedIndexChanged
