@@ -175,7 +175,7 @@ Partial Public Class frmErstellen
         odbp = ""
         dbp = ""
 
-        Me.txArchivPfad.Text = "C:\Rentetix\Archiv\"
+        Me.txArchivPfad.Text = frmMain.StandardArchivPfad
 
         ' sb must already hold a StringBuilder. Its Capacity is the read buffer size passed to
         ' iniR.
@@ -190,7 +190,7 @@ Partial Public Class frmErstellen
         End With
         ' A cancelled dialog falls back to the default archive folder.
         If dbp.ToString = "" Then
-            Me.txArchivPfad.Text = "C:\Rentetix\Archiv\"
+            Me.txArchivPfad.Text = frmMain.StandardArchivPfad
             odbp = Me.txArchivPfad.Text
         Else
             Me.txArchivPfad.Text = dbp.ToString

@@ -376,6 +376,16 @@ Partial Public Class frmMain
     End Sub
 
 
+    ' The archive root used when none is stored: C:\Rentetix\Archiv\ on Windows, the same folders in
+    ' the user's home on other systems.
+    Public Shared ReadOnly StandardArchivPfad As String = If(IO.Path.DirectorySeparatorChar = "\"c, "C:", Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)) & "\Rentetix\Archiv\"
+
+    ' Opens a folder in the Explorer. The quotes hand the path over as one argument with its
+    ' backslashes.
+    Public Shared Sub OrdnerImExplorerOeffnen(ByVal Pfad As String)
+        Process.Start("explorer.exe", """" & Pfad & """")
+    End Sub
+
     Private Sub ToolStripButtonArchiv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButtonArchiv.Click
 
         ' The archive root comes from section My.Settings of INIDatei. An empty result means no
@@ -388,7 +398,7 @@ Partial Public Class frmMain
         ' With no stored path the default folder is used. It is written to the INI file only once
         ' it exists. If creation fails, ArchivPfad is cleared and nothing further runs.
         If ArchivPfad = "" Then
-            ArchivPfad = "C:\Rentetix\Archiv\"
+            ArchivPfad = StandardArchivPfad
             If System.IO.Directory.Exists(ArchivPfad) = False Then
                 System.IO.Directory.CreateDirectory(ArchivPfad)
 
@@ -479,7 +489,7 @@ Partial Public Class frmMain
                 ' ArchivPfadZuDatenbank is only assigned here, and only when both parts are
                 ' non-empty.
                 ArchivPfadZuDatenbank = Path
-                Process.Start("explorer.exe", Path)
+                OrdnerImExplorerOeffnen(Path)
 
                 ' Get the path to the user's desktop.
                 Dim DesktopPath As String = Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory)

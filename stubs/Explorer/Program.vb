@@ -8,7 +8,7 @@ Namespace Explorer
     Module Program
         Sub Main(args As String())
             Dim Ordner = String.Join(" ", args)
-            ' Mono's Process.Start splits the argument like a shell and drops its single backslashes.
+            ' The caller quotes the folder; an unquoted one with spaces comes in parts.
             If Not Directory.Exists(Ordner) Then MessageBox.Show("Ordner nicht gefunden: " & Ordner, "Explorer") : Exit Sub
             Dim Liste As New ListBox With {.Dock = DockStyle.Fill}
             Liste.Items.AddRange(Directory.GetFileSystemEntries(Ordner).Select(Function(p) Path.GetFileName(p)).OrderBy(Function(n) n).ToArray())
