@@ -338,8 +338,12 @@ Partial Public Class frmModule
     End Sub
 
     Private Sub butBQ_ExportDatei_Click(sender As Object, e As EventArgs) Handles butBQ_ExportDatei.Click
-        Dim Datei As String = ListViewExport(lvBrunnen, "Brunnen")
-        MsgBox(If(Sprache = "e", "Exported to ", "Exportiert nach ") & Datei, MsgBoxStyle.Information)
+        Try
+            Dim Datei As String = ListViewExport(lvBrunnen, "Brunnen")
+            MsgBox(If(Sprache = "e", "Exported to ", "Exportiert nach ") & Datei, MsgBoxStyle.Information)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, If(Sprache = "e", "Unable to export", "Export nicht möglich"))
+        End Try
     End Sub
 
     Private Sub butBQ_ExportSebam_Click(sender As Object, e As EventArgs) Handles butBQ_ExportSebam.Click
