@@ -979,6 +979,7 @@ Friend Class cKhrFile
     m_PdfStream.Compress = True
     If Not m_PdfStream.C_PdfCreate() Then
       m_PdfStream = Nothing
+      Call CloseMethode()
       Return False
     End If
     Dim l_IntPage As Integer
