@@ -1,7 +1,8 @@
 Imports System.Windows.Forms
 
 ' A new user (empty registry and HOME) starts frmMain, picks a plant type in the demo chooser and
-' starts the demo: the 30-day demo licence lands in registry slot Liz0 and names the plant's database.
+' starts the demo: the 30-day demo licence lands in registry slot Liz0, names the plant's database and opens the
+' plant at the restart.
 Public Class DemoStartTests
 
     <Fact>
@@ -25,27 +26,27 @@ Public Class DemoStartTests
         Assert.EndsWith("Demo_DB_KA.mdb", db)
         Assert.Equal("Demo-Version", GetSetting("DALTETECBtNet", "Liz0", "NameAnlage", ""))
         Assert.Equal("122", GetSetting("DALTETECBtNet", "Liz0", "BTBTyp", ""))
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = db
-        cn.Open()
-        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        rs.Find("Grunddaten = 'KläranlagenName'")
-        Assert.Equal("Demo-Kläranlage", rs.Fields("GdWerte").Value)
-        rs.Close()
-        cn.Close()
+        t.Start()
+        Dim n = DemoStart.Neu()
+        n.Show()
+        t.Stop()
+        Assert.Equal("Demo-Version", n.cbMainAnlage.Text)
+        Assert.False(n.BTBgesperrt)
     End Sub
 End Class
 
 ' The way in for frmPE and frmBerichtW (their Load reads the plant from the licence entries): the program's
-' own demo start (sewage plant), message boxes closed. The registry is one per test process (Mono reads
+' own demo start (sewage plant, or the type given), message boxes closed. The registry is one per test process (Mono reads
 ' HOME once), so the demo start runs once; each test then starts frmMain again, as the program asks.
 Friend Module DemoStart
+    ' The titles of the message boxes that the timer closed.
+    Friend ReadOnly Meldungen As New List(Of String)
+
     Friend Function MsgBoxenSchliessen() As Timer
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.GetType().Name = "MessageBoxForm" Then o.Close()
+                                   If o.GetType().Name = "MessageBoxForm" Then Meldungen.Add(o.Text) : o.Close()
                                Next
                            End Sub
         t.Start()
@@ -63,9 +64,10 @@ Friend Module DemoStart
         Return Haupt()
     End Function
 
-    ' A new user: no licence entries and a new demo database; frmMain not yet shown.
+    ' A new user: no licence entries, no archive root stored and a new demo database; frmMain not yet shown.
     Friend Function NeuerNutzer() As frmMain
         Dim m = Neu()
+        INI.iniW("My.Settings", "ArchivPfad", "", m.INIDatei)
         For Each a In {"DALTETECBtNet", "Euro Add-in"}
             If GetAllSettings(a, "Liz0") IsNot Nothing OrElse GetAllSettings(a, "DEM") IsNot Nothing Then DeleteSetting(a)
         Next
@@ -75,13 +77,13 @@ Friend Module DemoStart
         Return m
     End Function
 
-    Friend Function Demo(Dir As String) As String
+    Friend Function Demo(Dir As String, Optional Typ As Integer = 0) As String
         Environment.SetEnvironmentVariable("HOME", Dir)
         Dim t = MsgBoxenSchliessen()
         If GetSetting("DALTETECBtNet", "Liz0", "NameAnlage", "") = "" Then
             Dim m = NeuerNutzer()
             m.Show() ' no licence yet: Load shows the demo chooser
-            m.cbDemoTyp.SelectedIndex = 0
+            m.cbDemoTyp.SelectedIndex = Typ
             m.btDemoStart.PerformClick() ' closes frmMain: to be started again
         End If
         Neu().Show()

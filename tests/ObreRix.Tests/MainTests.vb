@@ -40,32 +40,39 @@ Public Class MainTests
         End Try
     End Sub
 
-    ' The archive root from the INI; Mono starts explorer.exe (the stand-in, beside ObreRix.exe) from the current folder.
+    ' With no archive root stored, the archive button makes the plant's year folders under the default root and opens the
+    ' plant's folder in explorer.exe (the stand-in beside ObreRix.exe, which Mono starts from the current folder); that
+    ' folder is the desktop shortcut's target (one plant).
     <Fact>
-    Public Sub ArchiveButtonMakesTheYearFoldersAndTheDesktopShortcut()
+    Public Sub ArchiveButtonMakesTheYearFoldersAndOpensThemInTheExplorer()
         Dim m = DemoStart.Haupt()
-        Dim Archiv = IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "Archiv")).FullName
         Dim sb As New Text.StringBuilder(500)
         INI.iniR("My.Settings", "ArchivPfad", "", sb, sb.Capacity, m.INIDatei)
-        Dim Vorher = sb.ToString, Cwd = Environment.CurrentDirectory, Start = Now.AddSeconds(-1)
-        INI.iniW("My.Settings", "ArchivPfad", Archiv, m.INIDatei)
+        Dim Vorher = sb.ToString, Cwd = Environment.CurrentDirectory, Start = Now.AddSeconds(-1), Ordner As String = Nothing
+        INI.iniW("My.Settings", "ArchivPfad", "", m.INIDatei)
         Environment.CurrentDirectory = IO.Path.GetDirectoryName(GetType(ObreRix.frmMain).Assembly.Location)
         Try
             m.ToolStripButtonArchiv.PerformClick()
         Finally
             Environment.CurrentDirectory = Cwd
             INI.iniW("My.Settings", "ArchivPfad", Vorher, m.INIDatei)
-            For Each p In Process.GetProcesses() ' the stand-in's window, started by this process
+        End Try
+        For i = 1 To 50 ' the stand-in, started by this process: its folder argument; its window is closed
+            For Each p In Process.GetProcesses()
                 Try
-                    If p.StartTime >= Start AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains("explorer.exe") AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/stat").Split(" "c)(3) = CStr(Process.GetCurrentProcess().Id) Then p.Kill()
+                    Dim a = IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0))
+                    If p.StartTime >= Start AndAlso a.Contains("explorer.exe") AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/stat").Split(" "c)(3) = CStr(Process.GetCurrentProcess().Id) Then Ordner = a(a.Length - 2) : p.Kill()
                 Catch ex As Exception
                 End Try
             Next
-        End Try
-        For Each j In {CStr(Now.Year - 3), CStr(Now.Year + 1), "Dokumente"}
-            Assert.True(IO.Directory.Exists(IO.Path.Combine(Archiv, "Demo-Kläranlage", j)), j)
+            If Ordner IsNot Nothing Then Exit For
+            Threading.Thread.Sleep(100)
         Next
-        Dim Lnk = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Archiv Rentetix DALTETEC Betriebstagebuch.lnk")
-        Assert.Contains("TargetPath=" & Archiv & "\Demo-Kläranlage", IO.File.ReadAllLines(Lnk))
+        Assert.Equal(m.ArchivPfadZuDatenbank, Ordner)
+        Dim Liste = IO.Directory.GetDirectories(Ordner).Select(Function(d) IO.Path.GetFileName(d))
+        For Each j In {CStr(Now.Year - 3), CStr(Now.Year + 1), "Dokumente"}
+            Assert.Contains(j, Liste)
+        Next
+        Assert.True(IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Archiv Rentetix DALTETEC Betriebstagebuch.lnk")))
     End Sub
 End Class

@@ -7,6 +7,7 @@ Imports Xunit
 Public Class PETests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-pe-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Db As String
+    Private Archiv, Pdf As String
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
@@ -62,8 +63,8 @@ Public Class PETests
         Assert.Null(g.KHPE1) ' Me.Disposed released the print engine
     End Sub
 
-    ' Plant data for the print tests (the data table tblDaten) and the plant's archive folder (frmMain's archive
-    ' button makes it), which the INI file of the dialog names.
+    ' Plant data for the print tests (the data table tblDaten); the INI file of the dialog names the archive root that
+    ' frmMain's first start stored (its archive step made the plant's folder there).
     Private Sub Daten(ParamArray Befehle() As String)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim cn As New ADODB.Connection
@@ -74,19 +75,23 @@ Public Class PETests
             cn.Execute(x)
         Next
         cn.Close()
-        INI.iniW("My.Settings", "ArchivPfad", Dir, IO.Path.Combine(Dir, "BTBConfig.ini"))
-        IO.Directory.CreateDirectory(IO.Path.Combine(Dir, DemoStart.Haupt().ArchivAnlagenName))
+        Dim sb As New Text.StringBuilder(500)
+        INI.iniR("My.Settings", "ArchivPfad", "", sb, sb.Capacity, DemoStart.Haupt().INIDatei)
+        INI.iniW("My.Settings", "ArchivPfad", sb.ToString, IO.Path.Combine(Dir, "BTBConfig.ini"))
+        Archiv = IO.Path.Combine(sb.ToString, DemoStart.Haupt().ArchivAnlagenName)
     End Sub
 
-    ' The text of the PDF that the dialog's PDF button (KHPE's own PDF writer) writes into the archive folder.
+    ' The text of the PDF that the dialog's PDF button (KHPE's own PDF writer) writes into the plant's archive folder
+    ' (the archive root is the test process's, its PDFs from earlier tests go first).
     Private Function PdfText(Schluessel As String) As String
+        Array.ForEach(IO.Directory.GetFiles(Archiv, "*.pdf"), AddressOf IO.File.Delete)
         Dim f = Dialog(Schluessel)
         Dim t = DemoStart.MsgBoxenSchliessen()
         Klick(Feld(Of Button)(f, "btnPDFErstellen"))
         f.Close()
         t.Stop()
-        Dim pdf = IO.Directory.GetFiles(Dir, "*.pdf", IO.SearchOption.AllDirectories).Single()
-        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Pdf = IO.Directory.GetFiles(Archiv, "*.pdf").Single().Replace("\", "/") ' pdftotext takes the host's separators
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Return p.StandardOutput.ReadToEnd()
     End Function
 
@@ -109,6 +114,7 @@ Public Class PETests
         t.Stop()
 
         Dim text = PdfText("Monatsbericht_Standard")
+        Assert.Equal("Monatsbericht März 2024.pdf", IO.Path.GetFileName(Pdf))
         Assert.Contains("Monatsbericht März 2024", text)
         Assert.Contains("Zulaufmenge", text)
         Assert.Matches("15\.03\.2024 Fr\s+1235", text)
@@ -132,8 +138,7 @@ Public Class PETests
         a.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "AW1").Checked = True ' ItemChecked draws
         Assert.Contains("Zulaufmenge", PdfText("Auswertung"))
         a.Close()
-        Dim pdf = IO.Directory.GetFiles(Dir, "*.pdf", IO.SearchOption.AllDirectories).Single()
-        Dim p = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim p = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & Pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Assert.Contains("jpeg", p.StandardOutput.ReadToEnd())
     End Sub
 
