@@ -60,11 +60,11 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
-        Process.Start("explorer.exe", Application.StartupPath)
+        frmMain.OrdnerImExplorerOeffnen(Application.StartupPath)
     End Sub
 
     Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
-        If DBDatei <> "" Then Process.Start("explorer.exe", System.IO.Path.GetDirectoryName(DBDatei))
+        If DBDatei <> "" Then frmMain.OrdnerImExplorerOeffnen(System.IO.Path.GetDirectoryName(DBDatei))
     End Sub
 
     Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
