@@ -561,7 +561,7 @@ Partial Public Class frmBericht
             rsAenderung = dbOpenRs(Cn, "tblÄnderungen", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
             rsAenderung.AddNew(Missing.Value, Missing.Value)
-            rsAenderung.Fields("cDatum").Value = Format(Datum, "dd.MM.yyyy").ToString
+            rsAenderung.Fields("cDatum").Value = Format(CDate(Datum), "dd.MM.yyyy").ToString
             rsAenderung.Fields("cDatumWert").Value = LastDateWert.ToString
             rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
             rsAenderung.Fields("cDBNr").Value = CStr(HZ)
