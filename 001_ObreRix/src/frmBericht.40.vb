@@ -334,6 +334,34 @@ Partial Public Class frmBericht
         MB_LadenSteuerung()
     End Sub
 
+    ' After a deletion in the month grid: the formula parameters of those rows that use a deleted parameter, computed
+    ' as their entry computes an empty cell (MB_Vorbesetzung) and, where that changes them, saved as it saves (MBSpeichern).
+    Private Sub MB_FormelnNeuBerechnen(ByVal Geloescht As List(Of Point))
+        Dim Fokus As Point = Grid1.FocusCell
+        Dim Parameter = Geloescht.Select(Function(p) CStr(Grid1.Cells(p.X, 2).Value & "")).ToList
+        Dim rs = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        For Each r In Geloescht.Select(Function(p) p.Y).Distinct.ToList
+            For c As Integer = 1 To Grid1.Cols.Count - 1
+                rs.MoveFirst()
+                rs.Find("Parameter = '" & Grid1.Cells(c, 2).Value & "' ")
+                If rs.EOF OrElse rs.Fields("eFormel").Value & "" = "" Then Continue For
+                Dim Quellen As New List(Of String)
+                For Each f In {"", "2", "3", "4", "5", "6"} : Quellen.Add(rs.Fields("eFormelToParameter" & f).Value & "") : Next
+                For Each v In Split(rs.Fields("eEigeneFormelVar").Value & "", ";") : Quellen.Add(Mid(v, 5)) : Next ' "a = Zulauf"
+                If Not Quellen.Intersect(Parameter).Any Then Continue For
+                Dim Alt As String = Grid1.Cells(c, r).Value & ""
+                Grid1.Cells(c, r).Value = ""
+                Grid1.FocusCell = New Point(c, r)
+                MB_Vorbesetzung()
+                AlterAenderungswert = Alt
+                If TextEditBox.Text <> Alt Then MBSpeichern() Else Grid1.Cells(c, r).Value = Alt
+            Next
+        Next
+        rs.Close()
+        TextEditBox.Text = "" : AlterAenderungswert = ""
+        Grid1.FocusCell = Fokus
+    End Sub
+
     ' Double-click = the Enter key of Grid1_KeyDown (its guards: layout, licence, date row).
     Private Sub Grid1_CellDoubleClick(ByVal sender As Object, ByVal e As dalneVia.CellClickEventArgs) Handles Grid1.CellDoubleClick
         If BtnFlag <> "Monat" Or e.Row < 4 Or e.Column < 1 Then Exit Sub

@@ -261,6 +261,7 @@ Partial Public Class frmBericht
             Next
             objniu = Nothing
             MB_SpalteAktualisieren()
+            MB_FormelnNeuBerechnen(Grid1.Selection.Cells.Cast(Of dalneVia.GridCell).Select(Function(z) New Point(z.Column.Column, z.Row.Row)).ToList)
 
         End If
     End Sub
