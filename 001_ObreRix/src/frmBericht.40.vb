@@ -459,6 +459,15 @@ Partial Public Class frmBericht
         GridTB.EndEdit() : GridTB.ControlEditInfo.Control = Nothing
         Dim DBNr As String = TBDBNr(z.X)
         If DBNr = "" Or CnTB Is Nothing Then Exit Sub
+        ' A number or counter (eTyp 0/1) takes numbers only, as the month entry checks it (MBSpeichern).
+        Dim rb = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        rb.Find("DBNr = '" & DBNr & "' ")
+        Dim Typ As String = If(rb.EOF, "", rb.Fields("eTyp").Value & "")
+        rb.Close()
+        If (Typ = "" Or Typ = "0" Or Typ = "1") And Wert <> "" And Not IsNumeric(Wert) Then
+            MsgBox(GridTB.Cells(z.X, 2).Value & " = " & Wert & " " & vbLf & If(Sprache = "e", "Input error           ", "Eingabefehler           "), MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Dim Zeitpunkt As Date = MonthCalendar1.SelectionStart.Date + CDate(GridTB.Cells(0, z.Y).Value).TimeOfDay
         Dim DatumZeit As String = CStr(Zeitpunkt)
         If Zeitpunkt.TimeOfDay.Ticks = 0 Then DatumZeit = CStr(Zeitpunkt) & " 00:00:00" ' as TBLaden looks it up
