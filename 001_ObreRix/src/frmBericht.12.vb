@@ -170,8 +170,6 @@ Partial Public Class frmBericht
         ToolStripProgressBar1.Value = 0
 
         For ipO = 0 To lbCount - 1
-            ' The working fields are cleared once per parameter, not once per day.
-            Feld1W = "" : Feld2W = "" : Feld3W = "" : Feld4W = "" : Feld5W = "" : Feld6W = ""
             sWertNeu = ""
             FormelWert = ""
             DBNr = "" : FeldDBNr1 = "" : FeldDBNr2 = "" : FeldDBNr3 = "" : FeldDBNr4 = "" : FeldDBNr5 = "" : FeldDBNr6 = ""
@@ -222,6 +220,7 @@ Partial Public Class frmBericht
                 ' über alle Tage im akutellen Monat
 
                 For d = AktuDatum To AktuTag
+                    Feld1W = "" : Feld2W = "" : Feld3W = "" : Feld4W = "" : Feld5W = "" : Feld6W = ""
                     ' Day, month and year text for the current day of the loop, read with the same
                     ' culture rule as the month start.
                     SpalteBtDatum = d & "." & AktuMonat & "." & AktuJahr

@@ -553,7 +553,7 @@ Partial Public Class frmBericht
             Dim rs = dbOpenRsTBL(Cn, Kat, 2, 3, 3)
             If Not rs.EOF Then rs.MoveFirst()
             rs.Find("Datumwert = '" & DatumWert & "' ")
-            If rs.EOF Then rs.AddNew() : rs.Fields("DatumWert").Value = DatumWert
+            If rs.EOF Then rs.AddNew() : rs.Fields("Datum").Value = Format(Datum, "dd.MM.yyyy") : rs.Fields("DatumWert").Value = DatumWert
             Dim Alt As String = rs.Fields(DBNr).Value & ""
             rs.Fields(DBNr).Value = Wert
             rs.Update()
@@ -562,6 +562,11 @@ Partial Public Class frmBericht
             n += 1
         Next
         rsBt.Close()
+        If n > 0 Then ' the formula fields of the day's month that are still empty, as Button35 computes them
+            AktuMonat = Datum.Month : udMonat.Value = Datum.Year
+            AlleFormelfelderNeuBerechnenFlag = True
+            MB_FehlendeFormelnBerechnen()
+        End If
         ToolStripStatusLabel1.Text = n & " Tageswert(e) in den Monatsbericht übernommen"
     End Sub
 
