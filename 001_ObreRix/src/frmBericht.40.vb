@@ -323,6 +323,25 @@ Partial Public Class frmBericht
         Button35.Enabled = RB1MB.Checked : Button37.Enabled = RB1MB.Checked
     End Sub
 
+    ' The parameter search (tbMBPARSuchen, read by MB_Laden): Button40 cuts the report down to the hits; Button39 shows
+    ' the whole report with the hits marked (their template rows get FDA "1", which MB_Laden marks); Button41 clears it.
+    Private Sub MBSuchen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button39.Click, Button40.Click, Button41.Click
+        If sender Is Button41 Then tbMBPARSuchen.Text = ""
+        FDFilterMark = (sender Is Button39 And tbMBPARSuchen.Text <> "")
+        If FDFilterMark Then
+            Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3)
+            Do While Not rs.EOF
+                If rs.Fields("FDBericht").Value & "" = "M" And rs.Fields("FDVorlagenName").Value & "" = ListBoxMonat.SelectedItem & "" Then
+                    rs.Fields("FDA").Value = If(InStr(rs.Fields("FDParameter").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0 Or InStr(rs.Fields("FDKategorie").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0, "1", "")
+                    rs.Update()
+                End If
+                rs.MoveNext()
+            Loop
+            rs.Close()
+        End If
+        MB_LadenSteuerung()
+    End Sub
+
     ' Button35: every formula field of the month; Button37: today's only. Then the report reloads.
     Private Sub Button35_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button35.Click, Button37.Click
         If frmMain.BTBgesperrt Or frmMain.ZugangNurLesen Then Exit Sub
