@@ -93,11 +93,11 @@ Partial Public Class frmBericht
         If iYZeilendelta > 15 And RB12KAJB.Checked = True Then
             GridJB.ToolTipText = "Hinweis:   Zeile i.M. / i.M Frachten" & vbCrLf _
             & "Bei 'Summe Frachten' wird der 'Frachtenmittelwert' ermittelt und in BLAU dargestellt." & vbCrLf & vbCrLf _
-            & "Bei allen anderen Parametern wird der normale Monatsmittelwert dargestellt.  (Anzahl/12)"
+            & "Bei allen anderen Parametern wird der normale Monatsmittelwert dargestellt.  (Monate mit Werten)"
 
             rtbInfobox.Text = "Hinweis:   Zeile i.M. / i.M Frachten" & vbCrLf _
             & "Bei 'Summe Frachten' wird der 'Frachtenmittelwert' ermittelt und in BLAU dargestellt." & vbCrLf & vbCrLf _
-            & "Bei allen anderen Parametern wird der normale Monatsmittelwert dargestellt.  (Anzahl / 12)"
+            & "Bei allen anderen Parametern wird der normale Monatsmittelwert dargestellt.  (Monate mit Werten)"
         Else
             GridJB.ToolTipText = ""
             rtbInfobox.Text = ""

@@ -150,7 +150,7 @@ Partial Public Class frmBericht
             Next
             Dim j = JBKennwert(Art, w, 0, Tage - 1, TW, NurTW, Grenze, Q, Zulauf)
             If j.HasValue Then GridJB.Cells(x, 16).Value = Format(j.Value, Format0)
-            If Monatswerte.Count > 0 Then GridJB.Cells(x, 17).Value = Format(Monatswerte.Sum / 12, Format0) ' (Anzahl / 12), see GridJB_MouseMove
+            If Monatswerte.Count > 0 Then GridJB.Cells(x, 17).Value = Format(Monatswerte.Average, Format0) ' the months that hold a value
         Next
     End Sub
 
