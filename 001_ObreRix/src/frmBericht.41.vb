@@ -174,6 +174,10 @@ Partial Public Class frmBericht
         Grid3.Cells(0, 2).Value = If(Sprache = "e", "Rated size [PE]", "Ausbaugröße [EW]") : Grid3.Cells(2, 2).Value = Grunddaten("AusbauEW")
         Grid3.Cells(0, 3).Value = If(Sprache = "e", "Real connected inhabitants", "angeschlossene reale Einwohner (EZ)") : Grid3.Cells(2, 3).Value = Grunddaten("RealeEW")
         Grid3.Cells(0, 4).Value = If(Sprache = "e", "BOD5 / COD load [PE]", "BSB5/CSB Belastung [EW]") : Grid3.Cols(0).Width = 260
+        ' settings "JSM aus der verkauften Trinkwassermenge": the sold drinking water of the year stands for the JSM
+        Dim VerkauftesTW As Boolean = {"True", "Wahr", "1"}.Contains(Grunddaten("cbVerkaufteTrinkwassermenge"))
+        Dim Trinkwasser As String = Grunddaten("FWTW_TrinkwasserverbrauchJahr")
+        gbVerkaufteTrinkwassermenge.Visible = VerkauftesTW
         rsKA.Close()
         ' the annual amount of wastewater: the dry-weather sum of the daily flow over its dry-weather days, times the days
         For x As Integer = 1 To GridJB.Cols.Count - 1
@@ -185,6 +189,7 @@ Partial Public Class frmBericht
                 Next
             End If
         Next
+        If VerkauftesTW Then Grid3.Cells(2, 1).Value = Trinkwasser
         Dim Stoffe As String() = {"Datum", "BSB5", "CSB", "Pges", "NH4-N", "NO3-N", "NO2-N"}
         Dim Zuweisung As String() = {"", "Ablauf_BSB5", "Ablauf_CSB", "Ablauf_Pges", "Ablauf_NH4-N", "Ablauf_NO3-N", "Ablauf_NO2-N"}
         Dim rsBt = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
@@ -226,6 +231,25 @@ Partial Public Class frmBericht
         Loop
         rsJ.Close()
         rsBt.Close()
+    End Sub
+
+    ' The sold drinking water of the year (InputBox as Button1_Click), kept as the plant's yearly drinking water
+    ' consumption that the extraneous water report reads too (frmBerichtW, FWTW_TrinkwasserverbrauchJahr).
+    Private Sub btVerkaufteTrinkwassermenge_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btVerkaufteTrinkwassermenge.Click
+        Dim Txt As String = InputBox(If(Sprache = "e", "Sold drinking water of the year " & AktuJahr & " [m3/a]:", "Verkaufte Trinkwassermenge des Jahres " & AktuJahr & " [m3/a]:"), , Grid3.Cells(2, 1).Value & "")
+        If Txt = "" Then Exit Sub
+        If Not IsNumeric(Txt) Then
+            MsgBox(If(Sprache = "e", "Please enter only numbers.", "Bitte nur Zahlen eingeben."), MsgBoxStyle.Information, If(Sprache = "e", "Note", "Hinweis"))
+            Exit Sub
+        End If
+        Dim rs = dbOpenRsTBL(Cn, "tblKA", 2, 3, 3)
+        If Not rs.EOF Then rs.MoveFirst()
+        rs.Find("Grunddaten = 'FWTW_TrinkwasserverbrauchJahr' ")
+        If rs.EOF Then rs.AddNew() : rs.Fields("Grunddaten").Value = "FWTW_TrinkwasserverbrauchJahr"
+        rs.Fields("GdWerte").Value = Txt
+        rs.Update()
+        rs.Close()
+        Grid3.Cells(2, 1).Value = Txt
     End Sub
 
     '--- quarter and year summaries of the month report (QuartalMonat, read by TBMBJB_Zusammenfassung) ---
