@@ -421,6 +421,11 @@ Partial Public Class frmBericht
                 .InitialDirectory = If(Pfad = "", My.Application.Info.DirectoryPath, Pfad & frmMain.ArchivAnlagenName)
                 .Title = If(XML, "Export als XML - Datei", "Export als CSV - Datei")
                 If .ShowDialog() <> DialogResult.OK Or .FileName = "" Then Exit Sub
+                If Not IO.Directory.Exists(IO.Path.GetDirectoryName(.FileName)) Then ' answered as the settings answer a missing output folder
+                    Beep()
+                    MsgBox(If(Sprache = "e", "The output folder was not found." & vbCrLf & "Operation is canceled", "Der Ausgabeordner wurde nicht gefunden." & vbCrLf & "Vorgang wird abgebrochen"))
+                    Exit Sub
+                End If
             End With
             If XML Then
                 Dim ds As New DataSet
