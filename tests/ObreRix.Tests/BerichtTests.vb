@@ -79,10 +79,7 @@ Public Class BerichtTests
     <Fact>
     Public Sub DayReadingsGiveTheDayValueWhichGoesIntoTheMonthReport()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Bericht("Tag", "TB1")
-        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(New Date(2024, 3, 14))
-        Feld(Of RadioButton)(f, "RB1TB").Checked = True
-        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
+        Dim f = Tagesbericht("TB1", New Date(2024, 3, 14))
         Dim g = Feld(Of dalneVia.Grid)(f, "GridTB")
         Ablesung(f, g, 4, New Date(2024, 3, 14, 8, 0, 0), "12,5")
         Ablesung(f, g, 5, New Date(2024, 3, 14, 16, 0, 0), "7,5")
@@ -152,10 +149,7 @@ Public Class BerichtTests
         Rufe(f, "Button10_Click", Nothing, EventArgs.Empty)
         f.Close()
 
-        f = Bericht("Tag", "TB2")
-        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(New Date(2024, 4, 10))
-        Feld(Of RadioButton)(f, "RB1TB").Checked = True
-        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
+        f = Tagesbericht("TB2", New Date(2024, 4, 10))
         Dim g = Feld(Of dalneVia.Grid)(f, "GridTB")
         Ablesung(f, g, 4, New Date(2024, 4, 10, 8, 0, 0), "12,5") ' Zufluss
         g.FocusCell = New Drawing.Point(2, 4) ' Abfluss at 08:00
@@ -179,10 +173,7 @@ Public Class BerichtTests
     <Fact>
     Public Sub DayEntryRefusesLettersForANumber()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Bericht("Tag", "TB1")
-        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(New Date(2024, 3, 15))
-        Feld(Of RadioButton)(f, "RB1TB").Checked = True
-        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
+        Dim f = Tagesbericht("TB1", New Date(2024, 3, 15))
         Ablesung(f, Feld(Of dalneVia.Grid)(f, "GridTB"), 4, New Date(2024, 3, 15, 9, 0, 0), "abc")
         f.Close()
         t.Stop()
@@ -198,6 +189,15 @@ Public Class BerichtTests
         Application.DoEvents()
         Rufe(f, "Btn" & Art & "_Click", Nothing, Nothing)
         Feld(Of ListBox)(f, "ListBox" & Art).SelectedItem = Vorlage
+        Return f
+    End Function
+
+    ' The day report of a template at a day, in the data entry view.
+    Private Shared Function Tagesbericht(Vorlage As String, Tag As Date) As ObreRix.frmBericht
+        Dim f = Bericht("Tag", Vorlage)
+        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(Tag)
+        Feld(Of RadioButton)(f, "RB1TB").Checked = True
+        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
         Return f
     End Function
 
