@@ -323,6 +323,25 @@ Partial Public Class frmBericht
         Button35.Enabled = RB1MB.Checked : Button37.Enabled = RB1MB.Checked
     End Sub
 
+    ' The parameter search (tbMBPARSuchen, read by MB_Laden): Button40 cuts the report down to the hits; Button39 shows
+    ' the whole report with the hits marked (their template rows get FDA "1", which MB_Laden marks); Button41 clears it.
+    Private Sub MBSuchen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button39.Click, Button40.Click, Button41.Click
+        If sender Is Button41 Then tbMBPARSuchen.Text = ""
+        FDFilterMark = (sender Is Button39 And tbMBPARSuchen.Text <> "")
+        If FDFilterMark Then
+            Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3)
+            Do While Not rs.EOF
+                If rs.Fields("FDBericht").Value & "" = "M" And rs.Fields("FDVorlagenName").Value & "" = ListBoxMonat.SelectedItem & "" Then
+                    rs.Fields("FDA").Value = If(InStr(rs.Fields("FDParameter").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0 Or InStr(rs.Fields("FDKategorie").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0, "1", "")
+                    rs.Update()
+                End If
+                rs.MoveNext()
+            Loop
+            rs.Close()
+        End If
+        MB_LadenSteuerung()
+    End Sub
+
     ' Button35: every formula field of the month; Button37: today's only. Then the report reloads.
     Private Sub Button35_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button35.Click, Button37.Click
         If frmMain.BTBgesperrt Or frmMain.ZugangNurLesen Then Exit Sub
@@ -332,6 +351,34 @@ Partial Public Class frmBericht
         AlleFormelfelderNeuBerechnenFlag = False
         Me.Cursor = Cursors.Default
         MB_LadenSteuerung()
+    End Sub
+
+    ' After a deletion in the month grid: the formula parameters of those rows that use a deleted parameter, computed
+    ' as their entry computes an empty cell (MB_Vorbesetzung) and, where that changes them, saved as it saves (MBSpeichern).
+    Private Sub MB_FormelnNeuBerechnen(ByVal Geloescht As List(Of Point))
+        Dim Fokus As Point = Grid1.FocusCell
+        Dim Parameter = Geloescht.Select(Function(p) CStr(Grid1.Cells(p.X, 2).Value & "")).ToList
+        Dim rs = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        For Each r In Geloescht.Select(Function(p) p.Y).Distinct.ToList
+            For c As Integer = 1 To Grid1.Cols.Count - 1
+                rs.MoveFirst()
+                rs.Find("Parameter = '" & Grid1.Cells(c, 2).Value & "' ")
+                If rs.EOF OrElse rs.Fields("eFormel").Value & "" = "" Then Continue For
+                Dim Quellen As New List(Of String)
+                For Each f In {"", "2", "3", "4", "5", "6"} : Quellen.Add(rs.Fields("eFormelToParameter" & f).Value & "") : Next
+                For Each v In Split(rs.Fields("eEigeneFormelVar").Value & "", ";") : Quellen.Add(Mid(v, 5)) : Next ' "a = Zulauf"
+                If Not Quellen.Intersect(Parameter).Any Then Continue For
+                Dim Alt As String = Grid1.Cells(c, r).Value & ""
+                Grid1.Cells(c, r).Value = ""
+                Grid1.FocusCell = New Point(c, r)
+                MB_Vorbesetzung()
+                AlterAenderungswert = Alt
+                If TextEditBox.Text <> Alt Then MBSpeichern() Else Grid1.Cells(c, r).Value = Alt
+            Next
+        Next
+        rs.Close()
+        TextEditBox.Text = "" : AlterAenderungswert = ""
+        Grid1.FocusCell = Fokus
     End Sub
 
     ' Double-click = the Enter key of Grid1_KeyDown (its guards: layout, licence, date row).
@@ -431,6 +478,15 @@ Partial Public Class frmBericht
         GridTB.EndEdit() : GridTB.ControlEditInfo.Control = Nothing
         Dim DBNr As String = TBDBNr(z.X)
         If DBNr = "" Or CnTB Is Nothing Then Exit Sub
+        ' A number or counter (eTyp 0/1) takes numbers only, as the month entry checks it (MBSpeichern).
+        Dim rb = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        rb.Find("DBNr = '" & DBNr & "' ")
+        Dim Typ As String = If(rb.EOF, "", rb.Fields("eTyp").Value & "")
+        rb.Close()
+        If (Typ = "" Or Typ = "0" Or Typ = "1") And Wert <> "" And Not IsNumeric(Wert) Then
+            MsgBox(GridTB.Cells(z.X, 2).Value & " = " & Wert & " " & vbLf & If(Sprache = "e", "Input error           ", "Eingabefehler           "), MsgBoxStyle.Critical)
+            Exit Sub
+        End If
         Dim Zeitpunkt As Date = MonthCalendar1.SelectionStart.Date + CDate(GridTB.Cells(0, z.Y).Value).TimeOfDay
         Dim DatumZeit As String = CStr(Zeitpunkt)
         If Zeitpunkt.TimeOfDay.Ticks = 0 Then DatumZeit = CStr(Zeitpunkt) & " 00:00:00" ' as TBLaden looks it up
@@ -516,7 +572,7 @@ Partial Public Class frmBericht
             Dim rs = dbOpenRsTBL(Cn, Kat, 2, 3, 3)
             If Not rs.EOF Then rs.MoveFirst()
             rs.Find("Datumwert = '" & DatumWert & "' ")
-            If rs.EOF Then rs.AddNew() : rs.Fields("DatumWert").Value = DatumWert
+            If rs.EOF Then rs.AddNew() : rs.Fields("Datum").Value = Format(Datum, "dd.MM.yyyy") : rs.Fields("DatumWert").Value = DatumWert
             Dim Alt As String = rs.Fields(DBNr).Value & ""
             rs.Fields(DBNr).Value = Wert
             rs.Update()
@@ -525,6 +581,11 @@ Partial Public Class frmBericht
             n += 1
         Next
         rsBt.Close()
+        If n > 0 Then ' the formula fields of the day's month that are still empty, as Button35 computes them
+            AktuMonat = Datum.Month : udMonat.Value = Datum.Year
+            AlleFormelfelderNeuBerechnenFlag = True
+            MB_FehlendeFormelnBerechnen()
+        End If
         ToolStripStatusLabel1.Text = n & " Tageswert(e) in den Monatsbericht übernommen"
     End Sub
 

@@ -248,6 +248,7 @@ Partial Public Class frmBericht
                     rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
                     rsAenderung.Fields("cDBNr").Value = DBNr
                     rsAenderung.Fields("cParameter").Value = Fbez
+                    rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
                     rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
                     rsAenderung.Fields("cNeuerWert").Value = ""
                     rsAenderung.Fields("cPerson").Value = frmMain.ZugangPerson & ""
@@ -260,6 +261,7 @@ Partial Public Class frmBericht
             Next
             objniu = Nothing
             MB_SpalteAktualisieren()
+            MB_FormelnNeuBerechnen(Grid1.Selection.Cells.Cast(Of dalneVia.GridCell).Select(Function(z) New Point(z.Column.Column, z.Row.Row)).ToList)
 
         End If
     End Sub
