@@ -832,6 +832,8 @@ namespace dalneVia
 			// Aktives Editingsteuerelement schließen
 			if (vCurrFocusControl != null && !this.IsDisposed)
 				this[vCurrFocusControlCell].AfterEdit(true);
+			// a click gives the grid the keyboard focus
+			Focus();
 
 			this.MouseDownEvent(e.X, e.Y, e.Button);
 		}

@@ -370,7 +370,8 @@ namespace dalneVia
 			if (save && info != null && info.PropInfo != null && info.Control == ctrl)
 				Value = info.GetValue();
 			bool hadFocus = ctrl.ContainsFocus;
-			if (ctrl.Parent != null) ctrl.Parent.Visible = false;
+			// taken out of the grid, not only hidden: left as the grid's active child, it would take every focus the grid is given
+			if (ctrl.Parent != null) { ctrl.Parent.Visible = false; vGrid.Controls.Remove(ctrl.Parent); }
 			if (hadFocus && vGrid.CanFocus) vGrid.Focus();
 			Invalidate();
 			if (save) vGrid.FireAfterEdit(vCol.Index, vRow.Index, vEditOldValue);

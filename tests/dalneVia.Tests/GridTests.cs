@@ -83,6 +83,25 @@ public class GridTests : IDisposable
 		Assert.Equal("neu", grid.Cells[1, 4].Text);
 	}
 
+	// A click as the window system sends it, on another cell while an edit is open (MouseDown ends
+	// the edit and takes the edit control away, as 001's forms do): the keyboard then goes to the grid.
+	[Fact]
+	public void ClickDuringAnEditGivesTheGridTheFocus()
+	{
+		var box = new TextBox { Dock = DockStyle.Fill };
+		grid.MouseDown += (s, e) => { grid.EndEdit(); grid.ControlEditInfo.Control = null; };
+		grid.FocusCell = new Point(1, 4);
+		grid.ControlEditInfo.Control = box;
+		grid.BeginEdit();
+		Application.DoEvents();
+		int x = grid.Cols[0].Width + grid.Cols[1].Width / 2, y = grid.Rows[0].Height + grid.Rows[1].Height / 2;
+		var wndProc = typeof(Control).GetMethod("WndProc", BindingFlags.Instance | BindingFlags.NonPublic);
+		foreach (int msg in new[] { 0x201, 0x202 }) // WM_LBUTTONDOWN, WM_LBUTTONUP
+			wndProc.Invoke(grid, new object[] { Message.Create(grid.Handle, msg, (IntPtr)(msg == 0x201 ? 1 : 0), (IntPtr)((y << 16) | x)) });
+		Application.DoEvents();
+		Assert.True(grid.Focused);
+	}
+
 	[Fact]
 	public void SortByColumn()
 	{
