@@ -80,7 +80,8 @@ Partial Public Class frmBerichtW
         If e.KeyCode = Keys.Enter Then e.SuppressKeyPress = True
     End Sub
 
-    Private Sub GridAmt_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridAmt.MouseDown, GridAmt.CellClick, GridAmt.ClientSizeChanged
+    ' Also when the focus cell moves (TBGridAmt_KeyDown's Enter): the editor closes and empties, so no other cell takes its text.
+    Private Sub GridAmt_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridAmt.MouseDown, GridAmt.CellClick, GridAmt.ClientSizeChanged, GridAmt.FocusCellChanged
         If GridAmt.Rows.Count = 0 Then Exit Sub ' no cells yet (InitializeComponent, frmBerichtReset)
         GridAmt.EndEdit()
         GridAmt.ControlEditInfo.Control = Nothing

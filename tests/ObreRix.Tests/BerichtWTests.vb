@@ -53,6 +53,7 @@ Public Class BerichtWTests
         Rufe(f, "GridAmt_CellDoubleClick", g, Nothing)
         f.tbGridAmt.Text = "412.5"
         Rufe(f, "TBGridAmt_KeyDown", f.tbGridAmt, New KeyEventArgs(Keys.Enter))
+        Rufe(f, "TBGridAmt_KeyDown", f.tbGridAmt, New KeyEventArgs(Keys.Enter)) ' a second Enter: the next cell keeps its own (empty) value
         f.Close()
         f.Dispose()
 
@@ -60,6 +61,7 @@ Public Class BerichtWTests
         Dim g2 = Feld(Of dalneVia.Grid)(h, "GridAmt")
         Assert.Equal("14.03.2024", g2.Cells(2, 5).Value)
         Assert.Equal("412,5", g2.Cells(4, 5).Value)
+        Assert.Equal("", g2.Cells(5, 5).Value & "")
         Assert.Equal("", g2.Cells(4, 2).Value & "")
         h.Close()
     End Sub
