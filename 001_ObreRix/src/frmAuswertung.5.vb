@@ -764,7 +764,7 @@ Partial Public Class frmAuswertung
 
     ''' <summary>
     ''' Setting Checked in code raises no MouseUp, so focusing the day picker selects the daily view
-    ''' without redrawing. The redraw follows from TextChanged.
+    ''' without redrawing. The redraw follows from ValueChanged.
     ''' </summary>
     Private Sub DTPTag_GotFocus(sender As Object, e As System.EventArgs) Handles DTPTag.GotFocus
         RBTag.Checked = True
@@ -773,7 +773,7 @@ Partial Public Class frmAuswertung
     ''' <summary>
     ''' A date change here always means the daily view, so GrafikTB is called without testing RBTag.
     ''' </summary>
-    Private Sub DTPTag_TextChanged(sender As Object, e As System.EventArgs) Handles DTPTag.TextChanged
+    Private Sub DTPTag_ValueChanged(sender As Object, e As System.EventArgs) Handles DTPTag.ValueChanged
         TrackBarZoom.Visible = False
         SplitContainer3.Panel2Collapsed = True
         If CBJahr2.Checked = True Then

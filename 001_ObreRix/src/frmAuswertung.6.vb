@@ -299,6 +299,11 @@ Partial Public Class frmAuswertung
 
     End Sub
 
+    ' Windows raises MouseUp for a click on the spinner's arrows, Mono does not: under Mono the value that the click changes draws.
+    Private Sub udMonatsZahl_ValueChanged(sender As Object, e As System.EventArgs) Handles udMonatsZahl.ValueChanged
+        If Type.GetType("Mono.Runtime") IsNot Nothing And MouseButtons <> MouseButtons.None Then udMonatsZahl_MouseUp(sender, Nothing)
+    End Sub
+
     ''' <summary>
     ''' Same steps as udMonatsZahl_MouseUp; keep the two in step.
     ''' </summary>
