@@ -262,11 +262,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             End If
             PrintDocument.Print()
         End Sub
-        Public Sub PrintPreview()
-            Using d As New PrintPreviewDialog With {.Document = PrintDocument}
-                d.ShowDialog()
-            End Using
-        End Sub
     End Class
 
 End Namespace

@@ -49,13 +49,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Loop
             If TypeOf p Is Chart Then DirectCast(p, Chart).Invalidate()
         End Sub
-        Friend Function OwnerChart() As Chart
-            Dim p As Object = ParentElement
-            Do While TypeOf p Is ChartElement
-                p = DirectCast(p, ChartElement).ParentElement
-            Loop
-            Return TryCast(p, Chart)
-        End Function
     End Class
 
     Public MustInherit Class ChartNamedElement
@@ -247,14 +240,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property Font As Font = New Font(FontFamily.GenericSansSerif, 8.0!)
     End Class
 
-    Public Class AxisScaleView
-        Public Property Zoomable As Boolean = True
-        Public Sub ZoomReset()
-        End Sub
-        Public Sub ZoomReset(numberOfViews As Integer)
-        End Sub
-    End Class
-
     Public Class Axis
         Inherits ChartElement
         Private _min As Double = Double.NaN, _max As Double = Double.NaN, _interval As Double
@@ -298,9 +283,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property LabelStyle As New LabelStyle()
         Public ReadOnly Property CustomLabels As New CustomLabelsCollection()
         Public ReadOnly Property StripLines As New List(Of StripLine)
-        Public ReadOnly Property ScaleView As New AxisScaleView()
         Public Property LabelAutoFitMaxFontSize As Integer = 10
-        Public Property LabelAutoFitMinFontSize As Integer = 6
         Public Property IsLogarithmic As Boolean
         Public Property LogarithmBase As Double = 10
         Public Property IsStartedFromZero As Boolean = True
@@ -318,7 +301,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     End Class
 
     Public Class Cursor
-        Public Property IsUserEnabled As Boolean
         Public Property IsUserSelectionEnabled As Boolean
     End Class
 
@@ -341,7 +323,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property Visible As Boolean = True
         Public ReadOnly Property Area3DStyle As New Area3DStyle()
         Public ReadOnly Property CursorX As New Cursor()
-        Public ReadOnly Property CursorY As New Cursor()
     End Class
 
     Public Class DataPoint
@@ -359,12 +340,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property ToolTip As String = ""
         Public Property Color As Color = Color.Empty
         Public Property IsValueShownAsLabel As Boolean
-        Public Sub SetValueY(ParamArray yValue() As Object)
-            YValues = yValue.Select(Function(v) Convert.ToDouble(v)).ToArray() : Changed()
-        End Sub
-        Public Sub SetValueXY(xValue As Object, ParamArray yValue() As Object)
-            XValue = Convert.ToDouble(xValue) : SetValueY(yValue)
-        End Sub
     End Class
 
     Public Class DataPointCollection
@@ -382,12 +357,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Else
                 p.XValue = Convert.ToDouble(xValue)
             End If
-            SetY(p, yValue)
-            MyBase.Add(p) : Owner.Changed()
-            Return Count - 1
-        End Function
-        Public Function AddY(ParamArray yValue() As Object) As Integer
-            Dim p As New DataPoint With {.ParentElement = Owner, .XValue = Count + 1}
             SetY(p, yValue)
             MyBase.Add(p) : Owner.Changed()
             Return Count - 1
