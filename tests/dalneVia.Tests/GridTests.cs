@@ -102,6 +102,20 @@ public class GridTests : IDisposable
 		Assert.True(grid.Focused);
 	}
 
+	// A letter typed in the grid goes to its KeyPress (001's parameter search), not to a button's mnemonic.
+	[Fact]
+	public void TypedLetterGoesToTheGridNotToAMnemonic()
+	{
+		bool clicked = false;
+		var button = new Button { Text = "&Berichte", Dock = DockStyle.Top };
+		button.Click += (s, e) => clicked = true;
+		form.Controls.Add(button);
+		grid.Focus();
+		var m = Message.Create(grid.Handle, 0x102, (IntPtr)'b', IntPtr.Zero); // WM_CHAR
+		Assert.False(grid.PreProcessMessage(ref m));
+		Assert.False(clicked);
+	}
+
 	[Fact]
 	public void SortByColumn()
 	{
