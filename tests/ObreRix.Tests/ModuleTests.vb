@@ -14,8 +14,7 @@ Public Class ModuleTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Db = IO.Path.Combine(Dir, "Anlage.mdb")
         ObreRix.Datenbanken.DatenbankErstellen(Db, "Schema.sql")
-        Sql("ALTER TABLE tblSBWSetup ADD COLUMN DBNr TEXT",
-            "INSERT INTO tblSBWSetup (AnlagenName, DBNr) VALUES ('RÜB Nord', '7')")
+        Sql("INSERT INTO tblSBWSetup (AnlagenName, DBNr) VALUES ('RÜB Nord', '7')")
     End Sub
 
     Private Sub Sql(ParamArray Befehle() As String)
