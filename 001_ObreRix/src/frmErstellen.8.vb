@@ -127,6 +127,8 @@ Partial Public Class frmErstellen
         rsBtAdo.Fields("ParKatSort").Value = ParaKatSort
         rsBtAdo.Fields("Kategorien").Value = CBKategorien.Text
         rsBtAdo.Fields("KatID").Value = katID2
+        ' The type its settings show for it: "Zahl" (ComboBox3 index 0), which the loggers' writes read.
+        rsBtAdo.Fields("eTyp").Value = "0"
 
         rsBtAdo.Update()
 
