@@ -36,18 +36,38 @@ Partial Public Class frmModule
         If cbSBAnlage.Items.Count > 0 Then cbSBAnlage.SelectedIndex = 0
     End Sub
 
-    ''' <summary>A new structure: its name goes to tblSBWSetup and is chosen.</summary>
+    ''' <summary>A new structure: its name goes to tblSBWSetup with the DBNr of the parameter chosen in cbNeueAnlageAuswahlCSV
+    ''' (the loggers' special-structure source, whose events they file under this row), and is chosen.</summary>
     Private Sub SB_btnAnlagenNameNeu_Click(sender As Object, e As EventArgs) Handles SB_btnAnlagenNameNeu.Click
         Dim Name As String = Trim(InputBox(If(Sprache = "e", "Name of the new structure", "Name der neuen Anlage"), If(Sprache = "e", "New structure", "Neue Anlage")))
         If Name = "" OrElse cbSBAnlage.Items.Contains(Name) Then Exit Sub
         Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblSBWSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         rs.AddNew()
         rs.Fields("AnlagenName").Value = Name
+        If cbNeueAnlageAuswahlCSV.Text <> "" Then
+            Dim bt As ADODB.Recordset = dbOpenRsTBL(Cn, "tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+            If Not bt.EOF Then bt.Find("Parameter = '" & Replace(cbNeueAnlageAuswahlCSV.Text, "'", "''") & "'")
+            If Not bt.EOF Then rs.Fields("DBNr").Value = bt.Fields("DBNr").Value & ""
+            bt.Close()
+        End If
         rs.Update()
         rs.Close()
         SBCombosFullen()
         cbSBAnlage.SelectedItem = Name
         cbSBAnlage_SelectionChangeCommitted(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>The parameters a new structure can take its events from, listed when the chooser is entered.</summary>
+    Private Sub cbNeueAnlageAuswahlCSV_Enter(sender As Object, e As EventArgs) Handles cbNeueAnlageAuswahlCSV.Enter
+        Dim Gewaehlt As String = cbNeueAnlageAuswahlCSV.Text
+        cbNeueAnlageAuswahlCSV.Items.Clear()
+        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblBt ORDER BY ParKatSort", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        Do While Not rs.EOF
+            If rs.Fields("Kategorien").Value & "" <> "Intern_Data" Then cbNeueAnlageAuswahlCSV.Items.Add(rs.Fields("Parameter").Value & "")
+            rs.MoveNext()
+        Loop
+        rs.Close()
+        cbNeueAnlageAuswahlCSV.SelectedItem = Gewaehlt
     End Sub
 
     ''' <summary>Builds the entry grid, then loads the chosen structure.</summary>
