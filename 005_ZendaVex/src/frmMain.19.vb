@@ -46,6 +46,7 @@ Partial Public Class frmMain
             iniW("MonatsberichtAusgabe", "StartZeit_Uhrzeit(True,False)", RBUhrzeit.Checked, INIDatei)
             iniW("MonatsberichtAusgabe", "StartZeit_Uhrzeit_Um(Time_05:00)", MaskedUhrzeit.Text, INIDatei)
             iniW("MonatsberichtAusgabe", "StartZeit_AlleMinuten(True,False)", RBAlleMinuten.Checked, INIDatei)
+            iniW("MonatsberichtAusgabe", "StartZeit_AlleMinutenWert(Int_60)", txtMinuten.Text, INIDatei)
             iniW("MonatsberichtAusgabe", "ZyklusstartAbMinute(int)", txtZyklusStartMinuteMB.Text, INIDatei)
             iniW("MonatsberichtAusgabe", "SpeicherdatumIstVortag(1,0)", CBAufVortag.CheckState, INIDatei)
             iniW("MonatsberichtAusgabe", "AusgeleseneDateiInArchivVerschieben(1,0)", cbInArchivMB.CheckState, INIDatei)
@@ -76,6 +77,7 @@ Partial Public Class frmMain
             iniW("SonderbauwerkAusgabe", "StartZeit_AlleMinutenWert(Int_60)", txtMinutenSB.Text, INIDatei)
             iniW("SonderbauwerkAusgabe", "StartZeit_Uhrzeit_Um(Time_05:00)", MaskedUhrzeitSB.Text, INIDatei)
             iniW("SonderbauwerkAusgabe", "ZyklusstartAbMinute(int)", txtZyklusStartMinuteSB.Text, INIDatei)
+            iniW("SonderbauwerkAusgabe", "SpeicherdatumIstVortag(1,0)", cbAufVortagSB.CheckState, INIDatei)
             iniW("SonderbauwerkAusgabe", "", "", INIDatei)
 
             iniW("Sicherheit", "SchreibschutzLoggerEinstellungen(1,0)", cbSchreibschutz.CheckState, INIDatei)

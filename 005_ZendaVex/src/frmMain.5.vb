@@ -364,6 +364,8 @@ Partial Public Class frmMain
             MaskedUhrzeit.Text = (Buffer.ToString)
             INI.iniR("MonatsberichtAusgabe", "StartZeit_AlleMinuten(True,False)", "", Buffer, Buffer.Capacity, INIDatei)
             RBAlleMinuten.Checked = (Buffer.ToString)
+            INI.iniR("MonatsberichtAusgabe", "StartZeit_AlleMinutenWert(Int_60)", "", Buffer, Buffer.Capacity, INIDatei)
+            txtMinuten.Text = (Buffer.ToString)
             INI.iniR("MonatsberichtAusgabe", "ZyklusstartAbMinute(int)", "", Buffer, Buffer.Capacity, INIDatei)
             txtZyklusStartMinuteMB.Text = (Buffer.ToString)
             INI.iniR("MonatsberichtAusgabe", "SpeicherdatumIstVortag(1,0)", "", Buffer, Buffer.Capacity, INIDatei)
@@ -374,6 +376,9 @@ Partial Public Class frmMain
             CBWertÜberschreiben.Checked = (Buffer.ToString)
             If IsNumeric(MaskedUhrzeit.Text) = False Then
                 MaskedUhrzeit.Text = "05:00"
+            End If
+            If IsNumeric(txtMinuten.Text) = False Then
+                txtMinuten.Text = "60"
             End If
             If IsNumeric(txtZyklusStartMinuteMB.Text) = False Then
                 txtZyklusStartMinuteMB.Text = "0"
@@ -452,6 +457,8 @@ Partial Public Class frmMain
             MaskedUhrzeitSB.Text = (Buffer.ToString)
             INI.iniR("SonderbauwerkAusgabe", "ZyklusstartAbMinute(int)", "", Buffer, Buffer.Capacity, INIDatei)
             txtZyklusStartMinuteSB.Text = (Buffer.ToString)
+            INI.iniR("SonderbauwerkAusgabe", "SpeicherdatumIstVortag(1,0)", "", Buffer, Buffer.Capacity, INIDatei)
+            cbAufVortagSB.Checked = (Buffer.ToString)
 
             If IsNumeric(txtMinutenSB.Text) = False Then
                 txtMinutenSB.Text = "60"

@@ -58,6 +58,7 @@ Partial Public Class frmMain
             INI.iniW("MonatsberichtAusgabe", "StartZeit_Uhrzeit(True,False)", RBUhrzeit.Checked, INIDatei)
             INI.iniW("MonatsberichtAusgabe", "StartZeit_Uhrzeit_Um(Time_05:00)", MaskedUhrzeit.Text, INIDatei)
             INI.iniW("MonatsberichtAusgabe", "StartZeit_AlleMinuten(True,False)", RBAlleMinuten.Checked, INIDatei)
+            INI.iniW("MonatsberichtAusgabe", "StartZeit_AlleMinutenWert(Int_60)", txtMinuten.Text, INIDatei)
             INI.iniW("MonatsberichtAusgabe", "ZyklusstartAbMinute(int)", txtZyklusStartMinuteMB.Text, INIDatei)
             INI.iniW("MonatsberichtAusgabe", "SpeicherdatumIstVortag(1,0)", CStr(CBAufVortag.CheckState), INIDatei)
             INI.iniW("MonatsberichtAusgabe", "AusgeleseneDateiInArchivVerschieben(1,0)", CStr(cbInArchivMB.CheckState), INIDatei)

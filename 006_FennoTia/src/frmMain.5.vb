@@ -388,6 +388,8 @@ Partial Public Class frmMain
 
             INI.iniR("MonatsberichtAusgabe", "StartZeit_AlleMinuten(True,False)", "", strValue, strValue.Capacity, INIDatei)
             RBAlleMinuten.Checked = CBool(strValue.ToString)
+            INI.iniR("MonatsberichtAusgabe", "StartZeit_AlleMinutenWert(Int_60)", "", strValue, strValue.Capacity, INIDatei)
+            txtMinuten.Text = strValue.ToString
             INI.iniR("MonatsberichtAusgabe", "ZyklusstartAbMinute(int)", "", strValue, strValue.Capacity, INIDatei)
             txtZyklusStartMinuteMB.Text = strValue.ToString
 
@@ -404,6 +406,10 @@ Partial Public Class frmMain
 
             If Not IsNumeric(MaskedUhrzeit.Text) Then
                 MaskedUhrzeit.Text = "05:00"
+            End If
+
+            If Not IsNumeric(txtMinuten.Text) Then
+                txtMinuten.Text = "60"
             End If
 
             If Not IsNumeric(txtZyklusStartMinuteMB.Text) Then
