@@ -58,8 +58,12 @@ Partial Public Class frmMain
         rsDatenAdo = dbOpenRsTBL(Cn, DBKatID, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If DBKatIDFremdwasserzufluss = DBKatID And DBNrFremdwasserzufluss = DBNr And GdWerte14TageAbstand = "True" Then
             Dim diff As Integer
-            rsDatenAdo3 = dbOpenRs(Cn, "SELECT DatumWert, [" & DBNr & "] FROM " & DBKatID & " WHERE DatumWert < '" & CSVDatum & "' order by DatumWert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-            If Not rsDatenAdo3.EOF Then rsDatenAdo3.MoveLast()
+            rsDatenAdo3 = dbOpenRs(Cn, "SELECT DatumWert, [" & DBNr & "] FROM " & DBKatID & " order by DatumWert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            ' The days before this one, backwards from the last: the row before the first on or after it (or the last row).
+            If Not rsDatenAdo3.EOF Then
+                rsDatenAdo3.Find("DatumWert >= '" & CSVDatum & "'")
+                If rsDatenAdo3.EOF Then rsDatenAdo3.MoveLast() Else rsDatenAdo3.MovePrevious()
+            End If
             Do While Not rsDatenAdo3.BOF AndAlso Not rsDatenAdo3.EOF
                 If rsDatenAdo3.Fields(DBNr).Value & "" <> "" Then
                     If IsNumeric(rsDatenAdo3.Fields("Datumwert").Value & "") Then diff = CLng(CSVDatum) - CLng(rsDatenAdo3.Fields("Datumwert").Value)
@@ -133,8 +137,8 @@ Partial Public Class frmMain
         SchleifeExit = False
         If cbAbDatumEinlesenTB.Checked Then
             If CBZeitsteuerungTB.Checked Then ZeitsteuerungTB_Merker = True : CBZeitsteuerungTB.Checked = False
-            Tage = Math.Max(DateDiff(DateInterval.Day, DTPAbfrageDatumTB.Value.Date, Now.Date), 0)
-            If Tage = 0 AndAlso DTPAbfrageDatumTB.Value.Date = Now.Date Then Tage = 1
+            ' From the chosen day up to today, both read (as ZendaVex's day range).
+            Tage = Math.Max(DateDiff(DateInterval.Day, DTPAbfrageDatumTB.Value.Date, Now.Date) + 1, 0)
             ProgressBarTB.Visible = True : ProgressBarTB.Minimum = 0 : ProgressBarTB.Value = 0 : ProgressBarTB.Maximum = Math.Max(Tage, 1)
             Button11.Visible = True
         End If
@@ -197,11 +201,13 @@ Partial Public Class frmMain
             btStartQuickOPC.Text = "Start"
             Exit Sub
         End If
+        ' The OPC lists and OPCAnzahl made by ListViewfüllen from tblOPC as it is now, so a source saved since the start is captured.
+        StartFlag = True
+        ListViewfüllen()
         If CBTypOPC.Text <> "OPC(DA)" And CBTypOPC.Text <> "OPC(UA)" Or OPCAnzahl = 0 Then
             MsgBox(If(Sprache = "e", "No OPC parameter is set up and enabled.", "Es ist kein OPC-Parameter eingerichtet und aktiviert."), MsgBoxStyle.Information)
             Exit Sub
         End If
-        If OPC_LoggerNeustartErforderlich Then MsgBox(If(Sprache = "e", "The OPC setup has changed: please restart the data logger.", "Die OPC-Einstellungen wurden geändert: bitte den Datenlogger neu starten."), MsgBoxStyle.Information)
         SaveSetting("DALTETECBtNet", AktuBTB2, "OPCTyp", CBTypOPC.Text)
         SaveSetting("DALTETECBtNet", AktuBTB2, "OPCParameter", selLV1Parameter & "")
         SaveSetting("DALTETECBtNet", AktuBTB2, "OPCServer", txtServerName.Text)

@@ -54,6 +54,8 @@ Partial Public Class frmMain
         ListView1.Visible = True
         locDBNrDatenEingestellt = ""
         OPCAnzahl = 0
+        ' The OPC lists are made anew with their count.
+        OPCDBNrArrL.Clear() : OPCServerArrL.Clear() : OPCItemArrL.Clear() : OPCItemArrL2.Clear()
         rsDatenAdo = dbOpenRsTBL(Cn, "tblOPC", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If (Not rsDatenAdo.EOF) Then
             rsDatenAdo.MoveFirst()
