@@ -87,12 +87,6 @@ Namespace OpcLabs.EasyOpc.DataAccess
         Public Function ReadItem(serverClass As String, itemId As String) As DAVtq
             Return ReadItem("", serverClass, itemId)
         End Function
-        Public Function ReadItemValue(machineName As String, serverClass As String, itemId As String) As Object
-            Return ReadItem(machineName, serverClass, itemId).Value
-        End Function
-        Public Function ReadItemValue(serverClass As String, itemId As String) As Object
-            Return ReadItem("", serverClass, itemId).Value
-        End Function
 
         ''' <summary>A property of an item (see DAPropertyId); throws OpcException for an unknown item or property.</summary>
         Public Function GetPropertyValue(machineName As String, serverClass As String, itemId As String, propertyId As DAPropertyId) As Object
@@ -118,7 +112,6 @@ Namespace OpcLabs.EasyOpc.DataAccess
     Public Class DANodeElement
         Public Property ItemId As String = ""
         Public Property Name As String = ""
-        Public Property IsLeaf As Boolean = True
         Public Property HasChildren As Boolean
         Public Overrides Function ToString() As String
             Return ItemId

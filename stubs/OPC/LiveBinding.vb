@@ -112,9 +112,6 @@ Namespace OpcLabs.BaseLib.LiveBinding
             _bags.RemoveAll(Function(p) p.Key Is control)
             If bag IsNot Nothing Then _bags.Add(New KeyValuePair(Of Control, BindingBag)(control, bag))
         End Sub
-        Public Function GetBindingBag(control As Control) As BindingBag
-            Return _bags.Where(Function(p) p.Key Is control).Select(Function(p) p.Value).FirstOrDefault()
-        End Function
 
         ''' <summary>Writes every value at once, then again at the smallest update rate of the bindings.</summary>
         Public Sub Online()
