@@ -1,61 +1,33 @@
-' Sources read into the monthly and the daily report, formulas and the settings' Excel round trip, through
-' 005's own handlers, behind the demo licence that 001's demo start writes (registry Liz0 "Demo-Version"),
-' on plant databases made here from plant.sql.
+' Sources read into the monthly and the daily report, formulas, the settings' Excel round trip, the
+' configuration file and a special structure's events, through 005's own handlers, on the plant that 001
+' makes: its demo start and the parameters made in its Einstellungen (Anlage).
 Imports System.Reflection
 Imports System.Windows.Forms
-Imports Microsoft.Data.Sqlite
 Imports Xunit
 
 Public Class LoggerTests
     Private Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "zvtests_" & Guid.NewGuid().ToString("N"))
-    Private Shared ReadOnly Plant As String = Path.Combine(Root, "plant")
-    Private Shared ReadOnly Db As String = Path.Combine(Plant, "Demo_Datenbank.mdb"), DbTB As String = Path.Combine(Plant, "DemoTB_.mdb")
-
-    Shared Sub New()
-        Directory.CreateDirectory(Path.Combine(Root, "home")) : Directory.CreateDirectory(Plant)
-        Environment.SetEnvironmentVariable("HOME", Path.Combine(Root, "home"))
-        SQLitePCL.Batteries_V2.Init()
-        Exec(Db, File.ReadAllText(Path.Combine(Dir(), "plant.sql")))
-        Exec(DbTB, File.ReadAllText(Path.Combine(Dir(), "plantTB.sql")))
-        ' As 001's btDemoStart_Click and btDLStart_Click leave them.
-        SaveSetting("DALTETECBtNet", "Liz0", "NameAnlage", "Demo-Version")
-        SaveSetting("DALTETECBtNet", "Liz0", "DBPfad", Db)
-        SaveSetting("DALTETECBtNet", "Liz0", "DBPfadTB", DbTB)
-        SaveSetting("DALTETECBtNet", "Liz0", "BTBOPC", "Demo-Version")
-        SaveSetting("DALTETECBtNet", "frmMain", "AktuBTB", "Demo-Version")
-        SaveSetting("DALTETECBtNet", "frmMain", "PfadZumBTB", Plant)
-    End Sub
+    Private Shared ReadOnly Db As String = Anlage.DemoStart(Path.Combine(Root, "home"))
+    Private Shared ReadOnly DbTB As String = Replace(GetSetting("DALTETECBtNet", "Liz0", "DBPfadTB", ""), "\", "/")
+    Private Shared ReadOnly DBNr As Dictionary(Of String, String) = Anlage.ParameterAnlegen("Abwasser", "Zulauf", "Ablauf", "Fracht", "Becken")
+    Private Shared ReadOnly KatID As String = Anlage.Wert(Db, "SELECT KatID FROM tblBt WHERE Parameter = 'Zulauf'")
 
     ' The German program runs on a German system: "," is the decimal separator of its values.
     Public Sub New()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
     End Sub
 
-    Private Shared Function Dir() As String
-        Return Path.GetDirectoryName(New Uri(GetType(LoggerTests).Assembly.CodeBase).LocalPath)
-    End Function
-
-    Private Shared Function Exec(file As String, sql As String) As Object
-        Using c As New SqliteConnection("Data Source=" & file & ";Pooling=False")
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     Private Shared Sub Run(f As Object, name As String)
         f.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, New Object() {Nothing, Nothing})
     End Sub
 
-    ' Starts the logger as 001 does and selects parameter Zulauf (DBNr 101).
-    Private Shared Function Start() As ZendaVex.frmMain
-        Exec(Db, "DELETE FROM tblOPC")
+    ' Starts the logger as 001 does and selects a parameter.
+    Private Shared Function Start(Optional Parameter As String = "Zulauf") As ZendaVex.frmMain
+        Anlage.Sql(Db, "DELETE FROM tblOPC; DELETE FROM [" & KatID & "]")
         Dim f As New ZendaVex.frmMain()
         f.Show()
         For i = 1 To 20 : Application.DoEvents() : Next
-        Dim item = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(x) x.Text = "Zulauf")
+        Dim item = f.ListView1.Items.Cast(Of ListViewItem)().First(Function(x) x.Text = Parameter)
         item.Selected = True : item.Checked = True
         Run(f, "ListView1_MouseUp")
         Return f
@@ -69,7 +41,7 @@ Public Class LoggerTests
         f.txtQuellpfad_CSV.Text = csv : f.RBQuelleGleich.Checked = True
         f.TextBox1.Text = "0" : f.TextBox3.Text = "1" : f.TextBox5.Text = "2"
         Run(f, "Button10_Speichern_Click")
-        Assert.Equal(csv, CStr(Exec(Db, "SELECT EXDatenPfad FROM tblOPC WHERE DBNr='101'")))
+        Assert.Equal(csv, Anlage.Wert(Db, "SELECT EXDatenPfad FROM tblOPC WHERE DBNr='" & DBNr("Zulauf") & "'"))
         setDate(f)
         Run(f, readButton)
         f.Dispose()
@@ -80,8 +52,8 @@ Public Class LoggerTests
         f.DTPAbfrageDatum.Value = New Date(2026, 3, 10)
     End Sub
 
-    Private Shared Function MonthlyValue(dbNr As String) As String
-        Return CStr(Exec(Db, "SELECT [" & dbNr & "] FROM [1] WHERE Datumwert='" & New Date(2026, 3, 10).ToOADate() & "'"))
+    Private Shared Function MonthlyValue(Parameter As String) As String
+        Return Anlage.Wert(Db, "SELECT [" & DBNr(Parameter) & "] FROM [" & KatID & "] WHERE Datumwert='" & New Date(2026, 3, 10).ToOADate() & "'")
     End Function
 
     ' Answers the program's dialogs as a user would: message boxes with their first button, the settings
@@ -116,7 +88,7 @@ Public Class LoggerTests
         Dim csv = Path.Combine(Root, "monat.csv")
         File.WriteAllLines(csv, {"2026-03-09;11.5", "2026-03-10;12.5", "2026-03-11;13.5"})
         SetUpAndRead("Monatsbericht", csv, "ButtonSofort_Click", AddressOf MonthlyOn10March)
-        Assert.Equal("12,50", MonthlyValue("101"))
+        Assert.Equal("13", MonthlyValue("Zulauf")) ' a new parameter's decimals: 0
     End Sub
 
     <Fact>
@@ -127,23 +99,23 @@ Public Class LoggerTests
                                                                  f.CBAufVortagTB.Checked = False
                                                                  f.DTPAbfrageDatumTB.Value = New Date(2026, 3, 10)
                                                              End Sub)
-        ' csv_1 takes the read day's last row; the daily table of DBNr 101 gets it with its time.
-        Dim v = Exec(DbTB, "SELECT Wert FROM [101] WHERE DBNr='101' AND DatumWert='" & New Date(2026, 3, 10).ToOADate() & "' AND DatumZeit LIKE '%12:00:00'")
-        Assert.Equal("5,75", CStr(v))
+        ' csv_1 takes the read day's last row; the parameter's daily table gets it with its time, written as
+        ' the type that the new parameter's settings show (Zahl, no decimals).
+        Dim v = Anlage.Wert(DbTB, "SELECT Wert FROM [" & DBNr("Zulauf") & "] WHERE DBNr='" & DBNr("Zulauf") & "' AND DatumWert='" & New Date(2026, 3, 10).ToOADate() & "' AND DatumZeit LIKE '%12:00:00'")
+        Assert.Equal("6", v)
     End Sub
 
     ' A formula parameter of the monthly report (tblFD 'M') is computed from the value the read stored:
     ' Eigene Formel a*2+1 with a = Zulauf.
     <Fact>
     Public Sub FormulaParameterComputedAfterRead()
-        Exec(Db, "DELETE FROM [1]; DELETE FROM tblFD; DELETE FROM tblBt WHERE DBNr='103'; " &
-             "INSERT INTO tblBt ([Parameter],[Kategorien],[KatID],[DBNr],[ParKatSort],[eTyp],[eKommaStellen],[eFormel],[eEigeneFormel],[eEigeneFormelVar]) " &
-             "VALUES ('Fracht','Abwasser','1','103','3','0','2','Eigene Formel','a*2+1','[a]=Zulauf'); INSERT INTO tblFD (FDDBNr, FDBericht) VALUES ('103','M')")
+        Anlage.Sql(Db, "DELETE FROM tblFD; UPDATE tblBt SET eFormel='Eigene Formel', eEigeneFormel='a*2+1', eEigeneFormelVar='[a]=Zulauf' WHERE Parameter='Fracht'; " &
+             "INSERT INTO tblFD (FDDBNr, FDBericht) VALUES ('" & DBNr("Fracht") & "','M')")
         Dim csv = Path.Combine(Root, "formel.csv")
         File.WriteAllLines(csv, {"2026-03-10;12.5"})
         SetUpAndRead("Monatsbericht", csv, "ButtonSofort_Click", AddressOf MonthlyOn10March)
-        Assert.Equal("26", MonthlyValue("103"))
-        Exec(Db, "DELETE FROM tblFD; DELETE FROM tblBt WHERE DBNr='103'")
+        Assert.Equal("27", MonthlyValue("Fracht"))
+        Anlage.Sql(Db, "DELETE FROM tblFD")
     End Sub
 
     ' An xls_1 source (value cell B2, date cell A2 of sheet Tabelle1) read now into the monthly report.
@@ -156,7 +128,6 @@ Public Class LoggerTests
         Dim row = sheet.CreateRow(1)
         row.CreateCell(0).SetCellValue("10.03.2026") : row.CreateCell(1).SetCellValue("7,25")
         Using fs = File.Create(xls) : book.Write(fs) : End Using
-        Exec(Db, "DELETE FROM [1]")
         Dim f = Start()
         f.CBTypCSV.Text = "" : f.CBTypDB.Text = "" : f.CBTypXLS.Text = "xls_1" : f.CBZielXLS.Text = "Monatsbericht"
         f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1" : f.txtXLSdatumZelle.Text = "A2" : f.txtXLSparameterZelle.Text = "B2"
@@ -164,7 +135,7 @@ Public Class LoggerTests
         MonthlyOn10March(f)
         Run(f, "ButtonSofort_Click")
         f.Dispose()
-        Assert.Equal("7,25", MonthlyValue("101"))
+        Assert.Equal("7", MonthlyValue("Zulauf"))
     End Sub
 
     ' The parameter settings exported to an .xls (Export ->) and imported back from it (Import <-) give the
@@ -173,18 +144,66 @@ Public Class LoggerTests
 
     <Fact>
     Public Sub SettingsExportImportRoundTrip()
-        Exec(Db, "UPDATE tblBt SET eEinheit='m3/d', eWertebereichMin='0', eWertebereichMax='500', CK4='1' WHERE DBNr='101'")
-        Dim before = Exec(Db, Settings)
+        Anlage.Sql(Db, "UPDATE tblBt SET eEinheit='m3/d', eWertebereichMin='0', eWertebereichMax='500', CK4='1' WHERE Parameter='Zulauf'")
+        Dim before = Anlage.Wert(Db, Settings)
         Dim f = Start()
         Run(f, "Button17_Click")
         Dim shown = f.StatusStrip1.Items.OfType(Of ToolStripStatusLabel)().Select(Function(l) l.Text).First(Function(x) x.StartsWith("Excel: "))
         Dim xls = shown.Substring(7)
         Assert.True(File.Exists(xls))
-        Exec(Db, "UPDATE tblBt SET eEinheit='', eWertebereichMax='', CK4=''")
+        Anlage.Sql(Db, "UPDATE tblBt SET eEinheit='', eWertebereichMax='', CK4=''")
         Dim t = Dialoge(xls)
         Run(f, "Button16_Click")
         t.Stop()
         f.Dispose()
-        Assert.Equal(before, Exec(Db, Settings))
+        Assert.Equal(before, Anlage.Wert(Db, Settings))
+    End Sub
+
+    ' "Konfigurationsdatei erstellen" (answered Yes: the logger starts with it) writes the monthly read's
+    ' interval and the special structure's previous-day switch; the next start takes them from it.
+    <Fact>
+    Public Sub ConfigFileCarriesTheScheduleSettings()
+        Dim f = Start()
+        f.txtMinuten.Text = "30" : f.cbAufVortagSB.Checked = True
+        Anlage.MitAntworten(Sub() Run(f, "btINIConfig_Click"))
+        f.Dispose()
+        Try
+            Dim g = Start()
+            Assert.Equal("30", g.txtMinuten.Text)
+            Assert.True(g.cbAufVortagSB.Checked)
+            g.Dispose()
+        Finally
+            File.Delete(Path.Combine(Application.StartupPath, "LoggerConfig.ini"))
+        End Try
+    End Sub
+
+    ' A special structure made in 001 (started again: Extras, Sonderbauwerke, "new structure" for the
+    ' parameter Becken) receives the events that the logger reads for Becken (csv_1, target Sonderbauwerk).
+    <Fact>
+    Public Sub SpecialStructureFromObreRixGetsTheEvents()
+        Anlage.MitAntworten(Sub()
+                                ObreRix.My.MyProject.Forms.frmMain.Show()
+                                Dim m As New ObreRix.frmModule
+                                m.Show()
+                                Application.DoEvents()
+                                Anlage.Rufe(m, "cbNeueAnlageAuswahlCSV_Enter")
+                                m.cbNeueAnlageAuswahlCSV.SelectedItem = "Becken"
+                                Anlage.Antworten.Enqueue("RÜB Nord")
+                                Anlage.Rufe(m, "SB_btnAnlagenNameNeu_Click")
+                                m.Close()
+                                ObreRix.My.MyProject.Forms.frmMain.Close()
+                            End Sub)
+        Dim csv = Path.Combine(Root, "becken.csv")
+        File.WriteAllLines(csv, {"10.03.2026 14:30;10.03.2026 16:00"})
+        Dim f = Start("Becken")
+        f.CBTypCSV.Text = "csv_1" : f.CBZielCSV.Text = "Sonderbauwerk" : f.CBTrenner.Text = ";"
+        f.txtQuellpfad_CSV.Text = csv : f.RBQuelleGleich.Checked = True
+        f.txBEBeginn.Text = "1" : f.txBEEnde.Text = "2" ' the event's columns: filling begin and end
+        Run(f, "Button10_Speichern_Click")
+        f.dtpAbfrageDatumSB.Value = New Date(2026, 3, 10)
+        Run(f, "ButtonSofortSB_Click")
+        f.Dispose()
+        Assert.Equal(Anlage.Wert(Db, "SELECT ID FROM tblSBWSetup WHERE AnlagenName = 'RÜB Nord'"),
+                     Anlage.Wert(Db, "SELECT SetupID FROM tblSBW WHERE DBNr = '" & DBNr("Becken") & "'"))
     End Sub
 End Class
