@@ -81,6 +81,7 @@ Partial Public Class frmPE
         Dim FrachtCSB = EHB_Mittel(CSBZu, Qd, Frachten) * If(Qd.Count = 0, 0, Jahresmenge / Qd.Count) / 1000
         Dim EW = FrachtCSB * 1000 / 120
         EHB_EW = EW
+        Dim EWZeile = {If(e, "Connected load from COD (120 g/(PE·d)) [PE]", "Belastung aus CSB-Fracht (120 g/(EW·d)) [EW]"), Format(EW, "0")}
         Dim Para As New List(Of String()) From {New String() {"CSB", "Zulauf_CSB", "Ablauf_CSB"}}
         ' Nges effluent: direct measurement (RadioButton6), Nanorg + 2 mg/l Norg (RadioButton7) or Nanorg (RadioButton8).
         Para.Add(New String() {"Nges", "Zulauf_GesN_(TN)", If(frmBerichtW.RadioButton6.Checked, "Ablauf_GesN_(TN)", "Ablauf_Nges")})
@@ -94,7 +95,7 @@ Partial Public Class frmPE
             Case "Weitere_EHB1"
                 z.Add({If(e, "Annual wastewater volume [m³/a]", "Jahresabwassermenge [m³/a]"), Format(Jahresmenge, "0")})
                 z.Add({If(e, "Mean daily flow [m³/d]", "Mittlerer Tageszufluss [m³/d]"), Format(If(Qd.Count = 0, 0, Jahresmenge / Qd.Count), "0")})
-                z.Add({If(e, "Connected load from COD (120 g/(PE·d)) [PE]", "Belastung aus CSB-Fracht (120 g/(EW·d)) [EW]"), Format(EW, "0")})
+                z.Add(EWZeile)
                 For Each p In Para
                     Dim c = EHB_Tage(p(1))
                     z.Add({If(e, "Influent ", "Zulauf ") & p(0) & " [mg/l]", Format(EHB_Mittel(c, Qd, Frachten), "0.0")})
@@ -111,6 +112,8 @@ Partial Public Class frmPE
                 Dim Strom = EHB_Tage("Stromverbrauch_kWh").Values.Sum(), Eigen = EHB_Tage("Eigenstromerzeugung_kWh").Values.Sum()
                 ' Power from fossil fuels counts as own generation only where the plant generates it that way.
                 If frmBerichtW.cbStromFossilJaNein.Checked = False Then Eigen = Eigen - EHB_Tage("Stromerzeugung_kWh_aus_fossiler_Energie").Values.Sum()
+                ' The plant's load, by which the specific figures and the size class of the picture below go.
+                z.Add(EWZeile)
                 z.Add({If(e, "Power consumption [kWh/a]", "Stromverbrauch [kWh/a]"), Format(Strom, "0")})
                 z.Add({If(e, "Specific power consumption [kWh/(PE·a)]", "Spezifischer Stromverbrauch [kWh/(EW·a)]"), Format(If(EW = 0, 0, Strom / EW), "0.0")})
                 z.Add({If(e, "Own power generation [kWh/a]", "Eigenstromerzeugung [kWh/a]"), Format(Eigen, "0")})
@@ -180,7 +183,7 @@ Partial Public Class frmPE
                 Dim Bilder = If(frmMain.DSF = "Weitere_EHB31", {pb31A, pb31B, pb31C}, {pb32A, pb32B, pb32C, pb32D})
                 Dim GK = If(EW <= 1000, 0, If(EW <= 10000, 1, If(EW <= 100000, 2, 3)))
                 Dim Bild = Bilder(Math.Min(GK, Bilder.Length - 1))
-                Dim Wert = Val(Replace(Werte(If(frmMain.DSF = "Weitere_EHB31", 1, 3))(1), ",", "."))
+                Dim Wert = Val(Replace(Werte(If(frmMain.DSF = "Weitere_EHB31", 2, 4))(1), ",", "."))
                 Dim x = RandLinks + CInt(1500 * Math.Min(Math.Max(Wert, 0), 100) / 100)
                 Dim y = .gCurrentY_Table + 150
                 .pPicture(PB_DwnPfeil, x - 30, y, 60, 80)

@@ -137,8 +137,8 @@ Public Class PETests
         Assert.Contains("jpeg", p.StandardOutput.ReadToEnd())
     End Sub
 
-    Private Shared Sub Rufe(f As Form, Name As String)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
+    Private Shared Sub Rufe(f As Form, Name As String, ParamArray a() As Object)
+        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))
     End Sub
 
     ' Closes a form inside the message-box timer (its closing may ask).
@@ -258,5 +258,88 @@ Public Class PETests
         Assert.Equal("DWA Betrieb Import", x2.Cells(1, 1).Value)
         Assert.Equal("Ablauf CSB [mg/l]", x2.Cells(2, 1).Value)
         Assert.Equal("Abbaugrad CSB [%]", x2.Cells(3, 1).Value)
+    End Sub
+
+    ' The InputBox of a handler (a plain Form under Mono) answered with Name.
+    Private Shared Sub Eingeben(Name As String, Handler As Action)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim b = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType() Is GetType(Form))
+                               If b Is Nothing Then Exit Sub
+                               b.Controls.OfType(Of TextBox).First().Text = Name
+                               b.Controls.OfType(Of Button).First(Function(k) k.Text = "OK").PerformClick()
+                           End Sub
+        t.Start()
+        Handler()
+        t.Stop()
+    End Sub
+
+    ' Survey sheet 3.2 of a plant made in Einstellungen (flow and influent COD with their roles) and entered in
+    ' the month report (2 and 3 December 2026: 1000 and 3000 m³/d at 100 and 400 mg/l COD): "Dokument drucken..."
+    ' reaches the preview, which draws the sheet with its size-class picture, and the PDF holds the plant's load
+    ' by 120 g/(EW·d) from the load-weighted mean (325 mg/l at 2000 m³/d) or the plain one (250 mg/l).
+    <Fact>
+    Public Sub SurveySheet32ReachesThePreviewWithThePlantsLoad()
+        Daten()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim er As New ObreRix.frmErstellen
+        er.Show()
+        Application.DoEvents()
+        Eingeben("Klaerwerk", Sub() Rufe(er, "btKatNeu_Click"))
+        For Each p In {({"Zulauf Menge", "Tagesabwasserdurchfluss_m3/d"}), ({"CSB Zulauf", "Zulauf_CSB"})}
+            er.CBKategorien.Text = "Klaerwerk"
+            Eingeben(p(0), Sub() Rufe(er, "Button7_Click"))
+            er.TreeView1.SelectedNode = er.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = p(0))
+            Rufe(er, "TreeView1_KeyUp", er.TreeView1, New KeyEventArgs(Keys.Down))
+            er.ComboBox4.Text = p(1)
+            Rufe(er, "Button10_Click")
+        Next
+        er.Close()
+
+        Dim b As New ObreRix.frmBericht
+        b.Show()
+        Application.DoEvents()
+        b.BtnMonat_Click(Nothing, Nothing)
+        Rufe(b, "btKatNeu_Click") ' a new month template with both parameters
+        For Each i As ListViewItem In b.ListView1.Items
+            i.Selected = True
+        Next
+        Rufe(b, "Button4_Click")
+        b.txtMoBeName.Text = "EHB"
+        Rufe(b, "Button10_Click")
+        b.ListBoxMonat.SelectedItem = "EHB"
+        b.udMonat.Value = 2026
+        b.AktuMonat = 12
+        b.MB_LadenSteuerung()
+        For Each w In {(1, 2, "1000"), (2, 2, "100"), (1, 3, "3000"), (2, 3, "400")} ' column, day, value
+            b.Grid1.FocusCell = New Drawing.Point(w.Item1, w.Item2 + 3)
+            Rufe(b, "Grid1_CellDoubleClick", b.Grid1, New dalneVia.CellClickEventArgs(MouseButtons.Left, w.Item1, w.Item2 + 3))
+            b.TextEditBox.Text = w.Item3
+            Rufe(b, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        Next
+        b.Close()
+        Dim bw = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        bw.Show()
+        bw.udDTPWeitere.Value = 2026
+        bw.cbEH123Frachten.Checked = True
+        t.Stop()
+
+        Dim Fehler As New List(Of Exception)
+        Dim h As Threading.ThreadExceptionEventHandler = Sub(s, e) Fehler.Add(e.Exception)
+        AddHandler Application.ThreadException, h
+        Dim f = Dialog("Weitere_EHB32")
+        Klick(Feld(Of Button)(f, "btnDruckenStarten"))
+        Dim Vorschau = Application.OpenForms.Cast(Of Form).Single(Function(o) o.GetType().Name = "frmPreview")
+        Vorschau.Refresh()
+        Application.DoEvents() ' the page with its picture drawn
+        RemoveHandler Application.ThreadException, h
+        Assert.Empty(Fehler)
+        f.Close()
+
+        Dim EW = "Belastung aus CSB-Fracht \(120 g/\(EW·d\)\) \[EW\]\s+"
+        Assert.Matches(EW & "5417", PdfText("Weitere_EHB32"))
+        bw.cbEH123Frachten.Checked = False
+        Assert.Matches(EW & "4167", PdfText("Weitere_EHB32"))
+        Zu(bw)
     End Sub
 End Class
