@@ -130,7 +130,8 @@ Partial Public Class frmBerichtW
         Next
         GridAmt.Cols(19).Width = 200
 
-        Dim rs As ADODB.Recordset = dbOpenRs(Cn, "SELECT * FROM tblAmt WHERE AmtJahr = '" & udDTPWeitere.Value & "'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim rs As ADODB.Recordset = dbOpenRsTBL(Cn, "tblAmt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        If rs.EOF = False Then rs.Find("AmtJahr = '" & udDTPWeitere.Value & "'")
         Do While Not rs.EOF
             Dim MessNr As String = rs.Fields("AmtMessungNr").Value & ""
             m = 0 : Integer.TryParse(Replace(MessNr, "Messung", ""), m)
@@ -142,7 +143,7 @@ Partial Public Class frmBerichtW
                     GridAmt.Cells(3 + c, r).Value = rs.Fields(Felder(c)).Value & ""
                 Next
             End If
-            rs.MoveNext()
+            rs.Find("AmtJahr = '" & udDTPWeitere.Value & "'", 1)
         Loop
         rs.Close()
     End Sub
