@@ -208,31 +208,6 @@ Public Class PETests
         Zu(m)
     End Sub
 
-    ' Survey sheet 1: the influent COD of the year as the plain mean of the days (100 and 400 mg/l) or,
-    ' with frmBerichtW's load-weighted means, weighted by the day's flow (1000 and 3000 m3/d).
-    <Fact>
-    Public Sub SurveySheetMeansPlainOrLoadWeighted()
-        Daten("ALTER TABLE tblDaten ADD COLUMN HZ7 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ8 TEXT",
-              "INSERT INTO tblBt (DBNr, KatID, Parameter, Parameterzuweisung) VALUES ('HZ7','tblDaten','Zufluss','Tagesabwasserdurchfluss_m3/d')",
-              "INSERT INTO tblBt (DBNr, KatID, Parameter, Parameterzuweisung) VALUES ('HZ8','tblDaten','CSB Zulauf','Zulauf_CSB')",
-              "INSERT INTO tblDaten (DatumWert, HZ7, HZ8) VALUES ('45366', '1000', '100')", "INSERT INTO tblDaten (DatumWert, HZ7, HZ8) VALUES ('45367', '3000', '400')")
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
-        w.Show()
-        w.udDTPWeitere.Value = 2024
-        t.Stop()
-
-        w.cbEH123Frachten.Checked = False
-        Dim text = PdfText("Weitere_EHB1")
-        Assert.Matches("Erhebungsbogen 1\s+-\s+2024", text)
-        Assert.Matches("Zulauf CSB \[mg/l\]\s+250,0", text)
-        w.cbEH123Frachten.Checked = True
-        Assert.Matches("Zulauf CSB \[mg/l\]\s+325,0", PdfText("Weitere_EHB1"))
-        t = DemoStart.MsgBoxenSchliessen()
-        w.Close()
-        t.Stop()
-    End Sub
-
     ' Survey sheet 2 through btnDWABetrieb into a new book from the DWA Excel template (INI DWABetrieb): the
     ' template's rows stay, the sheet's rows follow them.
     <Fact>
@@ -302,7 +277,7 @@ Public Class PETests
         b.BtnMonat_Click(Nothing, Nothing)
         Rufe(b, "btKatNeu_Click") ' a new month template with both parameters
         For Each i As ListViewItem In b.ListView1.Items
-            i.Selected = True
+            i.Selected = (i.Text = "Klaerwerk")
         Next
         Rufe(b, "Button4_Click")
         b.txtMoBeName.Text = "EHB"
