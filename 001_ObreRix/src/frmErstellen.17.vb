@@ -29,7 +29,7 @@ Partial Public Class frmErstellen
             rsKAAdo.Fields("Grunddaten").Value = "PfadZumArchiv"
             ' Only the new row gets this default. txArchivPfad is not filled on this pass; it
             ' shows the path from the next load on.
-            rsKAAdo.Fields("GdWerte").Value = "C:\Rentetix\Archiv"
+            rsKAAdo.Fields("GdWerte").Value = frmMain.StandardArchivPfad
             rsKAAdo.Update()
         Else
             ' Appending "" turns a null GdWerte into an empty string, so the text box never

@@ -34,6 +34,8 @@ Partial Public Class frmErstellen
         rsKAAdo.Find("Grunddaten = 'PfadZumArchiv' ")
         rsKAAdo.Fields![GdWerte].Value = txArchivPfad.Text
         rsKAAdo.Update()
+        ' The program reads the archive root from the INI file.
+        INI.iniW("My.Settings", "ArchivPfad", txArchivPfad.Text, INIDatei)
 
 
         If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()

@@ -194,6 +194,18 @@ Public Class ErstellenTests
         f.Close()
     End Sub
 
+    ' The archive folder saved in Einstellungen (Button20) is the one the archive button fills.
+    <Fact>
+    Public Sub ArchiveFolderSavedInSettingsTakesTheArchive()
+        Dim Archiv = IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "Archiv")).FullName
+        Dim f = Erstellen()
+        f.txArchivPfad.Text = Archiv
+        Rufe(f, "Button20_Click")
+        f.Close()
+        DemoStart.Haupt().ToolStripButtonArchiv.PerformClick()
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(Archiv, "Demo-Kläranlage", CStr(Now.Year))))
+    End Sub
+
     ' One parameter's settings copied (Button24) onto another (Button25, then saved); then the first deleted
     ' (Button3): its row and its column in the category table are gone.
     <Fact>
