@@ -24,6 +24,9 @@ Partial Public Class frmBericht
         ' A licence of type "3..." (the limited version) has only the 12-month year report.
         Nur12MonateVersion_Flag = (frmMain.BTBtyp & "").StartsWith("3")
         frmMain.xAktiveForm = "frmBericht"
+        ' The status bar keeps the height it has with a text, as on Windows: Mono lets it shrink while the text is
+        ' empty, and the report grid above it, resized with it, closes its open edit.
+        StatusStrip1.MinimumSize = New Size(0, StatusStrip1.Height)
         SplitContainer1.SplitterDistance = GetSetting("DALTETECBtNet", "frmBericht", "SplitterDistance", 248)
         CheckBox1.Checked = GetSetting("DALTETECBtNet", "frmBericht", "MBWiederLaden", False)
         CheckBox3.Checked = GetSetting("DALTETECBtNet", k, "JBWiederLaden", False)

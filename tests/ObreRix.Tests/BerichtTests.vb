@@ -260,6 +260,25 @@ Public Class BerichtTests
         cn.Close()
     End Sub
 
+    ' The mouse move that follows a double-click writes the status bar, which the click had emptied: the month
+    ' cell's editor stays open.
+    <Fact>
+    Public Sub StatusTextAfterADoubleClickLeavesTheEditorOpen()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Monatsbericht()
+        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
+        g.Refresh() ' painted once, as on the screen before a click
+        Rufe(f, "Grid1_MouseDown1", g, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+        g.FocusCell = New Drawing.Point(1, 13)
+        Rufe(f, "Grid1_CellDoubleClick", g, New dalneVia.CellClickEventArgs(MouseButtons.Left, 1, 13))
+        Rufe(f, "Grid1_MouseMove", g, New MouseEventArgs(MouseButtons.None, 0, 1, 1, 0))
+        Application.DoEvents()
+        Dim Offen = Feld(Of TextBox)(f, "TextEditBox").Visible
+        f.Close()
+        t.Stop()
+        Assert.True(Offen)
+    End Sub
+
     <Fact>
     Public Sub TwelveMonthYearReportSumsTheMonths()
         Sql(Db, "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('44927','10'), ('44928','5'), ('44958','7'), ('45291','1')") ' 1+2 Jan, 1 Feb, 31 Dec 2023
