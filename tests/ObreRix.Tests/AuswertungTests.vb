@@ -14,18 +14,29 @@ Public Class AuswertungTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         If Db IsNot Nothing Then Return
         Db = DemoStart.Demo(Dir)
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        cn.Execute("ALTER TABLE tblDaten ADD COLUMN AW1 TEXT")
-        cn.Execute("ALTER TABLE tblDaten ADD COLUMN AW2 TEXT")
-        cn.Execute("INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, ParKatSort, eGrenzwertMax) VALUES ('AW1','tblDaten','Zulauf','Zulaufmenge','m3','1','140')")
-        cn.Execute("INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, ParKatSort) VALUES ('AW2','tblDaten','Zulauf','CSB','mg/l','2')")
+        ' in the settings, category "Zulauf": "Zulaufmenge" (m3, no decimals, upper limit 140) and "CSB" (mg/l); a month
+        ' template of both, and March 2024 typed into the month report
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Zulauf", "Zulaufmenge", "CSB")
+        Einstellen(e, "Zulaufmenge", Sub()
+                                         e.ComboBox10.Text = "m3"
+                                         e.UpDownNKS.Value = 0
+                                         e.TextBox4.Text = "140"
+                                     End Sub)
+        Einstellen(e, "CSB", Sub() e.ComboBox10.Text = "mg/l")
+        e.Close()
+        Vorlage("Monat", "MB1")
+        Vorlage("Tag", "TB1", "Zulaufmenge")
+        Dim b = Monatsbericht("MB1", 2024, 3)
         For d = 1 To 31
-            cn.Execute("INSERT INTO tblDaten (DatumWert, AW1, AW2) VALUES ('" & CLng(New Date(2024, 3, d).ToOADate) & "', '" & (100 + d) & "', '" & d & ",5')")
+            Eingabe(b, 1, d, CStr(100 + d))
+            Eingabe(b, 2, d, d & ",5")
         Next
-        cn.Close()
+        b.Close()
+        t.Stop()
     End Sub
 
     Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
@@ -43,7 +54,7 @@ Public Class AuswertungTests
         Feld(Of CheckBox)(f, "CBLinieGrenzwertMax").Checked = True
         Dim lv = Feld(Of ListView)(f, "ListView1")
         For Each i As ListViewItem In lv.Items
-            If i.SubItems(1).Text = "AW1" OrElse i.SubItems(1).Text = "AW2" Then i.Checked = True ' ItemChecked draws
+            If {"Zulaufmenge", "CSB"}.Contains(i.Text) Then i.Checked = True ' ItemChecked draws
         Next
         f.GetType().GetMethod("udMonatsZahl_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, Nothing})
 
@@ -59,24 +70,24 @@ Public Class AuswertungTests
         f.Close()
     End Sub
 
-    ' The day view (GrafikTB) takes the readings of that day from the daily-report database, where
-    ' DatumWert is the day and DatumZeit the time of the reading as date text (as frmBericht writes it).
+    ' The day view (GrafikTB) takes the readings of that day from the daily-report database (typed into the day
+    ' report of the template "TB1").
     <Fact>
     Public Sub DayViewShowsTheReadingsOfTheDayFromTheDailyDatabase()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = DemoStart.Haupt().AuswDBPfadTB
-        cn.Open()
-        cn.Execute("CREATE TABLE IF NOT EXISTS AW1 (ID INTEGER PRIMARY KEY AUTOINCREMENT, dblDatumUhrzeit TEXT, DatumWert TEXT, DatumZeit TEXT, DBNr TEXT, Wert TEXT)")
-        For Each z In {"14.03.2024 08:00:00;12,5", "14.03.2024 16:00:00;7,5", "15.03.2024 08:00:00;99"}
-            cn.Execute("INSERT INTO AW1 (DatumWert, DatumZeit, DBNr, Wert) VALUES ('" & CLng(CDate(Split(z, ";")(0)).Date.ToOADate) & "', '" & Split(z, ";")(0) & "', 'AW1', '" & Split(z, ";")(1) & "')")
-        Next
-        cn.Close()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim b = Tagesbericht("TB1", New Date(2024, 3, 14))
+        Ablesung(b, 4, New Date(2024, 3, 14, 8, 0, 0), "12,5")
+        Ablesung(b, 5, New Date(2024, 3, 14, 16, 0, 0), "7,5")
+        b.Close()
+        b = Tagesbericht("TB1", New Date(2024, 3, 15))
+        Ablesung(b, 4, New Date(2024, 3, 15, 8, 0, 0), "99")
+        b.Close()
+        t.Stop()
         Dim f As New ObreRix.frmAuswertung
         f.Show()
         Application.DoEvents()
         Feld(Of RadioButton)(f, "RBTag").Checked = True
-        Feld(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "AW1").Checked = True
+        Feld(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Zulaufmenge").Checked = True
         Feld(Of DateTimePicker)(f, "DTPTag").Value = New Date(2024, 3, 14) ' the day picked redraws
 
         Dim s = Feld(Of Chart)(f, "Chart1").Series("Zulaufmenge")

@@ -7,40 +7,53 @@ Imports Xunit
 ' it along; the day entry's number check; the 12-month year report's sums and means; the CSV export of the context menu.
 Public Class BerichtTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-bericht-" & Guid.NewGuid().ToString("N"))
-    Private Shared Db As String
+    Private Shared Db, Tabelle As String ' the demo plant's database; the data table of its category "Daten"
+    Private Shared ReadOnly Nr As New Dictionary(Of String, String) ' the parameters' DBNr: their column there
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        DemoStart.Demo(Dir)
-        If Vorbereitet Then Exit Sub
-        Vorbereitet = True ' the database lives on through the class's tests
-        ' a plant database of its own, made as the demo ones are: the demo start leaves its database in the test
-        ' runner's folder, where other test processes make it new; frmMain started again checks this one
-        Db = IO.Path.Combine(Dir, "Demo_DB_KA.mdb")
-        Datenbanken.DatenbankErstellen(Db, "Schema.sql", "Demo-Kläranlage")
-        SaveSetting("DALTETECBtNet", "Liz0", "DBPfad", Db)
+        Db = DemoStart.Demo(Dir)
+        If Tabelle IsNot Nothing Then Exit Sub ' the plant lives on through the class's tests
+        ' in the settings, category "Daten": "Zulauf" (m3, no decimals; day value: the sum; year report: Summe and
+        ' Min), "Ablauf" (m3, one decimal) and "Summe ZA" = a + b (an own formula, its inputs picked); a day template
+        ' "TB1", a month template "MB1" and a year template "JB1" in the report window
         Dim t = DemoStart.MsgBoxenSchliessen()
-        DemoStart.Neu().Show()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
         Application.DoEvents()
+        ParameterAnlegen(e, "Daten", "Zulauf", "Ablauf", "Summe ZA")
+        Einstellen(e, "Zulauf", Sub()
+                                    e.ComboBox10.Text = "m3"
+                                    e.UpDownNKS.Value = 0
+                                    e.ComboBox14.SelectedIndex = 1 ' Summe
+                                    e.CheckBox15.Checked = True : e.CheckBox14.Checked = True
+                                End Sub)
+        For Each p In {"Ablauf", "Summe ZA"}
+            Einstellen(e, p, Sub()
+                                 e.ComboBox10.Text = "m3"
+                                 e.UpDownNKS.Value = 1
+                                 If p = "Ablauf" Then Exit Sub
+                                 e.ComboBox5.SelectedIndex = 21 ' Eigene Formel
+                                 Picken(e, e.TextBox19, "Zulauf")
+                                 Picken(e, e.TextBox19, "Ablauf")
+                                 e.TextBox42.Text = "a+b"
+                             End Sub)
+        Next
+        e.Close()
+        Vorlage("Tag", "TB1", "Zulauf")
+        Vorlage("Monat", "MB1", "Zulauf", "Ablauf", "Summe ZA")
+        Vorlage("Jahr", "JB1", "Zulauf")
         t.Stop()
-        ' "Zulauf" and "Ablauf" (one decimal; data table tblDaten, fields HZ1/HZ2) and "Summe ZA" = a + b (an own formula);
-        ' a day template "TB1", a month template "MB1" and a year template "JB1" (Summe and Min columns)
-        Sql(Db, "INSERT INTO tblKA (Grunddaten, GdWerte) VALUES ('EingZumAnfang', 'False')", ' as the settings page writes it
-            "ALTER TABLE tblDaten ADD COLUMN HZ1 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ2 TEXT", "ALTER TABLE tblDaten ADD COLUMN HZ3 TEXT",
-            "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, TBFilter, eTyp, eEinheit, CK28, CK36) VALUES ('HZ1','tblDaten','Daten','Zulauf','Summe','0','m3','1','1')",
-            "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eTyp, eEinheit, eKommaStellen) VALUES ('HZ2','tblDaten','Daten','Ablauf','0','m3','1')",
-            "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eTyp, eEinheit, eKommaStellen, eFormel, eEigeneFormel, eEigeneFormelVar) VALUES ('HZ3','tblDaten','Daten','Summe ZA','0','m3','1','Eigene Formel','a+b','a = Zulauf;b = Ablauf')",
-            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('T','TB1','1','HZ1','Zulauf','Zulauf')",
-            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('M','MB1','1','HZ1','Daten','Zulauf'), ('M','MB1','2','HZ2','Daten','Ablauf'), ('M','MB1','3','HZ3','Daten','Summe ZA')",
-            "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('J','JB1','1','HZ1','Daten','Zulauf')")
-        ' the plant's day database (frmMain's database check makes it on the next start; here a copy of the empty one);
-        ' the day table HZ1 is made by the day report itself
-        Dim TB = IO.Path.Combine(Dir, "TB_Demo_DB_KA.mdb")
-        Datenbanken.DatenbankErstellen(TB, "SchemaTB.sql")
-        SaveSetting("DALTETECBtNet", "Liz0", "DBPfadTB", TB)
+        Dim cn = Verbindung(Db)
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblBt WHERE Kategorien = 'Daten'")
+        Do Until rs.EOF
+            Nr(rs.Fields("Parameter").Value) = rs.Fields("DBNr").Value
+            Tabelle = rs.Fields("KatID").Value
+            rs.MoveNext()
+        Loop
+        cn.Close()
     End Sub
-    Private Shared Vorbereitet As Boolean
 
     Private Shared Function Verbindung(Pfad As String) As ADODB.Connection
         Dim cn As New ADODB.Connection
@@ -49,14 +62,6 @@ Public Class BerichtTests
         cn.Open()
         Return cn
     End Function
-
-    Private Shared Sub Sql(Pfad As String, ParamArray s() As String)
-        Dim cn = Verbindung(Pfad)
-        For Each x In s
-            cn.Execute(x)
-        Next
-        cn.Close()
-    End Sub
 
     Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
         ' by the form's field: the grid renames a control it edits with (ControlEditInfo), so Controls.Find misses it
@@ -67,22 +72,13 @@ Public Class BerichtTests
         f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, a)
     End Sub
 
-    Private Shared Sub Ablesung(f As ObreRix.frmBericht, g As dalneVia.Grid, Zeile As Integer, Zeit As Date, Wert As String)
-        g.FocusCell = New Drawing.Point(0, Zeile)
-        Rufe(f, "GridTB_CellDoubleClick", g, Nothing)
-        Feld(Of DateTimePicker)(f, "DTP_TB").Value = Zeit
-        Rufe(f, "DTP_TB_KeyPress", Nothing, New KeyPressEventArgs(ChrW(13)))
-        Feld(Of TextBox)(f, "TextEditBoxTB").Text = Wert
-        Rufe(f, "TextEditBoxTB_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
-    End Sub
-
     <Fact>
     Public Sub DayReadingsGiveTheDayValueWhichGoesIntoTheMonthReport()
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim f = Tagesbericht("TB1", New Date(2024, 3, 14))
         Dim g = Feld(Of dalneVia.Grid)(f, "GridTB")
-        Ablesung(f, g, 4, New Date(2024, 3, 14, 8, 0, 0), "12,5")
-        Ablesung(f, g, 5, New Date(2024, 3, 14, 16, 0, 0), "7,5")
+        Ablesung(f, 4, New Date(2024, 3, 14, 8, 0, 0), "12,5")
+        Ablesung(f, 5, New Date(2024, 3, 14, 16, 0, 0), "7,5")
 
         Dim Zeile = Enumerable.Range(4, g.Rows.Count - 4).First(Function(r) g.Cells(0, r).Value & "" = "Tageswert")
         Assert.Equal("08:00:00", g.Cells(0, 4).Value)
@@ -93,10 +89,10 @@ Public Class BerichtTests
         f.Close()
 
         Dim cn = Verbindung(Db)
-        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblDaten WHERE DatumWert = '45365'")
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM [" & Tabelle & "] WHERE DatumWert = '45365'")
         Assert.False(rs.EOF)
-        Assert.Equal(20.0, CDbl(rs.Fields("HZ1").Value))
-        rs = dbOpenRs(cn, "SELECT * FROM tblÄnderungen WHERE cDBNr = 'HZ1' and cDatum = '14.03.2024'")
+        Assert.Equal(20.0, CDbl(rs.Fields(Nr("Zulauf")).Value))
+        rs = dbOpenRs(cn, "SELECT * FROM tblÄnderungen WHERE cDBNr = '" & Nr("Zulauf") & "' and cDatum = '14.03.2024'")
         Assert.Equal(3, rs.RecordCount) ' two readings and the transfer
         cn.Close()
         t.Stop()
@@ -108,50 +104,27 @@ Public Class BerichtTests
     ' the day template "TB2" in the day report's template editor.
     <Fact>
     Public Sub DayValuesCopiedIntoTheMonthComputeTheFormulaParameter()
-        Dim Antworten As New Queue(Of String)({"Becken", "Zufluss", "Abfluss", "Summe ZF"})
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.GetType().Name = "MessageBoxForm" Then
-                                       o.Close()
-                                   ElseIf o.GetType() Is GetType(Form) And Antworten.Count > 0 Then ' an InputBox
-                                       o.Controls.OfType(Of TextBox).First().Text = Antworten.Dequeue()
-                                       o.Controls.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+        Dim t = DemoStart.MsgBoxenSchliessen()
         Dim e As New ObreRix.frmErstellen
         e.Show()
         Application.DoEvents()
-        Rufe(e, "btKatNeu_Click", Nothing, EventArgs.Empty)
-        e.CBKategorien.Text = "Becken"
-        For i = 1 To 3 : Rufe(e, "Button7_Click", Nothing, EventArgs.Empty) : Next
+        ParameterAnlegen(e, "Becken", "Zufluss", "Abfluss", "Summe ZF")
         For Each Para In {"Zufluss", "Abfluss", "Summe ZF"}
-            e.TreeView1.SelectedNode = e.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = Para)
-            Rufe(e, "TreeView1_KeyUp", e.TreeView1, New KeyEventArgs(Keys.Down))
-            If Para = "Summe ZF" Then
-                e.ComboBox5.SelectedIndex = 4 ' Summe
-                e.TextBox19.Text = "Zufluss" : e.TextBox15.Text = "Abfluss"
-            Else
-                e.ComboBox14.SelectedIndex = 1 ' day value into the month report: Summe
-            End If
-            Rufe(e, "Button10_Click", Nothing, EventArgs.Empty)
+            Einstellen(e, Para, Sub()
+                                    If Para = "Summe ZF" Then
+                                        e.ComboBox5.SelectedIndex = 4 ' Summe
+                                        e.TextBox19.Text = "Zufluss" : e.TextBox15.Text = "Abfluss"
+                                    Else
+                                        e.ComboBox14.SelectedIndex = 1 ' day value into the month report: Summe
+                                    End If
+                                End Sub)
         Next
         e.Close()
-        Dim f = Bericht("Tag", "")
-        Rufe(f, "BerichtNeu")
-        For Each i As ListViewItem In Feld(Of ListView)(f, "ListView1").Items
-            i.Selected = {"Zufluss", "Abfluss", "Summe ZF"}.Contains(i.SubItems(1).Text)
-        Next
-        Rufe(f, "Button4_Click", Nothing, EventArgs.Empty)
-        Feld(Of TextBox)(f, "txtMoBeName").Text = "TB2"
-        Rufe(f, "Button10_Click", Nothing, EventArgs.Empty)
-        f.Close()
+        Vorlage("Tag", "TB2", "Zufluss", "Abfluss", "Summe ZF")
 
-        f = Tagesbericht("TB2", New Date(2024, 4, 10))
+        Dim f = Tagesbericht("TB2", New Date(2024, 4, 10))
         Dim g = Feld(Of dalneVia.Grid)(f, "GridTB")
-        Ablesung(f, g, 4, New Date(2024, 4, 10, 8, 0, 0), "12,5") ' Zufluss
+        Ablesung(f, 4, New Date(2024, 4, 10, 8, 0, 0), "12,5") ' Zufluss
         g.FocusCell = New Drawing.Point(2, 4) ' Abfluss at 08:00
         Rufe(f, "GridTB_CellDoubleClick", g, Nothing)
         Feld(Of TextBox)(f, "TextEditBoxTB").Text = "7,5"
@@ -174,63 +147,28 @@ Public Class BerichtTests
     Public Sub DayEntryRefusesLettersForANumber()
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim f = Tagesbericht("TB1", New Date(2024, 3, 15))
-        Ablesung(f, Feld(Of dalneVia.Grid)(f, "GridTB"), 4, New Date(2024, 3, 15, 9, 0, 0), "abc")
+        Ablesung(f, 4, New Date(2024, 3, 15, 9, 0, 0), "abc")
         f.Close()
         t.Stop()
         Dim cn = Verbindung(GetSetting("DALTETECBtNet", "Liz0", "DBPfadTB", ""))
-        Assert.True(dbOpenRs(cn, "SELECT * FROM HZ1 WHERE Wert = 'abc'").EOF)
+        Assert.True(dbOpenRs(cn, "SELECT * FROM [" & Nr("Zulauf") & "] WHERE Wert = 'abc'").EOF)
         cn.Close()
-    End Sub
-
-    ' frmBericht on show at the report type (its BtnTag/BtnMonat/BtnJahr) with a template chosen.
-    Private Shared Function Bericht(Art As String, Vorlage As String) As ObreRix.frmBericht
-        Dim f As New ObreRix.frmBericht
-        f.Show()
-        Application.DoEvents()
-        Rufe(f, "Btn" & Art & "_Click", Nothing, Nothing)
-        Feld(Of ListBox)(f, "ListBox" & Art).SelectedItem = Vorlage
-        Return f
-    End Function
-
-    ' The day report of a template at a day, in the data entry view.
-    Private Shared Function Tagesbericht(Vorlage As String, Tag As Date) As ObreRix.frmBericht
-        Dim f = Bericht("Tag", Vorlage)
-        Feld(Of MonthCalendar)(f, "MonthCalendar1").SetDate(Tag)
-        Feld(Of RadioButton)(f, "RB1TB").Checked = True
-        Rufe(f, "MonthCalendar1_DateSelected", Nothing, Nothing)
-        Return f
-    End Function
-
-    ' The month report "MB1" for March 2024, standard layout, with message boxes closed.
-    Private Shared Function Monatsbericht() As ObreRix.frmBericht
-        Dim f = Bericht("Monat", "MB1")
-        Feld(Of NumericUpDown)(f, "udMonat").Value = 2024
-        Rufe(f, "btnMonatX_Click", CType(f.GetType().GetProperty("btnMonat3", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Object), EventArgs.Empty)
-        Return f
-    End Function
-
-    ' Typing a value into a month cell (double-click, Enter); the formula column prefills itself on the double-click.
-    Private Shared Sub Eingabe(f As ObreRix.frmBericht, g As dalneVia.Grid, Spalte As Integer, Tag As Integer, Wert As String)
-        g.FocusCell = New Drawing.Point(Spalte, Tag + 3)
-        Rufe(f, "Grid1_CellDoubleClick", g, New dalneVia.CellClickEventArgs(MouseButtons.Left, Spalte, Tag + 3))
-        If Wert IsNot Nothing Then Feld(Of TextBox)(f, "TextEditBox").Text = Wert
-        Rufe(f, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
     End Sub
 
     <Fact>
     Public Sub MonthEntryComputesTheFormulaParameter()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Monatsbericht()
-        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
+        Dim f = Monatsbericht("MB1", 2024, 3)
+        Dim g = f.Grid1
         Assert.Equal("Summe ZA", g.Cells(3, 2).Value)
-        Eingabe(f, g, 1, 20, "12")
-        Eingabe(f, g, 2, 20, "7,5")
-        Eingabe(f, g, 3, 20, Nothing) ' a + b
+        Eingabe(f, 1, 20, "12")
+        Eingabe(f, 2, 20, "7,5")
+        Eingabe(f, 3, 20, Nothing) ' a + b
         f.Close()
         t.Stop()
         Dim cn = Verbindung(Db)
-        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblDaten WHERE DatumWert = '45371'")
-        Assert.Equal(19.5, CDbl(rs.Fields("HZ3").Value))
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM [" & Tabelle & "] WHERE DatumWert = '45371'")
+        Assert.Equal(19.5, CDbl(rs.Fields(Nr("Summe ZA")).Value))
         cn.Close()
     End Sub
 
@@ -239,11 +177,11 @@ Public Class BerichtTests
     <Fact>
     Public Sub DeletedMonthValueTakesTheFormulaParameterAlong()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Monatsbericht()
-        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
-        Eingabe(f, g, 1, 22, "10")
-        Eingabe(f, g, 2, 22, "14")
-        Eingabe(f, g, 3, 22, Nothing) ' 24
+        Dim f = Monatsbericht("MB1", 2024, 3)
+        Dim g = f.Grid1
+        Eingabe(f, 1, 22, "10")
+        Eingabe(f, 2, 22, "14")
+        Eingabe(f, 3, 22, Nothing) ' 24
         g.Selection.Clear()
         g.FocusCell = New Drawing.Point(2, 25)
         g.Cells(2, 25).Selected = True
@@ -253,8 +191,8 @@ Public Class BerichtTests
         f.Close()
         t.Stop()
         Dim cn = Verbindung(Db)
-        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM tblDaten WHERE DatumWert = '45373'")
-        Assert.Equal({"10", "", ""}, {rs.Fields("HZ1").Value & "", rs.Fields("HZ2").Value & "", rs.Fields("HZ3").Value & ""})
+        Dim rs As ADODB.Recordset = dbOpenRs(cn, "SELECT * FROM [" & Tabelle & "] WHERE DatumWert = '45373'")
+        Assert.Equal({"10", "", ""}, {"Zulauf", "Ablauf", "Summe ZA"}.Select(Function(p) rs.Fields(Nr(p)).Value & ""))
         rs = dbOpenRs(cn, "SELECT * FROM tblÄnderungen WHERE cDatumWert = '45373' and cVorgang = 'Gelöscht' and cBerichtName = 'MB1'")
         Assert.Equal(2, rs.RecordCount) ' Ablauf and Summe ZA
         cn.Close()
@@ -262,8 +200,12 @@ Public Class BerichtTests
 
     <Fact>
     Public Sub TwelveMonthYearReportSumsTheMonths()
-        Sql(Db, "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('44927','10'), ('44928','5'), ('44958','7'), ('45291','1')") ' 1+2 Jan, 1 Feb, 31 Dec 2023
         Dim t = DemoStart.MsgBoxenSchliessen()
+        For Each w In {(1, 1, "10"), (1, 2, "5"), (2, 1, "7"), (12, 31, "1")} ' month, day, Zulauf in 2023 typed into the month report
+            Dim b = Monatsbericht("MB1", 2023, w.Item1)
+            Eingabe(b, 1, w.Item2, w.Item3)
+            b.Close()
+        Next
         Dim f = Bericht("Jahr", "JB1")
         Feld(Of NumericUpDown)(f, "udJahr").Value = 2023
         Feld(Of RadioButton)(f, "RB12JB").Checked = True
@@ -281,9 +223,9 @@ Public Class BerichtTests
     Public Sub CsvExportWritesTheShownReport()
         Dim Datei = IO.Path.Combine(Dir, "Maerz.csv")
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Monatsbericht()
-        Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
-        Eingabe(f, g, 2, 9, "3,5")
+        Dim f = Monatsbericht("MB1", 2024, 3)
+        Dim g = f.Grid1
+        Eingabe(f, 2, 9, "3,5")
         ' Mono's save dialog: the file name typed, then Save
         Dim d As New Timer With {.Interval = 300}
         AddHandler d.Tick, Sub()

@@ -18,19 +18,11 @@ Public Class ErstellenTests
         Schliesser.Start()
     End Sub
 
-    ' What the InputBoxes of the handlers are answered with, in turn.
-    Private ReadOnly Antworten As New Queue(Of String)
-
-    ' Message boxes are answered Yes/OK; an InputBox (a plain Form under Mono) gets the next answer.
+    ' Message boxes are answered Yes/OK.
     Private Sub Schliesser_Tick(sender As Object, e As EventArgs) Handles Schliesser.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o.GetType().Name.Contains("MessageBox")).ToList()
             Dim Knopf = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) {"OK", "Yes", "Ja"}.Contains(b.Text.Replace("&", "")))
-            If f.GetType().Name.Contains("MessageBox") Then
-                If Knopf IsNot Nothing Then Knopf.PerformClick() Else f.Close()
-            ElseIf f.GetType() Is GetType(Form) And Antworten.Count > 0 Then
-                f.Controls.OfType(Of TextBox).First().Text = Antworten.Dequeue()
-                Knopf.PerformClick()
-            End If
+            If Knopf IsNot Nothing Then Knopf.PerformClick() Else f.Close()
         Next
     End Sub
 
@@ -42,19 +34,6 @@ Public Class ErstellenTests
         If Not Sql.StartsWith("SELECT") Then cn.Execute(Sql) : cn.Close() : Return Nothing
         Return ObreRix.dbOpenRs(cn, Sql, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
     End Function
-
-    ' A new category (btKatNeu) and in it a new parameter (Button7), both named through their InputBox.
-    Private Sub ParameterAnlegen(f As ObreRix.frmErstellen, Kat As String, Para As String)
-        If Not f.CBKategorien.Items.Contains(Kat) Then Antworten.Enqueue(Kat) : Rufe(f, "btKatNeu_Click")
-        f.CBKategorien.Text = Kat
-        Antworten.Enqueue(Para) : Rufe(f, "Button7_Click")
-    End Sub
-
-    ' The parameter's node chosen in the tree, as a click on it does (its settings are loaded).
-    Private Shared Sub Waehlen(f As ObreRix.frmErstellen, Para As String)
-        f.TreeView1.SelectedNode = f.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = Para)
-        f.GetType().GetMethod("TreeView1_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {f.TreeView1, New KeyEventArgs(Keys.Down)})
-    End Sub
 
     Private Function Erstellen() As ObreRix.frmErstellen
         Dim f As New ObreRix.frmErstellen
@@ -121,24 +100,13 @@ Public Class ErstellenTests
         f.Close()
     End Sub
 
-    ' A parameter's input picked on screen: a click on the field shows the picker ComboBox6, a choice fills it
-    ' (the controls' events raised as a click and a choice raise them).
-    Private Shared Sub Picken(f As ObreRix.frmErstellen, Feld As TextBox, Para As String)
-        Rufe(Feld, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-        Assert.True(f.ComboBox6.Visible)
-        f.ComboBox6.SelectedItem = Para
-        Rufe(f.ComboBox6, "OnSelectionChangeCommitted", EventArgs.Empty)
-    End Sub
-
     ' A "Fracht" parameter (P1 * P2 / 1000) and an own formula (a + b), their inputs picked on screen (the
     ' own formula's placeholders put into its formula by double-click), saved, put into a month template;
     ' the inputs typed into the month report: both results computed into the database.
     <Fact>
     Public Sub FormulaInputsPickedOnScreenComputeInTheMonthReport()
         Dim f = Erstellen()
-        For Each p In {"Menge", "CSB", "CSB-Fracht", "Summe MC"}
-            ParameterAnlegen(f, "Zulauf", p)
-        Next
+        ParameterAnlegen(f, "Zulauf", "Menge", "CSB", "CSB-Fracht", "Summe MC")
         f.TabControl2.SelectedTab = f.TabPage7
         Waehlen(f, "CSB-Fracht")
         f.ComboBox5.SelectedIndex = 5 ' Fracht
@@ -157,25 +125,12 @@ Public Class ErstellenTests
         Rufe(f, "Button10_Click")
         f.Close()
 
-        Dim b As New ObreRix.frmBericht ' the month template "MB1" with all parameters, made in the report window
-        b.Show()
-        Application.DoEvents()
-        b.BtnMonat_Click(Nothing, Nothing)
-        Rufe(b, "btKatNeu_Click")
-        Rufe(b, "Button6_Click")
-        Rufe(b, "Button4_Click")
-        b.txtMoBeName.Text = "MB1"
-        Rufe(b, "Button10_Click")
-        b.ListBoxMonat.SelectedItem = "MB1"
-        b.udMonat.Value = 2024
-        Rufe(b, "btnMonatX_Click", b.btnMonat3, EventArgs.Empty)
+        Vorlage("Monat", "MB1") ' the month template "MB1" with all parameters, made in the report window
+        Dim b = Monatsbericht("MB1", 2024, 3)
         Dim g = b.Grid1
         Dim Spalte = Function(Para As String) Enumerable.Range(1, g.Cols.Count - 1).First(Function(c) g.Cells(c, 2).Value & "" = Para)
         For Each w In {({"Menge", "100"}), ({"CSB", "250"}), ({"CSB-Fracht", Nothing}), ({"Summe MC", Nothing})} ' a formula column fills itself
-            g.FocusCell = New Drawing.Point(Spalte(w(0)), 23)
-            Rufe(b, "Grid1_CellDoubleClick", g, New dalneVia.CellClickEventArgs(MouseButtons.Left, Spalte(w(0)), 23))
-            If w(1) IsNot Nothing Then b.TextEditBox.Text = w(1)
-            Rufe(b, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+            Eingabe(b, Spalte(w(0)), 20, w(1))
         Next
         b.Close()
         For Each w In {({"CSB-Fracht", 25.0}), ({"Summe MC", 350.0})}
@@ -211,8 +166,7 @@ Public Class ErstellenTests
     <Fact>
     Public Sub ParameterSettingsCopiedPastedAndParameterDeleted()
         Dim f = Erstellen()
-        ParameterAnlegen(f, "Zulauf", "Menge")
-        ParameterAnlegen(f, "Zulauf", "Temperatur")
+        ParameterAnlegen(f, "Zulauf", "Menge", "Temperatur")
         Waehlen(f, "Menge")
         f.TextBox3.Text = "7"
         f.ComboBox10.Text = "m3"
@@ -238,16 +192,16 @@ Public Class ErstellenTests
     End Sub
 
     ' DBreparieren (btDBreparieren, answered Yes) puts back a dropped column (tblWartung.DBNr), makes
-    ' the missing tblTB, and gives a category table's rows the date text of their day number.
+    ' the missing tblTB, and gives a category table's rows (the category made in the settings) the date text
+    ' of their day number: an older database lacks the column, a row of it has only its day number.
     <Fact>
     Public Sub DBreparierenAddsDroppedColumnAndMissingTable()
-        Db_("ALTER TABLE tblWartung DROP COLUMN DBNr")
-        Db_("INSERT INTO tblKat (KategorieName, KatSort) VALUES ('Ablauf', '1')")
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Ablauf")
         Dim KatID As String = Db_("SELECT KatID FROM tblKat WHERE KategorieName = 'Ablauf'").Fields("KatID").Value
-        Db_("CREATE TABLE [" & KatID & "] (Datum TEXT, DatumWert TEXT)")
+        Db_("ALTER TABLE tblWartung DROP COLUMN DBNr")
         Db_("INSERT INTO [" & KatID & "] (Datum, DatumWert) VALUES ('', '45292')")
         Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT DBNr FROM tblWartung"))
-        Dim f = Erstellen()
         Rufe(f, "btDBreparieren_Click")
         Assert.True(Db_("SELECT DBNr FROM tblWartung").EOF)
         Assert.True(Db_("SELECT * FROM tblTB").EOF)

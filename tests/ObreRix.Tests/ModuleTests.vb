@@ -2,30 +2,16 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' frmModule (the extras window) on a plant database made from the shipped schema: the form opens its
-' connection in Load, and each test works through the form's own handlers.
+' frmModule (the extras window) on the demo plant (the program's demo start): the form opens its connection
+' in Load, and each test works through the form's own handlers.
 Public Class ModuleTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-module-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly Db As String
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
-        Environment.SetEnvironmentVariable("HOME", Dir)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Db = IO.Path.Combine(Dir, "Anlage.mdb")
-        ObreRix.Datenbanken.DatenbankErstellen(Db, "Schema.sql")
-        Sql("INSERT INTO tblSBWSetup (AnlagenName, DBNr) VALUES ('RÜB Nord', '7')")
-    End Sub
-
-    Private Sub Sql(ParamArray Befehle() As String)
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        For Each b In Befehle
-            cn.Execute(b)
-        Next
-        cn.Close()
+        Db = DemoStart.Demo(Dir)
     End Sub
 
     Private Function Wert(Abfrage As String, Feld As String) As String
@@ -43,14 +29,6 @@ Public Class ModuleTests
 
     ' frmMain's default instance names the plant; frmModule's Load opens its database.
     Private Function Modul() As ObreRix.frmModule
-        Dim pp = GetType(ObreRix.frmMain).Assembly.GetType("ObreRix.My.MyProject")
-        Dim forms = pp.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Public).GetValue(Nothing)
-        Dim m = CType(forms.GetType().GetProperty("frmMain").GetValue(forms), ObreRix.frmMain)
-        m.ArrNameAnlage(0) = "Testanlage"
-        m.ArrDBPfad(0) = Db
-        Dim cb = CType(m.GetType().GetProperty("cbMainAnlage", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(m), ToolStripComboBox)
-        cb.DropDownStyle = ComboBoxStyle.DropDown
-        cb.Text = "Testanlage"
         Dim f As New ObreRix.frmModule
         f.Show()
         Application.DoEvents() ' Shown: opens the log book
@@ -111,9 +89,20 @@ Public Class ModuleTests
 
     <Fact>
     Public Sub MaintenanceDoneRestartsIntervalAndIsListed()
-        Sql("INSERT INTO tblBt (Parameter, Kategorien, KatID, DBNr, eTyp, Waka1, Waka1Tage, Waka2, Waka2Tage) VALUES ('Gebläse 1', 'Maschinen', 'tblDaten', '50', '0', 'Keilriemen', '30', 'Lager schmieren', '90')",
-            "INSERT INTO tblWartungSetup (WakaListeDBNr) VALUES ('50')")
+        Dim e As New ObreRix.frmErstellen ' the machine made in the settings
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Maschinen", "Gebläse 1")
+        e.Close()
+        Dim DBNr = Wert("SELECT * FROM tblBt WHERE Parameter = 'Gebläse 1'", "DBNr")
         Dim f = Modul()
+        Rufe(f, "btWakaEinstellungen_Click") ' its two tasks set in the maintenance settings: put into the list, saved
+        f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "Gebläse 1").Selected = True
+        Rufe(f, "Button3_Click")
+        f.ListView2.Items(0).Selected = True
+        f.TextBox10.Text = "Keilriemen" : f.TextBox13.Text = "30"
+        f.TextBox21.Text = "Lager schmieren" : f.TextBox20.Text = "90"
+        Rufe(f, "Button10_Click")
         Rufe(f, "rbWaka_Click")
         Dim g = Feld(Of dalneVia.Grid)(f, "GridWaka")
         Assert.Equal("2", g.Cells(0, 1).Value & "") ' not started yet
@@ -121,8 +110,8 @@ Public Class ModuleTests
         Feld(Of TextBox)(f, "TextBox6").Text = "Riemen gespannt"
         Rufe(f, "Button23_Click")
         Dim Heute = CStr(CLng(Int(Now.ToOADate)))
-        Assert.Equal(Heute, Wert("SELECT * FROM tblBt WHERE DBNr = '50'", "Waka1StartDatum"))
-        Assert.Equal("Riemen gespannt", Wert("SELECT * FROM tblWartung WHERE DBNr = '50'", "TagTextMemo"))
+        Assert.Equal(Heute, Wert("SELECT * FROM tblBt WHERE DBNr = '" & DBNr & "'", "Waka1StartDatum"))
+        Assert.Equal("Riemen gespannt", Wert("SELECT * FROM tblWartung WHERE DBNr = '" & DBNr & "'", "TagTextMemo"))
         Assert.Equal("3", g.Cells(0, 1).Value & "") ' interval runs
         ' a mouse click on the second task's row selects it: its maintenance gets its own work text
         Dim Klick As New MouseEventArgs(MouseButtons.Left, 1, g.Cols(0).Width + 5, g.Rows(0).Height + g.Rows(1).Height + g.Rows(2).Height \ 2, 0)
@@ -161,25 +150,15 @@ Public Class ModuleTests
     <Fact>
     Public Sub StormOverflowEventSaved()
         Dim f = Modul()
-        Rufe(f, "rbRUEB_Click")
+        Sonderbauwerk(f, "RÜB Nord")
+        Rufe(f, "rbRUEB_Click") ' opened again: the structure made is the one chosen
         Assert.Equal("RÜB Nord", Feld(Of ComboBox)(f, "cbSBAnlage").Text)
         Dim g = Feld(Of dalneVia.Grid)(f, "GridSB")
         Dim neu = g.Rows.Count - 1 ' the free row
-        ' fill start: double click the cell, pick the date, Enter
-        g.FocusCell = New Drawing.Point(1, neu)
-        f.GetType().GetMethod("GridSB_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {g, Nothing})
-        Dim dtp = Feld(Of DateTimePicker)(f, "dtpSB")
-        Assert.True(dtp.Visible)
-        dtp.Value = Now.Date.AddHours(6)
-        f.GetType().GetMethod("txGridSB_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {dtp, New KeyEventArgs(Keys.Enter)})
+        SBEingabe(f, neu, 1, Now.Date.AddHours(6)) ' fill start: double click the cell, pick the date, Enter
         Dim id = g.Cells(16, neu).Value & ""
         Assert.NotEqual("", id)
-        ' clarifier overflow volume of the same event
-        g.FocusCell = New Drawing.Point(9, neu)
-        f.GetType().GetMethod("GridSB_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {g, Nothing})
-        Dim tx = Feld(Of TextBox)(f, "txGridSB")
-        tx.Text = "120"
-        f.GetType().GetMethod("txGridSB_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {tx, New KeyEventArgs(Keys.Enter)})
+        SBEingabe(f, neu, 9, "120") ' clarifier overflow volume of the same event
         Assert.Equal("120", Wert("SELECT * FROM tblSBW WHERE ID = " & id, "KlärÜberlaufMengeM3"))
         Assert.Equal(Wert("SELECT * FROM tblSBWSetup WHERE AnlagenName = 'RÜB Nord'", "ID"), Wert("SELECT * FROM tblSBW WHERE ID = " & id, "SetupID"))
         Assert.Equal("1", Feld(Of dalneVia.Grid)(f, "GridSBAuswertung").Cells(1, 2).Value & "") ' one clarifier overflow

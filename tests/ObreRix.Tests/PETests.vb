@@ -6,12 +6,11 @@ Imports Xunit
 ' clause) under the report key's INI entry, and its Load reads them back from the same entry.
 Public Class PETests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-pe-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly Db As String
     Private Archiv, Pdf As String
 
     Public Sub New()
         IO.Directory.CreateDirectory(Dir)
-        Db = DemoStart.Demo(Dir)
+        DemoStart.Demo(Dir)
     End Sub
 
     ' The dialog for one report key, its INI file in the test folder.
@@ -63,23 +62,44 @@ Public Class PETests
         Assert.Null(g.KHPE1) ' Me.Disposed released the print engine
     End Sub
 
-    ' Plant data for the print tests (the data table tblDaten); the INI file of the dialog names the archive root that
-    ' frmMain's first start stored (its archive step made the plant's folder there).
-    Private Sub Daten(ParamArray Befehle() As String)
+    ' The INI file of the dialog names the archive root that frmMain's first start stored (its archive step made the
+    ' plant's folder there).
+    Private Sub Daten()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        For Each x In Befehle
-            cn.Execute(x)
-        Next
-        cn.Close()
         Dim sb As New Text.StringBuilder(500)
         INI.iniR("My.Settings", "ArchivPfad", "", sb, sb.Capacity, DemoStart.Haupt().INIDatei)
         INI.iniW("My.Settings", "ArchivPfad", sb.ToString, IO.Path.Combine(Dir, "BTBConfig.ini"))
         Archiv = IO.Path.Combine(sb.ToString, DemoStart.Haupt().ArchivAnlagenName)
     End Sub
+
+    ' Values typed into the month report "MB1" of a month of 2024 (column, day, value). The plant's parameters
+    ' of these tests are made once (the database lives on through the class's tests): in the settings "Zulaufmenge"
+    ' (m3, no decimals; category Zulauf) and "Nitrat" (mg/l; category Ablauf), and the month template of both.
+    Private Shared Sub Monatswerte(Monat As Integer, ParamArray Werte() As (Integer, Integer, String))
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        If Not Angelegt Then
+            Dim e As New ObreRix.frmErstellen
+            e.Show()
+            Application.DoEvents()
+            ParameterAnlegen(e, "Zulauf", "Zulaufmenge")
+            ParameterAnlegen(e, "Ablauf", "Nitrat")
+            Einstellen(e, "Zulaufmenge", Sub()
+                                             e.ComboBox10.Text = "m3"
+                                             e.UpDownNKS.Value = 0
+                                         End Sub)
+            Einstellen(e, "Nitrat", Sub() e.ComboBox10.Text = "mg/l")
+            e.Close()
+            Vorlage("Monat", "MB1", "Zulaufmenge", "Nitrat")
+            Angelegt = True
+        End If
+        Dim b = Monatsbericht("MB1", 2024, Monat)
+        For Each w In Werte
+            Eingabe(b, w.Item1, w.Item2, w.Item3)
+        Next
+        b.Close()
+        t.Stop()
+    End Sub
+    Private Shared Angelegt As Boolean
 
     ' The text of the PDF that the dialog's PDF button (KHPE's own PDF writer) writes into the plant's archive folder
     ' (the archive root is the test process's, its PDFs from earlier tests go first).
@@ -95,14 +115,12 @@ Public Class PETests
         Return p.StandardOutput.ReadToEnd()
     End Function
 
-    ' The monthly report on screen (frmBericht, template MB1 with one parameter and two days of data)
-    ' goes through frmPE's PDF button.
+    ' The monthly report on screen (frmBericht, template MB1 with two days of Zulaufmenge typed in) goes through
+    ' frmPE's PDF button.
     <Fact>
     Public Sub MonthlyReportPdfHoldsTheReportsText()
-        Daten("ALTER TABLE tblDaten ADD COLUMN HZ1 TEXT",
-              "INSERT INTO tblBt (DBNr, KatID, Parameter, eTyp, eEinheit) VALUES ('HZ1','tblDaten','Zulaufmenge','0','m3')",
-              "INSERT INTO tblFD (FDBericht, FDVorlagenName, FDIndex, FDDBNr, FDKategorie, FDParameter) VALUES ('M','MB1','1','HZ1','Zulauf','Zulaufmenge')",
-              "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('45366', '1234,5')", "INSERT INTO tblDaten (DatumWert, HZ1) VALUES ('45367', '987,6')")
+        Daten()
+        Monatswerte(3, (1, 15, "1234,5"), (1, 16, "987,6"))
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim b = Global.ObreRix.My.MyProject.Forms.frmBericht
         b.Show()
@@ -126,16 +144,15 @@ Public Class PETests
     ' The evaluation printout (frmAuswertung's month chart of a ticked parameter) holds the chart's picture.
     <Fact>
     Public Sub EvaluationPrintoutHoldsTheChartPicture()
-        Daten("ALTER TABLE tblDaten ADD COLUMN AW1 TEXT",
-              "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, ParKatSort) VALUES ('AW1','tblDaten','Zulauf','Zulaufmenge','m3','1')",
-              "INSERT INTO tblDaten (DatumWert, AW1) VALUES ('45397', '120')", "INSERT INTO tblDaten (DatumWert, AW1) VALUES ('45398', '140')")
+        Daten()
+        Monatswerte(4, (1, 15, "120"), (1, 16, "140"))
         Dim a = Global.ObreRix.My.MyProject.Forms.frmAuswertung
         a.Show()
         Application.DoEvents() ' Shown lists the parameters
         a.RBMonat.Checked = True
         a.udJahrAW.Value = 2024
         a.udMonatsZahl.Value = 4
-        a.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "AW1").Checked = True ' ItemChecked draws
+        a.ListView1.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Zulaufmenge").Checked = True ' ItemChecked draws
         Assert.Contains("Zulaufmenge", PdfText("Auswertung"))
         a.Close()
         Dim p = Process.Start(New ProcessStartInfo("pdfimages", "-list """ & Pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
@@ -175,12 +192,12 @@ Public Class PETests
         Zu(w)
     End Sub
 
-    ' The single-parameter report lists each reading under the day of its date text (Datum, dd.MM.yyyy).
+    ' The single-parameter report lists each reading under the day of its date text (Datum, dd.MM.yyyy, as the
+    ' month report writes it).
     <Fact>
     Public Sub SingleParameterReportListsTheReadingsDay()
-        Daten("ALTER TABLE tblDaten ADD COLUMN EP1 TEXT",
-              "INSERT INTO tblBt (DBNr, KatID, Kategorien, Parameter, eEinheit, eKommaStellen) VALUES ('EP1','tblDaten','Ablauf','Nitrat','mg/l','1')",
-              "INSERT INTO tblDaten (Datum, DatumWert, EP1) VALUES ('02.01.2024', '45293', '7,5')")
+        Daten()
+        Monatswerte(1, (2, 2, "7,5"))
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
         w.Show()
@@ -197,14 +214,16 @@ Public Class PETests
     ' The storm overflow printout of frmModule's structure: the summary table (GridSBAuswertung) above the events.
     <Fact>
     Public Sub StormOverflowPrintoutHoldsTheSummary()
-        Dim Beginn = New Date(Now.Year, Now.Month, 2, 6, 0, 0) ' an event of the month view's month, stored as SBinDatenbankSpeichern does
-        Daten("INSERT INTO tblSBWSetup (AnlagenName) VALUES ('RÜB Süd')",
-              "INSERT INTO tblSBW (SetupID, EinstauZeitEin, Bemerkungen) SELECT ID, '" & Beginn.ToOADate().ToString(Globalization.CultureInfo.InvariantCulture) & "', 'Gewitter' FROM tblSBWSetup")
+        Daten()
+        Dim Beginn = New Date(Now.Year, Now.Month, 2, 6, 0, 0) ' an event of the month view's month
         Dim t = DemoStart.MsgBoxenSchliessen()
         Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
         m.Show()
         Application.DoEvents() ' Shown opens the log book
-        Rufe(m, "rbRUEB_Click")
+        Sonderbauwerk(m, "RÜB Süd") ' the structure made in the storm-overflow view, its event typed into the free row
+        Dim Zeile = m.GridSB.Rows.Count - 1
+        SBEingabe(m, Zeile, 1, Beginn)
+        SBEingabe(m, Zeile, 15, "Gewitter")
         t.Stop()
         Dim text = PdfText("RUEB")
         Assert.Contains("Auswertung (Summen)", text)
@@ -240,20 +259,6 @@ Public Class PETests
         Assert.Equal("Abbaugrad CSB [%]", x2.Cells(3, 1).Value)
     End Sub
 
-    ' The InputBox of a handler (a plain Form under Mono) answered with Name.
-    Private Shared Sub Eingeben(Name As String, Handler As Action)
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim b = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.GetType() Is GetType(Form))
-                               If b Is Nothing Then Exit Sub
-                               b.Controls.OfType(Of TextBox).First().Text = Name
-                               b.Controls.OfType(Of Button).First(Function(k) k.Text = "OK").PerformClick()
-                           End Sub
-        t.Start()
-        Handler()
-        t.Stop()
-    End Sub
-
     ' Survey sheet 3.2 of a plant made in Einstellungen (flow and influent COD with their roles) and entered in
     ' the month report (2 and 3 December 2026: 1000 and 3000 m³/d at 100 and 400 mg/l COD): "Dokument drucken..."
     ' reaches the preview, which draws the sheet with its size-class picture, and the PDF holds the plant's load
@@ -265,37 +270,16 @@ Public Class PETests
         Dim er As New ObreRix.frmErstellen
         er.Show()
         Application.DoEvents()
-        Eingeben("Klaerwerk", Sub() Rufe(er, "btKatNeu_Click"))
+        ParameterAnlegen(er, "Klaerwerk", "Zulauf Menge", "CSB Zulauf")
         For Each p In {({"Zulauf Menge", "Tagesabwasserdurchfluss_m3/d"}), ({"CSB Zulauf", "Zulauf_CSB"})}
-            er.CBKategorien.Text = "Klaerwerk"
-            Eingeben(p(0), Sub() Rufe(er, "Button7_Click"))
-            er.TreeView1.SelectedNode = er.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = p(0))
-            Rufe(er, "TreeView1_KeyUp", er.TreeView1, New KeyEventArgs(Keys.Down))
-            er.ComboBox4.Text = p(1)
-            Rufe(er, "Button10_Click")
+            Einstellen(er, p(0), Sub() er.ComboBox4.Text = p(1))
         Next
         er.Close()
 
-        Dim b As New ObreRix.frmBericht
-        b.Show()
-        Application.DoEvents()
-        b.BtnMonat_Click(Nothing, Nothing)
-        Rufe(b, "btKatNeu_Click") ' a new month template with both parameters
-        For Each i As ListViewItem In b.ListView1.Items
-            i.Selected = (i.Text = "Klaerwerk")
-        Next
-        Rufe(b, "Button4_Click")
-        b.txtMoBeName.Text = "EHB"
-        Rufe(b, "Button10_Click")
-        b.ListBoxMonat.SelectedItem = "EHB"
-        b.udMonat.Value = 2026
-        b.AktuMonat = 12
-        b.MB_LadenSteuerung()
+        Vorlage("Monat", "EHB", "Zulauf Menge", "CSB Zulauf") ' a new month template with both parameters
+        Dim b = Monatsbericht("EHB", 2026, 12)
         For Each w In {(1, 2, "1000"), (2, 2, "100"), (1, 3, "3000"), (2, 3, "400")} ' column, day, value
-            b.Grid1.FocusCell = New Drawing.Point(w.Item1, w.Item2 + 3)
-            Rufe(b, "Grid1_CellDoubleClick", b.Grid1, New dalneVia.CellClickEventArgs(MouseButtons.Left, w.Item1, w.Item2 + 3))
-            b.TextEditBox.Text = w.Item3
-            Rufe(b, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+            Eingabe(b, w.Item1, w.Item2, w.Item3)
         Next
         b.Close()
         Dim bw = Global.ObreRix.My.MyProject.Forms.frmBerichtW
