@@ -1,7 +1,8 @@
 ' CSV, Excel and Access sources read now into the monthly report (plant database, category table) and
 ' into the daily report (daily-report database), the start-up read, an OPC source saved and captured from
 ' the simulated server, and the settings' Excel round trip, through frmMain's own handlers, on the plant
-' that 001 makes: its demo start and the parameters made in its Einstellungen (Anlage).
+' that 001 makes: its demo start and the parameters made in its Einstellungen (Anlage). The sources are set
+' in the logger's own screen (Quelle).
 Imports System.Reflection
 Imports System.Windows.Forms
 
@@ -15,8 +16,9 @@ Public Class ReadNowTests
     Private Shared ReadOnly KatID As String = Anlage.Wert(Db, "SELECT KatID FROM tblBt WHERE Parameter = 'Menge'")
     Private ReadOnly Tag As Date = Date.Today.AddDays(-2)
 
-    ' Menge from a csv into the monthly report, pH-Wert from the same file into the daily report; values of
-    ' an earlier test are gone. (A new parameter's values are written without decimals.)
+    ' Menge from a csv into the monthly report, pH-Wert from the same file into the daily report (csv_1: the
+    ' date in column 1); the sources and values of an earlier test are gone. (A new parameter's values are
+    ' written without decimals.)
     Public Sub New()
         ' The program folder here is the test runner's: a LoggerConfig.ini left there by another run would
         ' replace the settings under test.
@@ -24,11 +26,31 @@ Public Class ReadNowTests
         Dim csv = Path.Combine(T, "werte.csv")
         File.WriteAllLines(csv, {"Datum;Zulauf;pH", Tag.AddDays(-1).ToString("dd.MM.yyyy") & ";11,5;7,1", Tag.ToString("dd.MM.yyyy") & ";12,25;7,3",
                                  Tag.AddDays(1).ToString("dd.MM.yyyy") & ";13;7,5", Date.Today.ToString("dd.MM.yyyy") & ";14;7,7"})
-        Anlage.Sql(Db, "DELETE FROM tblOPC; DELETE FROM tblOPCSetup; DELETE FROM [" & KatID & "];" &
-             "INSERT INTO tblOPCSetup (CBAufVortag,CBAufVortagTB) VALUES ('False','False');" &
-             "INSERT INTO tblOPC (DBNr,EXDatenEin,EXDatenTyp,EXDatenZiel,EXDatenPfad,EXTrennzeichen,CSVDatum,CSVWert,CSVZeileDatum,ExRadioButton) VALUES " &
-             "('" & DBNr("Menge") & "','1','csv_1','Monatsbericht','" & csv & "',';','1','2','0','1'),('" & DBNr("pH-Wert") & "','1','csv_1','Tagesbericht','" & csv & "',';','1','3','0','1');")
+        Anlage.Sql(Db, "DELETE FROM tblOPC; DELETE FROM [" & KatID & "]")
         For Each n In DBNr.Values : Anlage.Sql(DbTB, "DELETE FROM [" & n & "]") : Next
+        For Each q In {({"Menge", "Monatsbericht", "2"}), ({"pH-Wert", "Tagesbericht", "3"})}
+            Quelle(q(0), Sub(f)
+                             f.CBTypCSV.Text = "csv_1" : f.CBZielCSV.Text = q(1) : f.CBTrenner.Text = ";"
+                             f.txtQuellpfad_CSV.Text = csv : f.RBQuelleGleich.Checked = True
+                             f.TextBox1.Text = "0" : f.TextBox3.Text = "1" : f.TextBox5.Text = q(2)
+                         End Sub)
+        Next
+    End Sub
+
+    ' A source set in the logger's screen: the parameter ticked and chosen in its list, Setzen fills the source's
+    ' fields, the save button stores them (tblOPC) with the read settings (tblOPCSetup: the day asked for is read,
+    ' not the day before).
+    Private Shared Sub Quelle(Parameter As String, Setzen As Action(Of FennoTia.frmMain))
+        Using f As New FennoTia.frmMain()
+            f.Show()
+            Application.DoEvents()
+            Dim item = f.ListView1.Items.Cast(Of ListViewItem).First(Function(x) x.Text = Parameter)
+            item.Checked = True : item.Selected = True
+            GetType(FennoTia.frmMain).GetMethod("ListView1_MouseUp", fl).Invoke(f, {Nothing, Nothing})
+            f.CBAufVortag.Checked = False : f.CBAufVortagTB.Checked = False
+            Setzen(f)
+            Rufe(f, "Button10_Speichern_Click")
+        End Using
     End Sub
 
     Private Function Monatswert(Parameter As String, Datum As Date) As String
@@ -104,8 +126,16 @@ Public Class ReadNowTests
         Using fs = File.Create(xls) : book.Write(fs) : End Using
         File.Delete(accdb)
         Anlage.Sql(accdb, "CREATE TABLE Messwerte (ID INTEGER PRIMARY KEY AUTOINCREMENT, Datum TEXT, Temperatur TEXT); INSERT INTO Messwerte (Datum, Temperatur) VALUES ('" & Tag.ToString("dd.MM.yyyy") & "', '18,4')")
-        Anlage.Sql(Db, "UPDATE tblOPC SET EXDatenTyp='xls_2', EXDatenZiel='Monatsbericht', EXDatenPfad='" & xls & "', ExcelBlatt='Tabelle1', ExcelZelle='2', ExcelAusleseDatum='1' WHERE DBNr='" & DBNr("pH-Wert") & "';" &
-             "INSERT INTO tblOPC (DBNr,EXDatenEin,EXDatenTyp,EXDatenZiel,EXDatenPfad,AccessTabelle,AccessParameter,AccessDatum) VALUES ('" & DBNr("Temperatur") & "','1','accdb','Monatsbericht','" & accdb & "','Messwerte','Temperatur','Datum')")
+        Quelle("pH-Wert", Sub(f)
+                              f.CBTypCSV.Text = "" : f.CBTypXLS.Text = "xls_2" : f.CBZielXLS.Text = "Monatsbericht"
+                              f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1"
+                              f.txtXLSdatumSpalte.Text = "1" : f.txtXLSparameterSpalte.Text = "2"
+                          End Sub)
+        Quelle("Temperatur", Sub(f)
+                                 f.CBTypDB.Text = "accdb" : f.CBZielDB.Text = "Monatsbericht"
+                                 f.txtQuellpfad_MDB.Text = accdb : f.txtMDBtabelle.Text = "Messwerte"
+                                 f.txtMDBparameter.Text = "Temperatur" : f.txtMDBdatum.Text = "Datum"
+                             End Sub)
         ReadNow("ButtonSofort_Click", "DTPAbfrageDatum")
         Assert.Equal("7|18", Monatswert("pH-Wert", Tag) & "|" & Monatswert("Temperatur", Tag))
     End Sub

@@ -1,6 +1,6 @@
 ' The plant the loggers work on, as a new user makes it in ObreRix (001): its demo start (sewage plant) and
-' the restart it asks for, then in Einstellungen (frmErstellen) a category and its parameters, through the
-' forms' own handlers; then ObreRix is closed. Message boxes are answered OK/Yes, an InputBox with the next
+' the restart it asks for, then in Einstellungen (frmErstellen) a category and its parameters (Bedienung), through
+' the forms' own handlers; then ObreRix is closed. Message boxes are answered OK/Yes, an InputBox with the next
 ' of Antworten.
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -42,17 +42,11 @@ Friend Module Anlage
         Dim f As New ObreRix.frmErstellen
         f.Show()
         Application.DoEvents()
-        If Not f.CBKategorien.Items.Contains(Kategorie) Then Antworten.Enqueue(Kategorie) : Rufe(f, "btKatNeu_Click")
-        Dim DBNr As New Dictionary(Of String, String)
-        For Each p In Parameter
-            f.CBKategorien.Text = Kategorie
-            Antworten.Enqueue(p) : Rufe(f, "Button7_Click")
-            DBNr(p) = Wert(Db_, "SELECT DBNr FROM tblBt WHERE Parameter = '" & p & "'")
-        Next
+        Bedienung.ParameterAnlegen(f, Kategorie, Parameter)
         f.Close()
         ObreRix.My.MyProject.Forms.frmMain.Close()
         Schliesser.Stop()
-        Return DBNr
+        Return Parameter.ToDictionary(Function(p) p, Function(p) Wert(Db_, "SELECT DBNr FROM tblBt WHERE Parameter = '" & p & "'"))
     End Function
 
     ' Answers the dialogs for as long as Tu runs.
