@@ -203,7 +203,7 @@ Public Class BerichtTests
     <Fact>
     Public Sub StatusTextAfterADoubleClickLeavesTheEditorOpen()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim f = Monatsbericht()
+        Dim f = Monatsbericht("MB1", 2024, 3)
         Dim g = Feld(Of dalneVia.Grid)(f, "Grid1")
         g.Refresh() ' painted once, as on the screen before a click
         Rufe(f, "Grid1_MouseDown1", g, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
