@@ -706,10 +706,10 @@ namespace dalneVia {
 
 			return base.IsInputKey(_keyData);
 		}
-        // Typed characters are the grid's (KeyPress), not mnemonics of the form's buttons.
-        protected override bool IsInputChar(char charCode) {
-            return true;
-        }
+		// Typed characters are the grid's (KeyPress), not mnemonics of the form's buttons.
+		protected override bool IsInputChar(char charCode) {
+			return true;
+		}
 		internal void PerformKeyDown(KeyEventArgs e) {
 			this.OnKeyDown(e);
 		}
