@@ -187,7 +187,7 @@ Public Class ReadNowTests
                 Rufe(f, k(0))
                 Dim xls = f.StatusStrip1.Items.OfType(Of ToolStripStatusLabel).Last().Text.Substring("Excel: ".Length)
                 Anlage.Sql(Db, k(2))
-                Dim t = Antworten(xls)
+                Dim t = Anlage.Dialoge(xls, GetType(FennoTia.frmMain))
                 Rufe(f, k(1))
                 t.Stop()
             Next
@@ -195,32 +195,6 @@ Public Class ReadNowTests
         Assert.Equal(opc, Zeilen(Db, "tblOPC"))
         Assert.Equal(bt, Zeilen(Db, "tblBt"))
     End Sub
-
-    ' Answers the import's dialogs as the user does: a message box with OK, the password box with the
-    ' password its code asks for, the file dialog with the exported file.
-    Private Shared Function Antworten(datei As String) As Timer
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each o In Application.OpenForms.Cast(Of Form).Where(Function(x) Not TypeOf x Is FennoTia.frmMain).ToList()
-                                   Dim c = Teile(o)
-                                   If o.GetType().Name = "MessageBoxForm" Then
-                                       o.Close()
-                                   ElseIf c.OfType(Of ComboBox).Any() Then
-                                       c.OfType(Of ComboBox).First(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown).Text = datei
-                                       c.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                                   Else
-                                       c.OfType(Of TextBox).First().Text = "24816"
-                                       c.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function Teile(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Teile(x)))
-    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tmp In Directory.GetFiles(Application.StartupPath, "OPCData*_Demo-Version.tmp") : File.Delete(tmp) : Next

@@ -88,4 +88,30 @@ Friend Module Anlage
             Using cmd = c.CreateCommand() : cmd.CommandText = Befehl : cmd.ExecuteNonQuery() : End Using
         End Using
     End Sub
+
+    ' Answers the settings import's dialogs as a user does: a message box closed, the password box with the
+    ' password its code asks for, the file dialog with the given file. The logger's own window (Haupt) is left alone.
+    Friend Function Dialoge(Datei As String, Haupt As Type) As Timer
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               For Each o In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType() IsNot Haupt).ToList()
+                                   Dim c = Teile(o)
+                                   If o.GetType().Name = "MessageBoxForm" Then
+                                       o.Close()
+                                   ElseIf c.OfType(Of ComboBox).Any() Then
+                                       c.OfType(Of ComboBox).First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.DropDownStyle = ComboBoxStyle.DropDown).Text = Datei
+                                       c.OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                   Else
+                                       c.OfType(Of TextBox).First().Text = "24816"
+                                       c.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Function Teile(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Teile(x)))
+    End Function
 End Module

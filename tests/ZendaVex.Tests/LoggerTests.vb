@@ -56,33 +56,6 @@ Public Class LoggerTests
         Return Anlage.Wert(Db, "SELECT [" & DBNr(Parameter) & "] FROM [" & KatID & "] WHERE Datumwert='" & New Date(2026, 3, 10).ToOADate() & "'")
     End Function
 
-    ' Answers the program's dialogs as a user would: message boxes with their first button, the settings
-    ' import's password box with the password its code asks for, the file dialog with the given file.
-    Private Shared Function Dialoge(file As String) As Timer
-        Dim t As New Timer With {.Interval = 300}
-        AddHandler t.Tick, Sub()
-                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   Dim n = o.GetType().Name
-                                   If n = "MessageBoxForm" Then
-                                       o.Close()
-                                   ElseIf TypeOf o Is ZendaVex.frmMain Then
-                                   ElseIf Not Alle(o).OfType(Of ComboBox)().Any() Then
-                                       Alle(o).OfType(Of TextBox)().First().Text = "24816"
-                                       Alle(o).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
-                                   Else
-                                       Alle(o).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                                       Alle(o).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    Private Shared Function Alle(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Alle(x)))
-    End Function
-
     <Fact>
     Public Sub CsvReadNowIntoMonthlyReport()
         Dim csv = Path.Combine(Root, "monat.csv")
@@ -152,7 +125,7 @@ Public Class LoggerTests
         Dim xls = shown.Substring(7)
         Assert.True(File.Exists(xls))
         Anlage.Sql(Db, "UPDATE tblBt SET eEinheit='', eWertebereichMax='', CK4=''")
-        Dim t = Dialoge(xls)
+        Dim t = Anlage.Dialoge(xls, GetType(ZendaVex.frmMain))
         Run(f, "Button16_Click")
         t.Stop()
         f.Dispose()
