@@ -39,14 +39,14 @@ End Class
 ' own demo start (sewage plant, or the type given), message boxes closed. The registry is one per test process (Mono reads
 ' HOME once), so the demo start runs once; each test then starts frmMain again, as the program asks.
 Friend Module DemoStart
-    ' The titles of the message boxes that the timer closed.
+    ' The message boxes that the timer closed: title, a line feed, text.
     Friend ReadOnly Meldungen As New List(Of String)
 
     Friend Function MsgBoxenSchliessen() As Timer
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If o.GetType().Name = "MessageBoxForm" Then Meldungen.Add(o.Text) : o.Close()
+                                   If o.GetType().Name = "MessageBoxForm" Then Meldungen.Add(o.Text & vbLf & CStr(o.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(o))) : o.Close()
                                Next
                            End Sub
         t.Start()

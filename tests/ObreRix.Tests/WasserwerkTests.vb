@@ -21,14 +21,13 @@ Public Class WasserwerkTests
         f.butBQ_ExportDatei.PerformClick()
         f.Close()
         t.Stop()
-        Dim sb As New Text.StringBuilder(500)
-        INI.iniR("My.Settings", "ArchivPfad", "", sb, sb.Capacity, Konfig)
-        Return sb.ToString
+        Return DemoStart.Meldungen.Last() ' the export's answer
     End Function
 
     <Fact>
     Public Sub WellsListGoesIntoTheArchive()
-        Dim Datei = IO.Directory.GetFiles(Export(), "Brunnen_*.txt").Single()
+        Dim Datei = Export().Split({"Exportiert nach "}, StringSplitOptions.None)(1) ' the file that the program's message names
+        Assert.StartsWith(IO.Path.Combine(DemoStart.Haupt().ArchivPfad, "Brunnen_"), Datei) ' the archive root that frmMain's start made
         Assert.StartsWith("Datum / Monat" & vbTab & "Entnahme", IO.File.ReadAllLines(Datei)(0))
     End Sub
 
@@ -37,10 +36,9 @@ Public Class WasserwerkTests
     Public Sub WellsExportThatCannotWriteAnswersWithAMessage()
         INI.iniW("My.Settings", "ArchivPfad", "/proc", Konfig)
         Try
-            Export()
+            Assert.StartsWith("Export nicht möglich" & vbLf, Export())
         Finally
             INI.iniW("My.Settings", "ArchivPfad", "", Konfig)
         End Try
-        Assert.Contains("Export nicht möglich", DemoStart.Meldungen)
     End Sub
 End Class
