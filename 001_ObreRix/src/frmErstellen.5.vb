@@ -30,6 +30,8 @@ Partial Public Class frmErstellen
 
         'Aktuelle Nodes löschen
         Me.TreeView1.Nodes.Clear()
+        ' Mono's TreeView keeps the cleared selection; as on Windows, the refilled tree has none.
+        Me.TreeView1.SelectedNode = Nothing
         Kategorie = ""
         Parameter = ""
         Level = 0

@@ -139,6 +139,27 @@ Public Class ErstellenTests
         Next
     End Sub
 
+    ' Neu (Button7) while a parameter with limits is chosen, settings entered and saved: the tree chooses no
+    ' parameter after its refill, so the chosen one keeps its limits; the new one, chosen, gets its own.
+    <Fact>
+    Public Sub NewParametersSaveLeavesTheChosenParameter()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Zulauf", "Pegel")
+        Einstellen(f, "Pegel", Sub()
+                                   f.TextBox3.Text = "10"
+                                   f.TextBox4.Text = "500"
+                               End Sub)
+        ParameterAnlegen(f, "Zulauf", "Leitwert")
+        f.UpDownNKS.Value = 2
+        Rufe(f, "Button10_Click")
+        Einstellen(f, "Leitwert", Sub() f.UpDownNKS.Value = 2)
+        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Pegel'")
+        Assert.Equal("10/500", rs.Fields("eGrenzwertMin").Value & "/" & rs.Fields("eGrenzwertMax").Value)
+        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Leitwert'")
+        Assert.Equal("/ 2", rs.Fields("eGrenzwertMin").Value & "/" & rs.Fields("eGrenzwertMax").Value & " " & rs.Fields("eKommaStellen").Value)
+        f.Close()
+    End Sub
+
     ' The developer tab opens only with the developer password that ZendaVex's developer area takes.
     <Fact>
     Public Sub DeveloperTabRefusesAWrongPassword()
