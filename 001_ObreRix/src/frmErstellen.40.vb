@@ -184,6 +184,12 @@ Partial Public Class frmErstellen
         INI.iniW("My.Settings", "MenüfarbeIcons", CStr(Math.Max(cbFarbenIcons.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüSchriftGr", CStr(udGridSchrift.Value), INIDatei)
         frmMain.MainFarbe()
+        ' The archive folder beside it is stored by the options' save, the stored options read back first (as
+        ' choosing the Optionen tab does).
+        Dim Archiv As String = txArchivPfad.Text
+        OptionenEinlesen()
+        txArchivPfad.Text = Archiv
+        OptionenSpeichern()
     End Sub
 
     Private Sub btBrandLogo_Click(sender As Object, e As EventArgs) Handles btBrandLogo.Click

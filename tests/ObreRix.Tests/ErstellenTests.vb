@@ -170,14 +170,36 @@ Public Class ErstellenTests
         f.Close()
     End Sub
 
-    ' The archive folder saved in Einstellungen (Button20) is the one the archive button fills.
+    ' The archive folder chosen on the Menü tab (btArchivPfadSuchen: in the folder dialog's tree the folder opened
+    ' from the root folder down and clicked, OK) and saved with the tab's save (btFarbenSchriftSpeichern) is stored in
+    ' tblKA and is the one the restarted program's archive button fills.
     <Fact>
-    Public Sub ArchiveFolderSavedInSettingsTakesTheArchive()
-        Dim Archiv = IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "Archiv")).FullName
+    Public Sub ArchiveFolderChosenOnTheMenuTabTakesTheArchive()
+        Dim Archiv = IO.Directory.CreateDirectory(IO.Path.Combine(Dir, "NeuesArchiv")).FullName
         Dim f = Erstellen()
-        f.txArchivPfad.Text = Archiv
-        Rufe(f, "Button20_Click")
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Text = "Browse For Folder")
+                               If d Is Nothing Then Exit Sub
+                               Dim n = d.Controls.OfType(Of TreeView).First().Nodes(0).Nodes(1) ' Desktop, My Computer
+                               n.Expand()
+                               n = n.Nodes(0) ' the root folder
+                               For Each Teil In Archiv.Split("/"c).Skip(1)
+                                   n.Expand()
+                                   n = n.Nodes.Cast(Of TreeNode).First(Function(k) k.Text = Teil)
+                               Next
+                               n.TreeView.SelectedNode = n
+                               d.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                           End Sub
+        f.TabControl1.SelectedTab = f.TabSonstiges
+        f.TabControl4.SelectedTab = f.TabMenu
+        t.Start()
+        f.btArchivPfadSuchen.PerformClick()
+        t.Stop()
+        f.btFarbenSchriftSpeichern.PerformClick()
         f.Close()
+        Assert.Equal(Archiv, Db_("SELECT GdWerte FROM tblKA WHERE Grunddaten = 'PfadZumArchiv'").Fields(0).Value)
+        DemoStart.Neu().Show()
         DemoStart.Haupt().ToolStripButtonArchiv.PerformClick()
         Assert.True(IO.Directory.Exists(IO.Path.Combine(Archiv, "Demo-Kläranlage", CStr(Now.Year))))
     End Sub
