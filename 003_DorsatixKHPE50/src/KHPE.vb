@@ -1260,66 +1260,21 @@ Public NotInheritable Class KHPE
         End If
 
 
+        ' Mono's Select now and then selects nothing while another selection stands, so that one is
+        ' cleared first.
+        RtfBox.Select(0, 0)
         RtfBox.Select(Start, Lenght)
         GetRichText = RtfBox.SelectedRtf
+        ' Mono's SelectedRtf ends with one \par more than the selection holds, which gives the box it
+        ' is loaded into one line more.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetRichText = GetRichText.Remove(GetRichText.LastIndexOf("\par"), 4)
 
     End Function
 
     ''' <summary>
-    ''' Writes the box's text into the box X, Y, Width, Height as text: word by word in the font of
-    ''' its characters (name, size, bold, italic, underline), each paragraph on a new line and a
-    ''' word that no longer fits into Width on the next one. Lines below Height are left out. The
-    ''' fonts go to the print document and the writer only, so the job's font is set again after.
-    ''' </summary>
-    Private Sub pRtfText(ByVal RtfBox As RichTextBox, ByVal X As Integer, ByVal Y As Integer, ByVal Width As Integer, ByVal Height As Integer)
-        Dim Text As String = RtfBox.Text, Wort As String
-        Dim Schrift As System.Drawing.Font, Zuletzt As System.Drawing.Font = Nothing
-        Dim i, j, x1, y1, Zeilenhöhe As Integer
-
-        Do While i < Text.Length
-            ' ein Wort mit seinem Leerzeichen, in einer Schrift
-            RtfBox.Select(i, 1)
-            Schrift = RtfBox.SelectionFont
-            j = i + 1
-            Do While Text(i) <> vbLf AndAlso j < Text.Length AndAlso Text(j - 1) <> " " AndAlso Text(j) <> vbLf
-                RtfBox.Select(j, 1)
-                If Not RtfBox.SelectionFont.Equals(Schrift) Then Exit Do
-                j += 1
-            Loop
-            If Not Schrift.Equals(Zuletzt) Then
-                mvarCPrintDocument.sSetFontEasy(Schrift.Name, CInt(Schrift.SizeInPoints), IIf(Schrift.Bold, 1, 0), IIf(Schrift.Italic, 1, 0), IIf(Schrift.Underline, 1, 0))
-                mvarKhrWrite.sSetFontEasy(Schrift.Name, CInt(Schrift.SizeInPoints), IIf(Schrift.Bold, 1, 0), IIf(Schrift.Italic, 1, 0), IIf(Schrift.Underline, 1, 0))
-                Zuletzt = Schrift
-            End If
-            Wort = Text.Substring(i, j - i)
-            If Wort = vbLf Then
-                y1 += IIf(Zeilenhöhe > 0, Zeilenhöhe, gFontHeight)
-                x1 = 0 : Zeilenhöhe = 0
-            Else
-                If x1 > 0 AndAlso x1 + gstr_Len_ZMM(Wort.TrimEnd) > Width Then
-                    y1 += Zeilenhöhe
-                    x1 = 0 : Zeilenhöhe = 0
-                End If
-                If y1 + gFontHeight > Height Then Exit Do
-                pTextOut(Wort, X + x1, Y + y1)
-                x1 += gstr_Len_ZMM(Wort)
-                Zeilenhöhe = Math.Max(Zeilenhöhe, gFontHeight)
-            End If
-            i = j
-        Loop
-
-        With mvarcFontBufferNormal
-            If .IsFontEasy Then
-                sSetFontEasy(.FontName, .Size, .Bold, .Italic, .Underline)
-            Else
-                sSetFont(.FontName, .Size, .Escapement, .Weight, .Italic, .Underline, .Strikeout)
-            End If
-        End With
-    End Sub
-
-    ''' <summary>
-    ''' Writes a character range of an RTF file into the box X, Y, Width, Height (see pRtfText).
-    ''' Lenght -1 means up to the end. Missing files and calls outside a job are ignored.
+    ''' Renders a character range of an RTF file into a temporary EMF of the given size and places
+    ''' it like a picture at X, Y. Lenght -1 means up to the end. Missing files and calls outside a
+    ''' job are ignored.
     ''' </summary>
     <DebuggerHidden()> Public Sub pRtf(ByVal FileName As String, _
        ByVal X As Integer, ByVal Y As Integer, ByVal Width As Integer, ByVal Height As Integer, _
@@ -1327,16 +1282,24 @@ Public NotInheritable Class KHPE
         If mvarC_Open = False Then Exit Sub
         If cFile.FileExist(FileName) = False Then Exit Sub
 
-        Dim RtfBox As New RichTextBoxPrintCtrl
+        Dim cPrintDocument As New cPrintDocument
+        Dim RtfBox As New RichTextBoxPrintCtrl, strTempName As String
+        strTempName = cFile.GetTempName()
 
         RtfBox.LoadFile(FileName)
+        ' The temporary print document is used only for this rendering and is disposed before the
+        ' picture is placed.
+        RtfBox.SetPrintPageEventArgs(cPrintDocument, Width, Height)
 
         If Lenght < 0 Then
             Lenght = RtfBox.TextLength
         End If
         RtfBox.Rtf = GetRichText(RtfBox, Start, Lenght)
-        pRtfText(RtfBox, X, Y, Width, Height)
+        RtfBox.MakeRtfToEmf(strTempName, 0, 0, 0, 0, 0)
         RtfBox.Dispose()
+        cPrintDocument.Dispose()
+        cPrintDocument = Nothing
+        pPictureToDelete(strTempName, X, Y, Width, Height)
 
     End Sub
 
@@ -1356,15 +1319,21 @@ Public NotInheritable Class KHPE
         ByVal Start As Integer, ByVal Lenght As Integer)
 
         If mvarC_Open = False Then Exit Sub
-        Dim PrintBox As New RichTextBoxPrintCtrl
+        Dim cPrintDocument As New cPrintDocument
+        Dim PrintBox As New RichTextBoxPrintCtrl, strTempName As String
+        strTempName = cFile.GetTempName()
 
+        PrintBox.SetPrintPageEventArgs(cPrintDocument, Width, Height)
         If Lenght < 0 Then
             Lenght = RTFbox.TextLength
         End If
         PrintBox.Rtf = GetRichText(CType(RTFbox, RichTextBoxPrintCtrl), 0, Lenght)
 
-        pRtfText(PrintBox, X, Y, Width, Height)
+        PrintBox.MakeRtfToEmf(strTempName, 0, 0, 0, 0, 0)
         PrintBox.Dispose()
+        cPrintDocument.Dispose()
+        cPrintDocument = Nothing
+        pPictureToDelete(strTempName, X, Y, Width, Height)
 
     End Sub
 
@@ -2550,7 +2519,7 @@ Public NotInheritable Class KHPE
     End Sub
 
     ''' <summary>
-    ''' Places a file this class created itself (the barcode image) and passes True
+    ''' Places a file this class created itself (the RTF EMF or the barcode image) and passes True
     ''' for it, unlike pPicture with a caller's file.
     ''' </summary>
     <DebuggerHidden()> Private Sub pPictureToDelete(ByVal File As String, ByVal X As Integer, ByVal Y As Integer, _

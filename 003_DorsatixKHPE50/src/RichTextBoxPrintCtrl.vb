@@ -9,6 +9,11 @@ Friend Class RichTextBoxPrintCtrl
     Inherits System.Windows.Forms.RichTextBox
     Private mvarPrintPageEventArgs As PrintPageEventArgs
 
+    Public Sub New()
+        ' Mono turns the text into the control's plain font when the handle is made after the
+        ' text is loaded (Me.Handle below): the handle is made first.
+        CreateHandle()
+    End Sub
 
     <DebuggerHidden()> _
     Public Sub SetPrintPageEventArgs(ByRef pd As cPrintDocument, ByVal Width As Integer, ByVal Height As Integer)

@@ -529,8 +529,11 @@ Public NotInheritable Class Gdi
         Return 1
     End Function
 
-    '---------------- khpe5032: RTF placement (plain text of the control) ----------------
+    '---------------- khpe5032: RTF placement (the rich text of the control) ----------------
     Private Shared ReadOnly RtfRects As New Dictionary(Of Long, Rectangle)
+    Private Class RtfPiece
+        Public Text As String, Font As Font, Color As Color, X, Y As Single
+    End Class
     Public Shared Sub SetPage(hdc As IntPtr, l As Integer, t As Integer, r As Integer, b As Integer)
         SyncLock Lock
             RtfRects(hdc.ToInt64) = New Rectangle(l, t, r - l, b - t)
@@ -538,12 +541,75 @@ Public NotInheritable Class Gdi
     End Sub
     Public Shared Sub SetMargin(hdc As IntPtr, l As Integer, t As Integer, r As Integer, b As Integer)
     End Sub
-    Private Shared Function RtfText(hwnd As IntPtr) As String
-        Dim c = Control.FromHandle(hwnd)
-        Return If(c Is Nothing, "", c.Text)
+    ''' <summary>
+    ''' Lays the rich text of the control hwnd out in the rectangle that SetPage set for hdc (twips), as the
+    ''' rich edit control does: runs in their own font and colour on a common baseline, each paragraph on a
+    ''' new line, words wrapped at the width, no line below the height. Returns the pieces in device pixels
+    ''' of hdc; n = the characters of the lines that fit.
+    ''' </summary>
+    Private Shared Function RtfLayout(hdc As IntPtr, hwnd As IntPtr, ByRef n As Integer) As List(Of RtfPiece)
+        Dim out As New List(Of RtfPiece), line As New List(Of RtfPiece)
+        Dim rb = TryCast(Control.FromHandle(hwnd), RichTextBox)
+        If rb Is Nothing Then Return out
+        Dim d = GetDCState(hdc), rc As Rectangle
+        SyncLock Lock
+            RtfRects.TryGetValue(hdc.ToInt64, rc)
+        End SyncLock
+        Dim sx = d.DpiX / 1440, sy = d.DpiY / 1440
+        Dim s = rb.Text, fo(s.Length) As Font, co(s.Length) As Color, last As Font = Nothing
+        For k = 0 To s.Length - 1 ' each character's font (in device pixels) and colour
+            rb.Select(k, 1)
+            If Not rb.SelectionFont.Equals(last) Then last = rb.SelectionFont : fo(k) = New Font(last.FontFamily, last.SizeInPoints * d.DpiY / 72, last.Style, GraphicsUnit.Pixel) Else fo(k) = fo(k - 1)
+            co(k) = rb.SelectionColor
+        Next
+        Dim x, y, asc, dsc As Single, i, j, fit As Integer
+        Dim wid = Function(t As String, f As Font) CSng(Measure(IntPtr.Zero, Function(g) g.MeasureString(t, f, New PointF(0, 0), TypoFormat).Width))
+        Dim metric = Sub(f As Font)
+                         Dim em = f.FontFamily.GetEmHeight(f.Style), a = f.Size * f.FontFamily.GetCellAscent(f.Style) / em
+                         asc = Math.Max(asc, a) : dsc = Math.Max(dsc, f.Size * f.FontFamily.GetLineSpacing(f.Style) / em - a)
+                     End Sub
+        Dim endLine = Function(upTo As Integer) As Boolean
+                          If y + asc + dsc > rc.Height * sy Then Return False
+                          For Each p In line ' Y held the piece's ascent
+                              p.X += rc.Left * sx : p.Y = rc.Top * sy + y + asc - p.Y : out.Add(p)
+                          Next
+                          line.Clear() : fit = upTo : y += asc + dsc : x = 0 : asc = 0 : dsc = 0
+                          Return True
+                      End Function
+        Do While i < s.Length
+            j = i + 1 ' a paragraph mark, or a word with its spaces
+            Do While s(i) <> vbLf AndAlso j < s.Length AndAlso s(j) <> vbLf AndAlso Not (s(j - 1) = " " AndAlso s(j) <> " ")
+                j += 1
+            Loop
+            If s(i) = vbLf Then
+                metric(fo(i))
+                If Not endLine(j) Then Exit Do
+            Else
+                Dim runs As New List(Of RtfPiece), w As Single = 0, k = i
+                For m = i + 1 To j ' runs of one font and colour
+                    If m = j OrElse fo(m) IsNot fo(k) OrElse co(m) <> co(k) Then runs.Add(New RtfPiece With {.Text = s.Substring(k, m - k), .Font = fo(k), .Color = co(k)}) : k = m
+                Next
+                For Each r In runs : w += wid(r.Text, r.Font) : Next
+                Dim lr = runs(runs.Count - 1)
+                If x > 0 AndAlso x + w - wid(lr.Text, lr.Font) + wid(lr.Text.TrimEnd, lr.Font) > rc.Width * sx AndAlso Not endLine(i) Then Exit Do
+                For Each r In runs
+                    metric(r.Font)
+                    Dim em = r.Font.FontFamily.GetEmHeight(r.Font.Style)
+                    r.X = x : r.Y = r.Font.Size * r.Font.FontFamily.GetCellAscent(r.Font.Style) / em
+                    line.Add(r) : x += wid(r.Text, r.Font)
+                Next
+            End If
+            i = j
+        Loop
+        If i = s.Length Then endLine(i)
+        n = fit
+        Return out
     End Function
+    ''' <summary>The characters of the control's text that fit into the rectangle SetPage set (see RtfLayout).</summary>
     Public Shared Function GetRtfCount(hdc As IntPtr, hwnd As IntPtr) As Integer
-        Return RtfText(hwnd).Length
+        Dim n As Integer
+        RtfLayout(hdc, hwnd, n)
+        Return n
     End Function
     Public Shared Function GetRect(hdc As IntPtr, hwnd As IntPtr, nStart As Integer, nEnd As Integer, ByRef w As Integer, ByRef h As Integer) As Integer
         Dim c = Control.FromHandle(hwnd)
@@ -556,14 +622,19 @@ Public NotInheritable Class Gdi
         w = CInt(sz.Width) : h = CInt(sz.Height)
         Return 1
     End Function
+    ''' <summary>Draws the control's rich text into the rectangle SetPage set (see RtfLayout).</summary>
     Public Shared Function RtfToEmf(hdc As IntPtr, hwnd As IntPtr) As Boolean
-        Dim c = Control.FromHandle(hwnd)
-        If c Is Nothing Then Return False
-        Dim s = c.Text, f = CType(c.Font.Clone, Font), col = c.ForeColor
+        If Control.FromHandle(hwnd) Is Nothing Then Return False
+        Dim pieces = RtfLayout(hdc, hwnd, 0)
         Draw(hdc, Sub(g)
-                      Using br As New SolidBrush(col)
-                          g.DrawString(s, f, br, New RectangleF(0, 0, g.VisibleClipBounds.Width, g.VisibleClipBounds.Height))
-                      End Using
+                      For Each p In pieces
+                          Dim st = g.Save()
+                          g.TranslateTransform(p.X, p.Y) : g.ScaleTransform(TextScale, TextScale)
+                          Using br As New SolidBrush(p.Color)
+                              g.DrawString(p.Text, p.Font, br, 0, 0, TypoFormat)
+                          End Using
+                          g.Restore(st)
+                      Next
                   End Sub)
         Return True
     End Function

@@ -90,9 +90,10 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub RtfTextInExportedPdf()
+    Public Sub RtfDrawnInItsBox()
+        ' two paragraphs of the same words, the second bold
         Dim rtf = Path.Combine(Dir, "text.rtf"), khr = Path.Combine(Dir, "rtf.khr"), pdf = Path.Combine(Dir, "rtf.pdf")
-        File.WriteAllText(rtf, "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs24 Zulauf normal beprobt.\par \b Ablauf fett markiert.\b0\par }")
+        File.WriteAllText(rtf, "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs24 Zulauf ist normal.\par \b Zulauf ist normal.\b0\par }")
         Dim k As New KHPE
         k.C_SetPrinterName("PDF")
         Assert.True(k.C_Open(False, khr, False))
@@ -100,12 +101,64 @@ Public Class ReportTests
         k.C_EndPage()
         k.C_EndPrint()
         Assert.True(k.C_Export(khr, pdf, KHPE.ExportFormat.Pdf))
-        Dim zeilen = PdfToText(pdf).Split(ControlChars.Lf)
-        Assert.Contains(zeilen, Function(z) z.Contains("Zulauf normal beprobt."))
-        Assert.Contains(zeilen, Function(z) z.Contains("Ablauf fett markiert.") AndAlso Not z.Contains("Zulauf")) ' a paragraph of its own
-        Assert.Contains("/Helvetica-Bold", File.ReadAllText(pdf)) ' the bold paragraph
+        Dim zeilen = Textzeilen(Seiten(pdf)(0))
+        Assert.Equal(2, zeilen.Count)
+        Assert.All(zeilen, Sub(z) Assert.True(Rectangle.FromLTRB(77, 116, 672, 278).Contains(z.Rand), z.Rand.ToString)) ' the box, 20..170 x 30..70 mm
+        Assert.True(zeilen(1).Tinte > 1.2 * zeilen(0).Tinte AndAlso zeilen(1).Rand.Width > zeilen(0).Rand.Width) ' the bold one
         k.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub Rtf2FlowsOverPagesAndReturns()
+        ' 40 paragraphs, the n-th n letters long, in a box of a third of a page
+        Dim rtf = Path.Combine(Dir, "lang.rtf"), khr = Path.Combine(Dir, "rtf2.khr"), pdf = Path.Combine(Dir, "rtf2.pdf")
+        File.WriteAllText(rtf, "{\rtf1\ansi\deff0{\fonttbl{\f0 Arial;}}\f0\fs24 " & String.Concat(Enumerable.Range(1, 40).Select(Function(n) New String("M"c, n) & "\par ")) & "}")
+        Dim k As New KHPE
+        k.C_SetPrinterName("PDF")
+        Dim job As New Threading.Thread(Sub()
+                                            k.C_Open(False, khr, False)
+                                            k.pRtf2(rtf, 200, 300, 1700, 990, 200, 300, 1700, 990)
+                                            k.C_EndPage()
+                                            k.C_EndPrint()
+                                        End Sub) With {.IsBackground = True} ' the whole job: VB's file numbers belong to one thread
+        job.Start()
+        Dim fertig = job.Join(30000)
+        If Not fertig Then job.Abort() ' a loop would write on
+        Assert.True(fertig, "pRtf2 returned")
+        Assert.True(k.C_Export(khr, pdf, KHPE.ExportFormat.Pdf))
+        Dim jeSeite = Seiten(pdf).Select(AddressOf Textzeilen).ToList()
+        Assert.True(jeSeite.Count > 1)
+        Assert.All(jeSeite, Sub(z) Assert.NotEmpty(z)) ' no empty page
+        Dim breiten = jeSeite.SelectMany(Function(z) z).Select(Function(z) z.Rand.Width).ToList()
+        Assert.Equal(40, breiten.Count) ' each paragraph once, in order:
+        Assert.True(breiten.Zip(breiten.Skip(1), Function(a, b) a < b).All(Function(x) x), String.Join(",", breiten))
+        k.Dispose()
+    End Sub
+
+    ''' <summary>The PDF's pages as pictures of 100 dpi (pdftoppm).</summary>
+    Private Function Seiten(pdf As String) As List(Of Bitmap)
+        Process.Start(New ProcessStartInfo("pdftoppm", "-r 100 -gray -png """ & pdf & """ """ & Path.Combine(Dir, "seite") & """") With {.UseShellExecute = False}).WaitForExit()
+        Return Directory.GetFiles(Dir, "seite-*.png").OrderBy(Function(f) f).Select(Function(f) New Bitmap(f)).ToList()
+    End Function
+
+    ''' <summary>A page's lines of text: bands of rows with dark pixels, their bounds and dark pixel count.</summary>
+    Private Shared Function Textzeilen(b As Bitmap) As List(Of (Rand As Rectangle, Tinte As Integer))
+        Dim zeilen As New List(Of (Rand As Rectangle, Tinte As Integer))
+        Dim oben = -1, links = b.Width, rechts = 0, tinte = 0
+        For y = 0 To b.Height - 1
+            Dim n = 0
+            For x = 0 To b.Width - 1
+                If b.GetPixel(x, y).GetBrightness < 0.5 Then n += 1 : links = Math.Min(links, x) : rechts = Math.Max(rechts, x)
+            Next
+            If n > 0 AndAlso oben < 0 Then oben = y
+            tinte += n
+            If n = 0 AndAlso oben >= 0 Then
+                zeilen.Add((Rectangle.FromLTRB(links, oben, rechts + 1, y), tinte))
+                oben = -1 : links = b.Width : rechts = 0 : tinte = 0
+            End If
+        Next
+        Return zeilen
+    End Function
 
     Private Shared Function PdfToText(pdf As String) As String
         Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
