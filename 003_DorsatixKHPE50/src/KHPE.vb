@@ -1265,9 +1265,9 @@ Public NotInheritable Class KHPE
         RtfBox.Select(0, 0)
         RtfBox.Select(Start, Lenght)
         GetRichText = RtfBox.SelectedRtf
-        ' Mono's SelectedRtf ends with one \par more than the selection holds, which gives the box it
-        ' is loaded into one line more.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetRichText = GetRichText.Remove(GetRichText.LastIndexOf("\par"), 4)
+        ' Mono's SelectedRtf of a selection ends with one \par more than the selection holds, which gives
+        ' the box it is loaded into one line more.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso GetRichText.EndsWith("\par" & vbLf & "}" & vbLf) Then GetRichText = GetRichText.Remove(GetRichText.Length - 7, 4)
 
     End Function
 
