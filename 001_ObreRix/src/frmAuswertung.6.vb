@@ -299,9 +299,10 @@ Partial Public Class frmAuswertung
 
     End Sub
 
-    ' Windows raises MouseUp for a click on the spinner's arrows, Mono does not: under Mono the value that the click changes draws.
-    Private Sub udMonatsZahl_ValueChanged(sender As Object, e As System.EventArgs) Handles udMonatsZahl.ValueChanged
-        If Type.GetType("Mono.Runtime") IsNot Nothing And MouseButtons <> MouseButtons.None Then udMonatsZahl_MouseUp(sender, Nothing)
+    ' Windows raises MouseUp for a click on a spinner's arrows and KeyUp for its keys, Mono neither: under Mono the value that a click
+    ' on the arrows changes draws (they hold the mouse then; a value set in code draws not), and so does KeyDown, raised once the key has changed it.
+    Private Sub udMonatsZahl_ValueChanged(sender As Object, e As System.EventArgs) Handles udMonatsZahl.ValueChanged, udMonatsZahl.KeyDown, udMonatJahrAW.ValueChanged, udMonatJahrAW.KeyDown
+        If Type.GetType("Mono.Runtime") IsNot Nothing And (sender.Controls(0).Capture Or TypeOf e Is KeyEventArgs) Then udMonatsZahl_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>
@@ -344,6 +345,11 @@ Partial Public Class frmAuswertung
             Grafik()
         End If
 
+    End Sub
+
+    ' As udMonatsZahl_ValueChanged.
+    Private Sub udDTPJahr2AW_ValueChanged(sender As Object, e As System.EventArgs) Handles udDTPJahr2AW.ValueChanged, udDTPJahr2AW.KeyDown
+        If Type.GetType("Mono.Runtime") IsNot Nothing And (sender.Controls(0).Capture Or TypeOf e Is KeyEventArgs) Then udDTPJahr2AW_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>

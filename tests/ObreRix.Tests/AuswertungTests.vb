@@ -70,6 +70,29 @@ Public Class AuswertungTests
         f.Close()
     End Sub
 
+    ' A click on the up arrow of the month view's year and then of the comparison year redraws their chart.
+    <Fact>
+    Public Sub YearSpinnerArrowsRedrawTheirChart()
+        Dim f As New ObreRix.frmAuswertung
+        f.Show()
+        Application.DoEvents()
+        Feld(Of RadioButton)(f, "RBMonat").Checked = True
+        Feld(Of NumericUpDown)(f, "udMonatJahrAW").Value = 2023
+        Feld(Of NumericUpDown)(f, "udMonatsZahl").Value = 3
+        Feld(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).First(Function(i) i.Text = "Zulaufmenge").Checked = True
+        Feld(Of CheckBox)(f, "CBJahr2").Checked = True
+        Feld(Of NumericUpDown)(f, "udDTPJahr2AW").Value = 2023
+        ' each from 2023 to 2024, the year of the March values
+        For Each u In {({"udMonatJahrAW", "Chart1"}), ({"udDTPJahr2AW", "Chart2"})}
+            Dim Pfeile = Feld(Of NumericUpDown)(f, u(0)).Controls(0)
+            For Each m In {&H201, &H202} ' the click as Mono's X11 layer hands it to the arrows: button down and up, at the up arrow
+                Pfeile.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Pfeile, {Message.Create(Pfeile.Handle, m, 1, (2 << 16) Or Pfeile.Width \ 2)})
+            Next
+            Assert.Equal(Enumerable.Range(1, 31).Select(Function(d) 100.0 + d), Feld(Of Chart)(f, u(1)).Series("Zulaufmenge").Points.Select(Function(p) p.YValues(0)))
+        Next
+        f.Close()
+    End Sub
+
     ' The day view (GrafikTB) takes the readings of that day from the daily-report database (typed into the day
     ' report of the template "TB1").
     <Fact>
