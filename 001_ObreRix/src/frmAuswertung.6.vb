@@ -232,7 +232,14 @@ Partial Public Class frmAuswertung
         ' year selector. This handler draws nothing itself; redraws come from the MouseUp and
         ' KeyUp handlers.
         DTPTag.Value = CDate(DatumTag & "." & DatumMonat & "." & udJahrAW.Value)
+        ' As udMonatsZahl_ValueChanged, after DTPTag, whose ValueChanged draws the day.
+        If Type.GetType("Mono.Runtime") IsNot Nothing And sender.Controls(0).Capture Then udJahrAW_MouseUp(sender, Nothing)
 
+    End Sub
+
+    ' As udMonatsZahl_ValueChanged: Mono raises KeyDown once the key has changed the year.
+    Private Sub udJahrAW_KeyDown(sender As Object, e As System.EventArgs) Handles udJahrAW.KeyDown
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then udJahrAW_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>

@@ -70,12 +70,13 @@ Public Class AuswertungTests
         f.Close()
     End Sub
 
-    ' A click on the up arrow of the month view's year and then of the comparison year redraws their chart.
+    ' A click on the up arrow of the month view's year, of the comparison year and of the year view's year redraws their chart.
     <Fact>
     Public Sub YearSpinnerArrowsRedrawTheirChart()
         Dim f As New ObreRix.frmAuswertung
         f.Show()
         Application.DoEvents()
+        Feld(Of NumericUpDown)(f, "udJahrAW").Value = 2023
         Feld(Of RadioButton)(f, "RBMonat").Checked = True
         Feld(Of NumericUpDown)(f, "udMonatJahrAW").Value = 2023
         Feld(Of NumericUpDown)(f, "udMonatsZahl").Value = 3
@@ -83,7 +84,7 @@ Public Class AuswertungTests
         Feld(Of CheckBox)(f, "CBJahr2").Checked = True
         Feld(Of NumericUpDown)(f, "udDTPJahr2AW").Value = 2023
         ' each from 2023 to 2024, the year of the March values
-        For Each u In {({"udMonatJahrAW", "Chart1"}), ({"udDTPJahr2AW", "Chart2"})}
+        For Each u In {({"udMonatJahrAW", "Chart1"}), ({"udDTPJahr2AW", "Chart2"}), ({"udJahrAW", "Chart1"})}
             Dim Pfeile = Feld(Of NumericUpDown)(f, u(0)).Controls(0)
             For Each m In {&H201, &H202} ' the click as Mono's X11 layer hands it to the arrows: button down and up, at the up arrow
                 Pfeile.GetType().GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Pfeile, {Message.Create(Pfeile.Handle, m, 1, (2 << 16) Or Pfeile.Width \ 2)})
