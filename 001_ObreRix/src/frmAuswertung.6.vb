@@ -233,13 +233,13 @@ Partial Public Class frmAuswertung
         ' KeyUp handlers.
         DTPTag.Value = CDate(DatumTag & "." & DatumMonat & "." & udJahrAW.Value)
         ' As udMonatsZahl_ValueChanged, after DTPTag, whose ValueChanged draws the day.
-        If Type.GetType("Mono.Runtime") IsNot Nothing And sender.Controls(0).Capture Then udJahrAW_MouseUp(sender, Nothing)
+        If MonoPfeilOderTaste(sender, e) Then udJahrAW_MouseUp(sender, Nothing)
 
     End Sub
 
     ' As udMonatsZahl_ValueChanged: Mono raises KeyDown once the key has changed the year.
     Private Sub udJahrAW_KeyDown(sender As Object, e As System.EventArgs) Handles udJahrAW.KeyDown
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then udJahrAW_MouseUp(sender, Nothing)
+        If MonoPfeilOderTaste(sender, e) Then udJahrAW_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>
@@ -308,8 +308,12 @@ Partial Public Class frmAuswertung
 
     ' Windows raises MouseUp for a click on a spinner's arrows and KeyUp for its keys, Mono neither: under Mono the value that a click
     ' on the arrows changes draws (they hold the mouse then; a value set in code draws not), and so does KeyDown, raised once the key has changed it.
+    Private Shared Function MonoPfeilOderTaste(sender As Object, e As System.EventArgs) As Boolean
+        Return Type.GetType("Mono.Runtime") IsNot Nothing And (sender.Controls(0).Capture Or TypeOf e Is KeyEventArgs)
+    End Function
+
     Private Sub udMonatsZahl_ValueChanged(sender As Object, e As System.EventArgs) Handles udMonatsZahl.ValueChanged, udMonatsZahl.KeyDown, udMonatJahrAW.ValueChanged, udMonatJahrAW.KeyDown
-        If Type.GetType("Mono.Runtime") IsNot Nothing And (sender.Controls(0).Capture Or TypeOf e Is KeyEventArgs) Then udMonatsZahl_MouseUp(sender, Nothing)
+        If MonoPfeilOderTaste(sender, e) Then udMonatsZahl_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>
@@ -356,7 +360,7 @@ Partial Public Class frmAuswertung
 
     ' As udMonatsZahl_ValueChanged.
     Private Sub udDTPJahr2AW_ValueChanged(sender As Object, e As System.EventArgs) Handles udDTPJahr2AW.ValueChanged, udDTPJahr2AW.KeyDown
-        If Type.GetType("Mono.Runtime") IsNot Nothing And (sender.Controls(0).Capture Or TypeOf e Is KeyEventArgs) Then udDTPJahr2AW_MouseUp(sender, Nothing)
+        If MonoPfeilOderTaste(sender, e) Then udDTPJahr2AW_MouseUp(sender, Nothing)
     End Sub
 
     ''' <summary>
