@@ -6,35 +6,42 @@ Imports System.Text
 ''' </summary>
 Public Module INI
 
+    ' One read or write at a time in the process, as kernel32's profile functions across threads.
+    Private ReadOnly IniSperre As New Object
+
     ' WritePrivateProfileString: Key Nothing drops the section, Value Nothing the key; returns 1.
     Public Function iniW(ByVal Sektion As String, ByVal Key As String, ByVal Value As String, ByVal Dateiname As String) As Integer
-        Dim L = IniLines(Dateiname), i = IniFind(L, Sektion, Key)
-        If i < 0 Then L.Add("[" & Sektion & "]") : i = L.Count - 1
-        Dim j = i + 1
-        If Key Is Nothing Then
-            While j < L.Count AndAlso Not L(j).TrimStart.StartsWith("[") : L.RemoveAt(j) : End While
-            L.RemoveAt(i)
-        ElseIf Not L(i).TrimStart.StartsWith("[") Then
-            If Value Is Nothing Then L.RemoveAt(i) Else L(i) = Key & "=" & Value
-        ElseIf Value IsNot Nothing Then
-            While j < L.Count AndAlso Not L(j).TrimStart.StartsWith("[") AndAlso L(j).Trim <> "" : j += 1 : End While
-            L.Insert(j, Key & "=" & Value)
-        End If
-        Try
-            IO.File.WriteAllLines(IniPfad(Dateiname), L, Encoding.Default)
-            Return 1
-        Catch
-            Return 0
-        End Try
+        SyncLock IniSperre
+            Dim L = IniLines(Dateiname), i = IniFind(L, Sektion, Key)
+            If i < 0 Then L.Add("[" & Sektion & "]") : i = L.Count - 1
+            Dim j = i + 1
+            If Key Is Nothing Then
+                While j < L.Count AndAlso Not L(j).TrimStart.StartsWith("[") : L.RemoveAt(j) : End While
+                L.RemoveAt(i)
+            ElseIf Not L(i).TrimStart.StartsWith("[") Then
+                If Value Is Nothing Then L.RemoveAt(i) Else L(i) = Key & "=" & Value
+            ElseIf Value IsNot Nothing Then
+                While j < L.Count AndAlso Not L(j).TrimStart.StartsWith("[") AndAlso L(j).Trim <> "" : j += 1 : End While
+                L.Insert(j, Key & "=" & Value)
+            End If
+            Try
+                IO.File.WriteAllLines(IniPfad(Dateiname), L, Encoding.Default)
+                Return 1
+            Catch
+                Return 0
+            End Try
+        End SyncLock
     End Function
 
     ' GetPrivateProfileString: fills Result with at most Size-1 characters (or StandartVal) and returns their count.
     Public Function iniR(ByVal Sektion As String, ByVal Key As String, ByVal StandartVal As String, ByVal Result As StringBuilder, ByVal Size As Integer, ByVal Dateiname As String) As Integer
-        Dim L = IniLines(Dateiname), i = IniFind(L, Sektion, Key)
-        Dim v = If(i >= 0 AndAlso Not L(i).TrimStart.StartsWith("["), L(i).Substring(L(i).IndexOf("=") + 1).Trim, If(StandartVal, ""))
-        If v.Length > Size - 1 Then v = v.Substring(0, Math.Max(Size - 1, 0))
-        Result.Length = 0 : Result.Append(v)
-        Return v.Length
+        SyncLock IniSperre
+            Dim L = IniLines(Dateiname), i = IniFind(L, Sektion, Key)
+            Dim v = If(i >= 0 AndAlso Not L(i).TrimStart.StartsWith("["), L(i).Substring(L(i).IndexOf("=") + 1).Trim, If(StandartVal, ""))
+            If v.Length > Size - 1 Then v = v.Substring(0, Math.Max(Size - 1, 0))
+            Result.Length = 0 : Result.Append(v)
+            Return v.Length
+        End SyncLock
     End Function
 
     ' A path with "\" means the same path with "/" here.
