@@ -564,10 +564,11 @@ Public NotInheritable Class Gdi
         Next
         Dim x, y, asc, dsc As Single, i, j, fit As Integer
         Dim wid = Function(t As String, f As Font) CSng(Measure(IntPtr.Zero, Function(g) g.MeasureString(t, f, New PointF(0, 0), TypoFormat).Width))
-        Dim metric = Sub(f As Font)
+        Dim metric = Function(f As Font) As Single ' the line's ascent and descent take the font's; returns its ascent
                          Dim em = f.FontFamily.GetEmHeight(f.Style), a = f.Size * f.FontFamily.GetCellAscent(f.Style) / em
                          asc = Math.Max(asc, a) : dsc = Math.Max(dsc, f.Size * f.FontFamily.GetLineSpacing(f.Style) / em - a)
-                     End Sub
+                         Return a
+                     End Function
         Dim endLine = Function(upTo As Integer) As Boolean
                           If y + asc + dsc > rc.Height * sy Then Return False
                           For Each p In line ' Y held the piece's ascent
@@ -589,15 +590,14 @@ Public NotInheritable Class Gdi
                 For m = i + 1 To j ' runs of one font and colour
                     If m = j OrElse fo(m) IsNot fo(k) OrElse co(m) <> co(k) Then runs.Add(New RtfPiece With {.Text = s.Substring(k, m - k), .Font = fo(k), .Color = co(k)}) : k = m
                 Next
-                For Each r In runs : w += wid(r.Text, r.Font) : Next
+                For Each r In runs : r.X = w : w += wid(r.Text, r.Font) : Next ' X: the run's place in the word
                 Dim lr = runs(runs.Count - 1)
-                If x > 0 AndAlso x + w - wid(lr.Text, lr.Font) + wid(lr.Text.TrimEnd, lr.Font) > rc.Width * sx AndAlso Not endLine(i) Then Exit Do
+                If x > 0 AndAlso x + lr.X + wid(lr.Text.TrimEnd, lr.Font) > rc.Width * sx AndAlso Not endLine(i) Then Exit Do
                 For Each r In runs
-                    metric(r.Font)
-                    Dim em = r.Font.FontFamily.GetEmHeight(r.Font.Style)
-                    r.X = x : r.Y = r.Font.Size * r.Font.FontFamily.GetCellAscent(r.Font.Style) / em
-                    line.Add(r) : x += wid(r.Text, r.Font)
+                    r.X += x : r.Y = metric(r.Font)
+                    line.Add(r)
                 Next
+                x += w
             End If
             i = j
         Loop
