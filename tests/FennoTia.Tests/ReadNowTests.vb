@@ -59,11 +59,6 @@ Public Class ReadNowTests
 
     Private Shared ReadOnly fl As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    ' Runs one of frmMain's handlers as its control's event does.
-    Private Shared Sub Rufe(f As FennoTia.frmMain, handler As String)
-        GetType(FennoTia.frmMain).GetMethod(handler, fl).Invoke(f, {Nothing, EventArgs.Empty})
-    End Sub
-
     ' Opens the logger window and clicks a read-now button's handler for the day Tag.
     Private Sub ReadNow(handler As String, picker As String)
         Using f As New FennoTia.frmMain()

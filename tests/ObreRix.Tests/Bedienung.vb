@@ -139,7 +139,8 @@ Friend Module Bedienung
         Return f.GetType().GetProperty(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f)
     End Function
 
-    Private Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
+    ' A handler or method of f run as its event runs it; with no arguments given, as (Nothing, EventArgs.Empty).
+    Friend Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
         f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))
     End Sub
 End Module

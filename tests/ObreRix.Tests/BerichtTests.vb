@@ -68,10 +68,6 @@ Public Class BerichtTests
         Return CType(f.GetType().GetProperty(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f), T)
     End Function
 
-    Private Shared Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, a)
-    End Sub
-
     <Fact>
     Public Sub DayReadingsGiveTheDayValueWhichGoesIntoTheMonthReport()
         Dim t = DemoStart.MsgBoxenSchliessen()

@@ -19,10 +19,6 @@ Public Class BerichtWTests
         Return CType(f.Controls.Find(Name, True)(0), T)
     End Function
 
-    Private Shared Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, a)
-    End Sub
-
     ' The window on the official measurements of 2024 (message boxes of Load, e.g. the missing day DB, closed).
     Private Function Fenster() As ObreRix.frmBerichtW
         Dim t = DemoStart.MsgBoxenSchliessen()

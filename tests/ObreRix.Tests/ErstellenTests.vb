@@ -42,10 +42,6 @@ Public Class ErstellenTests
         Return f
     End Function
 
-    Private Shared Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))
-    End Sub
-
     Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
         Return CType(f.Controls.Find(Name, True)(0), T)
     End Function

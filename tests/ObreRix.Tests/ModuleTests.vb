@@ -35,10 +35,6 @@ Public Class ModuleTests
         Return f
     End Function
 
-    Private Shared Sub Rufe(f As Object, Name As String)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Private Shared Function Feld(Of T As Control)(f As Form, Name As String) As T
         Return CType(f.Controls.Find(Name, True)(0), T)
     End Function

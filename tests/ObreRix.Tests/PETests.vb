@@ -159,10 +159,6 @@ Public Class PETests
         Assert.Contains("jpeg", p.StandardOutput.ReadToEnd())
     End Sub
 
-    Private Shared Sub Rufe(f As Form, Name As String, ParamArray a() As Object)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))
-    End Sub
-
     ' Closes a form inside the message-box timer (its closing may ask).
     Private Shared Sub Zu(f As Form)
         Dim t = DemoStart.MsgBoxenSchliessen()

@@ -68,10 +68,6 @@ Friend Module Anlage
         Next
     End Sub
 
-    Friend Sub Rufe(f As Object, Name As String)
-        f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, New Object() {Nothing, EventArgs.Empty})
-    End Sub
-
     Friend Function Wert(Datei As String, Sql As String) As String
         Using c As New SqliteConnection("Data Source=" & Datei & ";Pooling=False")
             c.Open()

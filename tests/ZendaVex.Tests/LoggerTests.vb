@@ -159,10 +159,10 @@ Public Class LoggerTests
                                 Dim m As New ObreRix.frmModule
                                 m.Show()
                                 Application.DoEvents()
-                                Anlage.Rufe(m, "cbNeueAnlageAuswahlCSV_Enter")
+                                Rufe(m, "cbNeueAnlageAuswahlCSV_Enter")
                                 m.cbNeueAnlageAuswahlCSV.SelectedItem = "Becken"
                                 Anlage.Antworten.Enqueue("RÜB Nord")
-                                Anlage.Rufe(m, "SB_btnAnlagenNameNeu_Click")
+                                Rufe(m, "SB_btnAnlagenNameNeu_Click")
                                 m.Close()
                                 ObreRix.My.MyProject.Forms.frmMain.Close()
                             End Sub)
