@@ -507,7 +507,7 @@ namespace dalneVia {
 									// Skips the columns nested deeper in the source's outline
 									// group. A drop inside its own group cancels the move, so the
 									// group stays together.
-									while(Cols[cnt].Outline.Level > tmpLevel) {
+									while(cnt < Cols.Count && Cols[cnt].Outline.Level > tmpLevel) {
                                         cnt++;
 									}
 				                    if(vTmpMoveTo.X < cnt) {
@@ -552,7 +552,7 @@ namespace dalneVia {
 									vTmpMoveTo.Y += 1;
 								}
                                 cnt = vTmpMoveFrom.Y + 1;
-                                while(Rows[cnt].Outline.Level > tmpLevel) {
+                                while(cnt < Rows.Count && Rows[cnt].Outline.Level > tmpLevel) {
                                     cnt++;
 								}
 				                if(vTmpMoveTo.Y < cnt) {
