@@ -419,7 +419,7 @@ namespace dalneVia
                 // Tab moves right and wraps to the first non-fixed column of the next row.
                 // Shift+Tab moves left and wraps to the last column of the previous row. On the
                 // first or last cell, the focus stays put.
-                if ((keyCode & Keys.Tab) == Keys.Tab) {
+                if (keyCode == Keys.Tab) {
                     SetCurrSelection(false);
                     if (Control.ModifierKeys == Keys.Shift) {
                         if (newCell.X > FixedColCount) {
