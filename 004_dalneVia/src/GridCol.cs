@@ -424,6 +424,7 @@ namespace dalneVia
 						}
 					}
 				}
+				graph.Dispose();
 				// With no visible rows the list stays empty and the width is left unchanged.
 				if (vWidthList.Count > 0)
 				{
@@ -465,7 +466,10 @@ namespace dalneVia
 						vWidthList.Add(key + diffX, value);
 					}
 				}
-				Width = (System.Int32) vWidthList.GetKey(vWidthList.Count - 1) + 1;
+				if (vWidthList.Count > 0)
+				{
+					Width = (System.Int32) vWidthList.GetKey(vWidthList.Count - 1) + 1;
+				}
 			}
 		}
 		
@@ -946,7 +950,6 @@ namespace dalneVia
 			{
 				if (vCursor != null)
 				{
-					vCursor.Dispose();
 					vCursor = Cursors.Default;
 				}
 				if (value != null)
@@ -1197,7 +1200,7 @@ namespace dalneVia
 			set
 			{
 				// The old name goes to the collection so it can update its lookup by name.
-				string oldName = vName;
+				string oldName = Name;
 				if (DesignMode || Site != null)
 				{
 					vName = Site.Name;
