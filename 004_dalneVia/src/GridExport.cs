@@ -373,7 +373,7 @@ namespace dalneVia
 			string nl = Environment.NewLine;
 
 			s += "      <ss:Style ss:ID=\"" + vID + "\">" + nl;
-			s += "        <ss:NumberFormat ss:Format=\"" + vData + "\"/>" + nl;
+			s += "        <ss:NumberFormat ss:Format=\"" + System.Security.SecurityElement.Escape(vData) + "\"/>" + nl;
 			s += "      </ss:Style>" + nl;
 
 			return s;
