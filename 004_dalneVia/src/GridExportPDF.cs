@@ -51,9 +51,9 @@ namespace dalneVia
 			// Entry 0 of a PDF cross-reference table is always the free-list head, so it is added
 			// before the first real object.
 			if (refList.Count == 0) refList.Add("0000000000 65535 f");
-			// The offset saved is one less than the stream position at the moment the object
+			// The offset saved is the stream position at the moment the object
 			// begins.
-			refList.Add((seekPos - 1).ToString("0000000000") + " 00000 n");
+			refList.Add(seekPos.ToString("0000000000") + " 00000 n");
 			chunkCnt++;
 		}
 
@@ -379,7 +379,7 @@ namespace dalneVia
 			GridExport.WriteString(stream, "endobj" + eol + eol);
 
 			// end of the file
-			iZ_p = stream.Position - 1;
+			iZ_p = stream.Position;
 
 			GridExport.WriteString(stream, "xref" + eol); 
 			GridExport.WriteString(stream, "0 " + (chunkCnt + 1).ToString() + eol); 
