@@ -96,7 +96,7 @@ namespace dalneVia
 
 				// Recursion visits only direct children that have children of their own; deeper
 				// levels are reached through their own recursive call.
-				if (recursiv)
+				if (recursiv && LastChild != null)
 					for (int rw = FirstChild.Column; rw <= LastChild.Column; rw++)
 						if (grd.Cols[rw].Outline.Level == Level + 1 && grd.Cols[rw].Outline.HasChild)
 							grd.Cols[rw].Outline._OpenChild(row, recursiv);
@@ -152,7 +152,7 @@ namespace dalneVia
 					}
 				}
 
-				if (recursiv)
+				if (recursiv && LastChild != null)
 					for (int rw = FirstChild.Column; rw <= LastChild.Column; rw++)
 						if (grd.Cols[rw].Outline.Level == Level + 1 && grd.Cols[rw].Outline.HasChild)
 							grd.Cols[rw].Outline._CloseChild(row, recursiv);
@@ -329,10 +329,10 @@ namespace dalneVia
 		{
 			get
 			{
-				// The loop stops before index 0, so a column at index 0 is never returned as a
+				// The loop includes index 0, so a column at index 0 can be returned as a
 				// parent.
 				if (vLevel > 0)
-					for (int i = vCol.Index - 1; i > 0; i--)
+					for (int i = vCol.Index - 1; i >= 0; i--)
 						if (vCol._Grid.Cols[i].Outline.Level < vLevel)
 							return vCol._Grid.Cols[i];
 
@@ -387,9 +387,8 @@ namespace dalneVia
 				int i = cols.Count;
 				int lvl;
 
-				// Here too the scan stops before index 0, unlike PrevVisibleColumn, which does
-				// check index 0.
-				for (i = vCol.Index - 1; i > 0; i--)
+				// Like PrevVisibleColumn, the scan also checks index 0.
+				for (i = vCol.Index - 1; i >= 0; i--)
 				{
 					lvl = cols[i].Outline.Level;
 
@@ -599,9 +598,9 @@ namespace dalneVia
 		}
 
 		/// <summary>
-		/// New children are appended after the last existing descendant, one level deeper. Each
-		/// gets a visible count one above this column's, so they start hidden the same way existing
-		/// children of a collapsed parent are.
+		/// New children are appended after the last existing descendant, one level deeper. Under a
+		/// collapsed parent each gets a visible count one above this column's, so they start hidden
+		/// the same way existing children are; under an open parent they get a count of 0.
 		/// </summary>
 		public void AddChilds(int count)
 		{
@@ -620,13 +619,15 @@ namespace dalneVia
 						break;
 				}
 
+				bool isOpen = IsOpen;
+
 				grd.AddCols(count, i, false);
 
 				for (int q = 0; q < count; q++)
 				{
 					col = grd.Cols[i + q];
 					col.Outline._Level = Level + 1;
-					col.vVisibleCount = vCol.vVisibleCount + 1;
+					col.vVisibleCount = isOpen ? 0 : vCol.vVisibleCount + 1;
 				}
 			}
 			finally
@@ -687,9 +688,8 @@ namespace dalneVia
 
 				if (col == null)
 				{
-					col = LastChild;
-					if (col == null) pos = vCol.Column + 1;
-					else pos = col.Column + 1;
+					pos = vCol.Column + 1;
+					while (pos < grd.Cols.Count && grd.Cols[pos].Outline.Level > vLevel) pos++;
 				}
 				else
 					pos = col.Column;
