@@ -99,7 +99,7 @@ namespace dalneVia {
                         }
                     }
                 }
-                if (recursiv) {
+                if (recursiv && LastChild != null) {
                     // für alle Kind-Objekte aufrufen
                     for (int i = FirstChild.Row; i <= LastChild.Row; i++) {
                         // Only direct children that have their own children are recursed into,
@@ -152,7 +152,7 @@ namespace dalneVia {
                         }
                     }
                 }
-                if (recursiv) {
+                if (recursiv && LastChild != null) {
                     // für alle Kind-Objekte aufrufen
                     for (int i = FirstChild.Row; i <= LastChild.Row; i++) {
                         if (grd.Rows[i].Outline.Level == Level + 1 && grd.Rows[i].Outline.HasChild) {
