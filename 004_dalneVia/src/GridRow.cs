@@ -317,6 +317,7 @@ namespace dalneVia
 						vHeightList[h] = cnt + 1;
 					}
 				}
+				grfx.Dispose();
 				if (vHeightList.Count > 0)
 					Height = (int)vHeightList.GetKey(vHeightList.Count-1);
 			}
@@ -357,7 +358,8 @@ namespace dalneVia
 
 				// The row takes the tallest adjusted height plus one pixel. For example, keys {18,
 				// 24} with diffY 2 become {20, 26}, and the height becomes 27.
-				Height = (int)vHeightList.GetKey(vHeightList.Count-1)+1;
+				if (vHeightList.Count > 0)
+					Height = (int)vHeightList.GetKey(vHeightList.Count-1)+1;
 			}
 		}
 
@@ -448,8 +450,8 @@ namespace dalneVia
 					{
 						AutoHeightUpdate();
 					}
-					// This setter needs the row to be attached to a grid.
-					vGrid.Invalidate();
+					// The grid is only repainted when the row is attached to one.
+					if (vGrid != null) vGrid.Invalidate();
 				}
 			}
 		}
@@ -650,11 +652,10 @@ namespace dalneVia
 			get { return vCursor; }
 			set
 			{
-				// The previous cursor is disposed on every assignment. A null value leaves the
-				// cursor at Cursors.Default.
+				// The cursor belongs to the caller and is not disposed here. A null value sets the
+				// cursor to Cursors.Default.
 				if (vCursor != null)
 				{
-					vCursor.Dispose();
 					vCursor = Cursors.Default;
 				}
 				if (value != null) vCursor = value; 
@@ -953,7 +954,7 @@ namespace dalneVia
 			{
 				// The old name is kept so that the row collection can update its lookup from the
 				// old key to the new one.
-				string nm = vName;
+				string nm = Name;
 				if ((DesignMode == true) || (Site != null))
 				{
 					vName = Site.Name;
