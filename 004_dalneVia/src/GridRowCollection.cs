@@ -77,7 +77,7 @@ namespace dalneVia
 				int idx = vKeyList.IndexOfKey(key);
 				if (idx == -1)
 					throw new ArgumentException();
-				this[idx] = value;
+				this[List.IndexOf(vKeyList[key])] = value;
 			}
 		}
 
@@ -652,11 +652,20 @@ namespace dalneVia
 		}
 
 		/* Called when the collection should be cleared */
+		protected override void OnClear()
+		{
+			// Clearing one row's cells drops only the names of this row's cells from the grid-wide
+			// cell name index.
+			foreach (GridCell cell in InnerList)
+			{
+				if (cell.Name != null && cell.Name != "")
+					vRow._Grid.Cells.vKeyList.Remove(cell.Name);
+			}
+			base.OnClear();
+		}
+
 		protected override void OnClearComplete()
 		{
-			// Clearing one row's cells empties the grid-wide cell name index, which also drops the
-			// names of other rows' cells.
-			vRow._Grid.Cells.vKeyList.Clear();
 			base.OnClearComplete();
 		}
 
