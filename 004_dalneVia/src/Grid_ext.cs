@@ -57,8 +57,8 @@ using System.Collections;
 
 #region Explicit Interface
 			/// <summary>
-			/// Copies the selected columns of the whole grid into the array, which can include more
-			/// columns than Count, which only counts within the rectangle.
+			/// Copies the selected columns inside the selection rectangle into the array, the same
+			/// columns that Count counts.
 			/// </summary>
 			void ICollection.CopyTo( Array array, int index) {
 				int itms = ((ICollection)this).Count;
@@ -74,9 +74,10 @@ using System.Collections;
 				if(( index + itms) > array.Length) {
 					throw new System.ArgumentException();
 				}
-				foreach( GridCol col in vSel.vGrid.Cols) {
-					if( col.Selected) {
-						array.SetValue(col, index++);
+				Rectangle sel = vSel.vSelection;
+				for( int i = sel.Left; i < sel.Right; i++) {
+					if( vSel.vGrid.Cols[i].Selected) {
+						array.SetValue(vSel.vGrid.Cols[i], index++);
 					}
 				}			
 			}
@@ -202,6 +203,7 @@ using System.Collections;
 			}
 
 			IEnumerator IEnumerable.GetEnumerator() {
+				vCurr = -1;
 				return this;
 			}
 
@@ -424,6 +426,7 @@ using System.Collections;
 			}
 
 			IEnumerator IEnumerable.GetEnumerator() {
+				vCurr = new Point(-1, 0);
 				return this;
 			}
 
@@ -454,9 +457,9 @@ using System.Collections;
 					}
 					vCurr.X += 1;
 					if( vCurr.X == sel.Right) {
-						// Wrapping resets X to 0 rather than sel.Left, so later rows are scanned
-						// from the first column.
-						vCurr.X = 0;
+						// Wrapping resets X to sel.Left, so later rows are scanned from the
+						// rectangle's first column.
+						vCurr.X = sel.Left;
 						vCurr.Y += 1;
 						if( vCurr.Y == sel.Bottom) {
 							vCurr = vEmpty;
@@ -976,9 +979,8 @@ using System.Collections;
 				int index = vKeyList.IndexOfKey(key);
 				if (index == -1) 
 								throw new System. ArgumentException();
-				// Setting by key uses the key's position in the sorted key list as the column
-				// index. That position is alphabetical and not the column's place in the grid.
-				this[index] = value;
+				// Setting by key replaces the column at its place in the grid.
+				this[List.IndexOf(vKeyList[key])] = value;
 			}
 		}
 
@@ -1020,7 +1022,8 @@ using System.Collections;
 		}
 
 		internal int Search( string colKey) {
-			return vKeyList.IndexOfKey(colKey);
+			int index = vKeyList.IndexOfKey(colKey);
+			return index == -1 ? -1 : ((GridCol)vKeyList.GetByIndex(index)).Column;
 		}
 
 		public void Insert( int index, object col) {
@@ -1242,6 +1245,15 @@ using System.Collections;
 			}
 		}
 
+		protected override void OnClear() {
+			if( vKeyList != null) {
+				for( int i = 0; i < List.Count; i++) {
+					this[i].Dispose();
+				}
+			}
+			base.OnClear();
+		}
+
 		/// <summary>
 		/// CollectionBase clears the list before this runs, so List.Count is already zero here.
 		/// </summary>
@@ -1253,7 +1265,7 @@ using System.Collections;
 				this[i].Dispose();
 			}
 			GridRow row;
-			for( int j = 0; j < List.Count; j++) {
+			for( int j = 0; j < vGrid.Rows.Count; j++) {
 				row = vGrid.Rows[j];
 				for( int i = 0; i < row.Cells.Count; i++) {
 					row.Cells[i].Dispose();
