@@ -108,10 +108,10 @@ namespace dalneVia
 			if (vGrid != null && vGrid.Cols != null && vGrid.Rows != null)
 			{
 				if (vSelection.X < vGrid.FixedColCount)
-					vSelection.X = vGrid.FixedColCount;
+					vSelection = Rectangle.FromLTRB(vGrid.FixedColCount, vSelection.Top, vSelection.Right, vSelection.Bottom);
 
 				if (vSelection.Y < vGrid.FixedRowCount)
-					vSelection.Y = vGrid.FixedRowCount;
+					vSelection = Rectangle.FromLTRB(vSelection.Left, vGrid.FixedRowCount, vSelection.Right, vSelection.Bottom);
 
 				if (vSelection.Width >= vGrid.Cols.Count - vSelection.X)
 					vSelection.Width = vGrid.Cols.Count - vSelection.X;
@@ -206,13 +206,13 @@ namespace dalneVia
         if (index + size > array.Length)
           throw new ArgumentException();
 
-        // The copy walks every grid row, while Count looks only within the bounds, so a selected
-        // row outside the bounds is copied but was not counted.
-        foreach (GridRow row in vSel.vGrid.Rows)
+        // The copy walks only the rows within the bounds, the same rows that Count looks at.
+        Rectangle sel = vSel.vSelection;
+        for (int i = sel.Top; i < sel.Bottom; i++)
         {
-          if (row.Selected == true)
+          if (vSel.vGrid.Rows[i].Selected == true)
           {
-            array.SetValue(row, index++);
+            array.SetValue(vSel.vGrid.Rows[i], index++);
           }
         }
       }
@@ -393,6 +393,7 @@ namespace dalneVia
 
 			System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator()
 			{
+				vCurr = -1;
 				return this;
 			}
 
