@@ -116,6 +116,47 @@ public class GridTests : IDisposable
 		Assert.False(clicked);
 	}
 
+	// With UseTabKey on, only Tab moves the focus cell: a letter whose key code shares Tab's bits (I) does not.
+	[Fact]
+	public void UseTabKeyMovesOnlyOnTab()
+	{
+		grid.UseTabKey = true;
+		grid.FocusCell = new Point(1, 4);
+		var m = Message.Create(grid.Handle, 0x100, (IntPtr)(int)Keys.I, IntPtr.Zero); // WM_KEYDOWN
+		grid.PreProcessMessage(ref m);
+		Assert.Equal(new Point(1, 4), grid.FocusCell);
+		m = Message.Create(grid.Handle, 0x100, (IntPtr)(int)Keys.Tab, IntPtr.Zero);
+		grid.PreProcessMessage(ref m);
+		Assert.Equal(new Point(2, 4), grid.FocusCell);
+	}
+
+	// A named cell stays reachable by its name when another row comes or goes.
+	[Fact]
+	public void NamedCellOutlivesOtherRows()
+	{
+		grid.Cells[1, 5].Name = "Summe";
+		grid.AddRows(1, 2, true);
+		grid.Rows.RemoveAt(3);
+		Assert.Same(grid.Cells[1, 5], grid["Summe"]);
+	}
+
+	// Each cross-reference entry of an exported PDF gives the byte offset of its object, and startxref that of the table.
+	[Fact]
+	public void PdfCrossReferencePointsAtTheObjects()
+	{
+		string path = System.IO.Path.GetTempFileName();
+		using (var fs = new System.IO.FileStream(path, System.IO.FileMode.Create))
+			new GridExportPDF(grid).Write(fs);
+		string pdf = System.Text.Encoding.GetEncoding(28591).GetString(System.IO.File.ReadAllBytes(path));
+		System.IO.File.Delete(path);
+		int xref = int.Parse(pdf.Substring(pdf.LastIndexOf("startxref") + 9).Trim().Split('\n')[0]);
+		Assert.StartsWith("xref", pdf.Substring(xref));
+		string[] entries = pdf.Substring(xref).Split('\n');
+		int count = int.Parse(entries[1].Split(' ')[1]);
+		for (int n = 1; n < count; n++)
+			Assert.StartsWith(n + " 0 obj", pdf.Substring(int.Parse(entries[2 + n].Substring(0, 10))));
+	}
+
 	[Fact]
 	public void SortByColumn()
 	{
