@@ -318,7 +318,7 @@ namespace dalneVia {
 							ResizeColumns();
 						}
 					}
-					vTmpTopLeft = (int)x;
+					vTmpTopLeft = x;
 					EndUpdate();
 					// Paints at once so that the drag follows the pointer.
 					this.Update();

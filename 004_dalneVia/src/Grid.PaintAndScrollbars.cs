@@ -367,8 +367,8 @@ namespace dalneVia {
                     gfx.DrawImageUnscaled(BackgroundImage, fixX, fixY);
                     break;
                 case eImageLayout.Center:
-                    x = (int)((wSize.Width - fixX - w) / 2);
-                    y = (int)((wSize.Height - fixY - h) / 2);
+                    x = (wSize.Width - fixX - w) / 2;
+                    y = (wSize.Height - fixY - h) / 2;
                     gfx.DrawImageUnscaled(BackgroundImage, x + fixX, y + fixY);
                     break;
                 case eImageLayout.Stretch:
@@ -387,11 +387,11 @@ namespace dalneVia {
                         h = wSize.Height;
                         w = (int)(wSize.Height / ratio);
                         y = 0;
-                        x = (int)((wSize.Width - w) / 2);
+                        x = (wSize.Width - w) / 2;
                     } else {
                         w = wSize.Width;
                         x = 0;
-                        y = (int)((wSize.Height - h) / 2);
+                        y = (wSize.Height - h) / 2;
                     }
                     gfx.DrawImage(BackgroundImage, x + fixX, y + fixY, w, h);
                     break;
