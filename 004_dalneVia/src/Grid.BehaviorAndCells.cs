@@ -1245,8 +1245,7 @@ namespace dalneVia
 					FocusCellChangedEventArgs e;
 					// The event carries the new indices and the previous focus cell recorded
 					// above.
-					Point pnt = this.vLastFocusCell;
-					e = new FocusCellChangedEventArgs(vFocusCell.X, vFocusCell.Y, pnt);
+					e = new FocusCellChangedEventArgs(vFocusCell.X, vFocusCell.Y, this.vLastFocusCell);
 					FocusCellChanged(this, e);
 				}
 			}

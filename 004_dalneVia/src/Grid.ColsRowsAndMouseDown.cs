@@ -540,8 +540,7 @@ namespace dalneVia
 		{
 			get
 			{
-				int x = vPosX + ColsWidthFixed;
-				return vColList.Search(x);
+				return vColList.Search(vPosX + ColsWidthFixed);
 			}
 		}
 		/// <summary>
@@ -700,8 +699,7 @@ namespace dalneVia
 		{
 			get
 			{
-				int y = vPosY + RowsHeightFixed;
-				return vRowList.Search(y);
+				return vRowList.Search(vPosY + RowsHeightFixed);
 			}
 		}
 		/// <summary>

@@ -279,8 +279,7 @@ namespace dalneVia
 			{
 				if (ForeColorCell == string.Empty)
 				{
-					Color clr = cell._ForeColorCell;
-					s = "#" + GetHexColor(clr);
+					s = "#" + GetHexColor(cell._ForeColorCell);
 				}
 				else
 					s = ForeColorCell;
@@ -609,8 +608,7 @@ namespace dalneVia
 			{
 				if (ForeColorCell == string.Empty)
 				{
-					Color clr = cell._ForeColorCell;
-					s = "#" + GetHexColor(clr);
+					s = "#" + GetHexColor(cell._ForeColorCell);
 				}
 				else
 					s = ForeColorCell;

@@ -759,8 +759,7 @@ using System.Collections;
     /// BackColor property.
     /// </summary>
     internal bool ShouldSerializeBackColor() {
-     Color bc  = SystemColors.WindowFrame;
-        return( bc != vColor);
+        return( SystemColors.WindowFrame != vColor);
     }
 
 		public int Width {
