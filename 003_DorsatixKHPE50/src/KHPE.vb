@@ -1575,14 +1575,14 @@ Public NotInheritable Class KHPE
 
         ' CInt rounds halves to the even number, so 5 / 2 = 2.5 gives 2 and 7 / 2 = 3.5 gives 4.
         intLen = CInt(strText.Length / 2)
-        strText = Mid(strText, 1, CInt(intLen))
+        strText = Mid(strText, 1, intLen)
 
         Do
             tmpLen = gstr_Len_ZMM(strText)
             If tmpLen > Len Then
                 Text = strText
                 intLen = CInt(strText.Length / 2)
-                strText = Mid(strText, 1, CInt(intLen))
+                strText = Mid(strText, 1, intLen)
             Else
                 strText = Text
                 intLen = Text.Length
@@ -1591,7 +1591,7 @@ Public NotInheritable Class KHPE
         Loop
 
         For i = intLen To 1 Step -1
-            strText = Mid(strText, 1, CInt(i))
+            strText = Mid(strText, 1, i)
             tmpLen = gstr_Len_ZMM(strText)
 
             If tmpLen <= Len Then
@@ -2199,7 +2199,7 @@ Public NotInheritable Class KHPE
     End Sub
 
     <DebuggerHidden()> Public Sub pDrawTextRect(ByVal Text As String, ByVal RECT As RECT, ByVal Format As gDT)
-        pDrawText(Text, CInt(RECT.Left), CInt(RECT.Top), CInt(RECT.Right), CInt(RECT.Bottom), Format)
+        pDrawText(Text, RECT.Left, RECT.Top, RECT.Right, RECT.Bottom, Format)
     End Sub
 
     ''' <summary>
@@ -2427,7 +2427,7 @@ Public NotInheritable Class KHPE
         X = CInt(X + mvarAddX)
         Y = CInt(Y + mvarAddY)
 
-        mvarKhrWrite.pPicture(File, 0, CInt(X), CInt(Y), 0, 0, 0, False)
+        mvarKhrWrite.pPicture(File, 0, X, Y, 0, 0, 0, False)
     End Sub
 
     <DebuggerHidden()> Public Sub pPicture(ByVal File As String, ByVal X As Integer, ByVal Y As Integer, ByVal maxWidth As Integer, ByVal maxHeight As Integer)
@@ -2437,7 +2437,7 @@ Public NotInheritable Class KHPE
         X = CInt(X + mvarAddX)
         Y = CInt(Y + mvarAddY)
 
-        mvarKhrWrite.pPicture(File, 0, CInt(X), CInt(Y), maxWidth, maxHeight, 0, False)
+        mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, 0, False)
     End Sub
 
     <DebuggerHidden()> Public Sub pPicture(ByVal File As String, ByVal X As Integer, ByVal Y As Integer, ByVal maxWidth As Integer, ByVal maxHeight As Integer, ByVal Align As Integer)
@@ -2445,7 +2445,7 @@ Public NotInheritable Class KHPE
         If Not cFile.FileExist(File) Then Exit Sub
         X = CInt(X + mvarAddX)
         Y = CInt(Y + mvarAddY)
-        mvarKhrWrite.pPicture(File, 0, CInt(X), CInt(Y), maxWidth, maxHeight, Align, False)
+        mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, Align, False)
 
     End Sub
 
@@ -2466,7 +2466,7 @@ Public NotInheritable Class KHPE
             X = CInt(X + mvarAddX)
             Y = CInt(Y + mvarAddY)
 
-            mvarKhrWrite.pPicture(strTempName, 0, CInt(X), CInt(Y), 0, 0, 0, True)
+            mvarKhrWrite.pPicture(strTempName, 0, X, Y, 0, 0, 0, True)
         Catch ex As Exception
 
         End Try
@@ -2487,7 +2487,7 @@ Public NotInheritable Class KHPE
             X = CInt(X + mvarAddX)
             Y = CInt(Y + mvarAddY)
 
-            mvarKhrWrite.pPicture(strTempName, 0, CInt(X), CInt(Y), maxWidth, maxHeight, 0, True)
+            mvarKhrWrite.pPicture(strTempName, 0, X, Y, maxWidth, maxHeight, 0, True)
 
         Catch ex As Exception
 
@@ -2531,7 +2531,7 @@ Public NotInheritable Class KHPE
 
         X = CInt(X + mvarAddX)
         Y = CInt(Y + mvarAddY)
-        mvarKhrWrite.pPicture(File, 0, CInt(X), CInt(Y), maxWidth, maxHeight, Align, True)
+        mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, Align, True)
 
     End Sub
 
@@ -3388,24 +3388,24 @@ Public NotInheritable Class KHPE
         Dim y, h90 As Integer
         r.Left = CInt(r.Left + ii / 2)
         r.Right = CInt(r.Right - ii / 2)
-        r.Top = CInt(r.Top + 1)
-        r.Bottom = CInt(r.Bottom - 1)
+        r.Top = r.Top + 1
+        r.Bottom = r.Bottom - 1
         If VCenter Then
             Text = Replace(Text, vbCrLf, "", , , vbBinaryCompare)
             Dim strText() As String
-            strText = gstr_MaxLen_ZZM_To_FieldBreak(Text, CInt(r.Right - r.Left))
+            strText = gstr_MaxLen_ZZM_To_FieldBreak(Text, r.Right - r.Left)
 
             Text = strText(0)
             h90 = gFontHeight
             y = CInt(((r.Bottom - r.Top) / 2 - (h90 / 2)))
-            r.Top = CInt(r.Top + y)
+            r.Top = r.Top + y
 
             If (Format And gTableFormat.Center) <> 0 Then 'Center
-                pDrawText(Text, CInt(r.Left), CInt(r.Top), CInt(r.Right), CInt(r.Top + h90), gDT.cDT_center)
+                pDrawText(Text, r.Left, r.Top, r.Right, r.Top + h90, gDT.cDT_center)
             ElseIf (Format And gTableFormat.Right) <> 0 Then 'Right
-                pDrawText(Text, CInt(r.Left), CInt(r.Top), CInt(r.Right), CInt(r.Top + h90), gDT.cDT_RIGHT)
+                pDrawText(Text, r.Left, r.Top, r.Right, r.Top + h90, gDT.cDT_RIGHT)
             Else
-                pDrawText(Text, CInt(r.Left), CInt(r.Top), CInt(r.Right), CInt(r.Top) + CInt(h90), gDT.cDT_LEFT)
+                pDrawText(Text, r.Left, r.Top, r.Right, r.Top + h90, gDT.cDT_LEFT)
             End If
         Else
             pDrawTextRect(Text, r, CType(CInt(Format) + &H10, gDT))

@@ -500,7 +500,7 @@ Friend Class cKhrRead
         Dim NewPen As IntPtr = GetPenExtCreatePen(0, 1, lngColorLine)
         Dim OldPen As IntPtr = API.SelectObject(mvarHdc, NewPen)
         '
-        Dim zRet As Boolean = (API.Rectangle(mvarHdc, CInt(Left), CInt(Top), CInt(Right), CInt(Bottom)) <> 0)
+        Dim zRet As Boolean = (API.Rectangle(mvarHdc, Left, Top, Right, Bottom) <> 0)
         ' Farbe zurücksetzen
         Dim zRetOld As Boolean = API.SetTheOld(mvarHdc, OldPen, NewPen) <> 0
         zRetOld = API.SetTheOld(mvarHdc, OldBrush, NewBrush) <> 0
@@ -603,7 +603,7 @@ Friend Class cKhrRead
         ' The GDI bitmap from GetHbitmap belongs to the caller and is freed with DeleteObject
         ' right after painting.
         Dim SourceBitmapHandel As IntPtr = SourceBitmap.GetHbitmap
-        Dim ret As Boolean = API.PaintPicture(mvarHdc, SourceBitmapHandel, CInt(X), CInt(Y), CInt(picNewWidth), CInt(picNewHeight), CInt(picWidth), CInt(picHeigth)) <> 0
+        Dim ret As Boolean = API.PaintPicture(mvarHdc, SourceBitmapHandel, X, Y, picNewWidth, picNewHeight, picWidth, picHeigth) <> 0
         API.DeleteObject(SourceBitmapHandel)
         SourceBitmap.Dispose()
         SourceBitmap = Nothing

@@ -841,7 +841,7 @@ Friend Class cKhrFile
       ' EndFileSaveAndCloseW writes -3 into this last field.
       If i <> &H12D687 Then mvarPaperQuality = i
       FileGet(ff, i, mvarDateigrößeMethode + 1)
-      mvarSeitenzahl = CInt(i)
+      mvarSeitenzahl = i
       FileGet(ff, i, mvarDateigrößeMethode + 5)
       Dim s As Short
       FileGet(ff, s, mvarDateigrößeMethode + 29)

@@ -1117,11 +1117,11 @@ Friend Class cPdf
             For i = 0 To Lines - 1
 
                 If mvarFontIsUnderline Then
-                    DrawFontUnderline(LineXPosition(i), cPdfFunction.ConvertScaleToValueGetSingle(CSng(CSng(YYDim) + i * 2 * TextHeight() * 1.16)), UnderlineLenght(i), 0)
+                    DrawFontUnderline(LineXPosition(i), cPdfFunction.ConvertScaleToValueGetSingle(CSng(YYDim + i * 2 * TextHeight() * 1.16)), UnderlineLenght(i), 0)
                 End If
 
                 If mvarFontIsStrikeOut Then
-                    DrawFontUnderline(LineXPosition(i), cPdfFunction.ConvertScaleToValueGetSingle(CSng(CSng(YYDim) + ((i * 2 * TextHeight() * 1.16) - TextHeight() / 2))), UnderlineLenght(i), 0)
+                    DrawFontUnderline(LineXPosition(i), cPdfFunction.ConvertScaleToValueGetSingle(CSng(YYDim + ((i * 2 * TextHeight() * 1.16) - TextHeight() / 2))), UnderlineLenght(i), 0)
                 End If
             Next
 
@@ -1432,7 +1432,7 @@ Friend Class cPdf
         '
         zzAddData("/" & mvarPdfFont.FontObj & " " & cPdfFunction.ConvertSingleToString(mvarPdfFont.FontSize) & " Tf" & vbCr & cPdfFunction.ConvertSingleToString(mvarPdfFont.FontSize) & " TL")
         'createl the transformation matrix 
-        MatrixTRM = prToMatrix(XImg, (CSng(YImg) - mvarPdfFont.FontSize), Angle)
+        MatrixTRM = prToMatrix(XImg, (YImg - mvarPdfFont.FontSize), Angle)
 
         '
         'add the string in the buffer
@@ -1451,11 +1451,11 @@ Friend Class cPdf
             End If
 
             If mvarFontIsUnderline Then
-                DrawFontUnderline(X, CSng(CSng(Y) + TextHeight() * 0.85), lngTxtWidth, CInt(Angle))
+                DrawFontUnderline(X, CSng(Y + TextHeight() * 0.85), lngTxtWidth, CInt(Angle))
             End If
 
             If mvarFontIsStrikeOut Then
-                DrawFontUnderline(X, CSng(CSng(Y) + (TextHeight() * 0.55)), lngTxtWidth, CInt(Angle))
+                DrawFontUnderline(X, CSng(Y + (TextHeight() * 0.55)), lngTxtWidth, CInt(Angle))
             End If
             '
         End If
