@@ -2342,9 +2342,9 @@ Public NotInheritable Class KHPE
         ' Style values above 4 are drawn as 4, and all line calls add the C_AddPosX/Y offset.
         If Style > 4 Then Style = 4
 
-        Top = CInt(Top + mvarAddY)
-        X1 = CInt(X1 + mvarAddX)
-        X2 = CInt(X2 + mvarAddX)
+        Top = Top + mvarAddY
+        X1 = X1 + mvarAddX
+        X2 = X2 + mvarAddX
 
         mvarKhrWrite.pLineX(Style, Width, ColorTranslator.ToWin32(Color), Top, X1, X2)
 
@@ -2356,9 +2356,9 @@ Public NotInheritable Class KHPE
 
         If Style > 4 Then Style = 4
 
-        Left = CInt(Left + mvarAddX)
-        Y1 = CInt(Y1 + mvarAddY)
-        Y2 = CInt(Y2 + mvarAddY)
+        Left = Left + mvarAddX
+        Y1 = Y1 + mvarAddY
+        Y2 = Y2 + mvarAddY
 
         mvarKhrWrite.pLineY(Style, Width, ColorTranslator.ToWin32(Color), Left, Y1, Y2)
 
@@ -2369,10 +2369,10 @@ Public NotInheritable Class KHPE
 
         If Style > 4 Then Style = 4
 
-        X1 = CInt(X1 + mvarAddX)
-        X2 = CInt(X2 + mvarAddX)
-        Y1 = CInt(Y1 + mvarAddY)
-        Y2 = CInt(Y2 + mvarAddY)
+        X1 = X1 + mvarAddX
+        X2 = X2 + mvarAddX
+        Y1 = Y1 + mvarAddY
+        Y2 = Y2 + mvarAddY
 
         mvarKhrWrite.pLineXY(Style, Width, ColorTranslator.ToWin32(Color), X1, Y1, X2, Y2)
 
@@ -2384,10 +2384,10 @@ Public NotInheritable Class KHPE
 
         If Style > 4 Then Style = 4
 
-        X1 = CInt(X1 + mvarAddX)
-        X2 = CInt(X2 + mvarAddX)
-        Y1 = CInt(Y1 + mvarAddY)
-        Y2 = CInt(Y2 + mvarAddY)
+        X1 = X1 + mvarAddX
+        X2 = X2 + mvarAddX
+        Y1 = Y1 + mvarAddY
+        Y2 = Y2 + mvarAddY
 
         mvarKhrWrite.pLineXYPreview(Style, Width, ColorTranslator.ToWin32(Color), X1, Y1, X2, Y2)
 
@@ -2396,20 +2396,20 @@ Public NotInheritable Class KHPE
     <DebuggerHidden()> Public Sub pEllipse(ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Color As Color, ByVal ColorLine As Color)
         If mvarC_Open = False Then Exit Sub
 
-        Left = CInt(Left + mvarAddX)
-        Top = CInt(Top + mvarAddY)
-        Right = CInt(Right + mvarAddX)
-        Bottom = CInt(Bottom + mvarAddY)
+        Left = Left + mvarAddX
+        Top = Top + mvarAddY
+        Right = Right + mvarAddX
+        Bottom = Bottom + mvarAddY
 
         mvarKhrWrite.pEllipse(Left, Top, Right, Bottom, ColorTranslator.ToWin32(Color), ColorTranslator.ToWin32(ColorLine))
     End Sub
 
     <DebuggerHidden()> Public Sub pRectangle(ByVal Left As Integer, ByVal Top As Integer, ByVal Right As Integer, ByVal Bottom As Integer, ByVal Color As Color, ByVal ColorLine As Color)
         If mvarC_Open = False Then Exit Sub
-        Left = CInt(Left + mvarAddX)
-        Top = CInt(Top + mvarAddY)
-        Right = CInt(Right + mvarAddX)
-        Bottom = CInt(Bottom + mvarAddY)
+        Left = Left + mvarAddX
+        Top = Top + mvarAddY
+        Right = Right + mvarAddX
+        Bottom = Bottom + mvarAddY
 
         mvarKhrWrite.pRectangle(Left, Top, Right, Bottom, ColorTranslator.ToWin32(Color), ColorTranslator.ToWin32(ColorLine))
 
@@ -2424,8 +2424,8 @@ Public NotInheritable Class KHPE
         If mvarC_Open = False Then Exit Sub
 
         If Not cFile.FileExist(File) Then Exit Sub
-        X = CInt(X + mvarAddX)
-        Y = CInt(Y + mvarAddY)
+        X = X + mvarAddX
+        Y = Y + mvarAddY
 
         mvarKhrWrite.pPicture(File, 0, X, Y, 0, 0, 0, False)
     End Sub
@@ -2434,8 +2434,8 @@ Public NotInheritable Class KHPE
         If mvarC_Open = False Then Exit Sub
 
         If Not cFile.FileExist(File) Then Exit Sub
-        X = CInt(X + mvarAddX)
-        Y = CInt(Y + mvarAddY)
+        X = X + mvarAddX
+        Y = Y + mvarAddY
 
         mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, 0, False)
     End Sub
@@ -2443,8 +2443,8 @@ Public NotInheritable Class KHPE
     <DebuggerHidden()> Public Sub pPicture(ByVal File As String, ByVal X As Integer, ByVal Y As Integer, ByVal maxWidth As Integer, ByVal maxHeight As Integer, ByVal Align As Integer)
         If mvarC_Open = False Then Exit Sub
         If Not cFile.FileExist(File) Then Exit Sub
-        X = CInt(X + mvarAddX)
-        Y = CInt(Y + mvarAddY)
+        X = X + mvarAddX
+        Y = Y + mvarAddY
         mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, Align, False)
 
     End Sub
@@ -2463,8 +2463,8 @@ Public NotInheritable Class KHPE
 
             Picture.Image.Save(strTempName, System.Drawing.Imaging.ImageFormat.Jpeg)
 
-            X = CInt(X + mvarAddX)
-            Y = CInt(Y + mvarAddY)
+            X = X + mvarAddX
+            Y = Y + mvarAddY
 
             mvarKhrWrite.pPicture(strTempName, 0, X, Y, 0, 0, 0, True)
         Catch ex As Exception
@@ -2484,8 +2484,8 @@ Public NotInheritable Class KHPE
 
             Picture.Image.Save(strTempName, System.Drawing.Imaging.ImageFormat.Jpeg)
 
-            X = CInt(X + mvarAddX)
-            Y = CInt(Y + mvarAddY)
+            X = X + mvarAddX
+            Y = Y + mvarAddY
 
             mvarKhrWrite.pPicture(strTempName, 0, X, Y, maxWidth, maxHeight, 0, True)
 
@@ -2505,8 +2505,8 @@ Public NotInheritable Class KHPE
 
             Picture.Image.Save(strTempName, System.Drawing.Imaging.ImageFormat.Jpeg)
 
-            X = CInt(X + mvarAddX)
-            Y = CInt(Y + mvarAddY)
+            X = X + mvarAddX
+            Y = Y + mvarAddY
 
             mvarKhrWrite.pPicture(strTempName, 0, X, Y, maxWidth, maxHeight, Align, True)
 
@@ -2529,8 +2529,8 @@ Public NotInheritable Class KHPE
 
         If Not cFile.FileExist(File) Then Exit Sub
 
-        X = CInt(X + mvarAddX)
-        Y = CInt(Y + mvarAddY)
+        X = X + mvarAddX
+        Y = Y + mvarAddY
         mvarKhrWrite.pPicture(File, 0, X, Y, maxWidth, maxHeight, Align, True)
 
     End Sub
@@ -3211,23 +3211,23 @@ Public NotInheritable Class KHPE
 
         x = Me.mvarTable.X
         y = Me.mvarTable.Y
-        Me.pRectangle(x, y, CInt(x + Me.mvarTable.Width), CInt(y + Me.mvarTable.Height), Me.mvarTable.Backcolor, Me.mvarTable.Backcolor)
+        Me.pRectangle(x, y, x + Me.mvarTable.Width, y + Me.mvarTable.Height, Me.mvarTable.Backcolor, Me.mvarTable.Backcolor)
 
 
         With Me.mvarTable
 
             If Me.mvarTable.TableShowBorder = True Then
                 If Me.mvarTable.Backcolor <> .LineColorTop Then
-                    Me.pLineX(0, .LineWidthTop, .LineColorTop, y, x, CInt(x + .Width))
+                    Me.pLineX(0, .LineWidthTop, .LineColorTop, y, x, x + .Width)
                 End If
                 If Me.mvarTable.Backcolor <> .LineColorRight Then
-                    Me.pLineY(0, .LineWidthRight, .LineColorRight, CInt(x + .Width), y, CInt(y + .Height))
+                    Me.pLineY(0, .LineWidthRight, .LineColorRight, x + .Width, y, y + .Height)
                 End If
                 If Me.mvarTable.Backcolor <> .LineColorLeft Then
-                    Me.pLineY(0, .LineWidthLeft, .LineColorLeft, x, y, CInt(y + .Height))
+                    Me.pLineY(0, .LineWidthLeft, .LineColorLeft, x, y, y + .Height)
                 End If
                 If Me.mvarTable.Backcolor <> .LineColorButtom Then
-                    Me.pLineX(0, .LineWidthButtom, .LineColorButtom, CInt(y + .Height), x, CInt(x + .Width))
+                    Me.pLineX(0, .LineWidthButtom, .LineColorButtom, y + .Height, x, x + .Width)
                 End If
             End If
 
@@ -3237,8 +3237,8 @@ Public NotInheritable Class KHPE
                 tmpRow = Me.mvarTable.Row
                 rRow.Left = x
                 rRow.Top = y
-                rRow.Right = CInt(x + tmpRow.Width)
-                rRow.Bottom = CInt(y + tmpRow.Height)
+                rRow.Right = x + tmpRow.Width
+                rRow.Bottom = y + tmpRow.Height
 
                 If rRow.Right - rRow.Left > 0 And rRow.Bottom - rRow.Top > 0 Then
                     With tmpRow
@@ -3281,7 +3281,7 @@ Public NotInheritable Class KHPE
                             ' Every cell of the row gets the new height, so the cell boxes line
                             ' up.
                             If cRowCount > 0 Then
-                                rRow.Bottom = CInt(rRow.Top + intTmpHeightCell)
+                                rRow.Bottom = rRow.Top + intTmpHeightCell
                                 For J = 1 To tmpRow.Cols
                                     tmpRow.Index = J
                                     tmpRow.Height = cRowCount
@@ -3312,8 +3312,8 @@ Public NotInheritable Class KHPE
                             tmpRow.Index = J
                             tmpRow = Me.mvarTable.Row
                             With tmpRow.Col
-                                rCell.Right = CInt(rCell.Left + .Width)
-                                rCell.Bottom = CInt(rCell.Top + .Height)
+                                rCell.Right = rCell.Left + .Width
+                                rCell.Bottom = rCell.Top + .Height
 
                                 ' Cells with no width or height are not drawn and do not move the
                                 ' next cell to the right.
@@ -3342,13 +3342,13 @@ Public NotInheritable Class KHPE
 
                                         Me.TableDrawText(.Text, rCell, .TextAligment, .VCenter)
                                     End If
-                                    rCell.Left = CInt(rCell.Left + .Width)
+                                    rCell.Left = rCell.Left + .Width
                                 End If
                             End With
                         Next J
 
                         'Neue Row
-                        y = CInt(y + tmpRow.Height)
+                        y = y + tmpRow.Height
                     End With
                 End If
 
@@ -3595,7 +3595,7 @@ Public NotInheritable Class KHPE
                 rc.Top = YPos - rc.Right
                 rc.Left = CInt(XPos + Width - 100)
                 rc.Right = CInt(XPos + Width - 50)
-                rc.Bottom = CInt(YPos + Height)
+                rc.Bottom = YPos + Height
                 pRectangle(rc.Left, rc.Top, rc.Right, rc.Bottom, System.Drawing.Color.White, System.Drawing.Color.White)
                 pTextOut("Example Software", rc.Left, CInt(rc.Bottom - (Height / 2)), gTO.cTO_CENTER)
             End If
@@ -3693,7 +3693,7 @@ Public NotInheritable Class KHPE
                 rc.Top = YPos - rc.Right
                 rc.Left = CInt(XPos + Width - 100)
                 rc.Right = CInt(XPos + Width - 50)
-                rc.Bottom = CInt(YPos + Height)
+                rc.Bottom = YPos + Height
                 pRectangle(rc.Left, rc.Top, rc.Right, rc.Bottom, System.Drawing.Color.White, System.Drawing.Color.White)
                 pTextOut("Example Software", rc.Left, CInt(rc.Bottom - (Height / 2)), gTO.cTO_CENTER)
             End If
