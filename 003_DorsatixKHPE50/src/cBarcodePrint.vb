@@ -300,7 +300,7 @@ Friend Class cBarcodePrint
 
         Dim newbrush As IntPtr = API.CreateSolidBrush(lngColorFill)
         brush = API.SelectObject(mvarHdc, newbrush)
-        newpen = API.CreatePen(0, 1, lngColorLine)
+        newpen = API.CreatePen(KPStyle.PS_SOLID, 1, lngColorLine)
         pen = API.SelectObject(mvarHdc, newpen)
 
         status = API.Rectangle(mvarHdc, Left, Top, Right, Bottom)

@@ -55,8 +55,8 @@ Friend Class cDesktop
 
         ' GetDeviceCaps indices 90 and 88 are LOGPIXELSY and LOGPIXELSX, the logical pixels per
         ' inch of the screen.
-        mvarPixelProZoll_Y = API.GetDeviceCaps(lhdc, 90)
-        mvarPixelProZoll_X = API.GetDeviceCaps(lhdc, 88)
+        mvarPixelProZoll_Y = API.GetDeviceCaps(lhdc, API.LOGPIXELSY)
+        mvarPixelProZoll_X = API.GetDeviceCaps(lhdc, API.LOGPIXELSX)
         ' Uses 25.4 mm per inch. At 96 dpi this gives about 3.78 pixels per mm, and 37.8 for the
         ' Zmm values.
         mvarPixelProMM_Y = PixelProZoll_Y / 25.4

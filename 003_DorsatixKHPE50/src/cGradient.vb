@@ -68,9 +68,9 @@ Friend Class cGradient
         'Kleinstmöglichen Schritt ermitteln
         If MaxSteps = 0 Then
             'Anzahl der Farben ermitteln
-            iHDCBreite = API.GetDeviceCaps(hDC, 12) 'BITSPIXEL
+            iHDCBreite = API.GetDeviceCaps(hDC, API.BITSPIXEL)
             ' Colour depth is bits per pixel times planes. Unknown depths fall back to 64 bands.
-            iHoehe = API.GetDeviceCaps(hDC, 14) 'PLANES
+            iHoehe = API.GetDeviceCaps(hDC, API.PLANES)
             MaxSteps = iHDCBreite * iHoehe
 
             Select Case MaxSteps

@@ -169,7 +169,7 @@ Friend Class cKhrRead
         Try
             API.SetTheOld(mvarHdc, mvarFontOld, mvarFontNew)
             '
-            Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, API.GetStockObject(6), mvarTypePen.PenOld)
+            Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, API.GetStockObject(API.WHITE_PEN), mvarTypePen.PenOld)
             Dim erg As Boolean = API.DeleteObject(xytmpPenObject)
             '
             erg = cMetafile.NewMetafileClose(mvarHdc)

@@ -97,7 +97,7 @@ Friend Class cMetafile
         Dim NeuerPinsel As IntPtr = API.SelectObject(intPtrMetafile, IPWeißerPinsel)
 
         ' The pen is white like the brush so the rectangle's outline matches its fill.
-        Dim IPNeuerBleistift As IntPtr = API.CreatePen(0, 0, ColorTranslator.ToWin32(Color.White))
+        Dim IPNeuerBleistift As IntPtr = API.CreatePen(KPStyle.PS_SOLID, 0, ColorTranslator.ToWin32(Color.White))
         Dim IPAlterBleistift As IntPtr = API.SelectObject(intPtrMetafile, IPNeuerBleistift)
 
         'Augenblick, mehr lösen bringt nichts unbedingt eine Aktutlisierung überden bereich

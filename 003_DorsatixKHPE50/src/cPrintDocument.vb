@@ -185,8 +185,8 @@ Friend Class cPrintDocument
 
         Call SetNewHdc()
 
-        mvarPixelProZoll_X = API.GetDeviceCaps(mvarIntPtr, 88)
-        mvarPixelProZoll_Y = API.GetDeviceCaps(mvarIntPtr, 90)
+        mvarPixelProZoll_X = API.GetDeviceCaps(mvarIntPtr, API.LOGPIXELSX)
+        mvarPixelProZoll_Y = API.GetDeviceCaps(mvarIntPtr, API.LOGPIXELSY)
 
         mvarPixelProMM_X = cMath.GetMMFromInch(mvarPixelProZoll_X)
         mvarPixelProMM_Y = cMath.GetMMFromInch(mvarPixelProZoll_Y)
@@ -196,11 +196,11 @@ Friend Class cPrintDocument
         mvarPaperSizeXzmm = cMath.GetMMFrom100Inch(PrinterSettings.DefaultPageSettings.Bounds.Width) * 10
         mvarPaperSizeYzmm = cMath.GetMMFrom100Inch(PrinterSettings.DefaultPageSettings.Bounds.Height) * 10
 
-        mvarRandLinks = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, 112)) / mvarPixelProZoll_X
-        mvarRandOben = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, 113)) / mvarPixelProZoll_Y
+        mvarRandLinks = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, API.PHYSICALOFFSETX)) / mvarPixelProZoll_X
+        mvarRandOben = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, API.PHYSICALOFFSETY)) / mvarPixelProZoll_Y
 
-        mvarRandRechts = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, 110) / mvarPixelProZoll_X) - API.GetDeviceCaps(mvarIntPtr, 4) - mvarRandLinks
-        mvarRandUnten = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, 111) / mvarPixelProZoll_Y) - API.GetDeviceCaps(mvarIntPtr, 6) - mvarRandOben
+        mvarRandRechts = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, API.PHYSICALWIDTH) / mvarPixelProZoll_X) - API.GetDeviceCaps(mvarIntPtr, API.HORZSIZE) - mvarRandLinks
+        mvarRandUnten = cMath.GetMMFromInch(API.GetDeviceCaps(mvarIntPtr, API.PHYSICALHEIGHT) / mvarPixelProZoll_Y) - API.GetDeviceCaps(mvarIntPtr, API.VERTSIZE) - mvarRandOben
 
         ReadPrinterProberty = True
     End Function
