@@ -3408,7 +3408,7 @@ Public NotInheritable Class KHPE
                 pDrawText(Text, r.Left, r.Top, r.Right, r.Top + h90, gDT.cDT_LEFT)
             End If
         Else
-            pDrawTextRect(Text, r, CType(CInt(Format) + &H10, gDT))
+            pDrawTextRect(Text, r, CType(CInt(Format) + gDT.cDT_Wordbreak, gDT))
         End If
     End Sub
 
