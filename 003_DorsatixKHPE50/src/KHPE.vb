@@ -2669,8 +2669,7 @@ Public NotInheritable Class KHPE
         Dim rPrintPageEventArgs As System.Drawing.Printing.PrintPageEventArgs
 
         rPrintPageEventArgs = cPrintPageArgs.GetPrintPageEventArgs(New cPrintDocument(), 0, 0, cPrintPageEventArgs.ScalePage.mm)
-        Dim rGrahics As System.Drawing.Graphics = rPrintPageEventArgs.Graphics
-        Dim rhDC As IntPtr = rGrahics.GetHdc()
+        Dim rhDC As IntPtr = rPrintPageEventArgs.Graphics.GetHdc()
 
         Try
             bEscape = API.ExtEscape(rhDC, Escape, Data.Length, Data, Output, OutData)

@@ -145,8 +145,7 @@ Friend Class cEmail
         If mvarAttachments(Index).FileEncoding = "base64" Then
             Return cFile.WriteFileStream(FileName, cString.GetStringFromBytes(Convert.FromBase64String(mvarAttachments(Index).FileStream)), True)
         ElseIf mvarAttachments(Index).FileEncoding = "quoted-printable" Then
-            Dim strBuf As String = cMailQuotedCoding.Decode(mvarAttachments(Index).FileStream)
-            Return cFile.WriteFileStream(FileName, strBuf, True)
+            Return cFile.WriteFileStream(FileName, cMailQuotedCoding.Decode(mvarAttachments(Index).FileStream), True)
         Else
             Return cFile.WriteFileStream(FileName, mvarAttachments(Index).FileStream, True)
         End If

@@ -278,8 +278,7 @@ Friend Class cKhrRead
         tmpPosition.Bottom = cMath.GetInchFromMM(Bottom) * mvarPrinterPixelProZollY / 10
         ' DT_NOPREFIX makes an ampersand print as itself instead of underlining the next
         ' character.
-        Dim xy As Integer = API.WriteTextOutRect(mvarHdc, Text, tmpPosition, Text.Length(), Format Or cVarType.DT_NOPREFIX)
-        pDrawText = xy <> 0
+        pDrawText = API.WriteTextOutRect(mvarHdc, Text, tmpPosition, Text.Length(), Format Or cVarType.DT_NOPREFIX) <> 0
     End Function
 #End Region
 #Region "--private function text out--"
@@ -298,8 +297,7 @@ Friend Class cKhrRead
         GetVarValue(Text)
         X = cMath.GetInchFromMM(X) * mvarPrinterPixelProZollX / 10
         Y = cMath.GetInchFromMM(Y) * mvarPrinterPixelProZollY / 10
-        Dim tmpErg As Integer = API.WriteTextOut(mvarHdc, X, Y, Text, Text.Length(), lngFormat)
-        pTextOut = (tmpErg <> 0)
+        pTextOut = (API.WriteTextOut(mvarHdc, X, Y, Text, Text.Length(), lngFormat) <> 0)
     End Function
 #End Region
 #Region "--private pen function--"
@@ -312,8 +310,7 @@ Friend Class cKhrRead
         ' temp inf holen/Style
         lngStyle = lngStyle + KPStyle.PS_GEOMETRIC + 512
         ' temp inf holen/Width
-        Dim tmpWidth As Integer = cMath.Get100InchFromMM(lngWidth) * mvarPrinterPixelProZollX / 1000
-        lngWidth = tmpWidth
+        lngWidth = cMath.Get100InchFromMM(lngWidth) * mvarPrinterPixelProZollX / 1000
         '
         GetPenExtCreatePen = API.ExtCreatePen(lngStyle, lngWidth, tmpLPenO, 0, 0)
     End Function

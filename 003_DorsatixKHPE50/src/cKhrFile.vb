@@ -946,16 +946,14 @@ Friend Class cKhrFile
       Catch Ex As Exception
         Call cFile.ErrorFileWrite(mvarErrFile, Ex.StackTrace & ": " & Ex.TargetSite.ToString)
         Try
-          Dim f As Integer() = {tFile.FFMethode}
-          FileClose(f)
+          FileClose(tFile.FFMethode)
           tFile.FFMethode = 0
         Catch Exx As Exception
         End Try
         Return False
       End Try
     Next
-    Dim ff As Integer() = {tFile.FFMethode}
-    FileClose(ff)
+    FileClose(tFile.FFMethode)
     tFile.FFMethode = 0
     m_Stream.Dispose()
     m_Stream = Nothing
@@ -1079,8 +1077,7 @@ Friend Class cKhrFile
       Catch Ex As Exception
         Call cFile.ErrorFileWrite(mvarErrFile, Ex.StackTrace & ": " & Ex.TargetSite.ToString)
         Try
-          Dim f As Integer() = {tFile.FFMethode}
-          FileClose(f)
+          FileClose(tFile.FFMethode)
           tFile.FFMethode = 0
           m_PdfStream.C_ClosePdf()
           m_PdfStream = Nothing
@@ -1090,8 +1087,7 @@ Friend Class cKhrFile
       End Try
       m_PdfStream.EndPage()
     Next
-    Dim l As Integer() = {tFile.FFMethode}
-    FileClose(l)
+    FileClose(tFile.FFMethode)
     tFile.FFMethode = 0
     m_PdfStream.C_ClosePdf()
     m_PdfStream = Nothing

@@ -6,9 +6,8 @@ Friend Class cString
     Public Shared Function GetVbRight(ByVal Value As String, ByVal Lenght As Integer) As String
         If GetStringCount(Value) = 0 Then Return ""
 
-        Dim iii As Integer = Value.Length
         Dim tmp As String = ""
-        For i = iii To 1 Step -1
+        For i = Value.Length To 1 Step -1
             tmp &= Value.Substring(i, 1)
         Next
         Return tmp
@@ -163,9 +162,8 @@ Friend Class cString
         Dim tmp As String = ""
 
         Dim i As Integer
-        Dim l As Integer = text.Length
 
-        For i = 0 To l - 1
+        For i = 0 To text.Length - 1
             tmp &= Chr(text(i))
         Next
 
