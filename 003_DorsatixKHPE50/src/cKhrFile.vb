@@ -294,9 +294,7 @@ Friend Class cKhrFile
   ''' inclusive end the exports loop to.
   ''' </summary>
   Public Sub EndPageW()
-    Dim dl2 As Integer
-    dl2 = 48 + ((mvarSeitenzahl - 1) * 48) + 5
-    FilePut(tFile.FFLogig, CInt(Loc(tFile.FFMethode)), dl2)
+    FilePut(tFile.FFLogig, CInt(Loc(tFile.FFMethode)), 48 + ((mvarSeitenzahl - 1) * 48) + 5)
   End Sub
 
   Public Sub NewPageW()
