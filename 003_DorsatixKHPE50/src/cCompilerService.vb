@@ -44,22 +44,22 @@ Friend Class cCompilerService
 
     <System.Diagnostics.DebuggerHidden()> _
     Public Shared Function GetStringFromValue(ByRef Value As Double) As String
-      Return CType(Value, Double).ToString()
+      Return Value.ToString()
     End Function
 
   <System.Diagnostics.DebuggerHidden()> _
   Public Shared Function GetStringFromValue(ByRef Value As Long) As String
-    Return CType(Value, Long).ToString()
+    Return Value.ToString()
   End Function
 
   <System.Diagnostics.DebuggerHidden()> _
   Public Shared Function GetStringFromValue(ByRef Value As Integer) As String
-    Return CType(Value, Integer).ToString()
+    Return Value.ToString()
   End Function
 
   <System.Diagnostics.DebuggerHidden()> _
   Public Shared Function GetStringFromValue(ByRef Value As Char) As String
-    Return CType(Value, Char).ToString()
+    Return Value.ToString()
   End Function
 
   <System.Diagnostics.DebuggerHidden()> _
