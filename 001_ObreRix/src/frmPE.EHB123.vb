@@ -1,4 +1,4 @@
-' The DWA survey sheets 1, 2, 3.1 and 3.2 that frmPE.5.vb's dispatch calls, from their
+' The DWA survey sheets 1, 2, 3.1 and 3.2 that frmPE.btnDruckenStarten_Click.vb's dispatch calls, from their
 ' callers: frmBerichtW's survey-sheet settings (year udDTPWeitere, cbEH123BSB, the Nges choice RadioButton6-8,
 ' the heating-value factors, fossil power, co-digestion, the Excel template of INI DWABetrieb) and
 ' frmPE's pictures pb31A-C/pb32A-D/PB_DwnPfeil with cbEH3_LinieEinzeichnen; on the pattern of LV_Neu_Drucken
