@@ -118,8 +118,8 @@ Partial Public Class frmModule
     End Sub
 
     Private Sub butA_Löschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butA_Löschen.Click
-        Dim tststring As String
-        Dim Sentin As String
+        Dim DatumText As String
+        Dim AnalyseID As String
         Dim i As Integer
         Dim A As String
         Dim Messwert As String
@@ -134,8 +134,8 @@ Partial Public Class frmModule
 
             i = lvAnalyse.SelectedIndices(0)
 
-            tststring = lvAnalyse.Items.Item(i).SubItems(0).Text
-            D = CDate(tststring)
+            DatumText = lvAnalyse.Items.Item(i).SubItems(0).Text
+            D = CDate(DatumText)
             ' ADatumwert is matched as text against the OLE Automation value of the listed date,
             ' formatted with the current culture. Noon on 1 Jan 1900 gives 2.5, written "2,5"
             ' under German settings, so the stored text must use the same separator and the same
@@ -146,11 +146,11 @@ Partial Public Class frmModule
             ' Any language value other than "e" shows German prompts.
             If Sprache = "e" Then
                 ' DefaultButton2 makes No the default, so pressing Enter does not delete.
-                If MsgBoxResult.No = MsgBox("Delete complete analysis of " & tststring & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
+                If MsgBoxResult.No = MsgBox("Delete complete analysis of " & DatumText & " ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
                     Exit Sub
                 End If
             Else
-                If MsgBoxResult.No = MsgBox("Komplette Analyse vom " & tststring & " löschen ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Löschen") Then
+                If MsgBoxResult.No = MsgBox("Komplette Analyse vom " & DatumText & " löschen ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Löschen") Then
                     Exit Sub
                 End If
             End If
@@ -178,18 +178,18 @@ Partial Public Class frmModule
             i = lvAnalyse.SelectedIndices(0)
 
             ' The record is located by ID, so entries with equal date and value are told apart.
-            Sentin = lvAnalyse.Items.Item(i).SubItems(11).Text
-            tststring = lvAnalyse.Items.Item(i).SubItems(0).Text
+            AnalyseID = lvAnalyse.Items.Item(i).SubItems(11).Text
+            DatumText = lvAnalyse.Items.Item(i).SubItems(0).Text
             A = lvAnalyse.Items.Item(i).SubItems(1).Text
             Messwert = lvAnalyse.Items.Item(i).SubItems(3).Text
             P = lvAnalyse.Items.Item(i).SubItems(4).Text
 
             If Sprache = "e" Then
-                If CInt(MsgBoxResult.No) = MsgBox("Entry :    " & tststring & vbCrLf & "Parameter: " & A & vbCrLf & "Measurement: " & Messwert & " " & P & vbCrLf & vbCrLf & "delete ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
+                If CInt(MsgBoxResult.No) = MsgBox("Entry :    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Measurement: " & Messwert & " " & P & vbCrLf & vbCrLf & "delete ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
                     Exit Sub
                 End If
             Else
-                If CInt(MsgBoxResult.No) = MsgBox("Eintrag vom:    " & tststring & vbCrLf & "Parameter: " & A & vbCrLf & "Messwert: " & Messwert & " " & P & vbCrLf & vbCrLf & "löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Eintrag löschen") Then
+                If CInt(MsgBoxResult.No) = MsgBox("Eintrag vom:    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Messwert: " & Messwert & " " & P & vbCrLf & vbCrLf & "löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Eintrag löschen") Then
                     Exit Sub
                 End If
             End If
@@ -198,7 +198,7 @@ Partial Public Class frmModule
 
             rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyse", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
             If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-            rsWWAdo.Find("ID = '" & Sentin & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+            rsWWAdo.Find("ID = '" & AnalyseID & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
             If Not rsWWAdo.EOF Then
                 rsWWAdo.Delete(AffectEnum.adAffectCurrent)
             End If

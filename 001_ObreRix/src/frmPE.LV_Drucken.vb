@@ -35,11 +35,11 @@ Partial Public Class frmPE
         Dim EW_CSB_usBV As String = ""
         Dim EWEZG As String
         Dim EWAZG As String = ""
-        Dim Evaluation2 As String = ""
+        Dim Ew60 As String = ""
         Dim x_Ja As String
         Dim Spitz1 As String = ""
-        Dim Wettert As String = ""
-        Dim Autorip As String = ""
+        Dim MischSpitzendurchfluss As String = ""
+        Dim TWDurchflussMax As String = ""
         Dim AutoFl As String = ""
         Dim AuswZChecked As String
 
@@ -269,12 +269,12 @@ Partial Public Class frmPE
             .MoveFirst()
             .Find("Grunddaten = 'Ew60' ")
             If Not .EOF Then
-                Evaluation2 = .Fields("GdWerte").Value & ""
+                Ew60 = .Fields("GdWerte").Value & ""
             End If
             ' Ew60 "True" selects the BSB5 per-capita value, and any other text selects the
             ' CSB one. The strings "60" and "120" are later only compared as a switch and
             ' never enter any arithmetic.
-            If Evaluation2 = "True" Then
+            If Ew60 = "True" Then
                 x_Ja = CStr(60)
             Else
                 x_Ja = CStr(120)
@@ -288,18 +288,18 @@ Partial Public Class frmPE
             .MoveFirst()
             .Find("Grunddaten = 'MischSpitzendurchfluss' ")
             If Not .EOF Then
-                Wettert = .Fields("GdWerte").Value & ""
+                MischSpitzendurchfluss = .Fields("GdWerte").Value & ""
 
             End If
             .MoveFirst()
             .Find("Grunddaten = 'TWDurchflussMax' ")
             If Not .EOF Then
-                Autorip = .Fields("GdWerte").Value & ""
+                TWDurchflussMax = .Fields("GdWerte").Value & ""
             End If
             .MoveFirst()
             .Find("Grunddaten = 'MischSpitzendurchfluss' ")
             If Not .EOF Then
-                Wettert = .Fields("GdWerte").Value & ""
+                MischSpitzendurchfluss = .Fields("GdWerte").Value & ""
             End If
             .MoveFirst()
             .Find("Grunddaten = 'MaxJSM' ")
@@ -1819,11 +1819,11 @@ Partial Public Class frmPE
                 TabHyd(3, 1) = MaxZuTW.ToString
                 TabHyd(0, 2) = "Wastewater influent, the highest value at DW+RW"
                 TabHyd(1, 2) = DruZu_Einheit.ToString
-                TabHyd(2, 2) = Wettert.ToString
+                TabHyd(2, 2) = MischSpitzendurchfluss.ToString
                 TabHyd(3, 2) = MaxZu.ToString
                 TabHyd(0, 3) = "Wastewater influent, the highest value at DW"
                 TabHyd(1, 3) = "m³/d"
-                TabHyd(2, 3) = Autorip.ToString
+                TabHyd(2, 3) = TWDurchflussMax.ToString
                 TabHyd(3, 3) = MaxTagTW.ToString
                 ' With CheckBox12 ticked, the extraneous-water row shows only dashes.
                 If frmBerichtW.CheckBox12.Checked Then
@@ -1908,11 +1908,11 @@ Partial Public Class frmPE
                 TabHyd(3, 1) = MaxZuTW.ToString
                 TabHyd(0, 2) = "Abwasserdurchfluss, höchster Wert aller Tage"
                 TabHyd(1, 2) = DruZu_Einheit.ToString
-                TabHyd(2, 2) = Wettert.ToString
+                TabHyd(2, 2) = MischSpitzendurchfluss.ToString
                 TabHyd(3, 2) = MaxZu.ToString
                 TabHyd(0, 3) = "Tagesdurchfluss, höchster Wert aller TW-Tage"
                 TabHyd(1, 3) = "m³/d"
-                TabHyd(2, 3) = Autorip.ToString
+                TabHyd(2, 3) = TWDurchflussMax.ToString
                 TabHyd(3, 3) = MaxTagTW.ToString
                 If frmBerichtW.CheckBox12.Checked Then
                     TabHyd(0, 4) = "Tagesdurchfluss, Mittelwert aller TW-Tage (N)"
