@@ -215,11 +215,11 @@ Partial Public Class frmPE
                 MaxZeilen = 400
             End If
 
-            Dim i, EndZeile, CntACountACountAZeileA, CntAZeileCountAA As Long
+            Dim i, EndZeile, SpaltenBreiteSumme, CntAZeileCountAA As Long
             Dim row, n, seiten, Cntr As Integer
             EndZeile = 0
             CntAZeileCountAA = 0
-            CntACountACountAZeileA = 0
+            SpaltenBreiteSumme = 0
             seiten = 1
             n = 1
 
@@ -234,7 +234,7 @@ Partial Public Class frmPE
             ' The sum runs over all grid columns although only six cells are printed per row. With
             ' more than six columns the printed table is narrower than the available width.
             For Cntr = 0 To frmBerichtW.GridGMBY.Cols.Count - 1
-                CntACountACountAZeileA = CntACountACountAZeileA + frmBerichtW.GridGMBY.Cols(Cntr).Width
+                SpaltenBreiteSumme = SpaltenBreiteSumme + frmBerichtW.GridGMBY.Cols(Cntr).Width
                 ColWidthArray.Add(frmBerichtW.GridGMBY.Cols(Cntr).Width)
             Next Cntr
 
@@ -255,7 +255,7 @@ Partial Public Class frmPE
             ' Scale factor from grid widths to paper units, so the columns fill the paper width
             ' minus TableAbstand on each side. Example: paper width 2100 and grid columns summing
             ' to 850 give (2100 - 400) / 850 = 2, so a grid column 100 wide prints 200 wide.
-            WGrenzeN = (MaxWidthOne - (2 * TableAbstand)) / CntACountACountAZeileA
+            WGrenzeN = (MaxWidthOne - (2 * TableAbstand)) / SpaltenBreiteSumme
 
             ' One pass per table page: logo, title and plant name, then the header row and up to
             ' 57 data rows starting at row n.
