@@ -64,9 +64,9 @@ Partial Public Class frmModule
     End Sub
 
     Private Sub txA_Messwert_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txA_Messwert.KeyDown
-        ' Key code 13 is Enter. Suppressing the key press keeps the text box from handling it, and
-        ' the save handler runs with Nothing for sender and e.
-        If e.KeyCode = 13 Then
+        ' Suppressing the key press keeps the text box from handling Enter, and the save handler
+        ' runs with Nothing for sender and e.
+        If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
             Call butA_Speichern_Click(Nothing, Nothing)
         End If
