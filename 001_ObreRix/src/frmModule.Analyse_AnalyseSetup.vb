@@ -185,11 +185,11 @@ Partial Public Class frmModule
             P = lvAnalyse.Items.Item(i).SubItems(4).Text
 
             If Sprache = "e" Then
-                If CInt(MsgBoxResult.No) = MsgBox("Entry :    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Measurement: " & Messwert & " " & P & vbCrLf & vbCrLf & "delete ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
+                If MsgBoxResult.No = MsgBox("Entry :    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Measurement: " & Messwert & " " & P & vbCrLf & vbCrLf & "delete ?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Delete") Then
                     Exit Sub
                 End If
             Else
-                If CInt(MsgBoxResult.No) = MsgBox("Eintrag vom:    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Messwert: " & Messwert & " " & P & vbCrLf & vbCrLf & "löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Eintrag löschen") Then
+                If MsgBoxResult.No = MsgBox("Eintrag vom:    " & DatumText & vbCrLf & "Parameter: " & A & vbCrLf & "Messwert: " & Messwert & " " & P & vbCrLf & vbCrLf & "löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Eintrag löschen") Then
                     Exit Sub
                 End If
             End If
