@@ -2,7 +2,7 @@
 Partial Public Class frmErstellen
 
     ' A new category: a tblKAT row (KatID is its AutoNumber) and the category's data table, named by
-    ' the KatID, with the two date columns DBUmstellen gives it (14.vb:955-969). The tree shows it
+    ' the KatID, with the two date columns DBUmstellen gives it (frmErstellen.DBUmstellen.vb:955-969). The tree shows it
     ' with its first parameter (TreeviewFüllen); CBKategorien offers it at once.
     Private Sub btKatNeu_Click(sender As Object, e As EventArgs) Handles btKatNeu.Click
         Dim Kat As String = InputBox(IIf(Sprache = "e", "Please enter the name of the new category.", "Geben Sie bitte den Namen der neuen Kategorie ein."), IIf(Sprache = "e", "New category", "Neue Kategorie"))

@@ -65,7 +65,7 @@ Partial Public Class frmErstellen
 
     ' Copies the day readings into the new daily-report database, one table per parameter (named by its
     ' DBNr, columns as Button7 makes them): those of the old daily-report database and those an older
-    ' plant database kept in its own tblTB (same columns, 23.vb:912); then binds the plant to the new file.
+    ' plant database kept in its own tblTB (same columns, frmErstellen.DBreparieren.vb:912); then binds the plant to the new file.
     Sub TB_AlteDatenInNeueTBDatenbankKopieren()
         If TBNeuDatei = "" Then Exit Sub
         Dim CnNeu As New ADODB.Connection
