@@ -1,5 +1,5 @@
 ' The unjoined events of the further reports and AmtLaden, the loader of GridAmt
-' (the inverse of the save in TBGridAmt_KeyDown, frmBerichtW.12.vb).
+' (the inverse of the save in TBGridAmt_KeyDown, frmBerichtW.TBGridAmt_KeyDown.vb).
 Partial Public Class frmBerichtW
 
     Private Sub rbEHBogen2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbEHBogen2.Click
@@ -15,7 +15,7 @@ Partial Public Class frmBerichtW
         End If
     End Sub
 
-    ' frmBericht takes this window's place in frmMain, docked as frmMain.10.vb:511-517 shows it (the
+    ' frmBericht takes this window's place in frmMain, docked as frmMain.LizenzAbfrage_Menu.vb:511-517 shows it (the
     ' mirror of frmBericht's BtnWeitere).
     Private Sub BerichtAndocken()
         If MdiParent IsNot Nothing Then frmBericht.MdiParent = MdiParent : frmBericht.FormBorderStyle = FormBorderStyle.None
