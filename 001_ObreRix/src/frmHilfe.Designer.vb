@@ -456,7 +456,7 @@ Partial Class frmHilfe
         Me.PerformLayout()
 
     End Sub
-    ' Controls the code uses that frmHilfe.vb/.2.vb do not declare; sb is the INI read buffer.
+    ' Controls the code uses that frmHilfe.vb/frmHilfe.Hilfe_Sprache_Update.vb do not declare; sb is the INI read buffer.
     Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
     Friend WithEvents LinkLabel8 As System.Windows.Forms.LinkLabel
     Friend WithEvents LinkLabel9 As System.Windows.Forms.LinkLabel
