@@ -7,7 +7,7 @@ Imports Microsoft.Data.Sqlite
 ''' </summary>
 Public Module Datenbanken
 
-    ' Demo file -> plant name shown for it (frmMain.9.vb btDemoStart_Click picks the file by cbDemoTyp).
+    ' Demo file -> plant name shown for it (frmMain.DALTETECRettungsring.vb btDemoStart_Click picks the file by cbDemoTyp).
     Private ReadOnly DemoDBs As String(,) = {{"Demo_DB_KA.mdb", "Demo-Kläranlage"}, {"Demo_DB_WW.mdb", "Demo-Wasserwerk"},
         {"Demo_DB_TE.mdb", "Demo-Talsperre"}, {"Demo_DB_IN.mdb", "Demo-Industrieanlage"}, {"Demo_DB_WK.mdb", "Demo-Wasserkraft"},
         {"eDemo_WasteW.mdb", "Demo waste water plant"}, {"eDemo_DrinkW.mdb", "Demo drinking water plant"}, {"Demo_Datenbank.mdb", "Demo-Anlage"}}
