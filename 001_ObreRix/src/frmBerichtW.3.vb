@@ -1,4 +1,0 @@
-Partial Public Class frmBerichtW
-    Inherits System.Windows.Forms.Form
-
-End Class
