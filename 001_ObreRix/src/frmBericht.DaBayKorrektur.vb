@@ -13,7 +13,7 @@ Partial Public Class frmBericht
         Dim AnzahlFehler As Integer = 0
         Dim DatenAnzahlGefunden As Integer = 0
         Dim ParameterFehlt As String
-        Dim SuhcParameterFehlt As String = ""
+        Dim SuchParameterFehlt As String = ""
         Dim gefunden As Boolean = False
 
         ' Nothing has been written or changed yet, so answering No leaves both the table and the
@@ -119,11 +119,11 @@ Partial Public Class frmBericht
             For a As Integer = 0 To GridJB.Cols.Count - 1
                 ' An empty cell also compares equal to an empty ParameterFehlt, because VB treats
                 ' Nothing and "" as equal in string comparison.
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
                 ' The grid is searched for the report's Parameter name, not for the
                 ' Parameterzuweisung key. A key mapped to a renamed parameter is reported as
                 ' missing from the report.
-                If SuhcParameterFehlt = ParameterFehlt Then
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -171,8 +171,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = ""
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -212,8 +212,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = ""
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -256,8 +256,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_NO3-N"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -297,8 +297,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_NO2-N"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -338,8 +338,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_Nges"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -379,8 +379,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_GesN_(TN)"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -420,8 +420,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_Pges"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -461,8 +461,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Zulauf_Abfiltrierbare_Stoffe"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -510,8 +510,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_CSB"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -552,8 +552,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_BSB5"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -593,8 +593,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_NH4-N"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -634,8 +634,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_NO3-N"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -675,8 +675,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_NO2-N"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -716,8 +716,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_Nges"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -757,8 +757,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_GesN_(TN)"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -798,8 +798,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_Pges"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -839,8 +839,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Ablauf_Abfiltrierbare_Stoffe"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -882,8 +882,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Abwasserzufluss_l/s"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next
@@ -925,8 +925,8 @@ Partial Public Class frmBericht
                 ParameterFehlt = "Tagesabwasserdurchfluss_m3/d"
             End If
             For a As Integer = 0 To GridJB.Cols.Count - 1
-                SuhcParameterFehlt = GridJB.Cells(a, 1).Value
-                If SuhcParameterFehlt = ParameterFehlt Then
+                SuchParameterFehlt = GridJB.Cells(a, 1).Value
+                If SuchParameterFehlt = ParameterFehlt Then
                     gefunden = True
                 End If
             Next

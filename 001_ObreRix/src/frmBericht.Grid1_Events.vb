@@ -190,15 +190,15 @@ Partial Public Class frmBericht
                 End If
             End If
             Dim i As Integer
-            Dim objniu As dalneVia.GridCell
+            Dim AuswahlZelle As dalneVia.GridCell
             For i = 0 To Grid1.Selection.Cells.Count - 1
-                objniu = Grid1.Selection.Cells(i)
+                AuswahlZelle = Grid1.Selection.Cells(i)
                 Dim WertfeldB As String = Grid1.Selection.Cells(i).Value
                 ' The old value is captured before the cell is cleared, because the change-log
                 ' entry needs it.
                 AlterAenderungswert = WertfeldB
-                Dim row As Integer = objniu.Row.Row
-                Dim col As Integer = objniu.Column.Column
+                Dim row As Integer = AuswahlZelle.Row.Row
+                Dim col As Integer = AuswahlZelle.Column.Column
 
                 ' Rows 0 to 3 are header rows. A header cell in the selection ends the whole
                 ' deletion at that point, so later cells stay filled and the column refresh is
@@ -259,7 +259,7 @@ Partial Public Class frmBericht
                     AlterAenderungswert = ""
                 End If
             Next
-            objniu = Nothing
+            AuswahlZelle = Nothing
             MB_SpalteAktualisieren()
             MB_FormelnNeuBerechnen(Grid1.Selection.Cells.Cast(Of dalneVia.GridCell).Select(Function(z) New Point(z.Column.Column, z.Row.Row)).ToList)
 

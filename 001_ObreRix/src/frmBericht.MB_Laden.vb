@@ -25,7 +25,7 @@ Partial Public Class frmBericht
         Dim objErkenn As New ArrayList()
         Dim bs, Nr As Integer
         Dim WetterKatID, WetterDB, WetterEinheit As String
-        Dim MethyleinblaLadDoec As String
+        Dim MethylenblauParameter As String
         Dim DSRWetter, DSWetter, DSMBSpalte As String
         Dim Cell As GridCell
 
@@ -204,7 +204,7 @@ Partial Public Class frmBericht
 
         DSRWetter = ""
         DSWetter = ""
-        MethyleinblaLadDoec = ""
+        MethylenblauParameter = ""
         WetterKatID = ""
         WetterDB = ""
         DSMBSpalte = ""
@@ -219,11 +219,11 @@ Partial Public Class frmBericht
         End If
 
         ' methyleinblaue aufrufen
-        MethyleinblaLadDoec = ""
+        MethylenblauParameter = ""
         rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Methylenblau_Probe'")
         If rsBtAdo.EOF = False Then
-            MethyleinblaLadDoec = CStr(rsBtAdo.Fields.Item("Parameter").Value & "")
+            MethylenblauParameter = CStr(rsBtAdo.Fields.Item("Parameter").Value & "")
         End If
 
         ' KatalogID und BtDB von der Katalogid
@@ -786,7 +786,7 @@ L_1000:
                             End If
                         End If
 
-                    ElseIf Conv = "2" And Parameter1Zw = MethyleinblaLadDoec Then
+                    ElseIf Conv = "2" And Parameter1Zw = MethylenblauParameter Then
                         ' For the methylene-blue sample with eTyp "2", every numeric value
                         ' counts as an exceedance and every non-empty value as an entry. Sum,
                         ' min, average and max are not collected for it.

@@ -35,7 +35,7 @@ Partial Public Class frmBerichtW
         Dim MonatsGesMesGes As Integer
         Dim NachtZulaufVerwendGesaZahl As Integer
         Dim GrenzwertFW As Integer
-        Dim Weder As Integer
+        Dim SchaetzwertVorhanden As Integer
         Dim WerteVorhanden As Integer
         Dim Variante As Integer
 
@@ -53,7 +53,7 @@ Partial Public Class frmBerichtW
         'Allgemeine Werte auf "Label" eintragen
         If Sprache = "e" Then Label19.Text = "Extraneous water content " & udDTPWeitere.Value & ", average in the year = " Else Label19.Text = "Fremdwasseranteil " & udDTPWeitere.Value & " im Jahresmittel = "
 
-        Weder = 0
+        SchaetzwertVorhanden = 0
         Nim = "0"
         MonatsFW = "0"
         Wert4 = ""
@@ -520,14 +520,14 @@ nächsterMonat:
                 If nZFM = 11 Then Wert12 = rsFDAdo.Fields("SchWNov").Value & ""
                 If nZFM = 12 Then Wert12 = rsFDAdo.Fields("SchWDez").Value & ""
             End If
-            ' Weder becomes 1 as soon as any month of the selected year has a manual estimate in
+            ' SchaetzwertVorhanden becomes 1 as soon as any month of the selected year has a manual estimate in
             ' SchW*. That switches the yearly share below to the plain monthly average.
-            If Wert12 <> "" Then Weder = 1
+            If Wert12 <> "" Then SchaetzwertVorhanden = 1
         Next
 
         ' Without estimates the yearly share is weighted by flow. For example, 3,000 m3/d of
         ' summed FW against 12,000 m3/d of summed inflow gives 25.00 %.
-        If Weder = 0 Then
+        If SchaetzwertVorhanden = 0 Then
             FWAnteil = Format(SumTagesFW / GesamMonatsDurch * 100, "0.00").ToString
             Label20.Text = FWAnteil
             Label19.Text = Label19.Text & " " & Label20.Text & " %"

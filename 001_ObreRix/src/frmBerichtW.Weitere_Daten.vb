@@ -164,7 +164,7 @@ Partial Public Class frmBerichtW
 
 
     Private Sub btnFWABerechnung1_Click(sender As Object, e As EventArgs) Handles btnFWABerechnung1.Click
-        Dim Staat As Integer
+        Dim TageImJahr As Integer
         Dim Wetterschlüssel, SandH, SandBH, SH, SBH, i, ii, iii, iiiQH, QZH, QBZH, JSM, S_FW_Verbr, J_TW_Ges As Integer
         Dim NomJDurch, JDurch As Long
         Dim xQH, xSH, xSBH As Double
@@ -176,9 +176,9 @@ Partial Public Class frmBerichtW
         MonatQH = 0
         dFWA = 0
         dFWA2 = 0
-        ' Staat is the number of days in the selected year, 365 or 366, and sets the upper bound
+        ' TageImJahr is the number of days in the selected year, 365 or 366, and sets the upper bound
         ' of the day arrays.
-        Staat = DateDiff(Microsoft.VisualBasic.DateInterval.DayOfYear, CDate("1.1." & udDTPWeitere.Value), CDate("1.1." & (udDTPWeitere.Value + 1)))
+        TageImJahr = DateDiff(Microsoft.VisualBasic.DateInterval.DayOfYear, CDate("1.1." & udDTPWeitere.Value), CDate("1.1." & (udDTPWeitere.Value + 1)))
         ' First and last day of the year as OLE date serial numbers with five digits. They bound
         ' Datumwert in the queries below and are passed there as quoted text.
         S_FW_Verbr = CInt(Format(CDate("1.1." & udDTPWeitere.Value).ToOADate, "00000"))
@@ -189,9 +189,9 @@ Partial Public Class frmBerichtW
         resString = ""
         xQHkatDB = ""
         xQHSH = ""
-        ' ReDim to Staat gives indices 0 to Staat, one more than the days of the year. This lets
-        ' the loop below run to Staat; the extra slot stays Nothing and fails IsNumeric.
-        ReDim Wetterschluessel_arr(Staat)
+        ' ReDim to TageImJahr gives indices 0 to TageImJahr, one more than the days of the year. This lets
+        ' the loop below run to TageImJahr; the extra slot stays Nothing and fails IsNumeric.
+        ReDim Wetterschluessel_arr(TageImJahr)
         ' Find searches forward from the current row, so the recordset is rewound before each
         ' lookup. The tblBt row gives the data table in KatID and the value column in DBNr.
         rsBtAdo.MoveFirst()
@@ -220,8 +220,8 @@ Partial Public Class frmBerichtW
         xQBZH_Pges = ""
         xstrNges = ""
         ' Same bound as the weather array, so both arrays can be read with the same index.
-        QH_arr = New String(Staat) {}
-        Hilfs_arr = New String(Staat) {}
+        QH_arr = New String(TageImJahr) {}
+        Hilfs_arr = New String(TageImJahr) {}
         rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Tagesabwasserdurchfluss_m3/d'")
         If Not rsBtAdo.EOF Then
@@ -255,7 +255,7 @@ Partial Public Class frmBerichtW
 
 
         'Mit Daten aus der DS *.mdb weiter'
-        For SBH = 0 To Staat
+        For SBH = 0 To TageImJahr
             ' Weather key and flow are paired by row position, not by date, so both tables need
             ' one row per day in the same order. Only days with a numeric weather key below 3
             ' count, and only those with a non-empty flow value add to the sum.
@@ -274,7 +274,7 @@ Partial Public Class frmBerichtW
         ' counted day the method returns early, leaving the labels and public result fields as
         ' they were.
         If iiiQH > 0 Then
-            JDurch = (NomJDurch / iiiQH) * Staat
+            JDurch = (NomJDurch / iiiQH) * TageImJahr
         Else
             Exit Sub
         End If
@@ -302,7 +302,7 @@ Partial Public Class frmBerichtW
             ' Inhabitants times litres per inhabitant and day times days, divided by 1000, gives
             ' m³ per year. For example, 5000 × 120 × 365 / 1000 = 219000, and with JDurch 365000
             ' that is 40.0 %. If either input is not numeric, MonatQH and dFWA2 stay 0.
-            MonatQH = ((CLng(RealeEinwohner) * CLng(txLiterEWd.Text) * Staat) / 1000)
+            MonatQH = ((CLng(RealeEinwohner) * CLng(txLiterEWd.Text) * TageImJahr) / 1000)
             dFWA2 = ((JDurch - MonatQH) / JDurch) * 100
             dFWA2 = Format(dFWA2, "00.0")
         End If
