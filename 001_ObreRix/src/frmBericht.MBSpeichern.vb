@@ -564,8 +564,8 @@ Partial Public Class frmBericht
             rsAenderung.Fields("cDatum").Value = Format(CDate(Datum), "dd.MM.yyyy").ToString
             rsAenderung.Fields("cDatumWert").Value = LastDateWert.ToString
             rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
-            rsAenderung.Fields("cDBNr").Value = CStr(HZ)
-            rsAenderung.Fields("cParameter").Value = CStr(Parameter)
+            rsAenderung.Fields("cDBNr").Value = HZ
+            rsAenderung.Fields("cParameter").Value = Parameter
             rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
 
             If Sprache = "e" Then
@@ -573,7 +573,7 @@ Partial Public Class frmBericht
                 AlterAenderungswert = Replace(AlterAenderungswert, ".", ",")
             End If
 
-            rsAenderung.Fields("cAlterWert").Value = CStr(AlterAenderungswert)
+            rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
             rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
             rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
             rsAenderung.Fields("cVorgang").Value = CStr("Neu")
@@ -590,11 +590,11 @@ Partial Public Class frmBericht
                     rsAenderung = dbOpenRsTBL(Cn, "tblÄnderungen", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
                     rsAenderung.AddNew(Missing.Value, Missing.Value)
-                    rsAenderung.Fields("cDatum").Value = CStr(Datum.ToString)
-                    rsAenderung.Fields("cDatumWert").Value = CStr(LastDateWert.ToString)
-                    rsAenderung.Fields("dblAnderungszeitpunkt").Value = CStr(Now.ToOADate.ToString)
-                    rsAenderung.Fields("cDBNr").Value = CStr(HZ)
-                    rsAenderung.Fields("cParameter").Value = CStr(Parameter)
+                    rsAenderung.Fields("cDatum").Value = Datum.ToString
+                    rsAenderung.Fields("cDatumWert").Value = LastDateWert.ToString
+                    rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
+                    rsAenderung.Fields("cDBNr").Value = HZ
+                    rsAenderung.Fields("cParameter").Value = Parameter
                     rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
 
                     If Sprache = "e" Then
@@ -602,7 +602,7 @@ Partial Public Class frmBericht
                         AlterAenderungswert = Replace(AlterAenderungswert, ".", ",")
                     End If
 
-                    rsAenderung.Fields("cAlterWert").Value = CStr(AlterAenderungswert)
+                    rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
                     rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
                     rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
                     rsAenderung.Fields("cVorgang").Value = CStr("Änderung")
@@ -618,11 +618,11 @@ Partial Public Class frmBericht
                 rsAenderung = dbOpenRsTBL(Cn, "tblÄnderungen", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
                 rsAenderung.AddNew(Missing.Value, Missing.Value)
-                rsAenderung.Fields("cDatum").Value = CStr(Datum.ToString)
-                rsAenderung.Fields("cDatumWert").Value = CStr(LastDateWert.ToString)
-                rsAenderung.Fields("dblAnderungszeitpunkt").Value = CStr(Now.ToOADate.ToString)
-                rsAenderung.Fields("cDBNr").Value = CStr(HZ)
-                rsAenderung.Fields("cParameter").Value = CStr(Parameter)
+                rsAenderung.Fields("cDatum").Value = Datum.ToString
+                rsAenderung.Fields("cDatumWert").Value = LastDateWert.ToString
+                rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
+                rsAenderung.Fields("cDBNr").Value = HZ
+                rsAenderung.Fields("cParameter").Value = Parameter
                 rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
 
                 If Sprache = "e" Then
@@ -630,7 +630,7 @@ Partial Public Class frmBericht
                     AlterAenderungswert = Replace(AlterAenderungswert, ".", ",")
                 End If
 
-                rsAenderung.Fields("cAlterWert").Value = CStr(AlterAenderungswert)
+                rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
                 rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
                 rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
                 rsAenderung.Fields("cVorgang").Value = CStr("Gelöscht")

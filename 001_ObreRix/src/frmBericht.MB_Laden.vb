@@ -714,7 +714,7 @@ L_1000:
                         ' series keeps 0, which row 37 shows as blank. Example: 2, 4, blank, 6
                         ' gives 12 / 3 = 4. Blank and non-numeric days are not counted.
                         If summeMB <> 0 And nMB <> 0 Then
-                            avgMB = CDbl(summeMB) / CDbl(nMB)
+                            avgMB = summeMB / nMB
                         End If
 
                         ' Eingabemarkierung
@@ -769,7 +769,7 @@ L_1000:
                             End If
 
                             If summeTW <> 0 And nTW <> 0 Then
-                                avgTW = CDbl(summeTW) / nTW
+                                avgTW = summeTW / nTW
                             End If
 
                             ' Marked days are checked only against eGrenzwertMaxTW. The count

@@ -139,8 +139,8 @@ FortsetzungHLNUG:
         ' Dates are at midnight, so the OLE Automation value is a whole day number and assigning
         ' it to an Integer loses nothing. Both numbers are the inclusive bounds of every data
         ' query below.
-        MinDat = CDate(MinDatum).ToOADate
-        MaxDat = CDate(MaxDatum).ToOADate
+        MinDat = MinDatum.ToOADate
+        MaxDat = MaxDatum.ToOADate
 
         ' KA-Daten
         rsKAAdo = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)

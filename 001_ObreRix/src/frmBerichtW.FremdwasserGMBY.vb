@@ -146,8 +146,8 @@ Partial Public Class frmBerichtW
         ReDim Parts(intTage)
 
         'errechnen des Datumwertes für DATEN
-        intA = CDate(sDatumVon).ToOADate
-        intB = CDate(sDatumBis).ToOADate
+        intA = sDatumVon.ToOADate
+        intB = sDatumBis.ToOADate
 
         KAKenn = ""
         ParameterZUW = ""

@@ -123,8 +123,8 @@ Partial Public Class frmBerichtW
         ' These are whole OLE Automation day numbers for the period bounds. Von and Bis carry no
         ' time of day here, so assigning to Integer loses nothing. They must be in the same units
         ' as the Datumwert column they are compared with.
-        Dim Datumwert1 As Integer = CDbl(Von.ToOADate)
-        Dim Datumwert2 As Integer = CDbl(Bis.ToOADate)
+        Dim Datumwert1 As Integer = Von.ToOADate
+        Dim Datumwert2 As Integer = Bis.ToOADate
 
 
         '=============================================================================================================
