@@ -289,11 +289,11 @@ Partial Public Class frmBericht
         If (BtnFlag = "Tag") Then
             ' The name is put in the SQL literal with each single quote doubled. Rows of this
             ' report type with a matching name are loaded so they can be replaced.
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ElseIf (BtnFlag = "Monat") Then
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ElseIf (BtnFlag = "Jahr") Then
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname like '" & Replace(txtMoBeName.Text, "'", "''") & "' ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Else
             Exit Sub
         End If
@@ -305,7 +305,7 @@ Partial Public Class frmBericht
             rsFDAdo.MoveFirst()
             'alle Einträge in der Tabelle löschen
             Do While Not rsFDAdo.EOF
-                rsFDAdo.Delete(1)
+                rsFDAdo.Delete(ADODB.AffectEnum.adAffectCurrent)
                 rsFDAdo.MoveNext()
             Loop
 
@@ -386,7 +386,7 @@ Partial Public Class frmBericht
         'Vorlagen einlesen:
 
         If BtnFlag = "Tag" Then
-            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'T' order by FDVorlagenName", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'T' order by FDVorlagenName", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             ' MoveFirst raises an error on an empty result. This jumps to Fehler, leaving the list
             ' empty and skipping the selection below.
             rsFDAdo.MoveFirst()
@@ -397,7 +397,7 @@ Partial Public Class frmBericht
                 rsFDAdo.MoveNext()
             Loop
         ElseIf BtnFlag = "Monat" Then
-            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'M' order by FDVorlagenName", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'M' order by FDVorlagenName", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             rsFDAdo.MoveFirst()
             Do While rsFDAdo.EOF <> True
                 Vorlage = rsFDAdo.Fields("FDVorlagenName").Value & ""
@@ -405,7 +405,7 @@ Partial Public Class frmBericht
                 rsFDAdo.MoveNext()
             Loop
         ElseIf BtnFlag = "Jahr" Then
-            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'J' order by FDVorlagenName", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT DISTINCT FDVorlagenName from tblFD WHERE FDBericht like 'J' order by FDVorlagenName", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             rsFDAdo.MoveFirst()
             Do While rsFDAdo.EOF <> True
                 Vorlage = rsFDAdo.Fields("FDVorlagenName").Value & ""
@@ -462,7 +462,7 @@ Fehler:
                 End If
             End If
 
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ElseIf BtnFlag = "Monat" Then
             VorlagenName = ListBoxMonat.SelectedItem
             If VorlagenName = "" Then
@@ -479,7 +479,7 @@ Fehler:
 
             End If
 
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ElseIf BtnFlag = "Jahr" Then
             VorlagenName = ListBoxJahr.SelectedItem
             If VorlagenName = "" Then
@@ -495,13 +495,13 @@ Fehler:
                 End If
             End If
 
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", 2, 3, 3)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname = '" & Replace(VorlagenName, "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Else
             Exit Sub
         End If
         ' Removes every row of the template one by one. Delete(1) affects only the current row.
         While Not rsFDAdo.EOF
-            rsFDAdo.Delete(1)
+            rsFDAdo.Delete(ADODB.AffectEnum.adAffectCurrent)
             rsFDAdo.MoveNext()
         End While
         rsFDAdo.Close()

@@ -26,7 +26,7 @@ Partial Public Class frmBericht
         Dim Start As Integer = CInt(DateSerial(AktuJahr, 1, 1).ToOADate)
         Dim w(366) As Double?
         If Tabelle = "" Or Feld = "" Then Return w
-        Dim rs = dbOpenRsTBL(Cn, Tabelle, 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, Tabelle, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Do While Not rs.EOF
             Dim d As Integer = Val(rs.Fields("DatumWert").Value & "") - Start
             Dim s As String = rs.Fields(Feld).Value & ""
@@ -72,8 +72,8 @@ Partial Public Class frmBericht
         AktuJahr = CInt(udJahr.Value)
         Dim Monate As String() = Globalization.CultureInfo.GetCultureInfo(Land).DateTimeFormat.MonthNames
         Dim Tage As Integer = CInt(DateSerial(AktuJahr + 1, 1, 1).ToOADate - DateSerial(AktuJahr, 1, 1).ToOADate)
-        Dim rsFD = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3)
-        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        Dim rsFD = dbOpenRsTBL(Cn, "tblFD", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ' dry-weather days (Wetterschlüssel 1 or 2) and the daily flow, as JB_Laden365 takes them
         Dim TW(366) As Boolean, Q(366) As Double?, Leer(366) As Double?
         rsBt.Find("Parameterzuweisung = 'Wetterschlüssel' ")
@@ -119,7 +119,7 @@ Partial Public Class frmBericht
         Dim Zulauf = Leer
         Dim Zu As String = rsBt.Fields("WirkungsgradParameter").Value & ""
         If Zu <> "" Then
-            Dim rz = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+            Dim rz = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             rz.Find("Parameter = '" & Replace(Zu, "'", "''") & "' ")
             If Not rz.EOF Then Zulauf = JBTageswerte(rz.Fields("KatID").Value & "", rz.Fields("DBNr").Value & "")
             rz.Close()
@@ -162,7 +162,7 @@ Partial Public Class frmBericht
         Grid6.AddCols(6) : Grid6.AddRows(5)
         Grid5.AddCols(8) : Grid5.AddRows(13)
         Grid3.Rows(0).Fixed = True : Grid5.Rows(0).Fixed = True : Grid5.Cols(0).Fixed = True
-        Dim rsKA = dbOpenRsTBL(Cn, "tblKA", 2, 3, 3)
+        Dim rsKA = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Dim Grunddaten = Function(k As String) As String
                              If rsKA.EOF And rsKA.BOF Then Return ""
                              rsKA.MoveFirst()
@@ -192,8 +192,8 @@ Partial Public Class frmBericht
         If VerkauftesTW Then Grid3.Cells(2, 1).Value = Trinkwasser
         Dim Stoffe As String() = {"Datum", "BSB5", "CSB", "Pges", "NH4-N", "NO3-N", "NO2-N"}
         Dim Zuweisung As String() = {"", "Ablauf_BSB5", "Ablauf_CSB", "Ablauf_Pges", "Ablauf_NH4-N", "Ablauf_NO3-N", "Ablauf_NO2-N"}
-        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
-        Dim rsJ = dbOpenRsTBL(Cn, "tblJahr", 2, 3, 3)
+        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim rsJ = dbOpenRsTBL(Cn, "tblJahr", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         For n As Integer = 1 To 6
             Grid5.Cells(0, 2 * n - 1).Value = "DIN " & n
             Grid5.Cells(0, 2 * n).Value = "Eigen " & n
@@ -242,7 +242,7 @@ Partial Public Class frmBericht
             MsgBox(If(Sprache = "e", "Please enter only numbers.", "Bitte nur Zahlen eingeben."), MsgBoxStyle.Information, If(Sprache = "e", "Note", "Hinweis"))
             Exit Sub
         End If
-        Dim rs = dbOpenRsTBL(Cn, "tblKA", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If Not rs.EOF Then rs.MoveFirst()
         rs.Find("Grunddaten = 'FWTW_TrinkwasserverbrauchJahr' ")
         If rs.EOF Then rs.AddNew() : rs.Fields("Grunddaten").Value = "FWTW_TrinkwasserverbrauchJahr"
@@ -285,7 +285,7 @@ Partial Public Class frmBericht
     ' A column's new width goes into its template row (tblFD.FDVorlagenNr), which TBLaden reads back as the width.
     Private Sub GridTB_AfterColumnSize(ByVal sender As Object, ByVal e As dalneVia.AfterColumnSizeEventArgs) Handles GridTB.AfterColumnSize
         If e.Column < 1 Or ListBoxTag.SelectedIndex < 0 Then Exit Sub
-        Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, "tblFD", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Do While Not rs.EOF
             If rs.Fields("FDBericht").Value & "" = "T" And rs.Fields("FDVorlagenName").Value & "" = ListBoxTag.SelectedItem & "" And rs.Fields("FDParameter").Value & "" = GridTB.Cells(e.Column, 2).Value & "" Then
                 rs.Fields("FDVorlagenNr").Value = CStr(GridTB.Cols(e.Column).Width)
@@ -343,7 +343,7 @@ Partial Public Class frmBericht
         g.Cols(8).Visible = False
         Dim Von As Integer = CInt(DateSerial(dtpAenderungen.Value.Year, dtpAenderungen.Value.Month, 1).ToOADate)
         Dim Bis As Integer = Von + DaysInMonth(dtpAenderungen.Value) - 1
-        Dim rs = dbOpenRsTBL(Cn, "tblÄnderungen", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, "tblÄnderungen", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Do While Not rs.EOF
             Dim d As Integer = Val(rs.Fields("cDatumWert").Value & "")
             If d >= Von And d <= Bis And (cbBerichte.Text = "" Or rs.Fields("cBerichtName").Value & "" = cbBerichte.Text) Then
@@ -370,7 +370,7 @@ Partial Public Class frmBericht
         If frmMain.BTBgesperrt Or frmMain.ZugangNurLesen Then Exit Sub
         Dim r As Integer = GridAenderungen.FocusCell.Y
         If r < 1 Or r >= GridAenderungen.Rows.Count Then Exit Sub
-        Dim rs = dbOpenRsTBL(Cn, "tblÄnderungen", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, "tblÄnderungen", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         rs.Find("ID = '" & GridAenderungen.Cells(8, r).Value & "' ")
         If Not rs.EOF Then
             rs.Fields("cBemerkung").Value = txAenderungBem.Text

@@ -271,7 +271,7 @@ Partial Public Class frmBericht
             Dim Bis As Integer = Von + 100
             For Each DBNr In TBVorlageDBNr()
                 Try
-                    Dim rd = dbOpenRsTBL(CnTB, DBNr, 2, 3, 3)
+                    Dim rd = dbOpenRsTBL(CnTB, DBNr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
                     Do While Not rd.EOF
                         Dim d As Integer = Val(rd.Fields("DatumWert").Value & "")
                         If rd.Fields("Wert").Value & "" <> "" And d >= Von And d <= Bis AndAlso Not Fett.Contains(Date.FromOADate(d)) Then Fett.Add(Date.FromOADate(d))
@@ -332,7 +332,7 @@ Partial Public Class frmBericht
         If sender Is Button41 Then tbMBPARSuchen.Text = ""
         FDFilterMark = (sender Is Button39 And tbMBPARSuchen.Text <> "")
         If FDFilterMark Then
-            Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3)
+            Dim rs = dbOpenRsTBL(Cn, "tblFD", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             Do While Not rs.EOF
                 If rs.Fields("FDBericht").Value & "" = "M" And rs.Fields("FDVorlagenName").Value & "" = ListBoxMonat.SelectedItem & "" Then
                     rs.Fields("FDA").Value = If(InStr(rs.Fields("FDParameter").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0 Or InStr(rs.Fields("FDKategorie").Value & "", tbMBPARSuchen.Text, CompareMethod.Text) > 0, "1", "")
@@ -361,7 +361,7 @@ Partial Public Class frmBericht
     Private Sub MB_FormelnNeuBerechnen(ByVal Geloescht As List(Of Point))
         Dim Fokus As Point = Grid1.FocusCell
         Dim Parameter = Geloescht.Select(Function(p) CStr(Grid1.Cells(p.X, 2).Value & "")).ToList
-        Dim rs = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        Dim rs = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         For Each r In Geloescht.Select(Function(p) p.Y).Distinct.ToList
             For c As Integer = 1 To Grid1.Cols.Count - 1
                 rs.MoveFirst()
@@ -482,7 +482,7 @@ Partial Public Class frmBericht
         Dim DBNr As String = TBDBNr(z.X)
         If DBNr = "" Or CnTB Is Nothing Then Exit Sub
         ' A number or counter (eTyp 0/1) takes numbers only, as the month entry checks it (MBSpeichern).
-        Dim rb = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        Dim rb = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         rb.Find("DBNr = '" & DBNr & "' ")
         Dim Typ As String = If(rb.EOF, "", rb.Fields("eTyp").Value & "")
         rb.Close()
@@ -494,7 +494,7 @@ Partial Public Class frmBericht
         Dim DatumZeit As String = CStr(Zeitpunkt)
         If Zeitpunkt.TimeOfDay.Ticks = 0 Then DatumZeit = CStr(Zeitpunkt) & " 00:00:00" ' as TBLaden looks it up
         Dim DatumWert As String = CInt(Zeitpunkt.Date.ToOADate).ToString
-        Dim rs = dbOpenRsTBL(CnTB, DBNr, 2, 3, 3)
+        Dim rs = dbOpenRsTBL(CnTB, DBNr, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If Not rs.EOF Then rs.Find("DatumZeit = '" & DatumZeit & "' ")
         Dim Alt As String = ""
         If rs.EOF Then
@@ -526,7 +526,7 @@ Partial Public Class frmBericht
 
     ' The DBNr of the chosen day template's rows in FDIndex order.
     Private Function TBVorlageDBNr() As List(Of String)
-        Dim rs = dbOpenRsTBL(Cn, "tblFD", 2, 3, 3), Vorlage As New List(Of String())
+        Dim rs = dbOpenRsTBL(Cn, "tblFD", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient), Vorlage As New List(Of String())
         Do While Not rs.EOF
             If rs.Fields("FDBericht").Value & "" = "T" And rs.Fields("FDVorlagenName").Value & "" = ListBoxTag.SelectedItem & "" Then Vorlage.Add({rs.Fields("FDIndex").Value & "", rs.Fields("FDDBNr").Value & ""})
             rs.MoveNext()
@@ -536,7 +536,7 @@ Partial Public Class frmBericht
     End Function
 
     Private Sub Aenderung_Protokollieren(ByVal Datum As Date, ByVal DBNr As String, ByVal Parameter As String, ByVal Alt As String, ByVal Neu As String, ByVal Bericht As String)
-        Dim ra = dbOpenRs(Cn, "tblÄnderungen", 2, 3, 3)
+        Dim ra = dbOpenRs(Cn, "tblÄnderungen", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ra.AddNew()
         ra.Fields("cDatum").Value = Format(Datum, "dd.MM.yyyy")
         ra.Fields("cDatumWert").Value = CInt(Datum.ToOADate).ToString
@@ -561,7 +561,7 @@ Partial Public Class frmBericht
         Dim Datum As Date = MonthCalendar1.SelectionStart.Date
         Dim DatumWert As String = CInt(Datum.ToOADate).ToString
         Dim n As Integer = 0
-        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+        Dim rsBt = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         For x As Integer = 1 To GridTB.Cols.Count - 1
             Dim Wert As String = GridTB.Cells(x, Zeile).Value & ""
             Dim DBNr As String = TBDBNr(x)
@@ -572,7 +572,7 @@ Partial Public Class frmBericht
             Dim Kat As String = rsBt.Fields("KatID").Value & ""
             Dim Par As String = rsBt.Fields("Parameter").Value & ""
             If Not CheckBox4.Checked AndAlso MsgBox(Par & ": " & Wert & vbCrLf & "in den Monatsbericht (" & Format(Datum, "dd.MM.yyyy") & ") übernehmen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Tageswerte übernehmen") = MsgBoxResult.No Then Continue For
-            Dim rs = dbOpenRsTBL(Cn, Kat, 2, 3, 3)
+            Dim rs = dbOpenRsTBL(Cn, Kat, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
             If Not rs.EOF Then rs.MoveFirst()
             rs.Find("Datumwert = '" & DatumWert & "' ")
             If rs.EOF Then rs.AddNew() : rs.Fields("Datum").Value = Format(Datum, "dd.MM.yyyy") : rs.Fields("DatumWert").Value = DatumWert

@@ -143,7 +143,7 @@ Partial Public Class frmBericht
 
                 ' Apostrophes in the template name are doubled so the name stays inside the
                 ' SQL string literal.
-                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(CStr(ListBoxTag.SelectedItem), "'", "''") & "' order by FDIndex ", 2, 3, 3)
+                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'T' and FDVorlagenname = '" & Replace(CStr(ListBoxTag.SelectedItem), "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 ' An empty result means no template is selected or it has no entries. The
                 ' method stops without building the grid.
@@ -223,7 +223,7 @@ Partial Public Class frmBericht
                 DatumWTE = CInt(EndeDatum.ToOADate)
 
 
-                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname = '" & Replace(CStr(ListBoxMonat.SelectedItem), "'", "''") & "' order by FDIndex ", 2, 3, 3)
+                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'M' and FDVorlagenname = '" & Replace(CStr(ListBoxMonat.SelectedItem), "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 If rsFDAdo.BOF = True Then
                     If Sprache = "e" Then
@@ -257,7 +257,7 @@ Partial Public Class frmBericht
                 AnzTageMon = DatumWTE - DatumWT
 
 
-                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname = '" & Replace(CStr(ListBoxJahr.SelectedItem), "'", "''") & "' order by FDIndex ", 2, 3, 3)
+                rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = 'J' and FDVorlagenname = '" & Replace(CStr(ListBoxJahr.SelectedItem), "'", "''") & "' order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 If rsFDAdo.BOF = True Then
                     If Sprache = "e" Then
@@ -277,7 +277,7 @@ Partial Public Class frmBericht
             End If
 
 
-            rsBtAdo = dbOpenRsTBL(Cn, "tblBt", 2, 3, 3)
+            rsBtAdo = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
 
             ' Columns are added only on the first pass; every later pass adds only rows.
@@ -427,7 +427,7 @@ Partial Public Class frmBericht
 
                 rsBtAdo.MoveFirst()
                 ' If no tblBt row has this DBNr, EOF is True and the defaults above stay.
-                rsBtAdo.Find("DBNr = '" & DBn & "' ", 0, 1)
+                rsBtAdo.Find("DBNr = '" & DBn & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = False Then
                     PKatID = rsBtAdo.Fields("KatID").Value & ""
                     ZuweisungsTMP = rsBtAdo.Fields("ParameterZuweisung").Value & ""
@@ -525,12 +525,12 @@ Partial Public Class frmBericht
                     If BtnFlag = "Tag" Then
                         ' Day reports read single readings from tblTB in the temporary
                         ' database, filtered by DBNr.
-                        rsDatenAdo = dbOpenRs(CnTBTemp, "SELECT * FROM tblTB WHERE DBNr = '" & Replace(DBn, "'", "''") & "'  AND DatumWert >= '" & DatumWT & "' and DatumWert < '" & DatumWTE & "'  ORDER BY Datumwert", 2, 3, 3)
+                        rsDatenAdo = dbOpenRs(CnTBTemp, "SELECT * FROM tblTB WHERE DBNr = '" & Replace(DBn, "'", "''") & "'  AND DatumWert >= '" & DatumWT & "' and DatumWert < '" & DatumWTE & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                     Else
                         ' Other reports read from the table named by tblBt.KatID, taking the
                         ' column named after DBNr as the value.
-                        rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & PKatID & " WHERE Datumwert >= '" & DatumWT & "' and Datumwert <= '" & DatumWTE & "'  ORDER BY Datumwert", 2, 3, 3)
+                        rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & PKatID & " WHERE Datumwert >= '" & DatumWT & "' and Datumwert <= '" & DatumWTE & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                     End If
 
