@@ -623,8 +623,7 @@ Partial Public Class frmAuswertung
     End Sub
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs)
-        Dim r As dalneVia.GridRow = GridGrafik.Rows(0)
-        r.Outline.CloseChildAll()
+        GridGrafik.Rows(0).Outline.CloseChildAll()
     End Sub
 
     ''' <summary>
@@ -632,8 +631,7 @@ Partial Public Class frmAuswertung
     ''' row open or closed.
     ''' </summary>
     Private Sub GridGrafik_CellClick(sender As Object, e As dalneVia.CellClickEventArgs) Handles GridGrafik.CellClick
-        Dim colx As dalneVia.GridCol = GridGrafik.Cols(e.Column)
-        Dim ebene As String = colx.Outline.FullPath(e.Row)
+        Dim ebene As String = GridGrafik.Cols(e.Column).Outline.FullPath(e.Row)
         Dim ebene1 As Integer
 
         ToolStripStatusLabel1.Text = ebene

@@ -110,8 +110,7 @@ Partial Public Class frmBericht
         Dim info As dalneVia.GridHitTestInfo = Grid1.HitTest(New Point(e.X, e.Y))
         Dim aktRow As Integer = info.Row.ToString
         Dim aktCol As Integer = info.Column.ToString
-        Dim Punkt As Point = New Point(aktCol, aktRow)
-        Grid1.FocusCell = Punkt
+        Grid1.FocusCell = New Point(aktCol, aktRow)
         StartCol = Grid1.FocusCell.X
         StartRow = Grid1.FocusCell.Y
         ' Column 0 holds dates. In the RB1MB layout rows 0 to 3 are headers; in the RB2MB layout

@@ -172,8 +172,7 @@ Partial Public Class frmBericht
         Focuszelle = Grid5.FocusCell
         Dim SpaltIndex As Integer = Focuszelle.X : Dim ZeilIndex As Integer = Focuszelle.Y
         ' Every key copies the focused cell into the edit box, but editing starts only on Enter.
-        Dim TxT As String = Grid5(Focuszelle).Value
-        TextEditBoxGrid5.Text = TxT
+        TextEditBoxGrid5.Text = Grid5(Focuszelle).Value
 
         If Grid5.Cells(Focuszelle).Text = "" And SpaltIndex = 1 And ZeilIndex = 2 Then
             Dim ZellStr As String

@@ -75,8 +75,7 @@ Partial Public Class frmBericht
         Dim sZellenInhalt As String
 
         With GridJB
-            Dim gcell As Point = New Point(e.X, e.Y)
-            Dim ghit As dalneVia.GridHitTestInfo = .HitTest(gcell)
+            Dim ghit As dalneVia.GridHitTestInfo = .HitTest(New Point(e.X, e.Y))
             iXSpaltenDelta = ghit.Column.ToString
             iYZeilendelta = ghit.Row.ToString
         End With
@@ -149,8 +148,7 @@ Partial Public Class frmBericht
         Dim iYZeilendelta As Integer
 
         With GridJB
-            Dim gcell As Point = New Point(e.X, e.Y)
-            Dim ghit As dalneVia.GridHitTestInfo = .HitTest(gcell)
+            Dim ghit As dalneVia.GridHitTestInfo = .HitTest(New Point(e.X, e.Y))
 
             iXSpaltenDelta = ghit.Column.ToString
             iYZeilendelta = ghit.Row.ToString

@@ -87,13 +87,11 @@ Partial Public Class frmBericht
         If BtnFlag = "Monat" Then
             ' FocusCell.X is the grid column of the selected parameter. Row 2 of that column holds
             ' its name, and every cell written below is in this column.
-            Dim pp = Grid1.FocusCell
-            x2 = pp.X
+            x2 = Grid1.FocusCell.X
             PParameterGrid = Grid1.Cells(x2, 2).Value
             rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = " & "'" & "M" & "'" & " and FDVorlagenname = '" & Replace(CStr(ListBoxMonat.SelectedItem), "'", "''") & "' " & " and FDParameter = '" & Replace(PParameterGrid, "'", "''") & "'" & " order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClientBatch)
         ElseIf BtnFlag = "Jahr" Then
-            Dim pp = Grid1.FocusCell
-            x2 = pp.X
+            x2 = Grid1.FocusCell.X
             PParameterGrid = Grid1.Cells(x2, 2).Value
             rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD WHERE FDBericht = " & "'" & "J" & "'" & " and FDVorlagenname = '" & Replace(CStr(ListBoxJahr.SelectedItem), "'", "''") & "' " & " and FDParameter = '" & Replace(PParameterGrid, "'", "''") & "'" & " order by FDIndex ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClientBatch)
         Else

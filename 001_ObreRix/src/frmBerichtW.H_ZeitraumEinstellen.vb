@@ -264,7 +264,6 @@ Partial Public Class frmBerichtW
     Private Sub rbFWBerichtGMBy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbFWBerichtGMBy.CheckedChanged
     End Sub
     Private Sub rbFWBerichtGMBy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbFWBerichtGMBy.Click
-        Dim Text = ""
         ToolStripStatusLabel1.Text = ""
         If rbFWBerichtGMBy.Checked = True Then
             Weitere_Ladensteuerung()

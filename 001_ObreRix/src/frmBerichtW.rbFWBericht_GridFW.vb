@@ -70,8 +70,7 @@ Private Sub GridFW_MouseUp(ByVal sender As Object, ByVal e As System.Windows.For
         End If
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If rsFDAdo.EOF = False Then rsFDAdo.MoveFirst()
-        Dim nstr As Decimal = udDTPWeitere.Value
-        sr = nstr.ToString
+        sr = udDTPWeitere.Value.ToString
         ' The year from the spinner is matched as text against fwJahr. If no row has that year,
         ' nothing is stored, but the view is still reloaded.
         rsFDAdo.Find("fwJahr = '" & sr & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)

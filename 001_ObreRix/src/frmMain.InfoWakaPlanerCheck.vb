@@ -134,8 +134,7 @@ Partial Public Class frmMain
                             ' An empty type counts as type 0, so its values are summed.
                             If eTyp = "" Then eTyp = "0" 'sonst bei ? Exception
                             'Datumsüberprüfung wegen Simulatiosenden im Vergangenen
-                            Dim sdt = Now()
-                            Dim date1 = sdt.Date ' Nur das Datum ausgewertet,Reduzierung wenn Uhrzeit 0 
+                            Dim date1 = Now().Date ' Nur das Datum ausgewertet,Reduzierung wenn Uhrzeit 0 
                             ' The start of today as an OLE Automation day number, with no time
                             ' part, so differences count whole days. Start 45000 and today 45010
                             ' give CntSp = 10. With a limit of 7 days, WkindR = -3 and the alert
