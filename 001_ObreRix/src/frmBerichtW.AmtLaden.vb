@@ -34,7 +34,7 @@ Partial Public Class frmBerichtW
         GBAmt.BringToFront()
     End Sub
 
-    ' Opens the settings module on the plant's sampling page (the Probenahme* keys, frmErstellen.17.vb:856-895).
+    ' Opens the settings module on the plant's sampling page (the Probenahme* keys, frmErstellen.OptionenEinlesen.vb:856-895).
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         If Sprache = "e" Then
             MsgBox("The module 'settings' is now open: the sampling settings are on the page 'sampling type'.")

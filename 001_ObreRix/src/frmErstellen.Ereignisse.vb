@@ -131,7 +131,7 @@ Partial Public Class frmErstellen
         txtLizenzNr.Enabled = ComboBox8.Text <> "Demo-Version"
     End Sub
 
-    ' The maintenance number is taken only by the rule that frmMain's Load applies (frmMain.5.vb:56-101).
+    ' The maintenance number is taken only by the rule that frmMain's Load applies (frmMain.Load_Shown.vb:56-101).
     Private Sub btPflegeNrFreischalten_Click(sender As Object, e As EventArgs) Handles btPflegeNrFreischalten.Click
         Dim Nr As String = Trim(txPW.Text), Ok As Boolean = False
         For j = -1 To 2
@@ -179,7 +179,7 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub btFarbenSchriftSpeichern_Click(sender As Object, e As EventArgs) Handles btFarbenSchriftSpeichern.Click
-        ' frmMain.MainFarbe reads the scheme "0".."8" and the icon style "0"/"1" (frmMain.4.vb:29-113).
+        ' frmMain.MainFarbe reads the scheme "0".."8" and the icon style "0"/"1" (frmMain.MainFarbe.vb:29-113).
         INI.iniW("My.Settings", "Menüfarbe", CStr(Math.Max(cbFarben.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüfarbeIcons", CStr(Math.Max(cbFarbenIcons.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüSchriftGr", CStr(udGridSchrift.Value), INIDatei)
@@ -205,7 +205,7 @@ Partial Public Class frmErstellen
         SaveSetting("DALTETECBtNet", "frmMain", "BrandZ4", txBrandZ4.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandLogoPfad", txBrandLogo.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFensterFix", cbBrandFensterFixieren.Checked)
-        ' frmMain reads BrandFeTop into Left and BrandFeLeft into Top (frmMain.5.vb:304-306).
+        ' frmMain reads BrandFeTop into Left and BrandFeLeft into Top (frmMain.Load_Shown.vb:304-306).
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeTop", frmMain.Left)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", frmMain.Top)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeHoehe", frmMain.Height)

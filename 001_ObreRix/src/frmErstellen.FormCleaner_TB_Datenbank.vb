@@ -109,7 +109,7 @@ Partial Public Class frmErstellen
 
     ' The last repair of DBreparieren: in each category's data table (named by its KatID) the text
     ' date Datum gets the dd.MM.yyyy of its day number DatumWert, as the reports write it
-    ' (frmBericht.10.vb:545, frmErstellen.DBUmstellen.vb:1029), where the two disagree.
+    ' (frmBericht.MBSpeichern.vb:545, frmErstellen.DBUmstellen.vb:1029), where the two disagree.
     Sub DatumInDBkorrigieren()
         Dim rsK As ADODB.Recordset = dbOpenRs(Cn, "SELECT KatID FROM tblKAT", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Do Until rsK.EOF

@@ -161,12 +161,12 @@ CREATE TABLE tblÄnderungen (ID INTEGER PRIMARY KEY AUTOINCREMENT, [cAlterWert] 
   DATETIME, [cDatumWert] TEXT COLLATE NOCASE, [cDBNr] TEXT COLLATE NOCASE, [cNeuerWert] TEXT COLLATE NOCASE, [cParameter] TEXT COLLATE NOCASE,
   [cPerson] TEXT COLLATE NOCASE, [cVorgang] TEXT COLLATE NOCASE, [dblAnderungszeitpunkt] TEXT COLLATE NOCASE, [cBemerkung] TEXT COLLATE NOCASE);
 -- Jet AutoNumbers beside the key: a new category's KatID and a new parameter's DBNr are the row's number
--- when the code writes none (frmErstellen.8.vb reads DBNr back after AddNew; 14.vb:729 KatID Autoincrement).
+-- when the code writes none (frmErstellen.ParameterNeu.vb reads DBNr back after AddNew; frmErstellen.DBUmstellen.vb:729 KatID Autoincrement).
 CREATE TRIGGER tblKat_KatID AFTER INSERT ON tblKat WHEN NEW.KatID IS NULL BEGIN UPDATE tblKat SET KatID = NEW.ID WHERE ID = NEW.ID; END;
 CREATE TRIGGER tblBt_DBNr AFTER INSERT ON tblBt WHEN NEW.DBNr IS NULL BEGIN UPDATE tblBt SET DBNr = NEW.ID WHERE ID = NEW.ID; END;
--- The template row that copying a parameter's settings writes and pasting reads (frmErstellen.frm.vb, 12.vb:13),
+-- The template row that copying a parameter's settings writes and pasting reads (frmErstellen.frm.vb, frmErstellen.ParameterEinstellungenKopierte_Einfügen.vb:13),
 -- in the internal category that the reports leave out.
 INSERT INTO tblKat (KategorieName, KatSort) VALUES ('Intern_Data', '999');
 INSERT INTO tblBt (Parameter, Kategorien, KatID, ParKatSort) SELECT 'ParameterKopieren', 'Intern_Data', KatID, '999' FROM tblKat WHERE KategorieName = 'Intern_Data';
--- The size-class limits of the performance comparison, which frmErstellen's Button22 (20.vb) fills and LV_Drucken reads.
+-- The size-class limits of the performance comparison, which frmErstellen's Button22 (frmErstellen.Grenzwerte_Passwörter.vb) fills and LV_Drucken reads.
 INSERT INTO tblKA (Grunddaten) VALUES ('SB_BSB1'), ('SB_BSB2'), ('SB_BSB3'), ('SB_BSB4'), ('SB_CSB1'), ('SB_CSB2'), ('SB_CSB3'), ('SB_CSB4'), ('SB_NH41'), ('SB_NH42'), ('SB_NH43'), ('SB_NH44'), ('SB_Nges1'), ('SB_Nges2'), ('SB_Nges3'), ('SB_Nges4'), ('SB_Pges1'), ('SB_Pges2'), ('SB_Pges3'), ('SB_Pges4');
