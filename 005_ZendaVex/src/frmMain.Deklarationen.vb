@@ -28,7 +28,7 @@ Partial Public Class frmMain
     Private selLV1Idx, OPCAnzahl, intOPCStörungAnz As Integer
     Private selLV1Parameter, selLV1Kategorie, selLV1DBNr, selLV1KatID, selLV1DBNrCopy, strOPCStörungDatumAlt, strOPCStörungTextAlt, strOPCStörungItem As String
     Private btnConnectFlag, OpcAktivFlag As Boolean
-    ' 006's "don't read OPC" switch, which the linked 006 frmMain.10.vb reads: 005 reads no OPC, so it is a value that stays on, not a control.
+    ' 006's "don't read OPC" switch, which the linked 006 frmMain.WertHolenAusQuelleAuto_WertInDBspeichern.vb reads: 005 reads no OPC, so it is a value that stays on, not a control.
     Private ReadOnly cbOPCNichtAuslesen As Object = New With {.Checked = True}
     Private Shared Function IsWow64Process(ByVal hProcess As IntPtr, ByRef wow64Process As Boolean) As Boolean
         wow64Process = Environment.Is64BitOperatingSystem AndAlso Not Environment.Is64BitProcess ' managed stand-in for kernel32's IsWow64Process

@@ -1,4 +1,4 @@
-' From 006 frmMain.7.vb and .8.vb (their ListViewfüllen and ausOPCLaden differ from 005's): the list and
+' From 006 frmMain.ListViewfüllen.vb and frmMain.ausOPCLaden.vb (their ListViewfüllen and ausOPCLaden differ from 005's): the list and
 ' source-setting handlers 005 lacks, without their OPC parts.
 Imports System.IO
 Imports ADODB
@@ -23,7 +23,7 @@ Partial Public Class frmMain
         rsBtAdo = Nothing
     End Sub
 
-    ' Ported from 006_FennoTia/src/frmMain.7.vb and .8.vb: the list and source-setting handlers 005 lacks
+    ' Ported from 006_FennoTia/src/frmMain.ListViewfüllen.vb and frmMain.ausOPCLaden.vb: the list and source-setting handlers 005 lacks
     ' (without 006's OPCReset call: 005 has no OPC connection, OpcAktivFlag stays False).
     ' Same as the MouseUp handler, so that keyboard navigation updates the cached selection too.
     Private Sub ListView1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyUp

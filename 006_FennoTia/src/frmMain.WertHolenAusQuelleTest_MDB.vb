@@ -1,4 +1,4 @@
-' 006's own Access test read, moved out of frmMain.12.vb so that 005, which links frmMain.12.vb and has its own
+' 006's own Access test read, moved out of frmMain.WertHolenAusQuelleTest_XLS.vb so that 005, which links frmMain.WertHolenAusQuelleTest_XLS.vb and has its own
 ' WertHolenAusQuelleTest_MDB, compiles that file as it is.
 Imports ADODB
 Imports System.IO

@@ -1,5 +1,5 @@
-' The handlers of the special structure's OPC trigger controls, moved out of frmMain.23.vb so that 005,
-' which links frmMain.23.vb and has no OPC trigger, compiles that file as it is.
+' The handlers of the special structure's OPC trigger controls, moved out of frmMain.Datenlogger_Config_Import.vb so that 005,
+' which links frmMain.Datenlogger_Config_Import.vb and has no OPC trigger, compiles that file as it is.
 Partial Public Class frmMain
 
     '
