@@ -23,7 +23,7 @@ Partial Public Class frmMain
         Dim ReihenWert As String = ""
         Dim tmpStr_FZ_TZ As String = ""
         Dim ArrayOfCSVZeilen As New ArrayList()
-        Dim ZielSplatsch As String
+        Dim Trennzeichen As String
         Dim dateiname, DateinameKurz, Umgebungsvariable, Kennung, ErmittelterWert As String
         Dim Feld As Array
         Dim PosDD, PosMM, PosYY, PosYYYY, AktuellerTag, StartFZ, StartTZ, ReihenAnzahl, ReihenNummer, RohwertSpalteFZ, RohwertSpalteTZ As Integer
@@ -54,13 +54,13 @@ Partial Public Class frmMain
             Label22.Text = ""
 
             ' Any other text in CBTrenner keeps the semicolon.
-            ZielSplatsch = ";"
+            Trennzeichen = ";"
             If CBTrenner.Text = ";" Then
-                ZielSplatsch = ";"
+                Trennzeichen = ";"
             ElseIf CBTrenner.Text = "," Then
-                ZielSplatsch = ","
+                Trennzeichen = ","
             ElseIf CBTrenner.Text = "TAB" Then
-                ZielSplatsch = vbTab
+                Trennzeichen = vbTab
             End If
             ' Only the first three characters count, so "csv_1" to "csv_4" all pass.
             If Microsoft.VisualBasic.Left(CBTypCSV.Text, 3).ToLower = "csv".ToLower Or Microsoft.VisualBasic.Left(CBTypCSV.Text, 3).ToLower = "txt".ToLower Then
@@ -321,7 +321,7 @@ VERWIRRT:
                     End If
 
                     For Each version In ArrayOfCSVZeilen
-                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), ZielSplatsch)
+                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), Trennzeichen)
 
                         If Feld.Length < (StartTZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
 
@@ -368,7 +368,7 @@ VERWIRRT:
                     For Each version In ArrayOfCSVZeilen
                         If ArrayOfCSVZeilen.Count < (StartFZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
 
-                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), ZielSplatsch)
+                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), Trennzeichen)
 
                         'Datum  in der Spalte mit Wert - Spalte sollte definiert/bekannt sein
                         If RBQuelleGleich.Checked = True Or RBQuelleNeueste.Checked = True Then
@@ -388,7 +388,7 @@ VERWIRRT:
                                                 If ReihenAnzahl = RohwertSpalteFZ - 1 Then
                                                     Try
                                                         If ArrayOfCSVZeilen.Count < (RohwertSpalteTZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
-                                                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenAnzahl), ZielSplatsch)
+                                                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenAnzahl), Trennzeichen)
 
                                                         ErmittelterWert = (Feld(RohwertSpalteTZ - 1) & "")
 
@@ -417,7 +417,7 @@ VERWIRRT:
                                     Try
                                         If ArrayOfCSVZeilen.Count < (RohwertSpalteTZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
                                         Try
-                                            Feld = Split(ArrayOfCSVZeilen.Item(ReihenAnzahl), ZielSplatsch)
+                                            Feld = Split(ArrayOfCSVZeilen.Item(ReihenAnzahl), Trennzeichen)
 
                                             ErmittelterWert = (Feld(RohwertSpalteTZ - 1) & "")
 
@@ -452,7 +452,7 @@ EinlesenCSV2_Ende:
 
                     For Each version In ArrayOfCSVZeilen
                         If ArrayOfCSVZeilen.Count < (StartTZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
-                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), ZielSplatsch)
+                        Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), Trennzeichen)
 
                         If ReihenNummer = StartTZ - 1 Then
                             ' Day d of the chosen date sits in 1-based column StartFZ + d - 1 of
@@ -488,7 +488,7 @@ EinlesenCSV2_Ende:
 
                         Try
                             If ArrayOfCSVZeilen.Count < (StartFZ - 1) Then GoTo EinlesenCSV_BUCHSTABENJAHR_Ende
-                            Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), ZielSplatsch)
+                            Feld = Split(ArrayOfCSVZeilen.Item(ReihenNummer), Trennzeichen)
                             ' Column StartFZ (1-based) holds the key, which is compared
                             ' case-insensitively with the text of TextBox4. A row too short for it
                             ' throws, and the catch below skips that row.
