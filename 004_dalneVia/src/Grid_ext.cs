@@ -975,11 +975,11 @@ using System.Collections;
 				if( value.GetType() != typeof( GridCol)) {
 					throw new System.ArgumentException();
 				}
-				int index = vKeyList.IndexOfKey(key);
+				int index = Search(key);
 				if (index == -1) 
 								throw new System. ArgumentException();
 				// Setting by key replaces the column at its place in the grid.
-				this[List.IndexOf(vKeyList[key])] = value;
+				this[index] = value;
 			}
 		}
 
@@ -1022,7 +1022,7 @@ using System.Collections;
 
 		internal int Search( string colKey) {
 			int index = vKeyList.IndexOfKey(colKey);
-			return index == -1 ? -1 : ((GridCol)vKeyList.GetByIndex(index)).Column;
+			return index == -1 ? -1 : List.IndexOf(vKeyList.GetByIndex(index));
 		}
 
 		public void Insert( int index, object col) {
