@@ -125,9 +125,9 @@ Partial Public Class frmModule
         Dim sParm As String, SMess As String
 
 
-        ' ADatumwert holds a whole day count as text. CLng rounds the picker's day fraction, so
-        ' here the time of day can shift the number by one.
-        DatWert = CLng(DTPAnalyse.Value.ToOADate)
+        ' ADatumwert holds a whole day count as text. The picker's time of day is dropped first,
+        ' so the number matches the day count written on save.
+        DatWert = CLng(DTPAnalyse.Value.Date.ToOADate)
         If rbA_GespA.Checked = True Then
             lvAnalyse.Items.Clear()
             ' Date overview mode: one row per stored day, newest first. Sub-item 0 holds the
@@ -180,6 +180,7 @@ Partial Public Class frmModule
                 ' shows the expanded name, so a miss is retried with the 4-character prefix, which
                 ' also overwrites GewParameter.
                 If rsWWAdo.EOF Then
+                    rsWWAdo.Close()
                     GewParameter = Microsoft.VisualBasic.Left(GewParameter, 4)
                     rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyse WHERE AParameter = '" & Replace(GewParameter, "'", "''") & "' order by ADatumwert desc, AParameter", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                 End If
@@ -251,7 +252,7 @@ Partial Public Class frmModule
                     If StrGrenzwert <> "" Then StrGrenzwert = Replace(StrGrenzwert, ",", ".")
                 Else
                     If StrWert <> "" Then StrWert = Replace(StrWert, ".", ",")
-                    If StrGrenzwert <> "" Then StrGrenzwert = Replace(StrGrenzwert, ",", ".")
+                    If StrGrenzwert <> "" Then StrGrenzwert = Replace(StrGrenzwert, ".", ",")
                 End If
 
                 ' The setup table is reread for every result row. If several setup rows share the

@@ -151,7 +151,7 @@ Partial Public Class frmModule
             rsAenderung.Fields("cDatum").Value = Format(Now.Date, "dd.MM.yyyy") & ""
             ' CLng rounds to the nearest whole day, with halves going to the even number. For
             ' example, 100.75 is stored as 101 and 100.5 as 100.
-            rsAenderung.Fields("cDatumWert").Value = CStr(CLng(DatumIDZahl)) & ""
+            rsAenderung.Fields("cDatumWert").Value = CStr(CLng(Int(DatumIDZahl))) & ""
             rsAenderung.Fields("dblAnderungszeitpunkt").Value = CStr(Now.ToOADate) & ""
             rsAenderung.Fields("cParameter").Value = Bemerkung & ""
             rsAenderung.Fields("cBerichtName").Value = "Aufgabenplaner"
@@ -344,7 +344,7 @@ Partial Public Class frmModule
 
                 rsAenderung.AddNew()
                 rsAenderung.Fields("cDatum").Value = Format(Now.Date, "dd.MM.yyyy")
-                rsAenderung.Fields("cDatumWert").Value = CStr(CLng(DatumID))
+                rsAenderung.Fields("cDatumWert").Value = CStr(CLng(Int(DatumID)))
                 rsAenderung.Fields("dblAnderungszeitpunkt").Value = CStr(Now.ToOADate)
                 rsAenderung.Fields("cParameter").Value = BemerkungText
                 rsAenderung.Fields("cBerichtName").Value = "Aufgabenplaner"
@@ -445,7 +445,7 @@ Partial Public Class frmModule
 
                 rsAenderung.AddNew()
                 rsAenderung.Fields("cDatum").Value = Format(Now.Date, "dd.MM.yyyy")
-                rsAenderung.Fields("cDatumWert").Value = CStr(CLng(DatumID))
+                rsAenderung.Fields("cDatumWert").Value = CStr(CLng(Int(DatumID)))
                 rsAenderung.Fields("dblAnderungszeitpunkt").Value = CStr(Now.ToOADate)
                 rsAenderung.Fields("cParameter").Value = Bemerkung
                 rsAenderung.Fields("cBerichtName").Value = "Aufgabenplaner"

@@ -271,7 +271,7 @@ Partial Public Class frmModule
 						If WakaTyp = "" Then WakaTyp = "0"
 
 						' Aktuelles Datum ermitteln
-						aktDatum = CLng(DTPWartungsDatum.Value.ToOADate)
+						aktDatum = CLng(DTPWartungsDatum.Value.Date.ToOADate)
 
 						' Wartungsarbeit, Typ
 						Waka1Param = rsBtAdo.Fields("Waka1").Value & ""
