@@ -49,7 +49,7 @@ Partial Public Class frmAuswertung
             ' subitems.
             lvwItem = .Add(Text(0))
             If Text.Length > 1 Then
-                ReDim tmpRest(Text.Length - 1)
+                ReDim tmpRest(Text.Length - 2)
                 System.Array.Copy(Text, 1, tmpRest, 0, Text.Length - 1)
                 lvwItem.SubItems.AddRange(tmpRest)
             End If

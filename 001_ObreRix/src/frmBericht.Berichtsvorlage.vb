@@ -13,7 +13,7 @@ Partial Public Class frmBericht
             Items = .Items
             mItem = Items.Add(Text(0))
             If Text.Length > 1 Then
-                ReDim sSub(Text.Length - 1)
+                ReDim sSub(Text.Length - 2)
                 Array.Copy(Text, 1, sSub, 0, Text.Length - 1)
                 mItem.SubItems.AddRange(sSub)
             End If

@@ -427,7 +427,7 @@ Partial Public Class frmBerichtW
             ' strings throws on Text(0).
             With .Add(Text(0))
                 If Text.Length > 1 Then
-                    Dim Temp(Text.Length - 1) As String
+                    Dim Temp(Text.Length - 2) As String
                     Array.Copy(Text, 1, Temp, 0, Text.Length - 1)
                     .SubItems.AddRange(Temp)
                 End If

@@ -64,7 +64,7 @@ Partial Public Class frmErstellen
 
         lvi = lvw.Items.Add(Text(0))
         If Text.Length > 1 Then
-            ReDim arText(0 To Text.Length - 1)
+            ReDim arText(0 To Text.Length - 2)
             Array.Copy(sourceArray:=Text, sourceIndex:=1, destinationArray:=arText, destinationIndex:=0, length:=Text.Length - 1)
             lvi.SubItems.AddRange(arText)
         End If
