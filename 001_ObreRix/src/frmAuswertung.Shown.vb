@@ -39,7 +39,7 @@ Partial Public Class frmAuswertung
                            ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic,
                            ADODB.CursorLocationEnum.adUseClient)
         With rsBtAdo
-            .MoveFirst()
+            If Not (.BOF And .EOF) Then .MoveFirst()
             Do While Not .EOF
 
                 MyTB = .Fields("Kategorien").Value & ""
