@@ -224,11 +224,12 @@ Partial Public Class frmAuswertung
 
     Private Sub udJahrAW_ValueChanged(sender As System.Object, e As System.EventArgs) Handles udJahrAW.ValueChanged
 
-        Dim DatumTag As Integer = DTPTag.Value.Day
+        Dim DatumTag As Integer = Math.Min(DTPTag.Value.Day, Date.DaysInMonth(CInt(udJahrAW.Value), DTPTag.Value.Month))
         Dim DatumMonat As Integer = DTPTag.Value.Month
         Dim DatumJahr As Integer = DTPTag.Value.Year
         udMonatJahrAW.Value = udJahrAW.Value
-        ' Only the year of DTPTag changes, and day and month are kept. udMonatJahrAW follows the
+        ' Only the year of DTPTag changes, and day and month are kept, with the day capped at the
+        ' last day of that month in the new year. udMonatJahrAW follows the
         ' year selector. This handler draws nothing itself; redraws come from the MouseUp and
         ' KeyUp handlers.
         DTPTag.Value = CDate(DatumTag & "." & DatumMonat & "." & udJahrAW.Value)
