@@ -320,6 +320,10 @@ Partial Public Class frmBericht
                 MsgBox(Parameter & " = " & TextEditBox.Text & " " & vbLf & "Eingabefehler           ", MsgBoxStyle.Critical)
             End If
 
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
+            rsDatenAdo.Close()
+            rsDatenAdo = Nothing
             Exit Sub
         End If
 
@@ -340,6 +344,10 @@ Partial Public Class frmBericht
                 End If
                 TextEditBox.Text = ""
                 TextEditBox.BackColor = Color.LightCyan
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                rsDatenAdo.Close()
+                rsDatenAdo = Nothing
                 Exit Sub
             End If
         Else
@@ -362,6 +370,10 @@ Partial Public Class frmBericht
                 End If
                 TextEditBox.Text = ""
                 TextEditBox.BackColor = Color.LightCyan
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                rsDatenAdo.Close()
+                rsDatenAdo = Nothing
                 Exit Sub
             End If
         Else
@@ -527,8 +539,8 @@ Partial Public Class frmBericht
         'bestehende Werte in DB-Tabelle
         If rsDatenAdo.EOF = False Then
             ' From here to the end of the procedure, runtime errors are skipped and execution
-            ' continues with the next statement, so a failed field write or Update raises no
-            ' message.
+            ' continues with the next statement. A failed field write or Update on an existing
+            ' row is reported and ends the save.
             On Error Resume Next
             If Sprache = "e" Then
                 ' Values are always stored with a comma as decimal separator. English input is
@@ -538,6 +550,15 @@ Partial Public Class frmBericht
 
             rsDatenAdo.Fields(HZ).Value = TextEditBox.Text
             rsDatenAdo.Update()
+            If Err.Number <> 0 Then
+                MsgBox(Parameter & " = " & TextEditBox.Text & " " & vbLf & Err.Description, MsgBoxStyle.Critical)
+                rsDatenAdo.CancelUpdate()
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                rsDatenAdo.Close()
+                rsDatenAdo = Nothing
+                Exit Sub
+            End If
 
         Else
             'noch keine Werte in DB-Tabelle

@@ -187,6 +187,14 @@ Namespace Global.ADODB
             row.Deleted = True
         End Sub
 
+        ' Drops the pending edit: a new row goes, an edited row takes its stored values again.
+        Public Sub CancelUpdate()
+            Dim row = D_.Edit
+            If row Is Nothing Then Return
+            If row.IsNew Then d.Rows.Remove(row) : pos = Math.Min(pos, d.Rows.Count) Else ReRead(row)
+            row.Changed.Clear() : d.Edit = Nothing
+        End Sub
+
         ' Writes the pending edit or new row: on Update, on any move, Find or AddNew.
         Private Sub Commit()
             Dim row = D_.Edit
