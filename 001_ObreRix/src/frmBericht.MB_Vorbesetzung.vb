@@ -418,6 +418,9 @@ Partial Public Class frmBericht
 
             End While
 
+            rsDatenAdo.Close()
+            rsDatenAdo = Nothing
+
             If Grid1.Cells(FokusZelle).Value <> "" Then
 
                 TextEditBox.Text = Grid1.Cells(FokusZelle).Value
@@ -478,6 +481,8 @@ Partial Public Class frmBericht
                         Else
 
                             ZAP = rsDatenAdo.Fields(Bez2).Value & ""
+
+                            rsDatenAdo.Close()
 
                             '----------------------------------------------------------------------
 
@@ -583,6 +588,8 @@ Partial Public Class frmBericht
 
                     ZAP = rsDatenAdo.Fields(Bez2).Value & ""
 
+                    rsDatenAdo.Close()
+
                     rsDatenAdo = dbOpenRs(Cn, "SELECT DatumWert, [" & ParameterDB & "] FROM " & ParameterKat & " WHERE DatumWert < '" _
                                    & DatumWertZeile & "' order by DatumWert", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
@@ -613,6 +620,8 @@ Partial Public Class frmBericht
                     If SimWert = "" Then
 
                         SimWert = ZAP
+
+                        TextEditBox.Text = If(Sprache = "e", Replace(SimWert, ",", "."), SimWert)
 
                     ElseIf ZAP <> "" Then
 
@@ -723,6 +732,8 @@ Partial Public Class frmBericht
 
                 iniSW1 = rsDatenAdo.Fields(Bez1).Value & ""
 
+                rsDatenAdo.Close()
+
             End If
 
             If iniKatID2 <> "" Then
@@ -735,6 +746,8 @@ Partial Public Class frmBericht
                 rsDatenAdo.Find("DatumWert LIKE '" & DatumWertZeile & "'")
 
                 iniSW2 = rsDatenAdo.Fields(Bez2).Value & ""
+
+                rsDatenAdo.Close()
 
             End If
 
@@ -1967,6 +1980,8 @@ Partial Public Class frmBericht
 
                         OldText = rsDatenAdo.Fields(Bez1).Value & ""
 
+                        rsDatenAdo.Close()
+
                         '----------------------------------------------------------
                         'Punkt - Komma Problem 
                         '----------------------------------------------------------
@@ -2297,6 +2312,8 @@ Partial Public Class frmBericht
 
                         OldText = rsDatenAdo.Fields(Bez1).Value & ""
 
+                        rsDatenAdo.Close()
+
                         If LabdüsenNr = "ist leer" And ParEigeneFormel = "" Then
 
                             OldText = ""
@@ -2422,6 +2439,8 @@ Partial Public Class frmBericht
                     rsDatenAdo.Find("DatumWert LIKE '" & DatumWertZeile & "'")
 
                     OldText = rsDatenAdo.Fields(Bez1).Value & ""
+
+                    rsDatenAdo.Close()
 
                     If LabdüsenNr = "ist leer" And ParEigeneFormel = "" And LabdüsenDimNr = "" Then
 
