@@ -46,13 +46,13 @@ Partial Public Class frmBericht
                         rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD" & " " & _
                                                    "WHERE (FDParameter LIKE '%" & Replace(strSuchtext, "'", "''") & "%') and FDBericht = 'M' and FDVorlagenname = '" & Replace(ListBoxMonat.SelectedItem, "'", "''") & "' " _
                                                    , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-                        rsFDAdo.MoveFirst()
+                        If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
                     ElseIf BtnFlag = "Jahr" Then
                         ' The annual search matches either the parameter name or its index text.
                         rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD" & " " & _
                                                    "WHERE (FDParameter LIKE '%" & Replace(strSuchtext, "'", "''") & "%' or FDIndex LIKE '%" & Replace(strSuchtext, "'", "''") & "%') and FDBericht = 'J' and FDVorlagenname = '" & Replace(ListBoxJahr.SelectedItem, "'", "''") & "' " _
                                                     , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-                        rsFDAdo.MoveFirst()
+                        If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
                     End If
                     ' Only the first match in the recordset is used.
                     If Not rsFDAdo.EOF Then
