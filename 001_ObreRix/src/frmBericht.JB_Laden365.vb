@@ -62,6 +62,8 @@ Partial Public Class frmBericht
                 Else
                     MsgBox("Kein Jahresbericht ausgewählt", vbExclamation, "Fehler")
                 End If
+                rsFDAdo.Close()
+                rsFDAdo = Nothing
                 Exit Sub
             End If
             rsFDAdo.MoveFirst()
@@ -85,7 +87,7 @@ Partial Public Class frmBericht
             rsBtAdo.MoveFirst()
             ' Find starts at the current record, hence MoveFirst before every lookup in tblBt. A
             ' miss leaves the cursor at EOF.
-            rsBtAdo.Find("Parameter = '" & RFDParameter & "' ")
+            rsBtAdo.Find("Parameter = '" & Replace(RFDParameter, "'", "''") & "' ")
             If rsBtAdo.EOF Then
                 rsBtAdo3.Delete(AffectEnum.adAffectCurrent)
                 rsBtAdo3.Update()
@@ -167,7 +169,7 @@ Partial Public Class frmBericht
                 ' recordset MoveFirst would fail, hence the EOF guard.
                 If rsDatenAdo.EOF = False Then : rsDatenAdo.MoveFirst() : End If
                 'Rekord gesucht
-                rsDatenAdo.Find("Datumwert = '" & RTime5 & "' ")
+                If Not (rsDatenAdo.BOF And rsDatenAdo.EOF) Then rsDatenAdo.Find("Datumwert = '" & RTime5 & "' ")
                 'Rekord nicht gefunden
                 If rsDatenAdo.EOF = True Then ' -------------------------------------------------------------------------
                     'Rekord anfügen
@@ -200,11 +202,10 @@ SPRUNG1: '--------------------------------------------------------------------
             If rsDatenAdo.EOF = False Then : rsDatenAdo.MoveFirst() : End If
             LZaehlA = 0
             Do While rsDatenAdo.EOF = False
-                ' RBtTage(n) is read below as the key of grid row n + 4. That holds only while
-                ' this table has one record per day from 1 January, and the fill above covers it
-                ' only if its KatID also belongs to a template parameter. The array takes up to
-                ' 401 entries, which covers the 367 records of a leap-year range.
-                RBtTage(LZaehlA) = "" & rsDatenAdo.Fields(RWetterDBNr).Value
+                ' RBtTage(n) holds the key of day n from 1 January and is read below as the key
+                ' of grid row n + 4. A day without a record keeps an empty key. The array takes
+                ' up to 401 entries, which covers the 367 days of a leap-year range.
+                RBtTage(CInt(rsDatenAdo.Fields("Datumwert").Value) - DatumAlt) = "" & rsDatenAdo.Fields(RWetterDBNr).Value
                 rsDatenAdo.MoveNext()
                 LZaehlA = LZaehlA + 1
             Loop

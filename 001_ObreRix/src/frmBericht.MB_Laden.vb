@@ -321,7 +321,7 @@ L_1000:
                 rsDatenAdo.MoveFirst()
             End If
             Do Until rsDatenAdo.EOF
-                Werte(t) = CStr(rsDatenAdo.Fields.Item(WetterDB).Value & "")
+                Werte(CInt(rsDatenAdo.Fields.Item("Datumwert").Value) - DatVon) = CStr(rsDatenAdo.Fields.Item(WetterDB).Value & "")
                 rsDatenAdo.MoveNext()
                 t = t + 1
             Loop

@@ -105,9 +105,9 @@ Partial Public Class frmBericht
 			End If
             j = 0
             While rsDatenAdo.EOF = False
-                ' Protokoll(400) holds 401 entries, which is enough for a year range. More rows
-                ' than that raise an index error.
-                Protokoll(j) = rsDatenAdo.Fields(PWDBNr).Value & ""
+                ' Protokoll(n) holds the key of day n of the range, so a day without a record
+                ' keeps an empty key. Its 401 entries cover a year range.
+                Protokoll(CInt(rsDatenAdo.Fields("Datumwert").Value) - SqlDatumBegin) = rsDatenAdo.Fields(PWDBNr).Value & ""
                 rsDatenAdo.MoveNext()
                 j = j + 1
             End While
