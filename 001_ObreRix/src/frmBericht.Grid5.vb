@@ -16,7 +16,7 @@ Partial Public Class frmBericht
         End If
         ' For these report types the grid scrolls back to its first column when a different report
         ' is chosen.
-        If (frmMain.DSF = "JB12" Or frmMain.DSF = "JB12KA" Or frmMain.DSF = "Jahresbericht_ZF") And Grid1.Cols.Count > 0 Then
+        If (frmMain.DSF = "JB12" Or frmMain.DSF = "JB12KA" Or frmMain.DSF = "Jahresbericht_ZF") And Grid1.Cols.Count > 1 Then
             Grid1.LeftCol = Grid1.Cols(1)
         End If
 
