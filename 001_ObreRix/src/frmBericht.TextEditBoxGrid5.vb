@@ -179,6 +179,7 @@ Partial Public Class frmBericht
 
                     ' Rows are keyed by year, report name and plant parameter. Doubling the quotes
                     ' keeps a parameter name with an apostrophe from breaking the SQL literal.
+                    If h2 <> "" Then
                     rsDatenAdo2 = dbOpenRs(Cn, "SELECT * FROM tblJahr WHERE jJahr = '" & AktuJahr & "'" & " and jBericht = '" & BerichtsTabelle & "'" & " and Parameter = '" & Replace(h2, "'", "''") & "' ORDER BY jJahr", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                     If Not rsDatenAdo2.EOF Then
@@ -241,6 +242,7 @@ Partial Public Class frmBericht
                         End If
                         rsDatenAdo2.Close()
                         rsDatenAdo2 = Nothing
+                    End If
                     End If
                 Next CurrentMonat
 
@@ -413,6 +415,7 @@ Partial Public Class frmBericht
                 Else
                     MsgBox("Es fehlt die Zuordnung für den Wetterschlüssel  " & vbCrLf & "Bitte erstellen Sie diese für den Parameter im Modul 'Einstellungen'.", MsgBoxStyle.Critical, "Fehler")
                 End If
+                .Close()
                 Exit Sub
             End If
         End With
@@ -429,11 +432,13 @@ Partial Public Class frmBericht
                 Else
                     MsgBox("Es fehlt die Zuordnung für den Tagesabwasserdurchfluss [m3/d]  " & vbCrLf & "Bitte erstellen Sie diese für den Parameter im Modul 'Einstellungen'.", MsgBoxStyle.Critical, "Fehler")
                 End If
+                .Close()
                 Exit Sub
             End If
         End With
 
         'BSB5
+        rsBtAdo2.Close()
         rsBtAdo2 = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
         a = ""
