@@ -210,10 +210,11 @@ Partial Public Class frmBericht
         ListView2.Items.Clear()
         txtMoBeName.Text = ""
 
+        Dim sSql As String
         If BtnFlag = "Tag" Then
-            rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt where eTyp <> '1' ORDER BY ParKatSort ASC ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            sSql = "SELECT * FROM tblBt where eTyp <> '1' ORDER BY ParKatSort ASC "
         Else
-            rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt ORDER BY ParKatSort ASC ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            sSql = "SELECT * FROM tblBt ORDER BY ParKatSort ASC "
         End If
 
         i = 0
@@ -222,7 +223,7 @@ Partial Public Class frmBericht
         ListView1.Visible = False
         ListView1.Items.Clear()
 
-        rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt ORDER BY ParKatSort ASC ", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        rsBtAdo = dbOpenRs(Cn, sSql, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ' tblBt must hold at least one row, because ADO's MoveFirst raises on an empty recordset.
         rsBtAdo.MoveFirst()
         Dim Kategorien As String
