@@ -170,6 +170,8 @@ Partial Public Class frmBericht
                 Else
                     MsgBox("Kein Monatsbericht ausgewählt", MsgBoxStyle.Exclamation, "Fehler")
                 End If
+                rsFDAdo.Close()
+                rsFDAdo = Nothing
                 Exit Sub
             End If
 
@@ -278,6 +280,9 @@ Partial Public Class frmBericht
                 End If
 
                 ' Kategoriefilter
+                If rsDatenAdo IsNot Nothing Then
+                    rsDatenAdo.Close()
+                End If
                 rsDatenAdo = dbOpenRs(Cn, "SELECT Datum, Datumwert FROM " & KatFilter & " WHERE Datumwert >= '" & DatVon & "' and Datumwert <= '" & DatBis & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 ' SelectedTableSQL holds the OA serial as text. "+ 1" adds numerically because
@@ -309,7 +314,9 @@ Partial Public Class frmBericht
 L_1000:
             rsFDAdo.MoveNext()
         Loop
-        rsDatenAdo.Close()
+        If rsDatenAdo IsNot Nothing Then
+            rsDatenAdo.Close()
+        End If
         rsDatenAdo = Nothing
 
         '************************* Ladedatum in tabelle erstellen **********************************
@@ -644,6 +651,10 @@ L_1000:
                 If Katalog = "" Then
                     ' Leaves the whole method. Later parameters, the exceedance label and the
                     ' row sizing are skipped. Columns already filled stay as they are.
+                    rsFDAdo.Close()
+                    rsFDAdo = Nothing
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
                     Exit Sub
                 End If
 
