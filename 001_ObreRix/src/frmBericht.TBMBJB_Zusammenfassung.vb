@@ -68,8 +68,8 @@ Partial Public Class frmBericht
         Dim AnzKommas As Double
         Dim DBn As String
         ' Collects one parameter's numeric readings for the median and the percentile. It
-        ' holds at most 1001 values (indices 0 to 1000), and i counts how many slots are
-        ' filled.
+        ' starts with 1001 slots (indices 0 to 1000) and grows when more are needed, and i
+        ' counts how many slots are filled.
         Dim ZeileInhalt2(0 To 1000) As Double
         Dim VerSpalte As Integer
         Dim EndeZellBerW As Double
@@ -154,6 +154,8 @@ Partial Public Class frmBericht
                         MsgBox("Kein Tagesbericht ausgewählt", MsgBoxStyle.Exclamation, "Fehler")
                     End If
 
+                    rsFDAdo.Close()
+                    rsFDAdo = Nothing
                     Exit Sub
                 Else
                     rsFDAdo.MoveFirst()
@@ -231,6 +233,8 @@ Partial Public Class frmBericht
                     Else
                         MsgBox("Kein Monatsbericht ausgewählt", MsgBoxStyle.Exclamation, "Fehler")
                     End If
+                    rsFDAdo.Close()
+                    rsFDAdo = Nothing
                     Exit Sub
                 Else
                     rsFDAdo.MoveFirst()
@@ -265,6 +269,8 @@ Partial Public Class frmBericht
                     Else
                         MsgBox("Kein Jahresbericht ausgewählt", MsgBoxStyle.Exclamation, "Fehler")
                     End If
+                    rsFDAdo.Close()
+                    rsFDAdo = Nothing
                     Exit Sub
                 Else
                     rsFDAdo.MoveFirst()
@@ -484,7 +490,7 @@ Partial Public Class frmBericht
                 '###################
 
 
-                If ZTypTMP <> 0 Then
+                If ZTypTMP <> "0" Then
                     ' Only type 0 parameters get statistics. A parameter of any other type
                     ' takes no row of its own: VerSpalte is stepped back here and forward
                     ' again below, so the next parameter writes into the same row. At row 2 it
@@ -588,6 +594,7 @@ Partial Public Class frmBericht
                                 ' 12.3.
                                 AnzKommas = GetDecimals(CDbl(WertTMP))
                                 If AnzKommas > 0 Then WertTMP = Format(CDbl(WertTMP), "0.0").ToString
+                                If i >= ZeileInhalt2.GetUpperBound(0) Then ReDim Preserve ZeileInhalt2(ZeileInhalt2.Length * 2)
                                 ZeileInhalt2(i) = CDbl(WertTMP)
                                 i = i + 1
                             End If
@@ -652,10 +659,10 @@ Partial Public Class frmBericht
                     rsDatenAdo.Close()
                     rsDatenAdo = Nothing
 
-                    ' Sorts descending. Unused slots hold 0, so they end up after all positive
+                    ' Sorts the filled slots descending. Unused slots hold 0 and stay after the
                     ' readings.
-                    Array.Sort(ZeileInhalt2)
-                    Array.Reverse(ZeileInhalt2)
+                    Array.Sort(ZeileInhalt2, 0, i)
+                    Array.Reverse(ZeileInhalt2, 0, i)
                     'perzentil
 
                     EF = i * ((100 - SondZeichen) / 100)
