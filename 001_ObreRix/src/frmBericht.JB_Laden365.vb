@@ -448,9 +448,9 @@ SPRUNG1: '--------------------------------------------------------------------
                     If IsNumeric(RWert) Then
                         If RWert > RMax Then : RMax = RWert : End If
                     End If
-                    ' The mean stays 0 while the sum is 0, and a zero mean is shown as empty, so a
-                    ' column whose values sum to zero shows no mean.
-                    If RSum <> 0 And RZaehler <> 0 Then : RMittel = RSum / RZaehler : End If
+                    ' A zero mean is shown as empty, so a column whose values sum to zero shows no
+                    ' mean.
+                    If RZaehler <> 0 Then : RMittel = RSum / RZaehler : End If
                     ' Limit checks run only when ck9 is "1". Values above the maximum and values
                     ' below the minimum both raise RAnzExceed1, and the count row shows the
                     ' maximum limit beside the total.
@@ -483,7 +483,7 @@ SPRUNG1: '--------------------------------------------------------------------
                         If IsNumeric(RWert) Then
                             If RWert > RDWMax Then : RDWMax = RWert : End If
                         End If
-                        If RDWSum <> 0 And RDWZaehler <> 0 Then : RDWMittel = RDWSum / RDWZaehler : End If
+                        If RDWZaehler <> 0 Then : RDWMittel = RDWSum / RDWZaehler : End If
                         If IsNumeric(RGrenzwertMaxTW) And IsNumeric(RWert) And ck9 = "1" Then
                             If CDbl(RGrenzwertMaxTW) < RWert Then
                                 RDWAnzExceed1 = RDWAnzExceed1 + 1

@@ -721,10 +721,10 @@ L_1000:
                             End If
                         End If
 
-                        ' The average is updated only when the sum is non-zero. An all-zero
-                        ' series keeps 0, which row 37 shows as blank. Example: 2, 4, blank, 6
-                        ' gives 12 / 3 = 4. Blank and non-numeric days are not counted.
-                        If summeMB <> 0 And nMB <> 0 Then
+                        ' The average is updated on every numeric day. A sum of zero gives 0,
+                        ' which row 37 shows as blank. Example: 2, 4, blank, 6 gives 12 / 3 =
+                        ' 4. Blank and non-numeric days are not counted.
+                        If nMB <> 0 Then
                             avgMB = summeMB / nMB
                         End If
 
@@ -779,7 +779,7 @@ L_1000:
                                 End If
                             End If
 
-                            If summeTW <> 0 And nTW <> 0 Then
+                            If nTW <> 0 Then
                                 avgTW = summeTW / nTW
                             End If
 

@@ -481,9 +481,9 @@ Partial Public Class frmBericht
                             End If
                         End If
 
-                        ' A month whose values sum to zero leaves mymittel at 0, and the average
+                        ' A month whose values sum to zero gives mymittel 0, and the average
                         ' cell is then left blank.
-                        If mysum <> 0 And mycounter <> 0 Then
+                        If mycounter <> 0 Then
                             mymittel = mysum / mycounter
                         End If
 

@@ -183,9 +183,9 @@ Partial Public Class frmBericht
             Try
                 PParameterStr = rsDatenAdo.Fields(PDBNr).Value & ""
             Catch ex As Exception
-                ' Once the data rows run out (reading past EOF throws), the method returns here,
-                ' and the summary rows below are not written.
-                Exit Sub
+                ' Once the data rows run out (reading past EOF throws), the loop ends here,
+                ' and the summary rows below are written from the days read so far.
+                Exit For
             End Try
 
             ' Stored values use a comma as the decimal separator. The English setting needs a dot,
@@ -226,7 +226,7 @@ Partial Public Class frmBericht
                 End If
                 ' The mean is recomputed on every day. While the sum is 0 it stays 0, and a mean
                 ' of 0 is later shown as empty.
-                If Wertsumme <> 0 And Anz <> 0 Then
+                If Anz <> 0 Then
                     WtMittel = Wertsumme / Anz
                 End If
                 ' Limit checks only run when archiving (ck9) is "1". Values above the maximum and
@@ -267,7 +267,7 @@ Partial Public Class frmBericht
                             WtMaxMB = PParameterStr
                         End If
                     End If
-                    If WertsummeMB <> 0 And AnzMB <> 0 Then
+                    If AnzMB <> 0 Then
                         WtMittelMB = WertsummeMB / AnzMB
                     End If
                     ' The sample-day limit eGrenzwertMaxTW is checked only on days marked "1" or

@@ -597,9 +597,8 @@ MyCatch:
                             WertMax = CDbl(Wert)
                         End If
 
-                        ' While the running sum is zero the mean is not recomputed. A zero mean is
-                        ' shown blank in the summary anyway.
-                        If WertDbl <> 0 And AnzWerte <> 0 Then
+                        ' A zero mean is shown blank in the summary.
+                        If AnzWerte <> 0 Then
                             WertMittel = (WertDbl / AnzWerte)
                         End If
 

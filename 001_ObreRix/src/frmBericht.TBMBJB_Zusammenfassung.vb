@@ -627,7 +627,7 @@ Partial Public Class frmBericht
 
                             End If
                             'mittelwert
-                            If (EndeZellBerW <> 0 And Z <> 0) Then
+                            If Z <> 0 Then
                                 EndeZellBerW5 = EndeZellBerW / Z
 
                             End If
