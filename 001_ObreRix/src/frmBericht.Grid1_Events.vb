@@ -65,7 +65,8 @@ Partial Public Class frmBericht
                 ' Find searches forward from the current record, so each lookup restarts at the
                 ' first record.
                 rsFDAdo2.MoveFirst()
-                rsFDAdo2.Find("FDParameter = '" & Fbez & "' ")
+                rsFDAdo2.Find("FDParameter = '" & Replace(Fbez, "'", "''") & "' ")
+                If rsFDAdo2.EOF Then Continue For
                 rsFDAdo2.Fields("FDIndex").Value = Format(i, "0000").ToString
                 rsFDAdo2.Update()
             Next
@@ -88,7 +89,11 @@ Partial Public Class frmBericht
         If BtnFlag = "Monat" Then
             rsBtAdo = dbOpenRs(Cn, "SELECT Parameter, MBSpaltenBr FROM tblBt WHERE Parameter = '" & Replace(PARBez, "'", "''") & "' ", _
                                CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-            If rsBtAdo.EOF Then Exit Sub
+            If rsBtAdo.EOF Then
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                Exit Sub
+            End If
             rsBtAdo.Fields("MBSpaltenBr").Value = NeueBreite.ToString
             rsBtAdo.Update()
             rsBtAdo.Close()
@@ -96,7 +101,11 @@ Partial Public Class frmBericht
         ElseIf BtnFlag = "Jahr" Then
             rsBtAdo = dbOpenRs(Cn, "SELECT Parameter, MBSpaltenBr FROM tblBt WHERE Parameter = '" & Replace(PARBez, "'", "''") & "' ", _
                                CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-            If rsBtAdo.EOF Then Exit Sub
+            If rsBtAdo.EOF Then
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                Exit Sub
+            End If
             rsBtAdo.Fields("MBSpaltenBr").Value = NeueBreite.ToString
             rsBtAdo.Update()
             rsBtAdo.Close()
@@ -218,7 +227,12 @@ Partial Public Class frmBericht
                 ' and DBNr names the field inside it.
                 rsBtAdo = dbOpenRsTBL(Cn, "tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & Fbez & "' ")
+                rsBtAdo.Find("Parameter = '" & Replace(Fbez, "'", "''") & "' ")
+                If rsBtAdo.EOF Then
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
+                    Continue For
+                End If
                 DBNr = rsBtAdo.Fields("DBNr").Value & ""
                 tblBez = rsBtAdo.Fields("KatID").Value & ""
                 rsBtAdo.Close()
@@ -306,6 +320,11 @@ Partial Public Class frmBericht
                 rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt " & _
                                   "WHERE Parameter LIKE '" & Replace(strPAR, "'", "''") & "'", _
                                   CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+                If rsBtAdo.EOF Then
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
+                    Exit Sub
+                End If
                 Dim DTyp As String = rsBtAdo.Fields("eTyp").Value & ""
                 Dim DFaktor As String = rsBtAdo.Fields("eFormelFaktor").Value & ""
                 ' A missing factor is shown as 1.
@@ -364,6 +383,11 @@ Partial Public Class frmBericht
                 rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt " & _
                                   "WHERE Parameter LIKE '" & Replace(strPAR, "'", "''") & "'", _
                                   CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+                If rsBtAdo.EOF Then
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
+                    Exit Sub
+                End If
                 Dim DTyp As String = rsBtAdo.Fields("eTyp").Value & ""
                 Dim DFaktor As String = rsBtAdo.Fields("eFormelFaktor").Value & ""
                 If DFaktor = "" Then DFaktor = "1"
