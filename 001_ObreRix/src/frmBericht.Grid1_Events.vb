@@ -171,7 +171,7 @@ Partial Public Class frmBericht
         Try
             aktRow = FocusPunkt.Y
             ' Removes the current-row marker before the row changes.
-            Grid1.Cells(0, aktRow).Image = Nothing
+            BildEntfernen(aktRow)
             Me.Refresh()
         Catch ex As Exception
 
@@ -298,7 +298,7 @@ Partial Public Class frmBericht
                     Dim i As Integer
                     For i = 4 To Grid1.Rows.Count
                         Try
-                            Grid1.Cells(0, i).Image = Nothing
+                            BildEntfernen(i)
                         Catch ex As Exception
                         End Try
                     Next

@@ -229,7 +229,7 @@ Partial Public Class frmBericht
                   ' starts again.
                   For j = 4 To Grid1.Rows.Count
                      Try
-                        Grid1.Cells(0, j).Image = Nothing
+                        BildEntfernen(j)
                      Catch ex As Exception
 
                      End Try
@@ -249,13 +249,13 @@ Partial Public Class frmBericht
                ' out-of-range rows.
                If row < Grid1.Rows.Count And row > 3 And col > 0 Then
 
-                  Grid1.Cells(0, row - 2).Image = Nothing
-                  Grid1.Cells(0, row - 1).Image = Nothing
-                  Grid1.Cells(0, row).Image = New Bitmap(PictureBox19.Image) 'BugFix. erzeugt ein neues Bild im Bildfeld durch Kopie.
+                  BildEntfernen(row - 2)
+                  BildEntfernen(row - 1)
+                  If Grid1.Cells(0, row).Image Is Nothing Then Grid1.Cells(0, row).Image = New Bitmap(PictureBox19.Image) 'BugFix. erzeugt ein neues Bild im Bildfeld durch Kopie.
 
-                  Grid1.Cells(0, row + 1).Image = Nothing
-                  Grid1.Cells(0, row + 2).Image = Nothing
-                  Grid1.Cells(0, row + 3).Image = Nothing ' Bild löschen
+                  BildEntfernen(row + 1)
+                  BildEntfernen(row + 2)
+                  BildEntfernen(row + 3) ' Bild löschen
 
                   If MBLinieAmCursor = True Then
                      CursorLinieMB_h.Visible = True
@@ -263,9 +263,9 @@ Partial Public Class frmBericht
 
                Else
 
-                  Grid1.Cells(0, row + 1).Image = Nothing
-                  Grid1.Cells(0, row + 2).Image = Nothing
-                  Grid1.Cells(0, row + 3).Image = Nothing
+                  BildEntfernen(row + 1)
+                  BildEntfernen(row + 2)
+                  BildEntfernen(row + 3)
                   CursorLinieMB_h.Visible = False
 
                End If
@@ -346,6 +346,12 @@ Partial Public Class frmBericht
          Grid1.SelectionType = dalneVia.eSelectionType.Single
       End If
 
+   End Sub
+
+   Private Sub BildEntfernen(ByVal r As Integer)
+      Dim bild As Image = Grid1.Cells(0, r).Image
+      Grid1.Cells(0, r).Image = Nothing
+      If bild IsNot Nothing Then bild.Dispose()
    End Sub
 
    Private Sub Grid1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid1.MouseUp
