@@ -211,8 +211,10 @@ Partial Public Class frmBerichtW
         End If
         ' Rewinds before the second search so it finds the same year row again, even when the
         ' first search ended at EOF.
-        rsFDAdo.MoveFirst()
-        rsFDAdo.Find("fwJahr = '" & DTPstr & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
+        If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then
+            rsFDAdo.MoveFirst()
+            rsFDAdo.Find("fwJahr = '" & DTPstr & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
+        End If
         If Not rsFDAdo.EOF Then
             tbQMMischwasserabfluss.Text = rsFDAdo.Fields("FW_Res1").Value & ""
         Else

@@ -105,7 +105,7 @@ Partial Public Class frmBerichtW
 
         ' Find searches from the current record, which the first lookup left on the match or at
         ' EOF. MoveFirst restarts the search.
-        rsFDAdo.MoveFirst()
+        If rsFDAdo.EOF = False Then rsFDAdo.MoveFirst()
         rsFDAdo.Find("fwJahr = '" & Jahr & "' ")
         If rsFDAdo.EOF = False Then
             tbQMMischwasserabfluss.Text = rsFDAdo.Fields("FW_Res1").Value & ""
