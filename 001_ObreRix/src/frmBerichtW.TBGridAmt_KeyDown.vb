@@ -73,9 +73,9 @@ Partial Public Class frmBerichtW
             Ort = GridAmt.Cells(X, 0).Value & ""
             Parameter = GridAmt.Cells(X, 1).Value
             Wert = GridAmt.Cells(X, Y).Value
-            ' Values are stored with a decimal comma, so "7.5" is saved as "7,5". The grid cell is
-            ' rewritten with this form before saving.
-            Wert = Replace(Wert, ".", ",")
+            ' Measurement values (columns 3–18) are stored with a decimal comma, so "7.5" is saved
+            ' as "7,5". The grid cell is rewritten with this form before saving.
+            If X >= 3 And X <= 18 Then Wert = Replace(Wert, ".", ",")
 
             ' English labels are only translated when Sprache is "e". A label that matches no
             ' branch is kept as typed.
@@ -156,6 +156,7 @@ Partial Public Class frmBerichtW
                 ' Single quotes are doubled so that labels containing a quote stay inside the SQL
                 ' literal. AmtJahr is compared and written as text.
                 rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM tblAmt WHERE AmtJahr = '" & Jahr & "' and AmtMessungNr = '" & Replace(MessNr, "'", "''") & "'  and AmtTyp = '" & Replace(Typ, "'", "''") & "'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+                Try
                 GridAmt.Cells(X, Y).Value = Wert
                 ' No matching row means a new record is created. Otherwise the first matching row
                 ' is updated.
@@ -249,11 +250,14 @@ Partial Public Class frmBerichtW
                     rsDatenAdo.Update()
 
                 End If
+                Finally
                 ' The recordset is closed and released after each save, so every Enter runs a
                 ' fresh query.
+                If rsDatenAdo.EditMode <> ADODB.EditModeEnum.adEditNone Then rsDatenAdo.CancelUpdate()
                 rsDatenAdo.Close()
 
                 rsDatenAdo = Nothing
+                End Try
             End If
 
             ' Focus moves one column right in the same row. On the last column it stays where it

@@ -19,6 +19,11 @@ Namespace Global.ADODB
     Public Enum AffectEnum
         adAffectCurrent = 1
     End Enum
+    Public Enum EditModeEnum
+        adEditNone = 0
+        adEditInProgress = 1
+        adEditAdd = 2
+    End Enum
     Public Enum CommandTypeEnum
         adCmdUnspecified = -1
     End Enum

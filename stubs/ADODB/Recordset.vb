@@ -194,6 +194,12 @@ Namespace Global.ADODB
             If row.IsNew Then d.Rows.Remove(row) : pos = Math.Min(pos, d.Rows.Count) Else ReRead(row)
             row.Changed.Clear() : d.Edit = Nothing
         End Sub
+        Public ReadOnly Property EditMode As EditModeEnum
+            Get
+                If D_.Edit Is Nothing Then Return EditModeEnum.adEditNone
+                Return If(d.Edit.IsNew, EditModeEnum.adEditAdd, EditModeEnum.adEditInProgress)
+            End Get
+        End Property
 
         ' Writes the pending edit or new row: on Update, on any move, Find or AddNew.
         Private Sub Commit()
