@@ -236,6 +236,8 @@ Partial Public Class frmBerichtW
                 Dbn1 = rsBtAdo.Fields("DBNr").Value & ""
 
             End If
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
             '            Summiere Monatsschmutzwassermengen
             WertZa2 = 0
             ' Jahr is an Integer, so the value of udDTPWeitere must convert to a whole year.
@@ -761,6 +763,8 @@ nxtMonat:
                 kat1 = rsBtAdo.Fields("KatID").Value & ""
                 Dbn1 = rsBtAdo.Fields("DBNr").Value & ""
             End If
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
             WertZa2 = 0
             Jahr = udDTPWeitere.Value.ToString
             For xMJ = 1 To 12

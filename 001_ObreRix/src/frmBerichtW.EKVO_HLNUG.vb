@@ -999,6 +999,9 @@ FortsetzungHLNUG:
 
         End If
 
+        rsBtAdo.Close()
+        rsBtAdo = Nothing
+
 REDIM_ZUL:
 
         ' ... Variablen
@@ -1969,11 +1972,10 @@ SkipMe:
                     Next
 
                     n = 0
-                    ' Median1 is rounded the same way, so the median cell shows myGwarray(round(k
-                    ' / 2)) counted from the largest value. k = 20 gives index 10, the 11th
-                    ' largest. k = 5 gives 2.5, which rounds to even 2, the middle value. k = 7
-                    ' gives 3.5, which rounds to even 4, the fifth largest of seven.
-                    Median1 = k * 0.5
+                    ' Median1 is k \ 2, so the median cell shows myGwarray(k \ 2) counted from
+                    ' the largest value. k = 20 gives index 10, the 11th largest. k = 5 gives
+                    ' index 2 and k = 7 gives index 3, the middle value in both cases.
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2011,9 +2013,9 @@ SkipMe:
                     Next
 
                     n = 0
-                    ' Example: 9 values give 4.5, which rounds to even 4. That is index 4, the
+                    ' Example: 9 values give 9 \ 2 = 4. That is index 4, the
                     ' fifth largest and the middle of nine.
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2046,7 +2048,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2074,7 +2076,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2104,7 +2106,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2132,7 +2134,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2162,7 +2164,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2190,7 +2192,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2220,7 +2222,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2248,7 +2250,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2278,7 +2280,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2306,7 +2308,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2336,7 +2338,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2364,7 +2366,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2394,7 +2396,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2422,7 +2424,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2452,7 +2454,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2480,7 +2482,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2510,7 +2512,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2538,7 +2540,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2571,7 +2573,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2599,7 +2601,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2629,7 +2631,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2657,7 +2659,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2687,7 +2689,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2715,7 +2717,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2745,7 +2747,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2773,7 +2775,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2803,7 +2805,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2831,7 +2833,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2861,7 +2863,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2889,7 +2891,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2919,7 +2921,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -2947,7 +2949,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -2977,7 +2979,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -3005,7 +3007,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -3035,7 +3037,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -3063,7 +3065,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)
@@ -3093,7 +3095,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = k * 0.5
+                    Median1 = k \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myGwarray(n)
@@ -3121,7 +3123,7 @@ SkipMe:
                     Next
 
                     n = 0
-                    Median1 = iAnzahl1_2m * 0.5
+                    Median1 = iAnzahl1_2m \ 2
                     n = 0
                     For n = 0 To Median1
                         Median2 = myEwarray(n)

@@ -241,6 +241,8 @@ Partial Public Class frmBerichtW
 
 
         End If
+        rsBtAdo.Close()
+        rsBtAdo = Nothing
 
         ' eKommaStellen 0 to 4 becomes the matching number format pattern. Any other value is
         ' passed to Format unchanged. If the parameter is not found in tblBt, NK keeps its initial

@@ -207,6 +207,8 @@ Partial Public Class frmBerichtW
             FWKatName = rsBtAdo.Fields("KatID").Value & ""
             FWDBNr = rsBtAdo.Fields("DBNr").Value & ""
         End If
+        rsBtAdo.Close()
+        rsBtAdo = Nothing
 
         SumTagesFWAbfluss = 0 : GesamtMonFW = 0 : RcDatum2 = Convert.ToInt32(udDTPWeitere.Value)
 
