@@ -202,6 +202,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     ' For English the decimal comma is shown as a point, and the German text is
                     ' kept as stored. The same swap is applied to every parameter array below.
@@ -253,6 +254,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtBsb(I) = Replace("" & rsDatenAdo.Fields(AmtBsbDbNr).Value & "", ",", ".")
                 Else
@@ -294,6 +296,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtCsb(I) = Replace("" & rsDatenAdo.Fields(AmtCsbDbNr).Value & "", ",", ".")
                 Else
@@ -336,6 +339,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtNh4(I) = Replace("" & rsDatenAdo.Fields(AmtNh4DbNr).Value & "", ",", ".")
                 Else
@@ -377,6 +381,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtNo3(I) = Replace("" & rsDatenAdo.Fields(AmtNo3DbNr).Value & "", ",", ".")
                 Else
@@ -417,6 +422,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtNo2(I) = Replace("" & rsDatenAdo.Fields(AmtNo2DbNr).Value & "", ",", ".")
                 Else
@@ -458,6 +464,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtNg(I) = Replace("" & rsDatenAdo.Fields(AmtNgDbNr).Value & "", ",", ".")
                 Else
@@ -499,6 +506,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtGntn(I) = Replace("" & rsDatenAdo.Fields(AmtGntnDbNr).Value & "", ",", ".")
                 Else
@@ -542,6 +550,7 @@ Partial Public Class frmBerichtW
             If Not rsDatenAdo.EOF Then rsDatenAdo.MoveFirst()
             Do While Not rsDatenAdo.EOF
 
+                I = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - Datumwert1
                 If Sprache = "e" Then
                     rsAmtPg(I) = Replace("" & rsDatenAdo.Fields(AmtPgDbNr).Value & "", ",", ".")
                 Else
@@ -557,6 +566,8 @@ Partial Public Class frmBerichtW
 
 
         '-------------------------------------------------------------------------------------------------
+        rsBtAdo.Close()
+        rsBtAdo = Nothing
         'Vorschau      '-------------------------------------------------------------------------------------------------
         Dim vwA As Integer = 0
 
