@@ -113,6 +113,9 @@ Partial Public Class frmBerichtW
         ElseIf rbEHBogen31.Checked Then
             rbEHBogen31.ForeColor = Color.SkyBlue
 
+        ElseIf rbEHBogen32.Checked Then
+            rbEHBogen32.ForeColor = Color.SkyBlue
+
         ElseIf rbMessprogramm.Checked Then
             rbMessprogramm.ForeColor = Color.SkyBlue
 
