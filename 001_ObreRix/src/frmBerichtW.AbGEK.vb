@@ -251,9 +251,9 @@ Partial Public Class frmBerichtW
                 Array.Clear(col, 0, col.Length)
                 Array.Clear(col1, 0, col1.Length)
                 DU1 = xMJ
-                ' The text is read as day.month.year, so this relies on a culture that puts the
-                ' day first.
-                DateTimeC = CDate("1." & DU1 & "." & Jahr)
+                ' The first day of the month is built from year, month and day, so the culture
+                ' does not affect it.
+                DateTimeC = DateSerial(Jahr, DU1, 1)
                 ' Day 0 of the next month is the last day of this month. For month 12, DateSerial
                 ' rolls month 13 into the next year, which still gives the last day of December.
                 DateTimeE = DateSerial(Jahr, DU1 + 1, 0)
@@ -273,7 +273,7 @@ Partial Public Class frmBerichtW
                     ' A month without weather records jumps past the flow query, the grid loop and
                     ' the running total. That month therefore shows no values, adds nothing to
                     ' SJSM, and counts as missing in the gap fill.
-                    If rsDatenAdo.EOF Then GoTo nxtMonat
+                    If rsDatenAdo.EOF Then rsDatenAdo.Close() : GoTo nxtMonat
                     DTunten = 0 : TagesS = ""
                     rsDatenAdo.MoveFirst()
                     Do While Not rsDatenAdo.EOF
@@ -284,11 +284,9 @@ Partial Public Class frmBerichtW
                         If TagesS = "1" Or TagesS = "2" Then
                             xTW = xTW + 1
                         End If
-                        ' Values are placed by their position in the date-ordered result, not by
-                        ' the day in Datumwert. A day missing from the table moves every later day
-                        ' up one row, and the weather and flow arrays line up only when both
-                        ' tables hold the same days.
-                        col(DTunten) = TagesS
+                        ' Values are placed by the day in Datumwert, so a day missing from the
+                        ' table leaves its row and the weather and flow arrays line up.
+                        col(CInt(rsDatenAdo.Fields("Datumwert").Value) - DU3) = TagesS
                         rsDatenAdo.MoveNext()
                         DTunten = DTunten + 1
                     Loop
@@ -300,7 +298,7 @@ Partial Public Class frmBerichtW
                     ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
                     ' A month without flow records also jumps past the grid loop, so its weather
                     ' codes are not shown either.
-                    If rsDatenAdo.EOF Then GoTo nxtMonat
+                    If rsDatenAdo.EOF Then rsDatenAdo.Close() : GoTo nxtMonat
                     DTunten = 0 : TagesS = ""
                     rsDatenAdo.MoveFirst()
                     Do While Not rsDatenAdo.EOF
@@ -309,7 +307,7 @@ Partial Public Class frmBerichtW
                         ' When Sprache is "e", decimal commas are turned into dots, so a dot is
                         ' the decimal separator when Wert3 is later converted to a number.
                         If Sprache = "e" Then TagesS = Replace(TagesS, ",", ".")
-                        col1(DTunten) = TagesS
+                        col1(CInt(rsDatenAdo.Fields("Datumwert").Value) - DU3) = TagesS
                         rsDatenAdo.MoveNext()
                         DTunten = DTunten + 1
                     Loop
@@ -772,7 +770,7 @@ nxtMonat:
                 Array.Clear(col, 0, col.Length)
                 Array.Clear(col1, 0, col1.Length)
                 DU1 = xMJ
-                DateTimeC = CDate("1." & DU1 & "." & Jahr)
+                DateTimeC = DateSerial(Jahr, DU1, 1)
                 DateTimeE = DateSerial(Jahr, DU1 + 1, 0)
                 MoTage = DaysInMonth(DateTimeC)
                 DU3 = DateTimeC.ToOADate
@@ -782,7 +780,7 @@ nxtMonat:
                 If Not kat = "" Then
                     rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & kat & " WHERE Datumwert >= '" & DU3 & "' and Datumwert <= '" & DU4 & "'  ORDER BY Datumwert",
                     ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-                    If rsDatenAdo.EOF Then GoTo nxtMonat2
+                    If rsDatenAdo.EOF Then rsDatenAdo.Close() : GoTo nxtMonat2
                     DTunten = 0 : TagesS = ""
                     rsDatenAdo.MoveFirst()
 
@@ -794,7 +792,7 @@ nxtMonat:
                         If TagesS = "1" Or TagesS = "2" Then
                             xTW = xTW + 1
                         End If
-                        col(DTunten) = TagesS
+                        col(CInt(rsDatenAdo.Fields("Datumwert").Value) - DU3) = TagesS
                         rsDatenAdo.MoveNext()
                         DTunten = DTunten + 1
                     Loop
@@ -805,14 +803,14 @@ nxtMonat:
                 If Not kat1 = "" Then
                     rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & kat1 & " WHERE Datumwert >= '" & DU3 & "' and Datumwert <= '" & DU4 & "'  ORDER BY Datumwert",
                     ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-                    If rsDatenAdo.EOF Then GoTo nxtMonat2
+                    If rsDatenAdo.EOF Then rsDatenAdo.Close() : GoTo nxtMonat2
                     DTunten = 0 : TagesS = ""
                     rsDatenAdo.MoveFirst()
                     Do While Not rsDatenAdo.EOF
                         TagesS = ""
                         TagesS = rsDatenAdo.Fields(Dbn1).Value & ""
                         If Sprache = "e" Then TagesS = Replace(TagesS, ",", ".")
-                        col1(DTunten) = TagesS
+                        col1(CInt(rsDatenAdo.Fields("Datumwert").Value) - DU3) = TagesS
                         rsDatenAdo.MoveNext()
                         DTunten = DTunten + 1
 

@@ -116,8 +116,8 @@ FortsetzungHLNUG:
                 ' CbMonat_EKVO list index n is taken as month n, and index 0 ends the report
                 ' above. TagDiff is the day count of the chosen month, and MaxDatum is the last
                 ' day of that span.
-                TagDiff = DaysInMonth(CDate("1." & CStr(iMonat) & "." & CStr(iJahr)))
-                MinDatum = CDate("1." & CStr(iMonat) & "." & CStr(iJahr))
+                TagDiff = DaysInMonth(DateSerial(iJahr, iMonat, 1))
+                MinDatum = DateSerial(iJahr, iMonat, 1)
                 ' MinDatum + (TagDiff - 1) days gives the last day of the month. For a 30-day
                 ' month that is day 30.
                 MaxDatum = DateAdd(DateInterval.Day, TagDiff - 1, MinDatum)

@@ -213,13 +213,13 @@ Partial Public Class frmBerichtW
         SumTagesFWAbfluss = 0 : GesamtMonFW = 0 : RcDatum2 = Convert.ToInt32(udDTPWeitere.Value)
 
         For RcDatum1 = 1 To 12
-            monatsPro = DaysInMonth(CDate("1." & RcDatum1 & "." & udDTPWeitere.Value))
+            monatsPro = DaysInMonth(DateSerial(RcDatum2, RcDatum1, 1))
             ' Per-month reset. 1e9 and 1000 are start values for the lowest night inflow and the
             ' lowest share, which the first valid day is compared against.
             NachtZulaufEW = "1000000000" : WerteVorhanden = 0 : MinFWAnteil = "1000" : NachtZulaufVerwendGesaZahl = 0 : NachtZulaufIndustr = 0 : SumTagesFWAbfluss = 0 : GesamtMonFW = 0
 
             Tmp2 = RcDatum1
-            Datum3 = CDate("1." & Tmp2 & "." & RcDatum2)
+            Datum3 = DateSerial(RcDatum2, Tmp2, 1)
             ' Day 0 of the following month is the last day of this month. For December, month 13
             ' rolls into the next year and still yields the 31st.
             Datum4 = DateSerial(RcDatum2, Tmp2 + 1, 0)
