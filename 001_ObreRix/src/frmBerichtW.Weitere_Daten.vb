@@ -107,6 +107,8 @@ Partial Public Class frmBerichtW
                 Next i
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
 
         ' Hiding the button stops a second click from appending the same rows again.
