@@ -115,7 +115,7 @@ Partial Public Class frmBerichtW
             TextBox2.Text = "0"
         End If
         ' Rewind so the second Find also searches from the first row.
-        rsFDAdo.MoveFirst()
+        If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then rsFDAdo.MoveFirst()
         rsFDAdo.Find("fwJahr = '" & zuTestenderDTP & "' ")
 
         If rsFDAdo.EOF = False Then
@@ -128,6 +128,7 @@ Partial Public Class frmBerichtW
             rsFDAdo.MoveFirst()
         End If
 
+        rsFDAdo.Close()
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
         jj = udDTPWeitere.Value
