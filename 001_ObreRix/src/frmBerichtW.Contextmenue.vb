@@ -515,7 +515,7 @@ Partial Public Class frmBerichtW
             ' The writer is opened only after a file name was chosen, so cancelling creates no
             ' file. Append is False, so an existing file is replaced. Encoding.UTF8 writes a byte
             ' order mark at the start.
-            Dim objWriter As New System.IO.StreamWriter(sFilename, False, System.Text.Encoding.UTF8)
+            Using objWriter As New System.IO.StreamWriter(sFilename, False, System.Text.Encoding.UTF8)
 
             Dim MBKopieren As String = ""
             Dim MBKopieren1 As String = ""
@@ -537,7 +537,7 @@ Partial Public Class frmBerichtW
                         ' semicolon inside a value reads as a column break.
                         MBKopieren3 = MBKopieren3 & GridAmt3.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren3, True)
+                    objWriter.WriteLine(MBKopieren3)
                     ' The buffer is reset after each line is written, so only one row is held at a
                     ' time. The clipboard copy instead builds the whole table in one string.
                     MBKopieren3 = ""
@@ -551,7 +551,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To GridEKVO.Cols.Count - 1
                         MBKopieren = MBKopieren & GridEKVO.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren, True)
+                    objWriter.WriteLine(MBKopieren)
                     MBKopieren = ""
 
                 Next
@@ -564,7 +564,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To GridAmt.Cols.Count - 1
                         MBKopieren = MBKopieren & GridAmt.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren, True)
+                    objWriter.WriteLine(MBKopieren)
                     MBKopieren = ""
 
                 Next
@@ -576,7 +576,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To GridAmt.Cols.Count - 1
                         MBKopieren = MBKopieren & GridAmt.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren, True)
+                    objWriter.WriteLine(MBKopieren)
                     MBKopieren = ""
 
                 Next
@@ -588,7 +588,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To 3
                         MBKopieren2 = MBKopieren2 & GridEinzParameter.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren2, True)
+                    objWriter.WriteLine(MBKopieren2)
                     MBKopieren2 = ""
 
                 Next
@@ -601,7 +601,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To GridWeitere.Cols.Count - 1
                         MBKopieren = MBKopieren & GridWeitere.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren, True)
+                    objWriter.WriteLine(MBKopieren)
                     MBKopieren = ""
 
                 Next
@@ -613,7 +613,7 @@ Partial Public Class frmBerichtW
                     For c = 0 To GridFW.Cols.Count - 1
                         MBKopieren = MBKopieren & GridFW.Cells(c, k).Value & ";"
                     Next
-                    objWriter.WriteLine(MBKopieren, True)
+                    objWriter.WriteLine(MBKopieren)
                     MBKopieren = ""
 
                 Next
@@ -622,6 +622,7 @@ Partial Public Class frmBerichtW
             ' Closing flushes the buffered lines and releases the file. Until then the file on
             ' disk may be incomplete.
             objWriter.Close()
+            End Using
 
         End If
 
