@@ -85,6 +85,7 @@ Partial Public Class frmBerichtW
         rsKAAdo = Nothing
 
         If Gleitzeit = "" Then
+            Gleitzeit = "21"
             TextBox1.Text = "21"
         Else
             TextBox1.Text = Gleitzeit
@@ -632,6 +633,7 @@ Partial Public Class frmBerichtW
             rsFDAdo.Update()
         Else
             rsFDAdo.AddNew()
+            rsFDAdo.Fields("fwJahr").Value = Jahr
             rsFDAdo.Fields("FWAnteilGM").Value = FremdWasserA
             rsFDAdo.Update()
         End If
@@ -656,31 +658,30 @@ Partial Public Class frmBerichtW
         'einschreiben des Monatswertes
         '------------------------------------
         Try
-            Dim MNr As Integer, FWA2 As Integer, prText2 As Integer, Monate As String
+            Dim MNr As Integer, FWA2 As Double, prText2 As Integer, Monate As String
             MNr = 0
             XX = 0
             Monate = ""
             FWGM = 0
             For MNr = 1 To 12
-                EndeMonat = DaysInMonth(CDate("01." & MNr & "." & Jahr))
+                EndeMonat = DaysInMonth(DateSerial(Jahr, MNr, 1))
                 FWA2 = 0
                 prText2 = 0
-                ' Each month covers EndeMonat + 1 rows, the last being the first day of the
-                ' following month. FWGM then moves on by exactly EndeMonat, so the next month
-                ' starts on its own first day.
-                For i0 = FWGM + 6 To FWGM + EndeMonat + 6
+                ' Each month covers EndeMonat rows. FWGM then moves on by exactly EndeMonat, so
+                ' the next month starts on its own first day.
+                For i0 = FWGM + 6 To FWGM + EndeMonat + 5
                     ' The field name is built from the month abbreviation of the current culture.
                     ' March is written to FWMär by name instead.
-                    Monate = "FW" & Format(CDate("01." & MNr & "." & Jahr), "MMM")
+                    Monate = "FW" & Format(DateSerial(Jahr, MNr, 1), "MMM")
                     Wert = ""
                     Wert = GridWeitere.Cells(8, i0).Value
                     If IsNumeric(Wert) Then
-                        ' FWA2 is an Integer, so the running sum is rounded at each step.
+                        ' FWA2 is a Double, so the running sum keeps the decimals.
                         FWA2 = FWA2 + Wert
                         prText2 = prText2 + 1
                     End If
                 Next
-                FWGM = i0 - 6 - 1
+                FWGM = i0 - 6
                 XX = FWA2 / prText2
 
                 ' No MoveFirst is needed here: after Update, the year's record is still current,

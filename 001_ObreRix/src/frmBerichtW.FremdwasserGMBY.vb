@@ -458,6 +458,7 @@ Partial Public Class frmBerichtW
             rsFDAdo.Update()
         Else
             rsFDAdo.AddNew()
+            rsFDAdo.Fields("fwJahr").Value = strJahre
             rsFDAdo.Fields("FWAnteilGM").Value = dblTWAnteil.ToString
             rsFDAdo.Update()
         End If
