@@ -440,6 +440,7 @@ Partial Public Class frmBerichtW
         lbGMBYTWAnteilErg.Text = Format(dt, "0.0") & " %"
 
 
+        rsFDAdo.Close()
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         ' Find searches from the current row, so the cursor goes to the first row before it.
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
@@ -462,6 +463,8 @@ Partial Public Class frmBerichtW
             rsFDAdo.Fields("FWAnteilGM").Value = dblTWAnteil.ToString
             rsFDAdo.Update()
         End If
+        rsFDAdo.Close()
+        rsFDAdo = Nothing
 
 
         Dim i0 As Int32

@@ -133,7 +133,7 @@ Partial Public Class frmBerichtW
         If rsKAAdo.EOF Then
             rsKAAdo.AddNew()
             rsKAAdo.Fields("Grunddaten").Value = "Amt_AblTyp"
-            rsKAAdo.Fields("GdWerte").Value = True
+            rsKAAdo.Fields("GdWerte").Value = "100"
             Me.CheckBox19.Checked = True
             rsKAAdo.Update()
         End If
@@ -165,7 +165,7 @@ Partial Public Class frmBerichtW
         If rsKAAdo.EOF Then
             rsKAAdo.AddNew()
             rsKAAdo.Fields("Grunddaten").Value = "Amt_ZulTyp"
-            rsKAAdo.Fields("GdWerte").Value = True
+            rsKAAdo.Fields("GdWerte").Value = "100"
             Me.CheckBox13.Checked = True
             rsKAAdo.Update()
         End If
@@ -1058,6 +1058,7 @@ Partial Public Class frmBerichtW
         If rsFDAdo.EOF = False Then
             rsFDAdo.MoveFirst()
         End If
+        rsFDAdo.Close()
 
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         rsFDAdo.Find("fwJahr = '" & udDTPWeitere.Value.ToString & "' ")
