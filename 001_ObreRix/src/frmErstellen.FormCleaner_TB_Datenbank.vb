@@ -25,12 +25,12 @@ Partial Public Class frmErstellen
         For Each n As TreeNode In t.Nodes
             TV1KATZähler += 1
             If Not rsKatAdo.EOF Or rsKatAdo.RecordCount > 0 Then rsKatAdo.MoveFirst()
-            rsKatAdo.Find("KategorieName = '" & n.Text & "' ")
+            rsKatAdo.Find("KategorieName = '" & Replace(n.Text, "'", "''") & "' ")
             If Not rsKatAdo.EOF Then rsKatAdo.Fields("KatSort").Value = TV1KATZähler : rsKatAdo.Update()
             For Each p As TreeNode In n.Nodes
                 TV1Zähler += 1
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & p.Text & "' ")
+                rsBtAdo.Find("Parameter = '" & Replace(p.Text, "'", "''") & "' ")
                 If Not rsBtAdo.EOF Then rsBtAdo.Fields("ParKatSort").Value = TV1Zähler : rsBtAdo.Update()
             Next
         Next

@@ -85,11 +85,13 @@ Partial Public Class frmErstellen
                 rsKatAdo.MoveFirst()
             End If
 
-            rsKatAdo.Find("KategorieName = '" & newKat & "' ",
+            rsKatAdo.Find("KategorieName = '" & Replace(newKat, "'", "''") & "' ",
                               0, ADODB.SearchDirectionEnum.adSearchForward)
 
             ' An unknown category name ends the move before anything has been changed.
             If rsKatAdo.EOF = True Then
+                rsKatAdo.Close()
+                rsKatAdo = Nothing
                 Exit Sub
             End If
             ' Appending "" turns a Null field into an empty string. The KatID is used as the table
@@ -102,11 +104,13 @@ Partial Public Class frmErstellen
             rsBtAdo.MoveFirst()
 
             'Die alte Kategrien ID ermiteln und in StrKatID_Alt speichern
-            rsBtAdo.Find("Parameter = '" & Parameter_Alt & "' ",
+            rsBtAdo.Find("Parameter = '" & Replace(Parameter_Alt, "'", "''") & "' ",
                                0, ADODB.SearchDirectionEnum.adSearchForward)
 
             ' A parameter not listed in tblbt ends the move, still before any change.
             If rsBtAdo.EOF = True Then
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
                 Exit Sub
             End If
             StrKatID_Alt = rsBtAdo.Fields("KatID").Value & ""
@@ -194,7 +198,7 @@ Partial Public Class frmErstellen
 
             rsBtAdo.MoveFirst()
 
-            rsBtAdo.Find("Parameter = '" & Parameter_Alt & "' ",
+            rsBtAdo.Find("Parameter = '" & Replace(Parameter_Alt, "'", "''") & "' ",
                                0, ADODB.SearchDirectionEnum.adSearchForward)
 
             ' Both the name and the KatID are changed, so the entry points to the new table.
@@ -213,15 +217,17 @@ Partial Public Class frmErstellen
                 rsBtAdo.MoveFirst()
             End If
 
-            ' Find stops at the first match, so only the first tblFD row with this parameter gets
-            ' the new category.
-            rsBtAdo.Find("FDParameter = '" & Parameter_Alt & "' ",
+            ' Find is repeated from the row after each match, so every tblFD row with this
+            ' parameter gets the new category.
+            rsBtAdo.Find("FDParameter = '" & Replace(Parameter_Alt, "'", "''") & "' ",
                              0, ADODB.SearchDirectionEnum.adSearchForward)
 
-            If rsBtAdo.EOF = False Then
+            Do While rsBtAdo.EOF = False
                 rsBtAdo.Fields("FDKategorie").Value = newKat
                 rsBtAdo.Update()
-            End If
+                rsBtAdo.Find("FDParameter = '" & Replace(Parameter_Alt, "'", "''") & "' ",
+                             1, ADODB.SearchDirectionEnum.adSearchForward)
+            Loop
 
 
             rsBtAdo.Close()
