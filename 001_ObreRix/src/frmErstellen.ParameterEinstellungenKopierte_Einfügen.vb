@@ -55,6 +55,8 @@ Partial Public Class frmErstellen
         Rc = rsBtAdo.EOF
 
         If Rc = True Then
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
             Exit Sub
         End If
 
@@ -385,6 +387,9 @@ Partial Public Class frmErstellen
         ' Button25 is disabled once the copy has been pasted.
         Button25.Enabled = False
 
+        rsBtAdo.Close()
+        rsBtAdo = Nothing
+
         Rc = (Sprache = "e")
 
         If Rc = True Then
@@ -425,7 +430,7 @@ Partial Public Class frmErstellen
             Try
 
                 ' MoveFirst on an empty recordset raises an error. Any error in this block is
-                ' caught and not reported to the user.
+                ' caught and shown to the user.
                 rsBtAdo = dbOpenRs(Cn, "SELECT  Parameter, ParKatSort FROM tblbt order by Parameter", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                 rsBtAdo.MoveFirst()
 
@@ -446,7 +451,11 @@ Partial Public Class frmErstellen
                 rsBtAdo = Nothing
 
             Catch ex As Exception
-
+                If rsKatAdo IsNot Nothing AndAlso rsKatAdo.State = ObjectStateEnum.adStateOpen Then rsKatAdo.Close()
+                rsKatAdo = Nothing
+                If rsBtAdo IsNot Nothing AndAlso rsBtAdo.State = ObjectStateEnum.adStateOpen Then rsBtAdo.Close()
+                rsBtAdo = Nothing
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
 
         End If
@@ -519,12 +528,12 @@ Partial Public Class frmErstellen
             Exit Sub
         End If
 
-        tNext = tNextParent.FirstNode
+        If tNextParent IsNot Nothing Then tNext = tNextParent.FirstNode
         nodeToBeMoved.Nodes.Clear()
         If direction = Directions.Up Then
             tNodeParent.Nodes.Clear()
             nodeToBeMoved.Nodes.Add(tNodeParent)
-            tNodeParent.Nodes.Add(tNextParent)
+            If tNextParent IsNot Nothing Then tNodeParent.Nodes.Add(tNextParent)
         Else
             tNextParent.Nodes.Clear()
             tNextParent.Nodes.Add(nodeToBeMoved)

@@ -24,6 +24,10 @@ Namespace Global.ADODB
         adEditInProgress = 1
         adEditAdd = 2
     End Enum
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
+    End Enum
     Public Enum CommandTypeEnum
         adCmdUnspecified = -1
     End Enum

@@ -200,6 +200,11 @@ Namespace Global.ADODB
                 Return If(d.Edit.IsNew, EditModeEnum.adEditAdd, EditModeEnum.adEditInProgress)
             End Get
         End Property
+        Public ReadOnly Property State As ObjectStateEnum
+            Get
+                Return If(d Is Nothing, ObjectStateEnum.adStateClosed, ObjectStateEnum.adStateOpen)
+            End Get
+        End Property
 
         ' Writes the pending edit or new row: on Update, on any move, Find or AddNew.
         Private Sub Commit()
