@@ -16,6 +16,7 @@ Partial Public Class frmErstellen
         TextBox19.Visible = False
         Label21.Visible = False
         TextBox15.Visible = False
+        TextBox15.ReadOnly = True
         Label22.Visible = False
         TextBox17.Visible = False
         Label23.Visible = False
