@@ -284,9 +284,6 @@ Partial Public Class frmErstellen
             End If
             ''Hilfszähler 
             iRec = iRec + 1
-            If iRec > 30 Then
-                Exit While
-            End If
 
         End If
          
@@ -778,7 +775,7 @@ Partial Public Class frmErstellen
 
             'Suche den gleichen in KAT
             rsKatAdo.MoveFirst()
-            rsKatAdo.Find("KategorieName = '" & Kategorie & "'") 'finde kat
+            rsKatAdo.Find("KategorieName = '" & Replace(Kategorie, "'", "''") & "'") 'finde kat
             If rsKatAdo.EOF Then
                 'Wenn nicht vorhanden
                 If Not Kategorie = "Intern_Data" Then
@@ -805,9 +802,8 @@ Partial Public Class frmErstellen
         End While
         rsBtAdo.Close()
         ' Writes each category's KatID into all tblBt rows of that category. Parameter names are
-        ' collected first and then located with Find; t1Array holds at most 501 names per
-        ' category. If two rows of one category share a Parameter value, Find returns the first
-        ' one both times, so the other row is not updated.
+        ' collected first and each row is then reached by its position; t1Array holds at most 501
+        ' names per category. Rows of one category that share a Parameter value are each updated.
         rsKatAdo.MoveFirst()
         While rsKatAdo.EOF = False
             Sort = rsKatAdo.Fields("KategorieName").Value & ""
@@ -835,7 +831,7 @@ Partial Public Class frmErstellen
             For iRec = 0 To fnr - 1
                 Dbnr = t1Array(iRec)
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & Dbnr & "'")
+                rsBtAdo.Move(iRec)
                 If rsBtAdo.EOF = False Then
                     rsBtAdo.Fields("KatID").Value = KatID
                     rsBtAdo.Update()
@@ -935,7 +931,7 @@ Partial Public Class frmErstellen
         For iRec = 0 To iKat
             i = 0
             fnr = 0
-            Dbnr = bArray(0, 0)
+            Dbnr = bArray(iRec, 0)
             Kat_ID = kArray(iRec)
             While Dbnr <> ""
 
@@ -1031,13 +1027,14 @@ Partial Public Class frmErstellen
                 rsFDAdo.Update()
                 Datum = CInt(Datum + 1).ToString
             Next
-            ' From the second category on, rows start at BBing itself rather than at 1 January,
-            ' and there are still iJBTage of them.
-            Datum = BBing
+            ' Every category starts again at 1 January with iJBTage rows.
+            Datum = Format(CDate("1.1." & CStr(jJahrEinlesen)).ToOADate, "00000")
             rsFDAdo.Close()
             rsFDAdo = Nothing
             rsKatAdo.MoveNext()
         End While
+        rsKatAdo.Close()
+        rsKatAdo = Nothing
 
         ''''''''
         'Grundwerte tblFD für Bediener kopieren FD Ausdruck!

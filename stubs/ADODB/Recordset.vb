@@ -124,6 +124,10 @@ Namespace Global.ADODB
             Commit() : If BOF Then Throw NoCurrent()
             pos = Live(pos - 1, -1)
         End Sub
+        Public Sub Move(NumRecords As Integer, Optional Start As Object = Nothing)
+            Commit()
+            For k = 1 To Math.Abs(NumRecords) : pos = Live(pos + Math.Sign(NumRecords), Math.Sign(NumRecords)) : Next
+        End Sub
 
         ' Criteria: Field op 'value' with op = <> < > <= >= LIKE; text compares without case. No match ends at EOF (BOF backwards).
         Public Sub Find(Criteria As String, Optional SkipRecords As Integer = 0, Optional SearchDirection As SearchDirectionEnum = SearchDirectionEnum.adSearchForward, Optional Start As Object = Nothing)
