@@ -22,7 +22,7 @@ Partial Public Class frmErstellen
             End If
 
             ' Rows are appended without looking at what tblFD already holds, so each call adds a
-            ' full set again. Any error ends the whole run without a message, and rows already
+            ' full set again. Any error ends the whole run with a message, and rows already
             ' written by Update stay.
             rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt order by ParKatSort", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
             rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblFD", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
@@ -63,8 +63,8 @@ N1:
             ' Each layout numbers from zero again, so the same FDIndex appears once per
             ' FDVorlagenName.
             Index = 0
-            rsBtAdo.MoveFirst()
-            rsFDAdo.MoveFirst()
+            If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
+            If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then rsFDAdo.MoveFirst()
             'Monatsbericht_2 anlegen wenn ck15
             While Not rsBtAdo.EOF
 
@@ -89,8 +89,8 @@ N2:
             End While
 
             Index = 0
-            rsBtAdo.MoveFirst()
-            rsFDAdo.MoveFirst()
+            If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
+            If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then rsFDAdo.MoveFirst()
             'Monatsbericht_3 anlegen wenn ck10
             While Not rsBtAdo.EOF
 
@@ -115,8 +115,8 @@ N3:
             End While
 
             Index = 0
-            rsBtAdo.MoveFirst()
-            rsFDAdo.MoveFirst()
+            If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
+            If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then rsFDAdo.MoveFirst()
             'Jahresbericht anlegen wenn ck2
             While Not rsBtAdo.EOF
 
@@ -149,7 +149,20 @@ N4:
             rsBtAdo.Close()
             rsBtAdo = Nothing
         Catch ex As Exception
+            RsSchliessen(rsFDAdo)
+            rsFDAdo = Nothing
+            RsSchliessen(rsBtAdo)
+            rsBtAdo = Nothing
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
+    End Sub
+
+    Private Sub RsSchliessen(ByVal rs As ADODB.Recordset)
+        If rs Is Nothing Then Exit Sub
+        If rs.State <> ObjectStateEnum.adStateClosed Then
+            If rs.EditMode <> EditModeEnum.adEditNone Then rs.CancelUpdate()
+            rs.Close()
+        End If
     End Sub
     ''' <summary>
     ''' Adds the category "Bemerkungen" to tblKat at most once. The English "Comments" category used
@@ -181,6 +194,8 @@ N4:
             rsKatAdo.Fields("KategorieName").Value = Kategorie
             rsKatAdo.Update()
         Else
+            rsKatAdo.Close()
+            rsKatAdo = Nothing
             Exit Sub
         End If
 ' Reached both on error and after a normal add, so this label is also the regular cleanup path.
@@ -207,6 +222,7 @@ Fehler:
         Dim Kategorie As String
         Dim ParameterNameRS As String = ""
         For i = 1 To 3
+            If i > 1 Then rsDatenAdo.Close()
             If Sprache = "e" Then
                 If i = 1 Then
                     ParameterNameRS = "Comments1"
@@ -398,7 +414,6 @@ Fehler:
         End With
         ' Cancel leaves the current path in the text box unchanged.
         If Pfad = "" Then Exit Sub
-        txtPfadZurDB.Text = Pfad
 
 
         If Pfad <> "" Then
@@ -413,6 +428,7 @@ Fehler:
                 Pfad = ""
             End If
         End If
+        If Pfad <> "" Then txtPfadZurDB.Text = Pfad
     End Sub
 
     Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
@@ -427,7 +443,7 @@ Fehler:
         ' InputBox returns "" on Cancel as well as on empty input.
         If Bezeichnung = "" Then
             Exit Sub
-        ElseIf Bezeichnung = ComboBox8.Text Then
+        ElseIf Bezeichnung = ComboBox8.Text OrElse ComboBox8.Items.Contains(Bezeichnung) OrElse ComboBox8.Items.Contains(CleanFilename(Bezeichnung, "_")) Then
             If Sprache = "e" Then
                 MsgBox("This name already exists.", MsgBoxStyle.Exclamation, "Operating Log")
             Else
