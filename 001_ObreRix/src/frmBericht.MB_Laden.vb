@@ -192,10 +192,10 @@ Partial Public Class frmBericht
         End If
 
         ' tblKA must contain the EingZumAnfang row, otherwise the field read fails. Any stored
-        ' value other than "" or "False" is treated as "True".
+        ' value other than "", "False" or "Falsch" is treated as "True".
         rsDatenAdo.Find("Grunddaten = 'EingZumAnfang'")
         EingZumAnfang = CStr(rsDatenAdo.Fields.Item("GdWerte").Value & "")
-        If EingZumAnfang = "" Or EingZumAnfang = "False" Then
+        If EingZumAnfang = "" Or EingZumAnfang = "False" Or EingZumAnfang = "Falsch" Then
             EingZumAnfang = "False"
         Else
             EingZumAnfang = "True"

@@ -660,9 +660,9 @@ Partial Public Class frmErstellen
             rsKAAdo.Update()
         Else
             Dim AlleNWerteJB As String = rsKAAdo.Fields("GdWerte").Value & ""
-            ' Only empty text or exactly "False" reads as unchecked. Any other text, "Falsch" and
-            ' "0" included, checks the box.
-            If AlleNWerteJB = "" Or AlleNWerteJB = "False" Then
+            ' Only empty text, "False" or "Falsch" reads as unchecked. Any other text, "0"
+            ' included, checks the box.
+            If AlleNWerteJB = "" Or AlleNWerteJB = "False" Or AlleNWerteJB = "Falsch" Then
                 cbAlleNWerteJB.Checked = False
             Else
                 cbAlleNWerteJB.Checked = True
@@ -679,8 +679,8 @@ Partial Public Class frmErstellen
             rsKAAdo.Update()
         Else
             Dim TabelleNeuBerechnen As String = rsKAAdo.Fields("GdWerte").Value & ""
-            ' Same rule as AlleNWerteJB: only empty text or "False" leaves the box unchecked.
-            If TabelleNeuBerechnen = "" Or TabelleNeuBerechnen = "False" Then
+            ' Same rule as AlleNWerteJB: only empty text, "False" or "Falsch" leaves the box unchecked.
+            If TabelleNeuBerechnen = "" Or TabelleNeuBerechnen = "False" Or TabelleNeuBerechnen = "Falsch" Then
                 CheckBox29.Checked = False
             Else
                 CheckBox29.Checked = True
@@ -696,8 +696,8 @@ Partial Public Class frmErstellen
             rsKAAdo.Update()
         Else
             Dim EingZumAnfang As String = rsKAAdo.Fields("GdWerte").Value & ""
-            ' Same rule as AlleNWerteJB: only empty text or "False" leaves the box unchecked.
-            If EingZumAnfang = "" Or EingZumAnfang = "False" Then
+            ' Same rule as AlleNWerteJB: only empty text, "False" or "Falsch" leaves the box unchecked.
+            If EingZumAnfang = "" Or EingZumAnfang = "False" Or EingZumAnfang = "Falsch" Then
                 CheckBox31.Checked = False
             Else
                 CheckBox31.Checked = True
@@ -732,8 +732,8 @@ Partial Public Class frmErstellen
             rsKAAdo.Update()
         Else
             Dim SchriftFett As String = rsKAAdo.Fields("GdWerte").Value & ""
-            ' Same rule as AlleNWerteJB: only empty text or "False" leaves the box unchecked.
-            If SchriftFett = "" Or SchriftFett = "False" Then
+            ' Same rule as AlleNWerteJB: only empty text, "False" or "Falsch" leaves the box unchecked.
+            If SchriftFett = "" Or SchriftFett = "False" Or SchriftFett = "Falsch" Then
                 CheckBox30.Checked = False
             Else
                 CheckBox30.Checked = True
@@ -747,8 +747,8 @@ Partial Public Class frmErstellen
             rsKAAdo.Update()
         Else
             Dim FixFenster As String = rsKAAdo.Fields("GdWerte").Value & ""
-            ' Same rule as AlleNWerteJB: only empty text or "False" leaves the box unchecked.
-            If FixFenster = "" Or FixFenster = "False" Then
+            ' Same rule as AlleNWerteJB: only empty text, "False" or "Falsch" leaves the box unchecked.
+            If FixFenster = "" Or FixFenster = "False" Or FixFenster = "Falsch" Then
                 CheckBox32.Checked = False
             Else
                 CheckBox32.Checked = True
