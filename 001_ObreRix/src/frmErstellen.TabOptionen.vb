@@ -1,7 +1,14 @@
 Partial Public Class frmErstellen
     Inherits System.Windows.Forms.Form
 
+    Private mOptionenEinlesenOk As Boolean = True
+
     Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
+        If Not mOptionenEinlesenOk Then
+            MessageBox.Show("Die Optionen konnten nicht eingelesen werden und werden daher nicht gespeichert.")
+            Exit Sub
+        End If
+
         OptionenSpeichern()
 
         ' Clear the flag before closing, or the next save from a window opened elsewhere would
@@ -20,18 +27,20 @@ Partial Public Class frmErstellen
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
-        ' Any loading error is swallowed without a message.
+        ' A loading error is shown and blocks saving until the options load again.
         Try
             ' This matches the tab's Name, so renaming TabOptionen stops the loading.
             If TabControl1.SelectedTab.Name.ToString = "TabOptionen" Then
 
                 OptionenEinlesen()
                 PWLaden()
+                mOptionenEinlesenOk = True
 
             End If
 
         Catch ex As Exception
-
+            mOptionenEinlesenOk = False
+            MessageBox.Show("Die Optionen konnten nicht eingelesen werden: " & ex.Message)
         End Try
 
     End Sub
