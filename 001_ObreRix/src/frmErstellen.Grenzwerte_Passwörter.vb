@@ -13,6 +13,10 @@ Partial Public Class frmErstellen
         End If
 
         rsKAAdo = dbOpenRsTBL(Cn, "tblKA", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If Not rsKAAdo.EOF Then
+            rsKAAdo.MoveLast()
+            rsKAAdo.MoveNext()
+        End If
 
         If Sprache = "e" Then
             If ComboBox12.Text = "Value1" Then
@@ -156,6 +160,13 @@ Partial Public Class frmErstellen
             End If
         End If
 
+        If rsKAAdo.EOF Then
+            rsKAAdo.Close()
+            rsKAAdo = Nothing
+            Beep()
+            Exit Sub
+        End If
+
         rsKAAdo.Fields("GdWerte").Value = TextBox70.Text
 
         '-----recordset: rsKAAdo updaten-beenden
@@ -199,6 +210,8 @@ Partial Public Class frmErstellen
                 rsKAAdo.Find("GdBemerkungen = 'MP' ")
                 If Not rsKAAdo.EOF Then
                     MsgBox("A master password can be assigned only ONCE. ", MsgBoxStyle.Critical, "Operation is canceled")
+                    rsKAAdo.Close()
+                    rsKAAdo = Nothing
                     Exit Sub
                 End If
             End If
@@ -208,6 +221,8 @@ Partial Public Class frmErstellen
                 rsKAAdo.Find("GdBemerkungen = 'MP' ")
                 If Not rsKAAdo.EOF Then
                     MsgBox("Ein Masterpasswort kann nur EINMAL vergeben werden. ", MsgBoxStyle.Critical, "Vorgang wird abgebrochen")
+                    rsKAAdo.Close()
+                    rsKAAdo = Nothing
                     Exit Sub
                 End If
             End If
@@ -219,6 +234,8 @@ Partial Public Class frmErstellen
                 rsKAAdo.Find("GdBemerkungen = 'Adm' ")
                 If rsKAAdo.EOF Then
                     MsgBox("Note!" & vbCrLf & "A user (restricted access level) can be created only if at least one administrator access is available. ", MsgBoxStyle.Critical, "Operation is canceled")
+                    rsKAAdo.Close()
+                    rsKAAdo = Nothing
                     Exit Sub
                 End If
             End If
@@ -228,6 +245,8 @@ Partial Public Class frmErstellen
                 rsKAAdo.Find("GdBemerkungen = 'Adm' ")
                 If rsKAAdo.EOF Then
                     MsgBox("Hinweis!" & vbCrLf & "Ein Benutzer (eingeschränkte Berechtigungsstufe) kann erst angelegt werden, wenn mindestens ein Administrator-Zugang vorhanden ist. ", MsgBoxStyle.Critical, "Vorgang wird abgebrochen")
+                    rsKAAdo.Close()
+                    rsKAAdo = Nothing
                     Exit Sub
                 End If
             End If
@@ -276,6 +295,8 @@ Partial Public Class frmErstellen
             txPW_Person.Text = ""
             txPW_1.Text = ""
             txPW_2.Text = ""
+            rsKAAdo.Close()
+            rsKAAdo = Nothing
             Exit Sub
         End If
         '-----recordset: rsKAAdo updaten-beenden
