@@ -94,8 +94,8 @@ a1:
         Dim isort As Short
         ListView1.Items.Clear()
 
-        rsKAAdo = dbOpenRs(Cn, "SELECT * FROM tblKA WHERE GDBemerkungen = 'MP' or GDBemerkungen = 'Adm'  or GDBemerkungen = 'Ben' or GDBemerkungen = 'BenTB'  or GDBemerkungen = 'BenWK'  or GDBemerkungen = 'Les' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
-        If rsKAAdo.EOF Then Exit Sub
+        rsKAAdo = dbOpenRs(Cn, "SELECT * FROM tblKA WHERE GDBemerkungen = 'MP' or GDBemerkungen = 'Adm'  or GDBemerkungen = 'Ben' or GDBemerkungen = 'BenTB'  or GDBemerkungen = 'BenWK'  or GDBemerkungen = 'Les' or GDBemerkungen = '1_Ben' or GDBemerkungen = '0_Adm' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+        If rsKAAdo.EOF Then rsKAAdo.Close() : rsKAAdo = Nothing : Exit Sub
 
         isort = 0
         If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
@@ -132,6 +132,12 @@ a1:
                     sBD = "Administrator"
                 ElseIf sBD = "Ben" Then
                     sBD = "User"
+                ElseIf sBD = "BenTB" Then
+                    sBD = "User-Daily report"
+                ElseIf sBD = "BenWK" Then
+                    sBD = "User-Maintenance file"
+                ElseIf sBD = "Les" Then
+                    sBD = "ReadOnly"
                 ElseIf sBD = "0_Adm" Then
                     sBD = "Administrator"
                 ElseIf sBD = "1_Ben" Then
@@ -175,6 +181,9 @@ a1:
     End Sub
 
     Private Sub CheckBox33_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CheckBox33.MouseUp
+        If CheckBox33.Checked Then CheckBox34.Checked = False
+    End Sub
+    Private Sub CheckBox33_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox33.CheckedChanged
         If CheckBox33.Checked Then CheckBox34.Checked = False
     End Sub
     Private Sub CheckBox34_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox34.CheckedChanged
