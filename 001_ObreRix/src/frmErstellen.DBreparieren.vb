@@ -1602,23 +1602,23 @@ Partial Public Class frmErstellen
             ' DDE_PfadDatei, vDDEBlatt DDE_DK_Ck11Ein, vDDEZelle DDE_DK_Name, vDDEZeileD DDE1_Erw.
             ' The second set is VDDEBlatt2 DDETyp2, VDDEZelle2 DDE_PfadDatei2, vDDEZeileW
             ' DDE_DK_Ck12Ein, vDDEDatum2 DDE_DK_Name2, VDDEWert2 DDE2_Erw.
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDETyp' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEDatum = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_PfadDatei' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEWert = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_DK_Ck11Ein' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEBlatt = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_DK_Name' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEZelle = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE1_Erw' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEZeileD = rsKAAdo.Fields("GdWerte").Value & ""
             ' Maps the stored flag to a file extension. "-1" becomes "csv"; any other value,
@@ -1630,23 +1630,23 @@ Partial Public Class frmErstellen
                 vDDEZeileD = "txt"
             End If
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDETyp2' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             VDDEBlatt2 = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_PfadDatei2' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             VDDEZelle2 = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_DK_Ck12Ein' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEZeileW = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE_DK_Name2' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             vDDEDatum2 = rsKAAdo.Fields("GdWerte").Value & ""
 
-            If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
+            If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst()
             rsKAAdo.Find("Grunddaten = 'DDE2_Erw' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             VDDEWert2 = rsKAAdo.Fields("GdWerte").Value & ""
 
@@ -1654,6 +1654,7 @@ Partial Public Class frmErstellen
 
                 If Not rsBtAdo.EOF Then
 
+                    Err.Clear()
                     rsDatenAdo.AddNew()
                     ' The ck39 block fills the row from the first settings set and the ck44 block
                     ' from the second. When a row has both flags, the ck44 block runs last and its
@@ -1745,6 +1746,7 @@ Partial Public Class frmErstellen
                     ' Commits the row added by AddNew. Without this call the row would not be
                     ' saved.
                     rsDatenAdo.Update()
+                    If Err.Number <> 0 Then mErg = 1
 
                 End If
 
@@ -1756,11 +1758,12 @@ Partial Public Class frmErstellen
             rsBtAdo.Close()
             rsBtAdo = Nothing
             ' These tblBt columns are the source of the copy above. They may only be dropped after
-            ' the copy has run, and only in this branch, so a re-run never deletes them before
-            ' they are read.
+            ' the copy has run without any failed row, and only in this branch, so a re-run never
+            ' deletes them before they are read.
             Vergabe = New ADOX.Catalog
             Vergabe.ActiveConnection = Cn
             t = Vergabe.Tables("tblBt")
+            If mErg = 0 Then
             t.Columns.Delete("ck39")
             t.Columns.Delete("ck44")
             t.Columns.Delete("DDE_ExcelBlatt")
@@ -1773,6 +1776,7 @@ Partial Public Class frmErstellen
             t.Columns.Delete("DDE_CSVZeileW")
             t.Columns.Delete("DDE_CSVDatum")
             t.Columns.Delete("DDE_CSVWert")
+            End If
             t = Nothing
             Vergabe = Nothing
         End If
@@ -4179,7 +4183,7 @@ Partial Public Class frmErstellen
 
             ' The tblWartung text is used as the LIKE pattern, so wildcard characters in it widen
             ' the match. The first tblBt row in table order that matches wins.
-            rsBtAdo.Find("Parameter LIKE '" & richtig & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+            rsBtAdo.Find("Parameter LIKE '" & Replace(richtig, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             If rsBtAdo.EOF = False Then
 
                 rsDatenAdo.Fields("DBNr").Value = rsBtAdo.Fields("DBNr").Value & ""
@@ -4252,7 +4256,7 @@ Partial Public Class frmErstellen
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
 
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     ' A single unresolved reference clears the whole formula of the row and resets
                     ' its factor to "1". The other reference columns of that row stay as they are
@@ -4275,7 +4279,7 @@ Partial Public Class frmErstellen
             VParameter = rsDatenAdo.Fields("eFormelToParameter2").Value & ""
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     rsDatenAdo.Fields("eFormelToParameter2").Value = ""
                     rsDatenAdo.Fields("eFormel").Value = ""
@@ -4294,7 +4298,7 @@ Partial Public Class frmErstellen
 
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     rsDatenAdo.Fields("eFormelToParameter3").Value = ""
                     rsDatenAdo.Fields("eFormel").Value = ""
@@ -4313,7 +4317,7 @@ Partial Public Class frmErstellen
 
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     rsDatenAdo.Fields("eFormelToParameter4").Value = ""
                     rsDatenAdo.Fields("eFormel").Value = ""
@@ -4336,7 +4340,7 @@ Partial Public Class frmErstellen
 
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     rsDatenAdo.Fields("eFormelToParameter5").Value = ""
                     rsDatenAdo.Fields("eFormel").Value = ""
@@ -4356,7 +4360,7 @@ Partial Public Class frmErstellen
 
             If VParameter <> "" Then
                 rsBtAdo.MoveFirst()
-                rsBtAdo.Find("Parameter = '" & VParameter & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+                rsBtAdo.Find("Parameter = '" & Replace(VParameter, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
                 If rsBtAdo.EOF = True Then
                     rsDatenAdo.Fields("eFormelToParameter6").Value = ""
                     rsDatenAdo.Fields("eFormel").Value = ""
@@ -4386,9 +4390,9 @@ Partial Public Class frmErstellen
         Do While rsDatenAdo.EOF = False
             Vparameter4 = rsDatenAdo.Fields("Parameter").Value & ""
             VAccessD = rsDatenAdo.Fields("Störung").Value & ""
-            ' A longer Störung is cut before copying. A 300-character text becomes its first 250
+            ' A longer Störung is cut before copying. A 300-character text becomes its first 240
             ' characters.
-            If Len(VAccessD) > 250 Then VAccessD = Microsoft.VisualBasic.Left(VAccessD, 250)
+            If Len(VAccessD) > 240 Then VAccessD = Microsoft.VisualBasic.Left(VAccessD, 240)
 
             ' Only an empty Parameter is filled. Rows that already hold a value are left alone, so
             ' a re-run changes nothing here.
