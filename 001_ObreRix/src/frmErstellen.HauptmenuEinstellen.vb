@@ -428,16 +428,15 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
-        ' CDate parses with the current culture. Under a German culture this is 1 May to 31
-        ' October of the current year.
-        DateTimePicker1.Value = CDate("01.05." & CStr(Date.Now.Year))
-        DateTimePicker2.Value = CDate("31.10." & CStr(Date.Now.Year))
+        ' 1 May to 31 October of the current year.
+        DateTimePicker1.Value = New Date(Date.Now.Year, 5, 1)
+        DateTimePicker2.Value = New Date(Date.Now.Year, 10, 31)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' Same culture rule: the whole current year, 1 January to 31 December.
-        DateTimePicker1.Value = CDate("01.01." & CStr(Date.Now.Year))
-        DateTimePicker2.Value = CDate("31.12." & CStr(Date.Now.Year))
+        ' The whole current year, 1 January to 31 December.
+        DateTimePicker1.Value = New Date(Date.Now.Year, 1, 1)
+        DateTimePicker2.Value = New Date(Date.Now.Year, 12, 31)
     End Sub
 
     Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
