@@ -52,8 +52,9 @@ Partial Public Class frmErstellen
         Dim Test As ADODB.Recordset
 
         On Error Resume Next
-        DbCon.Execute("SELECT * FROM " & Table)
+        Test = DbCon.Execute("SELECT * FROM " & Table & " WHERE 1=0")
         IstTabelleInDBAdo = (Err.Number = 0)
+        If Not Test Is Nothing Then Test.Close()
         On Error GoTo 0
 
     End Function
@@ -73,8 +74,9 @@ Partial Public Class frmErstellen
         Dim Test As ADODB.Recordset
 
         On Error Resume Next
-        DbCon.Execute("SELECT [" & FieldName & "] FROM " & Table)
+        Test = DbCon.Execute("SELECT [" & FieldName & "] FROM " & Table & " WHERE 1=0")
         dbFieldExists = (Err.Number = 0)
+        If Not Test Is Nothing Then Test.Close()
         On Error GoTo 0
 
     End Function
@@ -163,7 +165,10 @@ Ende:
 
         Try
             Dim fi As System.IO.FileInfo = New System.IO.FileInfo(path)
-            fi.Delete()
+            If fi.Exists Then
+                Using fs As System.IO.FileStream = fi.Open(System.IO.FileMode.Open, System.IO.FileAccess.Write, System.IO.FileShare.ReadWrite)
+                End Using
+            End If
             Return True
         Catch ex As Exception
             Return False
