@@ -58,7 +58,7 @@ Partial Public Class frmErstellen
             ' tblbt is reopened and scanned in full for every category, in ParKatSort order, so
             ' parameters keep that order under each node.
             Me.rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblbt order by ParKatSort", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-            rsBtAdo.MoveFirst()
+            If rsBtAdo.EOF = False Then rsBtAdo.MoveFirst()
             ' The Intern_Data category never gets a node. Its recordset is still closed below.
             If Kategorie = "Intern_Data" Then
             Else
@@ -85,6 +85,7 @@ Partial Public Class frmErstellen
             rsBtAdo.Close() : rsBtAdo = Nothing
             rsKatAdo.MoveNext()
         End While
+        rsKatAdo.Close() : rsKatAdo = Nothing
 
 
         Me.TreeView1.Visible = True
