@@ -464,7 +464,7 @@ Partial Public Class frmErstellen
                            "FROM tblBt ORDER BY Parameter asc", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ' Rows arrive sorted by Parameter. Every row except ParameterKopieren becomes one entry,
         ' so duplicate names in the table appear twice.
-        Do Until rsKAAdo.EOF
+        Do Until rsKAAdo Is Nothing OrElse rsKAAdo.EOF
             ' The & "" makes the field value a string before the exact text comparison.
             If rsKAAdo.Fields("Parameter").Value & "" = "ParameterKopieren" Then
                 'do nothing
@@ -487,7 +487,7 @@ Partial Public Class frmErstellen
         ' behind a blank at index 0.
         rsKAAdo = dbOpenRs(Cn, "SELECT * " & _
                                    "FROM tblBt ORDER BY Parameter asc", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Do Until rsKAAdo.EOF
+        Do Until rsKAAdo Is Nothing OrElse rsKAAdo.EOF
             If rsKAAdo.Fields("Parameter").Value & "" = "ParameterKopieren" Then
                 'do nothing
             Else
