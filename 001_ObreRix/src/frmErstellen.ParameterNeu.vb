@@ -18,6 +18,7 @@ Partial Public Class frmErstellen
         Dim ParaKatSort As String = ""
         Dim Para As String
 
+        On Error GoTo errbehandlung
         FormCleaner()
 
         If CBKategorien.Text = "" Then
@@ -69,34 +70,38 @@ Partial Public Class frmErstellen
             rsBtAdo.MoveLast()
             rsBtAdo.MoveFirst()
             iCount = rsBtAdo.RecordCount
-            ' This aborts only when more than 60 rows already exist. A category with exactly 60
-            ' still accepts one more parameter.
-            If iCount > 60 Then
+            ' This aborts once 60 rows already exist, so a category holds at most 60 parameters.
+            If iCount >= 60 Then
                 If Sprache = "e" Then
                     MsgBox("The maximum capacity of 60 parameters for this category is reached." & vbCrLf & "No more parameters (columns) are created." & vbCrLf & "Need more parameters, then you must create a different/new category." & vbCrLf & vbCrLf & "The process will be aborted", MsgBoxStyle.Critical, "Maximum number of columns in the category reached!")
                 Else
                     MsgBox("Die maximale Kapazität von insgesamt 60 Parameter für diese Kategorie ist erreicht." & vbCrLf & "Es können keine weiteren Parameter (Spalten) angelegt werden." & vbCrLf & "Benötigen Sie mehr Parameter, dann müssen Sie diese in einer anderen/neuen Kategorie anlegen." & vbCrLf & vbCrLf & "Der Vorgang wird nun abgebrochen.", MsgBoxStyle.Critical, "Maximale Anzahl Spalten in der Kategorie erreicht!")
                 End If
+                rsBtAdo.Close()
                 Exit Sub
             End If
             rsBtAdo.Close()
             rsBtAdo = Nothing
             iCount = 0
 
+        Else
+            rsBtAdo.Close()
         End If
 
         ' This query reopens all parameters of all categories, so iCount counts the whole table
         ' before the new row is added.
         rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt ORDER BY ParKatSort", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
-        rsBtAdo.MoveLast()
-        rsBtAdo.MoveFirst()
+        If rsBtAdo.EOF = False Then
+            rsBtAdo.MoveLast()
+            rsBtAdo.MoveFirst()
+        End If
         iCount = rsBtAdo.RecordCount
 
 
         ' The search is not limited to the chosen category, so a parameter name must be unique
         ' across the whole table.
-        rsBtAdo.Find("Parameter = '" & Para & "' ")
+        If iCount > 0 Then rsBtAdo.Find("Parameter = '" & Para & "' ")
 
         If rsBtAdo.EOF = False Then
             If Sprache = "e" Then
@@ -106,6 +111,7 @@ Partial Public Class frmErstellen
             End If
 
 
+            rsBtAdo.Close()
             Exit Sub
         End If
 
@@ -264,9 +270,8 @@ Partial Public Class frmErstellen
             .Properties("Nullable").Value = True
         End With
 
-        ' From here on, errors are ignored. If appending the table fails, the method still ends
-        ' without a message.
-        On Error Resume Next
+        ' If appending the table fails, the error goes to the handler below.
+        On Error GoTo errbehandlung
         cat.Tables.Append(tbl)
 
         tbl = Nothing
@@ -290,6 +295,8 @@ errbehandlung:
             ElseIf Err.Number = 3022 Then
                 MsgBox("Please enter a different name for the new parameter.  ", MsgBoxStyle.Information, "Parameter already exists")
                 Exit Sub
+            Else
+                MsgBox("Database error number.:" & Err.Number & vbCrLf & "Database-" & Err.Description & " (frmErstellen)", vbOKOnly, "Note")
             End If
         Else
             If Err.Number = 3191 Then
@@ -301,6 +308,8 @@ errbehandlung:
             ElseIf Err.Number = 3022 Then
                 MsgBox("Geben Sie bitte dem neuen Parameter einen anderen Namen.  ", MsgBoxStyle.Information, "Parameter schon vorhanden")
                 Exit Sub
+            Else
+                MsgBox("Datenbankfehler Nr.: " & Err.Number & vbCrLf & "Datenbank-" & Err.Description & " (frmErstellen)", vbOKOnly, "Hinweis")
             End If
         End If
 
