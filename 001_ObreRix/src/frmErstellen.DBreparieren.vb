@@ -4181,9 +4181,9 @@ Partial Public Class frmErstellen
             ' current row.
             rsBtAdo.MoveFirst()
 
-            ' The tblWartung text is used as the LIKE pattern, so wildcard characters in it widen
-            ' the match. The first tblBt row in table order that matches wins.
-            rsBtAdo.Find("Parameter LIKE '" & Replace(richtig, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+            ' The tblWartung text is compared with the whole tblBt Parameter, so only that
+            ' parameter matches.
+            rsBtAdo.Find("Parameter = '" & Replace(richtig, "'", "''") & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
             If rsBtAdo.EOF = False Then
 
                 rsDatenAdo.Fields("DBNr").Value = rsBtAdo.Fields("DBNr").Value & ""

@@ -91,6 +91,8 @@ Partial Public Class frmErstellen
                 Else
                     MsgBox("Vergeben Sie bitte für den Parameter einen anderen Namen.  ", MsgBoxStyle.Information, "Parameter schon vorhanden")
                 End If
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
             Else
 
                 rsBtAdo.MoveFirst()
@@ -148,7 +150,7 @@ Partial Public Class frmErstellen
 
                 ' Find only tests whether any row uses the old name; if none does, the table is
                 ' not walked.
-                rsJahrspeichernAdo.Find("Parameter = '" & Parameter_Alt & "' ")
+                If Not rsJahrspeichernAdo.EOF = True Then rsJahrspeichernAdo.Find("Parameter = '" & Replace(Parameter_Alt, "'", "''") & "' ")
                 If Not rsJahrspeichernAdo.EOF = True Then
                     rsJahrspeichernAdo.MoveFirst()
 
@@ -169,7 +171,7 @@ Partial Public Class frmErstellen
                 rsWartungAdo = dbOpenRsTBL(Cn, "tblWartung", adOpenDynamic, adLockOptimistic, adUseClient)
                 If Not rsWartungAdo.EOF = True Then rsWartungAdo.MoveFirst()
 
-                rsWartungAdo.Find("Parameter = '" & Parameter_Alt & "' ")
+                If Not rsWartungAdo.EOF = True Then rsWartungAdo.Find("Parameter = '" & Replace(Parameter_Alt, "'", "''") & "' ")
                 If Not rsWartungAdo.EOF = True Then
                     rsWartungAdo.MoveFirst()
 
@@ -189,7 +191,7 @@ Partial Public Class frmErstellen
                 rsFDAdo = dbOpenRsTBL(Cn, "tblFD", adOpenDynamic, adLockOptimistic, adUseClient)
                 If Not rsFDAdo.EOF = True Then rsFDAdo.MoveFirst()
 
-                rsFDAdo.Find("FDParameter = '" & Parameter_Alt & "' ")
+                If Not rsFDAdo.EOF = True Then rsFDAdo.Find("FDParameter = '" & Replace(Parameter_Alt, "'", "''") & "' ")
                 If Not rsFDAdo.EOF = True Then
                     rsFDAdo.MoveFirst()
 
@@ -211,7 +213,7 @@ Partial Public Class frmErstellen
 
                 If Not rsDatenAdo.EOF = True Then rsDatenAdo.MoveFirst()
 
-                rsDatenAdo.Find("cParameter = '" & Parameter_Alt & "'")
+                If Not rsDatenAdo.EOF = True Then rsDatenAdo.Find("cParameter = '" & Replace(Parameter_Alt, "'", "''") & "'")
 
                 If Not rsDatenAdo.EOF = True Then
                     rsDatenAdo.MoveFirst()
@@ -282,7 +284,7 @@ Partial Public Class frmErstellen
 
         rsBtAdo.MoveFirst()
 
-        rsBtAdo.Find("Parameter LIKE '" & lParameterAlt & "'")
+        rsBtAdo.Find("Parameter = '" & Replace(lParameterAlt, "'", "''") & "'")
         ' DBNr is both the column name in the category table and the table name dropped on CnTB
         ' later.
         lDatenBankNr = rsBtAdo.Fields("DBNr").Value & ""
@@ -297,10 +299,10 @@ Partial Public Class frmErstellen
                               "Parameter löschen.")
         End If
 
-        If lAntwort = MsgBoxResult.No Then Exit Sub
-
         rsBtAdo.Close()
         rsBtAdo = Nothing
+
+        If lAntwort = MsgBoxResult.No Then Exit Sub
 
         Dim TBL1 As Table
         Dim lKatID As String
@@ -324,7 +326,7 @@ Partial Public Class frmErstellen
             ' Removes every matching row; names are compared with LCase, so case is ignored here,
             ' unlike the exact match used when renaming.
             Do While Not rsWartungAdo.EOF
-                lParameterNameStr = rsWartungAdo.Fields("Parameter").Value
+                lParameterNameStr = rsWartungAdo.Fields("Parameter").Value & ""
                 If LCase(lParameterNameStr) = LCase(lParameterAlt) Then
                     rsWartungAdo.Delete()
                 End If
