@@ -231,6 +231,8 @@ Partial Public Class frmHilfe
                 End Try
             End If
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MsgBox("Update-Prüfung fehlgeschlagen." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Fehler")
         End Try
         Me.Cursor = Cursors.Default
     End Sub
