@@ -30,11 +30,10 @@ Partial Public Class frmHilfe
         Try
             Dim ping As System.Net.NetworkInformation.Ping
             ping = New System.Net.NetworkInformation.Ping
-            ping.Send("softwarehaus.example")
-            Return True
+            Return ping.Send("softwarehaus.example").Status = System.Net.NetworkInformation.IPStatus.Success
         Catch ex As Exception
 
-            Return True
+            Return False
         End Try
     End Function
 
