@@ -99,13 +99,12 @@ Public Class frmKurve
                 ' Non-numeric values add no point.
                 If IsNumeric(WertStr) = True Then
                     ChartKurve.Series(0).Points.AddXY(i + 1, CDbl(WertStr))
-                End If
-                ' Points(i) is day i only while every earlier value was numeric. An index past the
-                ' added points is swallowed by the empty Catch.
-                If WertStr = "0" Or j > 100 Then
-                    ChartKurve.Series(0).Points(i).Label = " "
-                Else
-                    ChartKurve.Series(0).Points(i).Label = WertStr
+                    ' The last added point is day i, even when earlier values were skipped.
+                    If WertStr = "0" Or j > 100 Then
+                        ChartKurve.Series(0).Points(ChartKurve.Series(0).Points.Count - 1).Label = " "
+                    Else
+                        ChartKurve.Series(0).Points(ChartKurve.Series(0).Points.Count - 1).Label = WertStr
+                    End If
                 End If
             Catch er
             End Try
