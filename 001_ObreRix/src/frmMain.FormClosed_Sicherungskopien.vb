@@ -53,11 +53,11 @@ Partial Public Class frmMain
                     If pfad = "" Then
                         ' The date prefix uses the current culture's short date format, so the
                         ' file names differ by culture.
-                        datenbankname = f & "\Backup\" & Now.Date & "_" & datei
-                        neudatei = f & "\Backup\" & Now.Date & "_" & dateiTB
+                        datenbankname = f & "\Backup\" & CStr(Now.Date).Replace("/", "-") & "_" & datei
+                        neudatei = f & "\Backup\" & CStr(Now.Date).Replace("/", "-") & "_" & dateiTB
                     Else
-                        datenbankname = pfad & "\" & Now.Date & "_" & datei
-                        neudatei = pfad & "\" & Now.Date & "_" & dateiTB
+                        datenbankname = pfad & "\" & CStr(Now.Date).Replace("/", "-") & "_" & datei
+                        neudatei = pfad & "\" & CStr(Now.Date).Replace("/", "-") & "_" & dateiTB
                     End If
 
                     ' Errors are ignored so closing goes on; if the first copy fails, the second
