@@ -86,6 +86,7 @@ Partial Public Class frmMain
             frmBericht.Close()
             System.Windows.Forms.Application.Exit()
             System.Windows.Forms.Application.ExitThread()
+            Exit Sub
         End Try
 
         ' Rechtsklick Hilfe Menü: -------------------------------------------
@@ -165,6 +166,7 @@ Partial Public Class frmMain
 
                                 If KatID <> "" Then 'wenn Meßst
                                     'hole max WErte, Timediff und Kumuwerte
+                                    WErster = 0 : WDiff = 0
                                     rsDatenAdo = dbOpenRs(CnPW, "SELECT * FROM " & KatID & " WHERE Datumwert >= '" & Waka1StartDatum & "' and Datumwert <= '" & DatumID & "' ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
                                     If rsDatenAdo.EOF = False Then
                                         rsDatenAdo.MoveFirst()
@@ -248,10 +250,12 @@ Partial Public Class frmMain
                                 End If
 
                             End If
+                            WErfassenLetzterWert = 0
                             If Waka2StartDatum <> "" Then   'wenn definiert
 
                                 If KatID <> "" Then 'wenn Meßst
                                     'hole max WErte, Timediff und Kumuwerte
+                                    WErster = 0 : WDiff = 0
                                     rsDatenAdo = dbOpenRs(CnPW, "SELECT * FROM " & KatID & " WHERE Datumwert >= '" & Waka2StartDatum & "' and Datumwert <= '" & DatumID & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                                     If rsDatenAdo.EOF = False Then
@@ -322,6 +326,7 @@ Partial Public Class frmMain
 
                                 If KatID <> "" Then 'wenn Meßst
                                     'hole max WErte, Timediff und Kumuwerte
+                                    WErster = 0 : WDiff = 0
                                     rsDatenAdo = dbOpenRs(CnPW, "SELECT * FROM " & KatID & " WHERE Datumwert >= '" & Waka3StartDatum & "' and Datumwert <= '" & DatumID & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
                                     If rsDatenAdo.EOF = False Then
                                         rsDatenAdo.MoveFirst()
@@ -377,6 +382,7 @@ Partial Public Class frmMain
                                 End If
 
                             End If
+                            WErfassenLetzterWert3 = 0
 
                         End If
 
@@ -422,7 +428,7 @@ Partial Public Class frmMain
                 If IsNumeric(strPDatum) = False Then
                 Else
 
-                    Dim PDatum As Date = CDate(Format(System.DateTime.FromOADate(strPDatum), "dd.MM.yyy HH:mm"))
+                    Dim PDatum As Date = System.DateTime.FromOADate(CDbl(strPDatum))
 
                     Dim pdiff As Double
                     ' pdiff is the number of whole days from today to the task date. 0 means due
