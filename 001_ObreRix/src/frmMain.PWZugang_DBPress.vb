@@ -94,6 +94,7 @@ Partial Public Class frmMain
             .Properties("Data Source").Value = DBPfad
             .Open()
         End With
+        Try
 
 
         ' Tabelle Öffnen
@@ -123,6 +124,9 @@ Partial Public Class frmMain
 
                 rsPWAdo.MoveNext()
             End While
+            rsPWAdo.Close()
+            rsPWAdo = Nothing
+        Else
             rsPWAdo.Close()
             rsPWAdo = Nothing
         End If
@@ -174,6 +178,13 @@ Partial Public Class frmMain
             End While
             rsPWAdo.MoveFirst()
         End If
+        Catch ex As Exception
+            If CnPW IsNot Nothing Then
+                CnPW.Close()
+                CnPW = Nothing
+            End If
+            Throw
+        End Try
 
         'Connection Schliessen,
         If rsPWAdo.EOF Then
@@ -280,9 +291,11 @@ Partial Public Class frmMain
         Dim strVersion = "v" & v.Major.ToString & "." & v.Minor.ToString & "." & _
         v.Build.ToString
         v = Nothing
-        obj = Registry.LocalMachine.OpenSubKey( _
+        Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey( _
         "Software\Microsoft\NET Framework Setup\NDP\" & _
-        strVersion).GetValue("SP")
+        strVersion)
+        If key Is Nothing Then Return 0
+        obj = key.GetValue("SP")
         Res = CInt(obj)
         Return Res
     End Function
