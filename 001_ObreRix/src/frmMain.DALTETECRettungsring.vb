@@ -175,11 +175,13 @@ Partial Public Class frmMain
             Console.Beep(500, 200)
             Console.Beep(700, 200)
             Console.Beep(900, 200)
-            cbDemoTyp.Items.Add("Betriebstagebuch für Kläranlagen")
-            cbDemoTyp.Items.Add("Betriebstagebuch für Teiche und Kleinkläranlagen")
-            cbDemoTyp.Items.Add("Betriebstagebuch für Wasserwerke")
-            cbDemoTyp.Items.Add("Betriebstagebuch für Industrieanlagen")
-            cbDemoTyp.Items.Add("Wartungskartei")
+            If cbDemoTyp.Items.Count = 0 Then
+                cbDemoTyp.Items.Add("Betriebstagebuch für Kläranlagen")
+                cbDemoTyp.Items.Add("Betriebstagebuch für Teiche und Kleinkläranlagen")
+                cbDemoTyp.Items.Add("Betriebstagebuch für Wasserwerke")
+                cbDemoTyp.Items.Add("Betriebstagebuch für Industrieanlagen")
+                cbDemoTyp.Items.Add("Wartungskartei")
+            End If
             cbDemoTyp.SelectedIndex = 0 ' Default-Anzeigeeinstellung
             GroupBox1.Visible = True
         Else
@@ -257,7 +259,7 @@ Partial Public Class frmMain
             End Try
         End If
 
-        If txBetriebstagebuchTyp.Text.ToLower = LCase("de" & TagBE) Or txBetriebstagebuchTyp.Text = LCase("en" & TagBE) Then
+        If txBetriebstagebuchTyp.Text.ToLower = LCase("de" & TagBE) Or txBetriebstagebuchTyp.Text.ToLower = LCase("en" & TagBE) Then
             txBetriebstagebuchTyp.Text = ""
             Console.Beep(500, 200)
             Console.Beep(700, 200)
