@@ -66,6 +66,10 @@ Partial Public Class frmModule
 		Waka2Datum = ""
 		Waka3Datum = ""
 
+		' An empty or non-numeric limit box counts as 0, as when the view is opened.
+		If Not IsNumeric(TextBox3.Text) Then TextBox3.Text = "0"
+		If Not IsNumeric(TextBox4.Text) Then TextBox4.Text = "0"
+
 		GridWaka.BeginUpdate()
 		frmMain.DSF = "WakaParameter"
 		Neustart = False
@@ -182,6 +186,8 @@ Partial Public Class frmModule
 			Try
 				rsWakaAdo.Close()
 				rsWakaAdo = Nothing
+				rsBtAdo.Close()
+				rsBtAdo = Nothing
 			Catch ex As Exception
 
 			End Try
@@ -621,6 +627,8 @@ Partial Public Class frmModule
 						Grafik = ""
 						RestAlt = 0
 						Waka1Wert = 0
+						GrünWert = 0
+						Vergleichswert = 0
 
 						' Each written row adds a new spare row and moves Zähler2 to it, so there
 						' is always one empty row after the last task.
@@ -892,6 +900,8 @@ Partial Public Class frmModule
 						Grafik = ""
 						RestAlt = 0
 						Waka2Wert = 0
+						GrünWert = 0
+						Vergleichswert = 0
 
 						If Neustart = True Then
 							GridWaka.AddRows(1)
@@ -1141,8 +1151,8 @@ Partial Public Class frmModule
 								GridWaka.Cells(4, Zähler2).Value = Waka3Param
 								GridWaka.Cells(5, Zähler2).Value = "Inaktiv"
 
-								GridWaka.Cells(6, Zähler2).Value = Waka3Tage
-								GridWaka.Cells(7, Zähler2).Value = Waka3Bh
+								GridWaka.Cells(6, Zähler2).Value = ""
+								GridWaka.Cells(7, Zähler2).Value = ""
 								GridWaka.Cells(8, Zähler2).Value = ""
 								GridWaka.Cells(10, Zähler2).Value = DatenDBNr
 								Inactive = Inactive + 1
@@ -1153,6 +1163,8 @@ Partial Public Class frmModule
 						Grafik = ""
 						RestAlt = 0
 						Waka3Wert = 0
+						GrünWert = 0
+						Vergleichswert = 0
 
 						If Neustart = True Then
 							GridWaka.AddRows(1)
@@ -1210,6 +1222,11 @@ Partial Public Class frmModule
 			Else
 				ToolStripStatusLabel1.Text = "  Wartung abgelaufen = " & Expired & "          Wartung inaktiv = " & Inactive & "          Wartung OK = " & Ok
 			End If
+
+			rsWakaAdo.Close()
+			rsWakaAdo = Nothing
+			rsBtAdo.Close()
+			rsBtAdo = Nothing
 
 			GridWaka.EndUpdate()
 
