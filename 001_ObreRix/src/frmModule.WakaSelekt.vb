@@ -9,35 +9,39 @@ Partial Public Class frmModule
     Private Sub TextBox3_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyDown
         ' KeyDown runs before the pressed key changes the text, so the value checked and saved
         ' here is the text as it stood before this keystroke.
-        If Not IsNumeric(TextBox3.Text) Then
-            TextBox3.Text = 0
+        Dim Tage As String = TextBox3.Text
+        If Not IsNumeric(Tage) Then
+            Tage = 0
         Else
-            If CInt(TextBox3.Text) < 0 Then
-                TextBox3.Text = 0
+            If CDbl(Tage) < 0 OrElse CDbl(Tage) > Integer.MaxValue Then
+                Tage = 0
             End If
             ' CInt rounds to a whole number and drops leading zeros, e.g. "007" becomes 7 and
-            ' "3.7" becomes 4; a numeric text beyond Integer range throws here.
-            TextBox3.Text = CInt(TextBox3.Text)
+            ' "3.7" becomes 4; a numeric text beyond Integer range counts as 0.
+            Tage = CInt(Tage)
         End If
-        INI.iniW("My.Settings", "WakaMinTage", TextBox3.Text, INIDatei)
+        INI.iniW("My.Settings", "WakaMinTage", Tage, INIDatei)
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
+            TextBox3.Text = Tage
             rbWaka_Click(Nothing, Nothing)
         End If
     End Sub
 
     Private Sub TextBox4_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox4.KeyDown
-        If Not IsNumeric(TextBox4.Text) Then
-            TextBox4.Text = 0
+        Dim Stunden As String = TextBox4.Text
+        If Not IsNumeric(Stunden) Then
+            Stunden = 0
         Else
-            If CInt(TextBox4.Text) < 0 Then
-                TextBox4.Text = 0
+            If CDbl(Stunden) < 0 OrElse CDbl(Stunden) > Integer.MaxValue Then
+                Stunden = 0
             End If
-            TextBox4.Text = CInt(TextBox4.Text)
+            Stunden = CInt(Stunden)
         End If
-        INI.iniW("My.Settings", "WakaMinBh", TextBox4.Text, INIDatei)
+        INI.iniW("My.Settings", "WakaMinBh", Stunden, INIDatei)
         If e.KeyCode = Keys.Enter Then
             e.SuppressKeyPress = True
+            TextBox4.Text = Stunden
             rbWaka_Click(Nothing, Nothing)
         End If
     End Sub
