@@ -58,7 +58,7 @@ Partial Public Class frmModule
         MyString = sb.ToString
         If Not IsNumeric(MyString) Then MyString = "140"
         lvBrunnen.Columns(5).Width = MyString
-        iniR("My.Settings", "lvBrunnenSp5", "600", sb, sb.Capacity, INIDatei)
+        iniR("My.Settings", "lvBrunnenSp6", "600", sb, sb.Capacity, INIDatei)
         MyString = sb.ToString
         If Not IsNumeric(MyString) Then MyString = "600"
         lvBrunnen.Columns(6).Width = MyString
@@ -193,7 +193,7 @@ Partial Public Class frmModule
 
     End Sub
 
-    Private Sub TabControl5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl4.Click
+    Private Sub TabControl5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl5.Click
         If TabControl5.SelectedIndex = 1 Then
             BrunnenFüllen()
         End If
@@ -213,6 +213,9 @@ Partial Public Class frmModule
         iniW("My.Settings", "lvAnalyseSp7", lvAnalyse.Columns(7).Width, INIDatei)
         iniW("My.Settings", "lvAnalyseSp8", lvAnalyse.Columns(8).Width, INIDatei)
         iniW("My.Settings", "lvAnalyseSp9", lvAnalyse.Columns(9).Width, INIDatei)
+        ' The column being resized still reports its old width here, so its new width is taken
+        ' from the event arguments.
+        If e.ColumnIndex >= 0 AndAlso e.ColumnIndex <= 9 Then iniW("My.Settings", "lvAnalyseSp" & e.ColumnIndex, e.NewWidth, INIDatei)
 
     End Sub
 

@@ -499,8 +499,8 @@ Partial Public Class frmModule
 
 
     ''' <summary>
-    ''' This runs while a column is being dragged, before the new width takes effect, so each write
-    ''' stores the widths as they are at that moment. The list needs at least seven columns.
+    ''' This runs while a column is being dragged, before the new width takes effect, so the
+    ''' resized column's new width is taken from the event arguments. The list needs at least seven columns.
     ''' </summary>
     Private Sub lvBrunnen_ColumnWidthChanging(sender As System.Object, e As System.Windows.Forms.ColumnWidthChangingEventArgs) Handles lvBrunnen.ColumnWidthChanging
         Call INI.iniW("My.Settings", "lvBrunnenSp0", CStr(lvBrunnen.Columns(0).Width), INIDatei)
@@ -510,5 +510,6 @@ Partial Public Class frmModule
         Call INI.iniW("My.Settings", "lvBrunnenSp4", CStr(lvBrunnen.Columns(4).Width), INIDatei)
         Call INI.iniW("My.Settings", "lvBrunnenSp5", CStr(lvBrunnen.Columns(5).Width), INIDatei)
         Call INI.iniW("My.Settings", "lvBrunnenSp6", CStr(lvBrunnen.Columns(6).Width), INIDatei)
+        If e.ColumnIndex >= 0 AndAlso e.ColumnIndex <= 6 Then Call INI.iniW("My.Settings", "lvBrunnenSp" & e.ColumnIndex, CStr(e.NewWidth), INIDatei)
     End Sub
 End Class
