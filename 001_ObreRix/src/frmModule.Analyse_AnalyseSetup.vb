@@ -45,7 +45,7 @@ Partial Public Class frmModule
         rsWWAdo.MoveFirst()
         ' Find stops on the first row whose AParameter matches. With no match the cursor ends at
         ' EOF and both labels stay empty.
-        rsWWAdo.Find("AParameter = '" & cbA_Parameter.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("AParameter = '" & cbA_Parameter.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
         If Not rsWWAdo.EOF Then
             ' Appending "" turns a null field into an empty string.
             If rsWWAdo.Fields("AEinheit").Value & "" = "" Then
@@ -243,7 +243,7 @@ Partial Public Class frmModule
 
         rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-        rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
 
         ' Adds the parameter when no row has it, otherwise overwrites unit, limit and language of
         ' the first match. ASprache is stamped with the current language because
@@ -293,7 +293,7 @@ Partial Public Class frmModule
 
         rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-        rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
         If Not rsWWAdo.EOF Then
             ' Deletes the whole first row with this parameter, including any other lookup value
             ' stored in that row.
@@ -412,7 +412,7 @@ Partial Public Class frmModule
 
             rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
             If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-            rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+            rsWWAdo.Find("AParameter = '" & cbAE_Parameter.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
             If Not rsWWAdo.EOF Then
                 txAE_Einheit.Text = CStr(rsWWAdo.Fields("AEinheit").Value & "")
                 txAE_Grenzwert.Text = CStr(rsWWAdo.Fields("AGrenzwert").Value & "")
@@ -430,7 +430,7 @@ Partial Public Class frmModule
 
         rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-        rsWWAdo.Find("ABrunnen = '" & cbAE_ProbenortBQ.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("ABrunnen = '" & cbAE_ProbenortBQ.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
         If rsWWAdo.EOF Then
 
             ' The new row holds only ABrunnen and no ASprache, and sampling points are listed
@@ -464,7 +464,7 @@ Partial Public Class frmModule
 
         rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-        rsWWAdo.Find("ALabor = '" & cbAE_Labor.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("ALabor = '" & cbAE_Labor.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
         If rsWWAdo.EOF Then
 
 
@@ -541,7 +541,7 @@ Partial Public Class frmModule
 
         rsWWAdo = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
-        rsWWAdo.Find("ABrunnen = '" & cbAE_ProbenortBQ.Text & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
+        rsWWAdo.Find("ABrunnen = '" & cbAE_ProbenortBQ.Text.Replace("'", "''") & "' ", , SearchDirectionEnum.adSearchForward, Reflection.Missing.Value)
         If Not rsWWAdo.EOF Then
             ' Only the first matching row is removed. The save handlers add a row only when none
             ' matches.

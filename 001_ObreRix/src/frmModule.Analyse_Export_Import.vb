@@ -29,7 +29,7 @@ Partial Public Class frmModule
         If Not rsWWAdo.EOF Then rsWWAdo.MoveFirst()
 
         ' entry löschen ...
-        rsWWAdo.Find("ALabor = '" & cbAE_Labor.Text & "' ")
+        rsWWAdo.Find("ALabor = '" & cbAE_Labor.Text.Replace("'", "''") & "' ")
         If Not rsWWAdo.EOF Then rsWWAdo.Delete(AffectEnum.adAffectCurrent)
 
         rsWWAdo.Close()
