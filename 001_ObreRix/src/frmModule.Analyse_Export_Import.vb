@@ -111,7 +111,7 @@ Partial Public Class frmModule
             For i2 = 0 To i
                 sAusgabe = sAusgabe & Listitem(i2)
             Next
-            Clipboard.SetText(sAusgabe)
+            If sAusgabe <> "" Then Clipboard.SetText(sAusgabe)
 
         Else
             If Sprache = "e" Then
@@ -179,7 +179,7 @@ Partial Public Class frmModule
 
             '   *******************************    Inputfile lesen
 
-            Dim strInputstream As New StreamReader(Dateiname, System.Text.Encoding.Default)
+            Using strInputstream As New StreamReader(Dateiname, System.Text.Encoding.Default)
             Do
                 strData = strInputstream.ReadLine
                 ' Reading stops at the first line starting with "<Ende" or once the counter passes
@@ -224,13 +224,13 @@ Partial Public Class frmModule
                         'Kopfdaten -> Datensätze anlegen für die Zeilen, die mit B beginnen
                         ALabor = Microsoft.VisualBasic.Trim(AKopf(7)) & ""
                         AParameterBez = Microsoft.VisualBasic.Trim(AKopf(3)) & ""   ' Datum aus Spalte 3
-                        teildatum = AParameterBez
-                        ' The date is stored as a whole OLE Automation day number, e.g. 01.01.2020
-                        ' gives 43831.
-                        DatumNumWert = teildatum.ToOADate    'Datum in LongNummer
                         ' *******************   Datensatz öffnen bzw. anlegen, wenn Datum auch Datum ist  ********************
 
                         If IsDate(AParameterBez) = True Then
+                            teildatum = AParameterBez
+                            ' The date is stored as a whole OLE Automation day number, e.g. 01.01.2020
+                            ' gives 43831.
+                            DatumNumWert = teildatum.ToOADate    'Datum in LongNummer
                             rsWWAdoS = dbOpenRs(Cn, "SELECT * FROM tblAnalyseSetup order by AParameter ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                             ' If any row already exists for this ABrunnen and date number, the
                             ' whole block is skipped, so importing the same file twice adds
@@ -342,15 +342,15 @@ Partial Public Class frmModule
                         Array.Clear(AKopf, 0, AKopf.Length)
                         Array.Clear(AStoff, 0, AStoff.Length)
                         Array.Clear(resp, 0, resp.Length)
-                        rsWWAdo.Close()
+                        If rsWWAdo IsNot Nothing Then rsWWAdo.Close()
                         rsWWAdo = Nothing
-                        rsWWAdoS.Close()
+                        If rsWWAdoS IsNot Nothing Then rsWWAdoS.Close()
                         rsWWAdoS = Nothing
                     End If
                 End If
                 i = i + 1
             Loop While strData IsNot Nothing
-            strInputstream.Close()
+            End Using
         End If
         ' The list view is refilled after every import, even when no file was chosen.
         rbA_GespA.Checked = True
@@ -391,9 +391,9 @@ Partial Public Class frmModule
                 .InitialDirectory = ArchivPfad & ANlageName
             End If
 
-            ' The list view must have at least one item, because this runs before the option
-            ' check.
-            .FileName = "Export SEBAM_Analyse vom " & lvAnalyse.Items(0).SubItems(0).Text
+            ' An empty list view leaves the date out of the file name, because this runs before
+            ' the option check.
+            .FileName = "Export SEBAM_Analyse vom " & If(lvAnalyse.Items.Count > 0, lvAnalyse.Items(0).SubItems(0).Text, "")
             .Title = "SEBAM Export Analyse in Datei"
             If .ShowDialog() <> DialogResult.OK Then Exit Sub
 
