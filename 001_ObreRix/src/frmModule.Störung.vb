@@ -165,9 +165,9 @@ Partial Public Class frmModule
                 ID = Replace(ID, ".", ",")
             End If
 
-            ' Formatting and re-parsing cuts the time to whole minutes. "yyy" still prints a
-            ' four-digit year in full.
-            Dim datum As Date = CDate(Format(Date.FromOADate(CDbl(ID)), "dd.MM.yyy  HH:mm"))
+            ' Formatting and re-parsing cuts the time to whole minutes. The text puts the year
+            ' first, so any current culture reads it back the same way.
+            Dim datum As Date = CDate(Format(Date.FromOADate(CDbl(ID)), "yyyy-MM-dd HH:mm"))
 
             GridStörung.Rows(PRN).StringAlignHorz = dalneVia.eContentAlign.Near
             GridStörung.Rows(PRN).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Regular)

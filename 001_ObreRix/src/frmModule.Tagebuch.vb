@@ -295,9 +295,9 @@ Partial Public Class frmModule
             ' Rows whose time value is not numeric are left out of the grid.
             If IsNumeric(uhrzeit) = False Then
             Else
-                ZeitDatum = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "dd.MM.yyy"))
+                ZeitDatum = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "yyyy-MM-dd"))
                 Zeit = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "HH:mm"))
-                Datum = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "dd.MM.yyy HH:mm"))
+                Datum = CDate(Format(Date.FromOADate(CDbl(uhrzeit)), "yyyy-MM-dd HH:mm"))
                 GridWeitere.AddRows(1)
                 GridWeitere.Rows(RowNr).StringAlignHorz = dalneVia.eContentAlign.Near
                 GridWeitere.Cells(0, RowNr).Value = Format(ZeitDatum, "ddd")
