@@ -128,7 +128,7 @@ Partial Public Class frmModule
                 End If
                 ' The whole part of an OA date is the day and the fraction is the time of day, so
                 ' .5 becomes 12:00 and .75 becomes 18:00.
-                cDatum = Format(System.DateTime.FromOADate(CDbl(DatumID)), "dd.MM.yyy HH:mm")
+                cDatum = System.DateTime.FromOADate(CDbl(DatumID))
                 dtpPlanerTermin.Value = cDatum
                 txtTermin.Text = TerminWert
 
@@ -326,7 +326,7 @@ Partial Public Class frmModule
 
             End If
         Catch EaddNew As Exception
-
+            Exit Sub
         End Try
 
         'ÄNderungen nachtragen
@@ -440,7 +440,7 @@ Partial Public Class frmModule
             cDatum = dtpPlanerTermin.Value
             DatumID = cDatum.ToOADate
 
-            If Not Text = "" Then
+            If Not Bemerkung = "" Then
                 rsAenderung = dbOpenRs(Cn, "tblÄnderungen", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
                 rsAenderung.AddNew()
