@@ -163,6 +163,7 @@ Partial Public Class frmModule
         Dim objApp = Nothing
         Dim objBook = Nothing
         Dim objSheet = Nothing
+        Dim NeuGestartet As Boolean = False
 
         IQKUebersichtName = GetSetting("DWA_IQK", "Uebersicht", "UebersichtName")
         IQKUebersichtPfad = GetSetting("DWA_IQK", "Uebersicht", "UebersichtPfad")
@@ -182,20 +183,21 @@ Partial Public Class frmModule
         Catch ex As Exception
             Try
                 objApp = CreateObject("Excel.Application")
+                NeuGestartet = True
             Catch ex2 As Exception
                 If Sprache = "e" Then
                     MsgBox("MS-Excel is not installed!", MsgBoxStyle.Critical, "Error")
                 Else
                     MsgBox("Excel ist nicht installiert!", MsgBoxStyle.Critical, "Fehler")
                 End If
+                Exit Sub
             End Try
         End Try
 
         Try
 
-            ' Excel is reached late-bound, so if neither attaching nor starting it worked, objApp
-            ' is still Nothing and this call fails into the empty Catch below; the same holds for
-            ' an IQKKarte outside K1 to K11, which leaves objSheet Nothing at activate.
+            ' Excel is reached late-bound. An IQKKarte outside K1 to K11 leaves objSheet Nothing,
+            ' so activate fails into the Catch below.
             objBook = objApp.Workbooks.Open(IQKUebersichtPfad & "\" & IQKUebersichtName)
 
             If IQKKarte = "K1" Then
@@ -225,11 +227,23 @@ Partial Public Class frmModule
             End If
 
             objSheet.activate()
-            ' Excel is made visible only after the sheet is activated, so a failed open leaves a
-            ' newly started instance hidden.
+            ' Excel is made visible only after the sheet is activated; after a failed open a
+            ' newly started instance is closed in the Catch.
             objApp.Visible = True
 
         Catch ex As Exception
+            If NeuGestartet Then
+                Try
+                    objApp.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+                Catch
+                End Try
+            End If
+            If Sprache = "e" Then
+                MsgBox("The IQK card could not be opened." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Error")
+            Else
+                MsgBox("Die IQK-Karte konnte nicht geöffnet werden." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Fehler")
+            End If
         End Try
     End Sub
 
