@@ -26,10 +26,9 @@ Partial Public Class frmModule
 
         'Brunnen 1
         DTPBQmonat.Value = Now
-        ' The string is converted with the current culture. In a day-first culture such as German,
-        ' this gives 1 January of the current year, and the next line gives 31 December.
-        DTPBQvon.Value = "01.01." & Now.Year
-        DTPBQbis.Value = "31.12." & Now.Year
+        ' 1 January and 31 December of the current year, independent of the current culture.
+        DTPBQvon.Value = DateSerial(Now.Year, 1, 1)
+        DTPBQbis.Value = DateSerial(Now.Year, 12, 31)
 
         iniR("My.Settings", "lvBrunnenSp0", "100", sb, sb.Capacity, INIDatei)
         MyString = sb.ToString

@@ -34,7 +34,7 @@ Partial Public Class frmModule
         If rbBQ_Monat.Checked = True Then
             SW = Month(DTPBQmonat.Value)
             SY = Year(DTPBQmonat.Value)
-            tmpDatum = CDate("1." & SW & "." & SY)
+            tmpDatum = DateSerial(SY, SW, 1)
             StartDat = tmpDatum.ToOADate
             ' The period covers the whole month as day numbers. For example, February 2024 has 29
             ' days, so EndDat = StartDat + 28.
@@ -236,10 +236,9 @@ Partial Public Class frmModule
         ElseIf rbBQ_MonatsWerte.Checked = True Then
             ReDim MT(12)
             For MonatNr = 0 To 11
-                ' The date string is built as day.month.year. CDate must therefore read it
-                ' day-first under the current culture, and the names come out in that culture's
-                ' language.
-                MT(MonatNr) = Strings.Format(CDate("1." & MonatNr + 1 & "." & Now.Year), "MMMM").ToString
+                ' The date is built from numbers, independent of the current culture; the names
+                ' come out in that culture's language.
+                MT(MonatNr) = Strings.Format(DateSerial(Now.Year, MonatNr + 1, 1), "MMMM").ToString
             Next
             lvBrunnen.Items.Clear()
             ' The month is seeded from the first row so that row does not count as a month change.

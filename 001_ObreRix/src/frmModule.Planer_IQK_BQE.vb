@@ -491,7 +491,7 @@ Partial Public Class frmModule
         End If
 
         ' Hier die Monats- und Jahresbezeichnung einsetzen
-        udSBWMonatsZahl.Value = Format(CDate("1." & Now.Month & "." & Now.Year), "MM")
+        udSBWMonatsZahl.Value = Format(DateSerial(Now.Year, Now.Month, 1), "MM")
         udSBWJahresbericht.Value = Now.Year
 
         GridSB.SelectionType = dalneVia.eSelectionType.Row

@@ -239,7 +239,7 @@ Partial Public Class frmModule
                 rsTBAdo = dbOpenRsTBL(Cn, "tblSBWSetup", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 If rsTBAdo.EOF = False Then rsTBAdo.MoveFirst()
-                rsTBAdo.Find("AnlagenName = '" & cbSBAnlage.Text & "' ")
+                rsTBAdo.Find("AnlagenName = '" & Replace(cbSBAnlage.Text, "'", "''") & "' ")
                 If rsTBAdo.EOF = False Then
                     SBSetupID = CLng(rsTBAdo.Fields("ID").Value)
                 End If
@@ -314,13 +314,13 @@ Partial Public Class frmModule
             dblTeillsungsfaktor = 0
             RecoedGesamt = 0
             JBJahr = udSBWJahresbericht.Value
-            ' The date strings are day.month.year, so CDate must parse them day-first under the
-            ' current culture.
-            rsDatum = CDate("1." & iRowEintrag & "." & JBJahr)
-            rsdatumTag = CDate(DaysInMonth(rsDatum) & "." & iRowEintrag & "." & JBJahr)
-            ' Month bounds as OLE date serials, both inclusive. The upper bound is the day after
-            ' the last day, so the last day is covered to midnight. For January 2021: 44197 to
-            ' 44227 + 1 = 44228.
+            ' The first and last days of the month are built from year, month and day numbers,
+            ' independent of the current culture.
+            rsDatum = DateSerial(JBJahr, iRowEintrag, 1)
+            rsdatumTag = DateSerial(JBJahr, iRowEintrag, DaysInMonth(rsDatum))
+            ' Month bounds as OLE date serials, lower inclusive, upper exclusive. The upper bound is
+            ' the day after the last day, so the last day is covered to midnight. For January 2021:
+            ' 44197 to 44227 + 1 = 44228.
             iDatumKü = CInt(rsDatum.ToOADate)
             iBÜ = CInt(rsdatumTag.ToOADate + 1)
 
@@ -345,7 +345,7 @@ Partial Public Class frmModule
 
                 ' StrKatID is used as the table name and DBNr as the column name of the rainfall
                 ' measurements.
-                rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & StrKatID & " WHERE Datumwert >= '" & iDatumKü & "' and Datumwert <= '" & iBÜ & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+                rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & StrKatID & " WHERE Datumwert >= '" & iDatumKü & "' and Datumwert < '" & iBÜ & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
                 If rsDatenAdo.EOF = False Then
                     StringHilf = ""
@@ -368,7 +368,7 @@ Partial Public Class frmModule
 
 
             'klärüberlauf, Beckenüberlauf, Einstaumenge, Einstaudauer schlüsten
-            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblSBW  WHERE SetupID = '" & SBSetupID & "' and EinstauzeitEin >= '" & iDatumKü & "' and EinstauzeitEin <= '" & iBÜ & "'  and EinstauZeitDauer > '" & 0 & "' ORDER BY EinstauzeitEin asc", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+            rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblSBW  WHERE SetupID = '" & SBSetupID & "' and EinstauzeitEin >= '" & iDatumKü & "' and EinstauzeitEin < '" & iBÜ & "'  and EinstauZeitDauer > '" & 0 & "' ORDER BY EinstauzeitEin asc", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
             ' Only events of this setup whose start lies in the month and whose duration is above
             ' zero. The ascending start order is what the overlap check and the day counting below
@@ -431,12 +431,14 @@ Partial Public Class frmModule
                 LoadMonat = rsFDAdo.Fields("EinstauzeitEin").Value & ""
                 strDauerEinstau = rsFDAdo.Fields("EinstauzeitDauer").Value & ""
                 If IsNumeric(strDauerEinstau) = True Then
-                    ' For an event over 24 h, the day count is replaced by the event's length
-                    ' rounded up to whole days (30 h gives 2). Setting jahrEinstauJB to the start
+                    ' For an event over 24 h, the day count is increased by the event's length
+                    ' rounded up to whole days (30 h gives 2), one less when an earlier event of
+                    ' its start day counted that day already. Setting jahrEinstauJB to the start
                     ' day then keeps the next block from adding that same day again.
                     If CDbl(strDauerEinstau) > 24 Then
 
-                        tagEinstauJB = CInt(Math.Ceiling(CDbl(strDauerEinstau) / 24))
+                        tagEinstauJB = tagEinstauJB + CInt(Math.Ceiling(CDbl(strDauerEinstau) / 24))
+                        If jahrEinstauJB = CInt(Microsoft.VisualBasic.Left(LoadMonat, 5)) Then tagEinstauJB = tagEinstauJB - 1
                         jahrEinstauJB = CInt(Microsoft.VisualBasic.Left(LoadMonat, 5))
                     End If
                 End If

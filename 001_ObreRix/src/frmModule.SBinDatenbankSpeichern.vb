@@ -290,16 +290,15 @@ Partial Public Class frmModule
 
     ''' <summary>
     ''' Sets the free range to the first quarter of the year in udSBWJahresbericht. It runs from
-    ''' 00:00:00 on the first day to 23:59:59 on the last day, so the whole last day counts. CDate
-    ''' reads these strings as day.month.year, which holds only where the current culture uses that
-    ''' order.
+    ''' 00:00:00 on the first day to 23:59:59 on the last day, so the whole last day counts. The
+    ''' dates are built from numbers, independent of the current culture.
     ''' </summary>
     Private Sub Button56_Click(sender As Object, e As EventArgs) Handles Button56.Click
 
         rbSB_Zeitraum.Checked = True
 
-        dtpSBvon.Value = CDate("1.1." & udSBWJahresbericht.Value & " 00:00:00")
-        dtpSBbis.Value = CDate("31.3." & udSBWJahresbericht.Value & " 23:59:59")
+        dtpSBvon.Value = New Date(udSBWJahresbericht.Value, 1, 1, 0, 0, 0)
+        dtpSBbis.Value = New Date(udSBWJahresbericht.Value, 3, 31, 23, 59, 59)
 
         ' The dates are changed even without a facility; only the reload is skipped.
         If cbSBAnlage.Text = "" Then Exit Sub
@@ -324,8 +323,8 @@ Partial Public Class frmModule
 
         rbSB_Zeitraum.Checked = True
 
-        dtpSBvon.Value = CDate("1.4." & udSBWJahresbericht.Value & " 00:00:00")
-        dtpSBbis.Value = CDate("30.6." & udSBWJahresbericht.Value & " 23:59:59")
+        dtpSBvon.Value = New Date(udSBWJahresbericht.Value, 4, 1, 0, 0, 0)
+        dtpSBbis.Value = New Date(udSBWJahresbericht.Value, 6, 30, 23, 59, 59)
 
         If cbSBAnlage.Text = "" Then Exit Sub
 
@@ -346,8 +345,8 @@ Partial Public Class frmModule
     Private Sub Button59_Click(sender As Object, e As EventArgs) Handles Button59.Click
         rbSB_Zeitraum.Checked = True
 
-        dtpSBvon.Value = CDate("1.7." & udSBWJahresbericht.Value & " 00:00:00")
-        dtpSBbis.Value = CDate("30.9." & udSBWJahresbericht.Value & " 23:59:59")
+        dtpSBvon.Value = New Date(udSBWJahresbericht.Value, 7, 1, 0, 0, 0)
+        dtpSBbis.Value = New Date(udSBWJahresbericht.Value, 9, 30, 23, 59, 59)
 
         If cbSBAnlage.Text = "" Then Exit Sub
 
@@ -368,8 +367,8 @@ Partial Public Class frmModule
     Private Sub Button58_Click(sender As Object, e As EventArgs) Handles Button58.Click
         rbSB_Zeitraum.Checked = True
 
-        dtpSBvon.Value = CDate("1.10." & udSBWJahresbericht.Value & " 00:00:00")
-        dtpSBbis.Value = CDate("31.12." & udSBWJahresbericht.Value & " 23:59:59")
+        dtpSBvon.Value = New Date(udSBWJahresbericht.Value, 10, 1, 0, 0, 0)
+        dtpSBbis.Value = New Date(udSBWJahresbericht.Value, 12, 31, 23, 59, 59)
 
         If cbSBAnlage.Text = "" Then Exit Sub
 
@@ -391,8 +390,8 @@ Partial Public Class frmModule
 
         rbSB_Zeitraum.Checked = True
 
-        dtpSBvon.Value = CDate("01.01." & udSBWJahresbericht.Value & " 00:00:00")
-        dtpSBbis.Value = CDate("31.12." & udSBWJahresbericht.Value & " 23:59:59")
+        dtpSBvon.Value = New Date(udSBWJahresbericht.Value, 1, 1, 0, 0, 0)
+        dtpSBbis.Value = New Date(udSBWJahresbericht.Value, 12, 31, 23, 59, 59)
 
         If cbSBAnlage.Text = "" Then Exit Sub
 
