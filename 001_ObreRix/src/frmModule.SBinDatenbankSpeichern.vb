@@ -51,6 +51,8 @@ Partial Public Class frmModule
                 ' AddNew comes after this check, so a value that is not a date adds no record. It
                 ' also skips the recalculation.
                 If Not IsDate(SBWert) Then
+                    rsFDAdo.Close()
+                    rsFDAdo = Nothing
                     Exit Sub
                 End If
 
@@ -276,6 +278,11 @@ Partial Public Class frmModule
 
                 End If
 
+            End If
+
+            If rsFDAdo IsNot Nothing Then
+                rsFDAdo.Close()
+                rsFDAdo = Nothing
             End If
 
         End If
@@ -523,9 +530,8 @@ Partial Public Class frmModule
         SBColz = position.X()
         SBRowz = position.Y()
 
-        ' A cell that is not a date leaves its variable at the default Date value. If the fallback
-        ' to column 1 throws, the remaining reads are skipped, so that date and all later ones
-        ' keep the default.
+        ' A cell that is not a date leaves its variable at the default Date value. Where column 6
+        ' or 10 holds no date, the date read from column 1 is used instead.
         Try
             If IsDate(GridSB.Cells(1, SBRowz).Value) Then SBDatum1 = GridSB.Cells(1, SBRowz).Value
             If IsDate(GridSB.Cells(2, SBRowz).Value) Then SBDatum2 = GridSB.Cells(2, SBRowz).Value
@@ -533,18 +539,19 @@ Partial Public Class frmModule
             If IsDate(GridSB.Cells(6, SBRowz).Value) Then
                 SBDatum6 = GridSB.Cells(6, SBRowz).Value
             Else
-                SBDatum6 = GridSB.Cells(1, SBRowz).Value 'zweites Datum wird erstes Datum (Einstaubeginn)
+                SBDatum6 = SBDatum1 'zweites Datum wird erstes Datum (Einstaubeginn)
             End If
             If IsDate(GridSB.Cells(7, SBRowz).Value) Then SBDatum7 = GridSB.Cells(7, SBRowz).Value
             If IsDate(GridSB.Cells(10, SBRowz).Value) Then
                 SBDatum10 = GridSB.Cells(10, SBRowz).Value
             Else
-                SBDatum10 = GridSB.Cells(1, SBRowz).Value
+                SBDatum10 = SBDatum1
             End If
             If IsDate(GridSB.Cells(11, SBRowz).Value) Then SBDatum11 = GridSB.Cells(11, SBRowz).Value
         Catch ex As Exception
 
         End Try
+        If SBDatum2 = Date.MinValue Then SBDatum2 = dtpSB.MaxDate
 
 
         If SBColz = 2 Then
