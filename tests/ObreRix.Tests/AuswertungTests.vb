@@ -119,4 +119,18 @@ Public Class AuswertungTests
         Assert.Equal(New Date(2024, 3, 14, 16, 0, 0).ToOADate, s.Points(1).XValue, 6)
         f.Close()
     End Sub
+
+    ' A day view on the 29th of February; the year changed to one without it: the day becomes the 28th.
+    <Fact>
+    Public Sub YearWithoutThe29thOfFebruaryTakesThe28th()
+        Dim f As New ObreRix.frmAuswertung
+        f.Show()
+        Application.DoEvents()
+        Feld(Of RadioButton)(f, "RBTag").Checked = True
+        Feld(Of NumericUpDown)(f, "udJahrAW").Value = 2024
+        Feld(Of DateTimePicker)(f, "DTPTag").Value = New Date(2024, 2, 29)
+        Feld(Of NumericUpDown)(f, "udJahrAW").Value = 2023
+        Assert.Equal(New Date(2023, 2, 28), Feld(Of DateTimePicker)(f, "DTPTag").Value.Date)
+        f.Close()
+    End Sub
 End Class

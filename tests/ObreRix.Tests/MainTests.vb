@@ -75,4 +75,53 @@ Public Class MainTests
         Next
         Assert.True(IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "Archiv Rentetix DALTETEC Betriebstagebuch.lnk")))
     End Sub
+
+    ' Two blowers in the maintenance settings, each with a task of 100 operating hours (their values are summed) done on
+    ' 1 March 2024, and 20 hours on each of the first three days of March for each: neither task is due, so the start's
+    ' maintenance check (InfoWakaPlanerCheck) sets no alert.
+    <Fact>
+    Public Sub MaintenanceCheckSumsEachParameterOnItsOwn()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Maschinen", "Gebläse 1", "Gebläse 2")
+        e.Close()
+        Vorlage("Monat", "MBW", "Gebläse 1", "Gebläse 2")
+        Dim b = Monatsbericht("MBW", 2024, 3)
+        For d = 1 To 3
+            Eingabe(b, 1, d, "20")
+            Eingabe(b, 2, d, "20")
+        Next
+        b.Close()
+        Dim f As New ObreRix.frmModule
+        f.Show()
+        Application.DoEvents()
+        Rufe(f, "btWakaEinstellungen_Click")
+        For Each i As ListViewItem In f.ListView1.Items
+            i.Selected = i.SubItems(1).Text.StartsWith("Gebläse")
+        Next
+        Rufe(f, "Button3_Click")
+        For i = 0 To 1
+            f.ListView2.SelectedItems.Clear()
+            f.ListView2.Items(i).Selected = True
+            f.TextBox10.Text = "Lager" : f.TextBox16.Text = "100"
+            Rufe(f, "Button10_Click")
+        Next
+        Rufe(f, "rbWaka_Click")
+        f.DTPWartungsDatum.Value = New Date(2024, 3, 1)
+        Dim g = CType(f.Controls.Find("GridWaka", True)(0), dalneVia.Grid)
+        For Each p In {"Gebläse 1", "Gebläse 2"}
+            g.FocusCell = New Drawing.Point(2, Enumerable.Range(1, g.Rows.Count - 1).First(Function(r) g.Cells(2, r).Value & "" = p))
+            Rufe(f, "Button23_Click") ' the task done: its interval starts on that day
+        Next
+        f.Close()
+        Dim m = DemoStart.Haupt()
+        m.InfoWakaPlanerCheck()
+        t.Stop()
+        Dim sb As New Text.StringBuilder(500)
+        INI.iniR("My.Settings", "BoolWakaInfo", "", sb, sb.Capacity, m.INIDatei)
+        Assert.Equal("False", sb.ToString)
+    End Sub
 End Class
