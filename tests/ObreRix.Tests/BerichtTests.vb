@@ -4,7 +4,8 @@ Imports Xunit
 
 ' frmBericht through its own handlers: day readings -> day value -> month report (Button2), also with a formula
 ' parameter made in the settings; a month entry whose formula parameter computes itself, and a deletion that takes
-' it along; the day entry's number check; the 12-month year report's sums and means; the CSV export of the context menu.
+' it along; the day entry's number check; the month's mean, its dry-weather day and the month summary's median; the
+' 12-month year report's sums and means; the CSV export of the context menu.
 Public Class BerichtTests
     Private ReadOnly Dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "obrerix-bericht-" & Guid.NewGuid().ToString("N"))
     Private Shared Db, Tabelle As String ' the demo plant's database; the data table of its category "Daten"
@@ -232,6 +233,86 @@ Public Class BerichtTests
         Assert.Equal({"Min", "5", "1"}, {g.Cells(2, 2).Value, g.Cells(2, 4).Value, g.Cells(2, 16).Value})
         Assert.Equal("8", g.Cells(1, 17).Value) ' i.M.: the mean of the months that hold values, (15 + 7 + 1) / 3
         f.Close()
+    End Sub
+
+    ' Readings that sum to zero have the mean 0, which the month report shows blank: as typed (the column's
+    ' summary rows) and when the month is loaded again.
+    <Fact>
+    Public Sub MonthMeanOfValuesThatCancelOutIsZero()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Monatsbericht("MB1", 2025, 3)
+        Eingabe(f, 2, 1, "4")
+        Eingabe(f, 2, 2, "-1")
+        Eingabe(f, 2, 3, "-3")
+        Dim Getippt = f.Grid1.Cells(2, 37).Value & ""
+        f.Close()
+        f = Monatsbericht("MB1", 2025, 3)
+        Dim Geladen = f.Grid1.Cells(2, 37).Value & ""
+        f.Close()
+        t.Stop()
+        Assert.Equal({"", ""}, {Getippt, Geladen})
+    End Sub
+
+    ' The month summary (layout RB3MB) gives the median of readings below zero, such as winter temperatures.
+    <Fact>
+    Public Sub MonthSummaryGivesTheMedianOfReadingsBelowZero()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim f = Monatsbericht("MB1", 2025, 2)
+        For Tag = 1 To 5 ' -2, -4, -6, -8, -10: the median -6
+            Eingabe(f, 2, Tag, CStr(-2 * Tag))
+        Next
+        Feld(Of RadioButton)(f, "RB3MB").Checked = True
+        Rufe(f, "RBMB_MouseUp", Nothing, Nothing)
+        Dim g = f.Grid1
+        Dim Zeile = Enumerable.Range(2, g.Rows.Count - 2).First(Function(r) g.Cells(1, r).Value & "" = "Ablauf")
+        Dim Median = {g.Cells(10, 1).Value, g.Cells(10, Zeile).Value}
+        f.Close()
+        t.Stop()
+        Assert.Equal("Perzentil 50", Median(0))
+        Assert.Equal("-6", Median(1) & "")
+    End Sub
+
+    ' A weather key held for one day only (a day report's day value taken over into its month): the month report (as
+    ' typed and when loaded) and the 365-day year report count that day as the dry-weather (TW) day, not the first of
+    ' the range. The key parameter "Wetter" is made in the settings in a category of its own (assignment
+    ' "Wetterschlüssel", day value: the sum).
+    <Fact>
+    Public Sub MonthReportTakesTheWeatherKeyOfItsDay()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Wetterdaten", "Wetter")
+        Einstellen(e, "Wetter", Sub()
+                                    e.ComboBox4.Text = "Wetterschlüssel"
+                                    e.UpDownNKS.Value = 0
+                                    e.ComboBox14.SelectedIndex = 1 ' Summe
+                                End Sub)
+        e.Close()
+        Vorlage("Tag", "TBW", "Wetter")
+        Dim d = Tagesbericht("TBW", New Date(2025, 4, 10))
+        Ablesung(d, 4, New Date(2025, 4, 10, 8, 0, 0), "1") ' dry weather
+        Feld(Of CheckBox)(d, "CheckBox4").Checked = True
+        Rufe(d, "ButtonTBinMB_Click", Nothing, EventArgs.Empty)
+        d.Close()
+
+        Dim f = Monatsbericht("MB1", 2025, 4)
+        Eingabe(f, 1, 1, "7")
+        Eingabe(f, 1, 10, "50")
+        Dim Getippt = f.Grid1.Cells(1, 41).Value & "" ' TW Min of "Zulauf"
+        f.Close()
+        f = Monatsbericht("MB1", 2025, 4)
+        Dim Geladen = f.Grid1.Cells(1, 41).Value & ""
+        f.Close()
+        f = Bericht("Jahr", "JB1")
+        Feld(Of NumericUpDown)(f, "udJahr").Value = 2025
+        Feld(Of RadioButton)(f, "RB365JB").Checked = True
+        Rufe(f, "RBJB_Click", Nothing, EventArgs.Empty)
+        Dim Jahr = {f.Grid1.Cells(0, 365 + 10).Value, f.Grid1.Cells(1, 365 + 10).Value & ""}
+        f.Close()
+        t.Stop()
+        Assert.Equal({"50", "50"}, {Getippt, Geladen})
+        Assert.Equal({"TW Min-Wert", "50"}, Jahr)
     End Sub
 
     <Fact>
