@@ -264,4 +264,61 @@ Public Class ErstellenTests
         Assert.False(Db_("SELECT * FROM tblKat WHERE KategorieName = 'Intern_Data'").EOF)
         Assert.Empty(Directory.GetFiles(Ordner, "*new6234*").Concat(Directory.GetFiles(Ordner, "Backup*")))
     End Sub
+    ' A parameter in two month templates moved (Button8, then a click on the target category in the tree): both
+    ' template rows (tblFD) name the new category, as tblBt does.
+    <Fact>
+    Public Sub MovedParameterTakesAllItsTemplateRows()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Vorklärung", "Trübung")
+        ParameterAnlegen(f, "Nachklärung", "Sichttiefe")
+        f.Close()
+        Vorlage("Monat", "Klärung1", "Trübung")
+        Vorlage("Monat", "Klärung2", "Trübung")
+        f = Erstellen()
+        f.CBKategorien.Text = "Vorklärung"
+        f.CBParameter.Text = "Trübung"
+        Rufe(f, "Button8_Click")
+        Dim Ziel = f.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Nachklärung")
+        Rufe(f, "TreeView1_MouseUp", f.TreeView1, New MouseEventArgs(MouseButtons.Left, 1, Ziel.Bounds.X + 2, Ziel.Bounds.Y + 2, 0))
+        f.Close()
+        Assert.Equal("Nachklärung", Db_("SELECT * FROM tblBt WHERE Parameter = 'Trübung'").Fields("Kategorien").Value)
+        Dim rs = Db_("SELECT FDVorlagenName, FDKategorie FROM tblFD WHERE FDParameter = 'Trübung' ORDER BY FDVorlagenName")
+        Dim Zeilen As New List(Of String)
+        Do Until rs.EOF
+            Zeilen.Add(rs.Fields("FDVorlagenName").Value & " " & rs.Fields("FDKategorie").Value)
+            rs.MoveNext()
+        Loop
+        Assert.Equal({"Klärung1 Nachklärung", "Klärung2 Nachklärung"}, Zeilen)
+    End Sub
+
+    ' A limit saved (Button22) with a stage typed that the list does not hold changes no stored limit.
+    <Fact>
+    Public Sub LimitWithAnUnknownStageOverwritesNoOtherLimit()
+        Dim f = Erstellen()
+        f.TabControl1.SelectedTab = f.TabOptionen
+        f.ComboBox11.Text = "CSB"
+        f.ComboBox12.Text = "Wert 2"
+        f.TextBox70.Text = "90"
+        Rufe(f, "Button22_Click")
+        f.Close()
+        Dim rs = Db_("SELECT Grunddaten FROM tblKA WHERE GdWerte = '90'")
+        Assert.True(rs.EOF, If(rs.EOF, "", rs.Fields("Grunddaten").Value & " overwritten"))
+    End Sub
+
+    ' After an if/then/else formula compared with a typed value, the next calculation chosen (Fracht) takes its
+    ' second input (P2) through the parameter picker again.
+    <Fact>
+    Public Sub SecondInputPickedAgainAfterIfThenElseWithValue()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Zulauf2", "Q", "TOC", "TOC-Fracht")
+        f.TabControl2.SelectedTab = f.TabPage7
+        Waehlen(f, "TOC-Fracht")
+        f.ComboBox5.SelectedIndex = 23 ' Wenn, Dann, Sonst
+        f.cBWennDann.SelectedItem = "= (Wert)"
+        Assert.False(f.TextBox15.ReadOnly)
+        f.ComboBox5.SelectedIndex = 5 ' Fracht
+        Picken(f, f.TextBox15, "TOC")
+        Assert.Equal("TOC", f.TextBox15.Text)
+        f.Close()
+    End Sub
 End Class
