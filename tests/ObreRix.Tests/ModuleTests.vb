@@ -161,6 +161,40 @@ Public Class ModuleTests
         f.Close()
     End Sub
 
+    ' An event still without its end (column 2 empty): the clarifier overflow's start picked in column 6 is saved.
+    <Fact>
+    Public Sub StormOverflowStartOfOpenEventSaved()
+        Dim f = Modul()
+        Sonderbauwerk(f, "RÜB Nord")
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridSB")
+        Dim neu = g.Rows.Count - 1
+        SBEingabe(f, neu, 1, Now.Date.AddHours(6))
+        Dim id = g.Cells(16, neu).Value & ""
+        SBEingabe(f, neu, 6, Now.Date.AddHours(7))
+        Assert.Equal(Now.Date.AddHours(7), Date.FromOADate(CDbl(Wert("SELECT * FROM tblSBW WHERE ID = " & id, "KlärÜberlaufZeitEin"))))
+        f.Close()
+    End Sub
+
+    ' The year report counts the backwater days of a month: two short events on two days, then one of 30 h
+    ' (two days more) gives 4.
+    <Fact>
+    Public Sub StormOverflowYearReportCountsBackwaterDays()
+        Dim f = Modul()
+        Sonderbauwerk(f, "RÜB Nord")
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridSB")
+        Dim Jahr = Now.Year
+        For Each e In {Tuple.Create(10, "3"), Tuple.Create(12, "3"), Tuple.Create(20, "30")} ' day of January, backwater hours
+            Dim neu = g.Rows.Count - 1
+            SBEingabe(f, neu, 1, New Date(Jahr, 1, e.Item1, 6, 0, 0))
+            SBEingabe(f, neu, 3, e.Item2)
+        Next
+        Feld(Of RadioButton)(f, "rbSB_Jahresbericht").Checked = True
+        Feld(Of NumericUpDown)(f, "udSBWJahresbericht").Value = Jahr
+        Rufe(f, "cbSBAnlage_SelectionChangeCommitted")
+        Assert.Equal("4", g.Cells(3, 3).Value & "") ' January's row
+        f.Close()
+    End Sub
+
     ' An analysis entered through the water works' setup and entry handlers; the SEBAM export of that day
     ' gives parameter code, value, limit and special mark.
     <Fact>
