@@ -61,4 +61,81 @@ Public Class BerichtWTests
         Assert.Equal("", g2.Cells(4, 2).Value & "")
         h.Close()
     End Sub
+
+    ' A remark with a period (column 19) is stored as typed, and the date just entered shows with its dots.
+    <Fact>
+    Public Sub RemarkKeepsItsPeriodAndDateCellItsDots()
+        Dim f = Fenster()
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridAmt")
+        g.FocusCell = New Drawing.Point(2, 8)
+        Rufe(f, "GridAmt_CellDoubleClick", g, Nothing)
+        f.dtpGridAmt.Value = New Date(2024, 5, 6)
+        Rufe(f, "TBGridAmt_KeyDown", f.dtpGridAmt, New KeyEventArgs(Keys.Enter))
+        Assert.Equal("06.05.2024", g.Cells(2, 8).Value)
+        g.FocusCell = New Drawing.Point(19, 8)
+        Rufe(f, "GridAmt_CellDoubleClick", g, Nothing)
+        f.tbGridAmt.Text = "Probe nach 2.5 h"
+        Rufe(f, "TBGridAmt_KeyDown", f.tbGridAmt, New KeyEventArgs(Keys.Enter))
+        f.Close()
+        f.Dispose()
+
+        Dim h = Fenster()
+        Assert.Equal("Probe nach 2.5 h", Feld(Of dalneVia.Grid)(h, "GridAmt").Cells(19, 8).Value)
+        h.Close()
+    End Sub
+
+    ' In a new plant (tblFW still empty) a change of the year in the further reports loads the
+    ' extraneous-water figures with their defaults.
+    <Fact>
+    Public Sub YearChangeWithoutYearlyFiguresShowsDefaults()
+        Dim f = Fenster()
+        Feld(Of NumericUpDown)(f, "udDTPWeitere").Value = 2023
+        Rufe(f, "udDTPWeitere_MouseUp", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Assert.Equal("0", Feld(Of TextBox)(f, "TextBox2").Text)
+        Assert.Equal("0", f.tbQMMischwasserabfluss.Text)
+        Assert.Equal("25", Feld(Of TextBox)(f, "TextBox65").Text)
+        f.Close()
+    End Sub
+
+    ' The EKVO report of the first quarter: three 2h samples of the influent COD (10, 30, 20) have the
+    ' median 20. In the settings: category "Labor" with "Probenart" (the influent's sample type) and
+    ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
+    <Fact>
+    Public Sub EkvoMedianOfThreeSamplesIsTheMiddleValue()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Labor", "Probenart", "CSB Zulauf")
+        Einstellen(e, "CSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_CSB")
+        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
+        e.TextBox72.Text = "2h"
+        e.cbZulProbenahme.Text = "Probenart"
+        Rufe(e, "Button20_Click")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Kategorien = 'Labor'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Nr As New Dictionary(Of String, String), Tabelle As String = ""
+        Do Until bt.EOF
+            Nr(bt.Fields("Parameter").Value) = bt.Fields("DBNr").Value
+            Tabelle = bt.Fields("KatID").Value
+            bt.MoveNext()
+        Loop
+        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .CSB = "10"}, New With {.D = "03.01.2024", .W = 45294, .CSB = "30"}, New With {.D = "04.01.2024", .W = 45295, .CSB = "20"}}
+            cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Zulauf") & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '2h', '" & Tag.CSB & "')")
+        Next
+        cn.Close()
+
+        Dim f = Fenster()
+        Feld(Of RadioButton)(f, "rbEKVO").Checked = True
+        Rufe(f, "rbEKVO_Click", Nothing, EventArgs.Empty)
+        Rufe(f, "btQ1_EKVO_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(3, CInt(f.GridEKVO.Cells(4, 4).Value))
+        Assert.Equal("20,000", f.GridEKVO.Cells(8, 4).Value)
+        f.Close()
+    End Sub
 End Class
