@@ -321,4 +321,22 @@ Public Class ErstellenTests
         Assert.Equal("TOC", f.TextBox15.Text)
         f.Close()
     End Sub
+
+    ' Deleting a parameter whose name holds "_" (NO3_N) while NO3-N was made before it: only NO3_N's
+    ' column goes, NO3-N keeps its row and its column in the category table.
+    <Fact>
+    Public Sub DeletedParameterWithUnderscoreLeavesTheSimilarOne()
+        Dim f = Erstellen()
+        ParameterAnlegen(f, "Stickstoff", "NO3-N", "NO3_N")
+        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3-N'")
+        Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
+        Dim DBNr2 As String = Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").Fields("DBNr").Value
+        f.CBKategorien.Text = "Stickstoff"
+        f.CBParameter.Text = "NO3_N"
+        Rufe(f, "Button3_Click")
+        f.Close()
+        Assert.True(Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").EOF)
+        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT [" & DBNr2 & "] FROM [" & KatID & "]"))
+        Assert.Equal(1, Db_("SELECT [" & DBNr & "] FROM [" & KatID & "]").Fields.Count)
+    End Sub
 End Class
