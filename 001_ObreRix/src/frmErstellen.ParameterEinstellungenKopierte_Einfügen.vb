@@ -451,9 +451,9 @@ Partial Public Class frmErstellen
                 rsBtAdo = Nothing
 
             Catch ex As Exception
-                If rsKatAdo IsNot Nothing AndAlso rsKatAdo.State = ObjectStateEnum.adStateOpen Then rsKatAdo.Close()
+                RsSchliessen(rsKatAdo)
                 rsKatAdo = Nothing
-                If rsBtAdo IsNot Nothing AndAlso rsBtAdo.State = ObjectStateEnum.adStateOpen Then rsBtAdo.Close()
+                RsSchliessen(rsBtAdo)
                 rsBtAdo = Nothing
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
