@@ -270,12 +270,12 @@ Partial Public Class frmModule
 
             Else
 
-                TerminDatum = New Date(Date.FromOADate(CDbl(DatumID)).Ticks \ TimeSpan.TicksPerMinute * TimeSpan.TicksPerMinute)
-                TerminIst = New Date(Date.FromOADate(CDbl(DatumID)).Ticks \ TimeSpan.TicksPerMinute * TimeSpan.TicksPerMinute)
+                TerminDatum = CDate(Format(Date.FromOADate(CDbl(DatumID)), "yyyy-MM-dd HH:mm"))
+                TerminIst = CDate(Format(Date.FromOADate(CDbl(DatumID)), "yyyy-MM-dd HH:mm"))
 
                 ' The actual time falls back to the due time when DatumWert is empty or not
                 ' numeric.
-                If IsNumeric(DatumWert) Then TerminIst = New Date(Date.FromOADate(CDbl(DatumWert)).Ticks \ TimeSpan.TicksPerMinute * TimeSpan.TicksPerMinute)
+                If IsNumeric(DatumWert) Then TerminIst = CDate(Format(Date.FromOADate(CDbl(DatumWert)), "yyyy-MM-dd HH:mm"))
 
                 ' DateDiff with interval 4 (DateInterval.Day) counts whole calendar days from
                 ' today's date to the due date, ignoring the time of day.
