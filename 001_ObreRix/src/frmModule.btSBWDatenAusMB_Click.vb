@@ -87,7 +87,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             ' The bounds are whole day numbers, and the table and column names come from tblBt
@@ -110,7 +110,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         ' Without a parameter for filling start, nothing is written, even if other parameters are
@@ -123,7 +123,7 @@ Partial Public Class frmModule
         EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
         EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-        rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+        rsDatenAdo.Close()
         rsDatenAdo = Nothing
 
         rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -154,7 +154,7 @@ Partial Public Class frmModule
             i = i + 1
             rsDatenAdo.MoveNext()
         Loop
-        rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+        rsDatenAdo.Close()
         rsDatenAdo = Nothing
         ''Ende da
         ''-----------------------------------------------------------------------------------
@@ -165,7 +165,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -195,7 +195,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
 
@@ -206,7 +206,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -226,7 +226,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
 
@@ -237,7 +237,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -249,7 +249,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
 
@@ -260,7 +260,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -284,7 +284,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
 
@@ -295,7 +295,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -320,7 +320,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         '----------------------------------------------------------------------
@@ -330,7 +330,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -341,7 +341,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         ''-----------------------------------------------------------------------
@@ -351,7 +351,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -362,7 +362,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         ' ''---------------
@@ -372,7 +372,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -396,7 +396,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         '' ''----------------------------------------------------------------------
@@ -406,7 +406,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -432,7 +432,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         '' ''----------------------------------------------------------------------
@@ -442,7 +442,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -453,7 +453,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         ''-----------------------------------------------------------------------
@@ -464,7 +464,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -475,7 +475,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         '' ''----------------------------------------------------------------------
@@ -485,7 +485,7 @@ Partial Public Class frmModule
             EinlesenAZ_K = rsDatenAdo.Fields("KatID").Value & ""
             EinlesenDBNr = rsDatenAdo.Fields("DBNr").Value & ""
 
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
 
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM  " & EinlesenAZ_K & "  WHERE Datumwert >= '" & StartZeitMonat & "' and Datumwert <= '" & EndeZeitMonat & "' ORDER BY Datumwert asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient) '' Abfrage starten
@@ -496,7 +496,7 @@ Partial Public Class frmModule
                 i = i + 1
                 rsDatenAdo.MoveNext()
             Loop
-            rsDatenAdo.Clone(LockTypeEnum.adLockUnspecified)
+            rsDatenAdo.Close()
             rsDatenAdo = Nothing
         End If
         '----------------------------------------------------------------------
@@ -506,9 +506,12 @@ Partial Public Class frmModule
         Dim Sp4_zt As String = ""
         Dim Sp8_zt As String = ""
         Dim Sp9_zt As String = ""
+        SBNochmalEinlesenAusMB_Flag = False
         For i = 0 To iTage - 1
             vglE = False
             s2 = ""
+            Sp1_zt = ""
+            Sp8_zt = ""
             ' This loads the diary records of the chosen installation whose filling start falls on
             ' day i. The range is half-open from StartZeitMonat + i up to the next day number.
             rsFDAdo = dbOpenRs(Cn, "SELECT * FROM tblSBW WHERE SetupID = '" & Replace(SBSetupID, "'", "''") & "' and (EinstauzeitEin >= '" & (StartZeitMonat + i) & "' and EinstauzeitEin < '" & (StartZeitMonat + i + 1) & "') ORDER BY EinstauzeitEin asc", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
@@ -555,10 +558,9 @@ Partial Public Class frmModule
                             rsFDAdo.MoveNext()
                         Loop
                         sCh1 = Menge_K(i) & ""
-                        rsFDAdo.MoveFirst()
-                        ' From here on, fields go to the current record. That is the first record
-                        ' of the day, or the record just added when no start time matched.
-                        rsFDAdo.Fields("Einstauhöhe").Value = sCh1 & ""
+                        ' From here on, fields go to the current record. That is the record whose
+                        ' start time matched, or the record just added when no start time matched.
+                        If vglA = True Then rsFDAdo.Fields("Einstauhöhe").Value = sCh1 & ""
 
                         If vglA = False Then
                             If Datum_K(i) = "0:00" Then
@@ -786,8 +788,6 @@ Partial Public Class frmModule
                         rsFDAdo.Fields("Niederschlag").Value = verNS & ""
 
                         rsFDAdo.Update()
-
-                        SBNochmalEinlesenAusMB_Flag = False
 
                     Else
                         '' Datensatz neu anlegen
