@@ -53,6 +53,8 @@ Partial Public Class frmModule
             If Sprache = "e" Then
                 If Mittext = "Allgemein" Then Mittext = "Generally"
                 uhrzeit = Replace(uhrzeit, ",", ".")
+            Else
+                uhrzeit = Replace(uhrzeit, ".", ",")
             End If
 
             ComboBox1.Text = Mittext
@@ -263,14 +265,14 @@ Partial Public Class frmModule
         GridWeitere.Cols(0).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         GridWeitere.Cols(1).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
         GridWeitere.Cols(2).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
-        ' The year filter runs from 1 January of the picked year through 1 January of the next
-        ' year, both as OLE date numbers. Both ends are inclusive.
+        ' The year filter runs from 1 January of the picked year up to 1 January of the next
+        ' year, both as OLE date numbers. The lower end is inclusive and the upper end exclusive.
         If CheckBox1.Checked = True Then
             uhrZeit_Datum = CDate("1.1." & Format(DateTimePicker1.Value, "yyyy")).ToString
             uhrzeit = CDate("1.1." & CLng(Format(DateTimePicker1.Value, "yyyy")) + 1).ToString
             uhrZeit_Datum = CDate(uhrZeit_Datum).ToOADate
             uhrzeit = CDate(uhrzeit).ToOADate
-            rsTBAdo = dbOpenRs(Cn, "SELECT * FROM tblTagebuch WHERE  Datum >= '" & uhrZeit_Datum & "' and Datum <= '" & uhrzeit & "' and (TagTextMemo LIKE '%" & Suchtext & "%' or Stichwort LIKE '%" & Suchtext & "%') ORDER by Uhrzeit desc ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
+            rsTBAdo = dbOpenRs(Cn, "SELECT * FROM tblTagebuch WHERE  Datum >= '" & uhrZeit_Datum & "' and Datum < '" & uhrzeit & "' and (TagTextMemo LIKE '%" & Suchtext & "%' or Stichwort LIKE '%" & Suchtext & "%') ORDER by Uhrzeit desc ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         Else
             rsTBAdo = dbOpenRs(Cn, "SELECT * FROM tblTagebuch WHERE (TagTextMemo LIKE '%" & Suchtext & "%' or Stichwort LIKE '%" & Suchtext & "%') ORDER by Uhrzeit desc ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         End If
@@ -358,6 +360,8 @@ Partial Public Class frmModule
                 Else
                     MsgBox("Eintrag bereits vorhanden", vbInformation, "Hinweis")
                 End If
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             End If
             rsTBAdo.MoveNext()
@@ -366,6 +370,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("TBStichwort").Value = NeueTB
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
         ' This is called with Nothing for sender and e, so it must not use either argument.
         RBLogbuch_MouseUp(Nothing, Nothing)
 
@@ -386,11 +392,15 @@ Partial Public Class frmModule
         rsTBAdo.MoveFirst()
         ' Find leaves the recordset at EOF when no category has this name. In that case nothing is
         ' deleted and the list is not refreshed.
-        rsTBAdo.Find("TBStichwort = '" & ComboBox1.Text & "' ")
+        rsTBAdo.Find("TBStichwort = '" & Replace(ComboBox1.Text, "'", "''") & "' ")
 
         If rsTBAdo.EOF = False Then
             rsTBAdo.Delete()
+            rsTBAdo.Close()
+            rsTBAdo = Nothing
         Else
+            rsTBAdo.Close()
+            rsTBAdo = Nothing
             Exit Sub
         End If
         RBLogbuch_MouseUp(Nothing, Nothing)
