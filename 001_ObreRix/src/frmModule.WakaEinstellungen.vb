@@ -69,10 +69,11 @@ Partial Public Class frmModule
         rsTBAdo = dbOpenRsTBL(Cn, "tblTagebuchSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         ' MoveFirst is needed because Find starts at the current row. EOF afterwards means no row
         ' matched.
+        If rsTBAdo.EOF Then Exit Sub
         rsTBAdo.MoveFirst()
 
         'Schleife zum Datensatz Suchen
-        rsTBAdo.Find("TBVorlage = '" & cbText1.Text & "' ", , SearchDirectionEnum.adSearchForward)
+        rsTBAdo.Find("TBVorlage = '" & Replace(cbText1.Text, "'", "''") & "' ", , SearchDirectionEnum.adSearchForward)
         If rsTBAdo.EOF = False Then
             ' Only the first matching row is deleted.
             rsTBAdo.Delete(AffectEnum.adAffectCurrent)
