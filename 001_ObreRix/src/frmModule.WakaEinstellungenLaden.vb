@@ -105,7 +105,11 @@ Partial Public Class frmModule
                 Next
             End If
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Fehler")
+            If Not rsWakaAdo Is Nothing Then
+                If rsWakaAdo.State = ADODB.ObjectStateEnum.adStateOpen Then rsWakaAdo.Close()
+                rsWakaAdo = Nothing
+            End If
         End Try
 
         ListView2.SelectedItems.Clear()
@@ -186,6 +190,7 @@ Partial Public Class frmModule
 
         Dim index As Integer = 0
         Dim FileNotFoundCounter As Integer = 0
+        Dim strFehlendeDateien As String = ""
         Dim ParameterDbnr As String = ""
 
         ListView2.Visible = False
@@ -227,6 +232,7 @@ Partial Public Class frmModule
         ListView2.Select()
 
         ListviewMedien.Items.Clear()
+        ImageListMedien.Images.Clear()
         ListviewMedien.SmallImageList = ImageListMedien
         ImageListMedien.ImageSize = New System.Drawing.Size(24, 24)
 
@@ -239,6 +245,9 @@ Partial Public Class frmModule
                    "Öffnen Sie die 'Einstellungen' > 'Datenbank Service'" & vbCrLf & _
                    "Klicken Sie dort auf die Schaltfläche [Datenbank aktualisieren].", MsgBoxStyle.Critical, "Fehler")
             Exit Sub
+        Finally
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
         End Try
 
         Try
@@ -277,6 +286,7 @@ Partial Public Class frmModule
                         ListviewMedien.Items.Add(strText, ImageListMedien.Images.Count - 1).SubItems.Add(strRecordStr)
                     Else
                         FileNotFoundCounter += 1
+                        strFehlendeDateien &= If(strFehlendeDateien = "", "", ", ") & strRecordStr
                         strExtension = Path.GetExtension(strRecordStr)
                         pic = pB_IconFehler.Image
                         ImageListMedien.Images.Add(pic)
@@ -288,6 +298,8 @@ Partial Public Class frmModule
                         Dim ico As Icon = Icon.ExtractAssociatedIcon(strRecordStr)
                         pic = ico.ToBitmap()
                         ImageListMedien.Images.Add(pic)
+                        ListviewMedien.Items.Add(strText, ImageListMedien.Images.Count - 1).SubItems.Add(strRecordStr)
+                        Continue For
                     End If
 
                     blnFileExist = File.Exists(strRecordStr)
@@ -310,6 +322,7 @@ Partial Public Class frmModule
 
                     Else
                         FileNotFoundCounter += 1
+                        strFehlendeDateien &= If(strFehlendeDateien = "", "", ", ") & strRecordStr
                         strExtension = Path.GetExtension(strRecordStr)
                         pic = pB_IconFehler.Image
                         ImageListMedien.Images.Add(pic)
@@ -323,9 +336,9 @@ Partial Public Class frmModule
 
         ' One missing file gets the singular message, several get the plural one.
         If FileNotFoundCounter = 1 Then
-            MsgBox("Eine Mediendatei  " & strRecordStr & "  wurde nicht gefunden !", MsgBoxStyle.OkOnly, "Fehler")
+            MsgBox("Eine Mediendatei  " & strFehlendeDateien & "  wurde nicht gefunden !", MsgBoxStyle.OkOnly, "Fehler")
         ElseIf FileNotFoundCounter > 1 Then
-            MsgBox("Einige Mediendateien  " & strRecordStr & "  wurden nicht gefunden !", MsgBoxStyle.OkOnly, "Fehler")
+            MsgBox("Einige Mediendateien  " & strFehlendeDateien & "  wurden nicht gefunden !", MsgBoxStyle.OkOnly, "Fehler")
         End If
     End Sub
 
