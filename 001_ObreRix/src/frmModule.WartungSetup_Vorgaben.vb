@@ -81,6 +81,8 @@ Partial Public Class frmModule
                 Else
                     MsgBox("Eintrag bereits vorhanden", MsgBoxStyle.Information, "Hinweis")
                 End If
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             Else
                 rsTBAdo.MoveNext()
@@ -90,6 +92,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("Monteur").Value = NeuerMonteur
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
 
         ComboMonteur.Items.Clear()
         ' The leading blank item lets the fitter choice be left empty.
@@ -122,10 +126,12 @@ Partial Public Class frmModule
         rsWakaAdo = dbOpenRsTBL(Cn, "tblWartungSetup", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         ' Find searches forward from the current row, so the search starts at the first row to
         ' cover the whole table.
-        rsWakaAdo.MoveFirst()
-        ' Apostrophes are doubled so that a name containing one does not end the string literal of
-        ' the criteria early.
-        rsWakaAdo.Find("Monteur = '" & Replace(ComboMonteur.Text, "'", "''") & "' ")
+        If Not rsWakaAdo.EOF Then
+            rsWakaAdo.MoveFirst()
+            ' Apostrophes are doubled so that a name containing one does not end the string literal of
+            ' the criteria early.
+            rsWakaAdo.Find("Monteur = '" & Replace(ComboMonteur.Text, "'", "''") & "' ")
+        End If
         ' Find leaves the recordset at EOF when nothing matches, so an unknown name changes
         ' nothing.
         If Not rsWakaAdo.EOF Then
@@ -177,6 +183,8 @@ Partial Public Class frmModule
                 Else
                     MsgBox("Eintrag bereits vorhanden", MsgBoxStyle.Information, "Hinweis")
                 End If
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             Else
                 rsTBAdo.MoveNext()
@@ -186,6 +194,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("VorgabeSicherheit").Value = NewVorgabeSicherheit
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
 
         ComboBox2.Items.Clear()
         rsWakaAdo = dbOpenRs(Cn, "SELECT VorgabeSicherheit FROM tblWartungSetup where '' & [VorgabeSicherheit] > '' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
@@ -226,6 +236,8 @@ Partial Public Class frmModule
             Eintrag = rsTBAdo.Fields("VorgabeAufgabe").Value & ""
             If Eintrag = NewVorgabeAufgabe Then  'Wenn Namengleich dann zurück
                 MsgBox("Eintrag bereits vorhanden", MsgBoxStyle.Information, "Hinweis")
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             Else
                 rsTBAdo.MoveNext()
@@ -235,6 +247,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("VorgabeAufgabe").Value = NewVorgabeAufgabe
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
 
         ComboBox3.Items.Clear()
         rsWakaAdo = dbOpenRs(Cn, "SELECT VorgabeAufgabe FROM tblWartungSetup where '' & [VorgabeAufgabe] > '' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
@@ -274,6 +288,8 @@ Partial Public Class frmModule
                 Else
                     MsgBox("Eintrag bereits vorhanden", MsgBoxStyle.Information, "Hinweis")
                 End If
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             Else
                 rsTBAdo.MoveNext()
@@ -283,6 +299,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("VorgabeMaterial").Value = NewVorgabeMaterial
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
 
         ComboBox4.Items.Clear()
         rsWakaAdo = dbOpenRs(Cn, "SELECT VorgabeMaterial FROM tblWartungSetup where '' & [VorgabeMaterial] > '' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
@@ -323,6 +341,8 @@ Partial Public Class frmModule
                 Else
                     MsgBox("Eintrag bereits vorhanden", MsgBoxStyle.Information, "Hinweis")
                 End If
+                rsTBAdo.Close()
+                rsTBAdo = Nothing
                 Exit Sub
             Else
                 rsTBAdo.MoveNext()
@@ -332,6 +352,8 @@ Partial Public Class frmModule
         rsTBAdo.AddNew()
         rsTBAdo.Fields("VorgabeWerkzeug").Value = NewVorgabeWerkzeug
         rsTBAdo.Update()
+        rsTBAdo.Close()
+        rsTBAdo = Nothing
 
         ComboBox5.Items.Clear()
         rsWakaAdo = dbOpenRs(Cn, "SELECT VorgabeWerkzeug FROM tblWartungSetup where '' & [VorgabeWerkzeug] > '' ", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
