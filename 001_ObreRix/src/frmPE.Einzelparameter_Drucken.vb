@@ -13,7 +13,7 @@ Partial Public Class frmPE
     ''' </summary>
     Public Sub Einzelparameter_Drucken()
 
-        Dim StrGridE(5, 5000) As String
+        Dim StrGridE(5, 35100) As String
         Dim dblFaktor As Double, grid1 As Integer, lColSum As Long, intRowsAnz As Integer
         Dim listColW, listRowH As New ArrayList
         Dim strParaE, strMW, strMMin, strMMax, strSMW, strAnzSMW As String
