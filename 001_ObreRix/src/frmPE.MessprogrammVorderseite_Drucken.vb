@@ -55,9 +55,9 @@ Partial Public Class frmPE
 
             strErklarteMessbereiche = frmBerichtW.GroupBox11.Text
             ' Keeps all but the first 23 characters of the group caption as the declared period; a
-            ' 30-character caption leaves its last 7. A caption shorter than 23 characters makes
-            ' Right throw, and the Catch then clears both the pollutant text and the period.
-            strErklarteMessbereiche = Microsoft.VisualBasic.Right(strErklarteMessbereiche, Len(strErklarteMessbereiche) - 23)
+            ' 30-character caption leaves its last 7. A caption of 23 characters or fewer leaves
+            ' the period empty.
+            strErklarteMessbereiche = Mid(strErklarteMessbereiche, 24)
         Catch ex As Exception
             ' The pollutant text is cleared even if it was read successfully, so the declared
             ' values below stay empty, while selektierterWert keeps the label already chosen.
@@ -396,7 +396,7 @@ Partial Public Class frmPE
 
             .pTextOut("Unterschrift: ____________________________________", x_posi, y_posi + 1710)
 
-            .pLineX(0, 1, Drawing.Color.Black, 1850, x_posi - 100, (.gPrinter.PaperX_zmm - 100))
+            .pLineX(0, 1, Drawing.Color.Black, y_posi + 1800, x_posi - 100, (.gPrinter.PaperX_zmm - 100))
 
             .pTextOut("Wasserwirtschaftsamt: ", x_posi, y_posi + 1805)
 
@@ -462,9 +462,9 @@ Partial Public Class frmPE
             .pTextOut("Das Messprogramm wurde ordnungsgemäß durchgeführt.", x_posi + 900, y_posi + 2400)
 
 
-            .pRectangle(x_posi + 900, 2500, x_posi + 950, 2550, Color.Gainsboro, Color.Black)
+            .pRectangle(x_posi + 900, y_posi + 2450, x_posi + 950, y_posi + 2500, Color.Gainsboro, Color.Black)
             .pTextOut("ja", x_posi + 960, y_posi + 2455)
-            .pRectangle(x_posi + 1000, 2500, x_posi + 1050, 2550, Color.Gainsboro, Color.Black)
+            .pRectangle(x_posi + 1000, y_posi + 2450, x_posi + 1050, y_posi + 2500, Color.Gainsboro, Color.Black)
             .pTextOut("nein  (Gründe auf einem Beiblatt erläutern)", x_posi + 1060, y_posi + 2455)
             .pTextOut("Unterschrift: ____________________________________", x_posi, y_posi + 2700)
 
