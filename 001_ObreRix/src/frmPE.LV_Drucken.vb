@@ -1416,8 +1416,7 @@ Partial Public Class frmPE
             ' The energy totals add up every H day that has a reading.
             If Qbb <> "" Then SumStrom = SumStrom + CDbl(Qbb)
 
-            QbbBio = QbbMwerte_Bio(Tag)
-            If QbbBio <> "" Then SumStromBio = SumStromBio + CDbl(QbbBio)
+            If QbbMwerte_Bio(Tag) <> "" Then SumStromBio = SumStromBio + CDbl(QbbMwerte_Bio(Tag))
 
             KaMz1Par = KaMz7MgWerte(Tag)
             ZuBSB_Para = ZuBSB_Werte(Tag)
@@ -1830,7 +1829,7 @@ Partial Public Class frmPE
                     TabHyd(0, 4) = "Wastewater influent, Average of all the DW-days (N)"
                     TabHyd(1, 4) = "m³/d"
                     TabHyd(2, 4) = ""
-                    TabHyd(3, 4) = MittelTW.ToString
+                    TabHyd(3, 4) = SumZuN.ToString
                 Else
                     TabHyd(0, 4) = "Wastewater influent, Average of all days (N)"
                     TabHyd(1, 4) = "m³/d"
@@ -1918,7 +1917,7 @@ Partial Public Class frmPE
                     TabHyd(0, 4) = "Tagesdurchfluss, Mittelwert aller TW-Tage (N)"
                     TabHyd(1, 4) = "m³/d"
                     TabHyd(2, 4) = ""
-                    TabHyd(3, 4) = MittelTW.ToString
+                    TabHyd(3, 4) = SumZuN.ToString
                 Else
                     TabHyd(0, 4) = "Tagesdurchfluss, Mittelwert aller Tage (N)"
                     TabHyd(1, 4) = "m³/d"
@@ -2608,10 +2607,9 @@ Partial Public Class frmPE
                 ' TabStufe rows 3 and 4 only carry these two texts. They are printed directly
                 ' and are not part of the drawn table.
                 TabStufe(0, 3) = "Total energy consumption (power + own generation):    " & SumStrom.ToString & " kWh/period"
-                ' After the H loop QbbBio holds the value of the last day, not the parameter
-                ' name. It is "" when no biology mapping exists or when that day has no
-                ' reading, and then a blank line is printed so the figure can be written in by
-                ' hand.
+                ' QbbBio holds the parameter name of the biology mapping. It is "" when no
+                ' biology mapping exists, and then a blank line is printed so the figure can
+                ' be written in by hand.
                 If QbbBio <> "" Then
                     TabStufe(0, 4) = "Power consumption of the biolog. level:              " & SumStromBio.ToString & " kWh/period"
                 Else
