@@ -2466,7 +2466,6 @@ Partial Public Class frmPE
                 ' The label depends on Ganzjahr. The value is the unextrapolated flow sum of
                 ' the H range.
                 If Ganzjahr = True Then DatHydraulik(1, 2) = "Jahresabwassermenge" Else DatHydraulik(1, 2) = "Abwassermenge (Zeitraum)"
-            End If
             DatHydraulik(2, 2) = "m³"
             DatHydraulik(3, 2) = JahresAbwasser
 
@@ -2522,6 +2521,7 @@ Partial Public Class frmPE
                     DatHydraulik(2, 3) = "%"
                     DatHydraulik(3, 3) = FWAnteil
                 End If
+            End If
             End If
 
             Dim TabHydraulik As New Dorsatix.KHPE50.Tables.Table
@@ -2693,7 +2693,11 @@ Partial Public Class frmPE
                 DatZulauf(1, 5) = "Plant capacity = " & AusbauEW & " (IH-" & EWNameBSB5 & ")"
                 DatZulauf(2, 5) = ""
                 If EWausFracht = "True" Then
-                    DatZulauf(3, 5) = "Actual load  (BOD5-Load)  =  " & EWBelastung & " (IH-" & EWNameBSB5 & ")"
+                    If EWBasis = "60" Then
+                        DatZulauf(3, 5) = "Actual load  (BOD5-Load)  =  " & EWBelastung & " (IH-" & EWNameBSB5 & ")"
+                    Else
+                        DatZulauf(3, 5) = "Actual load  (COD-Load)  =  " & EWBelastung & " (IH-" & EWNameBSB5 & ")"
+                    End If
                 Else
                     DatZulauf(3, 5) = "Average load =  " & EWBelastung & " (IH-" & EWNameBSB5 & ")"
                 End If
