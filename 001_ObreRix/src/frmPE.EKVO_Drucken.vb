@@ -255,9 +255,9 @@ Partial Public Class frmPE
 
             'Linien vertikal
             G1B = 340
-            Dim YN1 As Integer = 0
+            Dim YN1 As Integer = G1B
             For i = 0 To 25 'Reihen
-                YN1 = YN1 + (frmBerichtW.GridEKVO.Rows(i).Height * 3.125)
+                YN1 = YN1 + (frmBerichtW.GridEKVO.Rows(i).Height * 2.5)
             Next
             .pLineY(0, 6, Color.Black, G1A + (4 * i1), G1B, YN1)
             .pLineY(0, 6, Color.Black, G1A + (6 * i1), G1B, YN1)
