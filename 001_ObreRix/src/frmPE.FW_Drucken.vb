@@ -166,16 +166,19 @@ Partial Public Class frmPE
                 ' All charts share PictureBox3, so each pPicture must run before the next
                 ' screenshot replaces the image.
                 TmpBild = Screenshot(frmBerichtW.Chart4)
+                If frmBericht.PictureBox3.Image IsNot Nothing Then frmBericht.PictureBox3.Image.Dispose()
                 frmBericht.PictureBox3.Image = TmpBild
 
-                .pPicture(frmBericht.PictureBox3, 100, .gCurrentY_Last_Text + 80, d, PaperYMM)
+                .pPicture(frmBericht.PictureBox3, 100, .gCurrentY_Last_Text + 100, d, PaperYMM)
 
                 TmpBild = Screenshot(frmBerichtW.Chart2)
+                If frmBericht.PictureBox3.Image IsNot Nothing Then frmBericht.PictureBox3.Image.Dispose()
                 frmBericht.PictureBox3.Image = TmpBild
 
                 .pPicture(frmBericht.PictureBox3, 120 + d, .gCurrentY_Last_Text + 100, d, PaperYMM)
 
                 TmpBild = Screenshot(frmBerichtW.Chart3)
+                If frmBericht.PictureBox3.Image IsNot Nothing Then frmBericht.PictureBox3.Image.Dispose()
                 frmBericht.PictureBox3.Image = TmpBild
 
                 .pPicture(frmBericht.PictureBox3, 140 + d + d, .gCurrentY_Last_Text + 100, d / 2, PaperYMM)
@@ -184,11 +187,13 @@ Partial Public Class frmPE
                 PaperYMM = PaperYMM / 4 + 80
 
                 TmpBild = Screenshot(frmBerichtW.Chart5)
+                If frmBericht.PictureBox3.Image IsNot Nothing Then frmBericht.PictureBox3.Image.Dispose()
                 frmBericht.PictureBox3.Image = TmpBild
 
                 .pPicture(frmBericht.PictureBox3, 100, .gCurrentY_Last_Text + 100, d, PaperYMM)
 
                 TmpBild = Screenshot(frmBerichtW.Chart3)
+                If frmBericht.PictureBox3.Image IsNot Nothing Then frmBericht.PictureBox3.Image.Dispose()
                 frmBericht.PictureBox3.Image = TmpBild
 
                 .pPicture(frmBericht.PictureBox3, 140 + d, .gCurrentY_Last_Text + 100, d / 4, PaperYMM)
