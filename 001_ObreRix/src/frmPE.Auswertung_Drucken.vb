@@ -12,19 +12,19 @@ Partial Public Class frmPE
         ' a Null value into an empty string.
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'KläranlagenName' ")
-        Dim KAName As String = rsKAAdo.Fields("GdWerte").Value & ""
+        Dim KAName As String = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
 
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'KFZ_Landkreis' ")
-        Dim KAKreis As String = rsKAAdo.Fields("GdWerte").Value & ""
+        Dim KAKreis As String = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
 
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'AusbauEW' ")
-        Dim AUSBAUEW As String = rsKAAdo.Fields("GdWerte").Value & ""
+        Dim AUSBAUEW As String = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
 
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'RealeEW' ")
-        Dim RealeEW As String = rsKAAdo.Fields("GdWerte").Value & ""
+        Dim RealeEW As String = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
 
 
         rsKAAdo.Close()
@@ -228,6 +228,7 @@ Partial Public Class frmPE
             ' pPicture is given a PictureBox, as with the logo, so the chart snapshot is placed in
             ' PictureBox2 before printing.
             img = Screenshot(frmAuswertung.Chart1)
+            If frmAuswertung.PictureBox2.Image IsNot Nothing Then frmAuswertung.PictureBox2.Image.Dispose()
             frmAuswertung.PictureBox2.Image = img
 
             .pPicture(frmAuswertung.PictureBox2, 20, .gCurrentY_Table + 5, CInt(imageWidth), CInt(imageHeight))
