@@ -189,10 +189,11 @@ Partial Public Class frmPE
                     ' Zaehler holds the table height used on the current page.
                     Zaehler = Zaehler + TR.Height
 
-                    ' The row that reaches the limit is not added to this page. z still points to
+                    ' Unless it is the first row on the page, the row that reaches the limit is not
+                    ' added to this page. z still points to
                     ' it, so it starts the next page. For example, with rows 100 high, 23 rows fit
                     ' and the 24th moves on.
-                    If Zaehler >= 2400 Then
+                    If Zaehler >= 2400 And z > Startposition Then
                         Exit For
                     End If
 
