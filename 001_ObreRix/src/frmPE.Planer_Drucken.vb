@@ -53,10 +53,10 @@ Partial Public Class frmPE
         'Werte aus dem Grid übernehmen
         For RowCounter = 0 To gwZeilen
             For z = 0 To 9
-                VTextstr = CStr(frmModule.GridPlaner.Cells(z, RowCounter).Value)
+                VTextstr = CStr(frmModule.GridPlaner.Cells(z, RowCounter).Value) & ""
                 VTextstr = VTextstr.Trim()
-                ' Cells are trimmed so surrounding blanks do not shift left-aligned text. CStr of
-                ' an empty cell gives "".
+                ' Cells are trimmed so surrounding blanks do not shift left-aligned text. & ""
+                ' turns an empty cell into "".
                 h(z, RowCounter) = VTextstr
             Next z
         Next RowCounter
