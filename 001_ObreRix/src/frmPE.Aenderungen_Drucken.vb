@@ -96,6 +96,7 @@ Partial Public Class frmPE
                 .pTextOut("Zeitraum: " & frmBericht.dtpAenderungen.Text, .gPrinter.PaperX_zmm / 2, 230, KHPE.gTO.cTO_CENTER)
 
 
+                If gTable IsNot Nothing Then gTable.Dispose()
                 gTable = New KHPE50.Tables.Table
                 Dim gTableCell As KHPE50.Tables.TableCell
                 Dim gTableRow As KHPE50.Tables.TableRow
