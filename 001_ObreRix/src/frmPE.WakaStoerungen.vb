@@ -557,7 +557,7 @@ Partial Public Class frmPE
                         Exit For
                     End If
 
-                    For iz = 0 To 5
+                    For iz = 0 To 4
 
                         Dim Cell As Dorsatix.KHPE50.Tables.TableCell
                         Cell = New Dorsatix.KHPE50.Tables.TableCell
