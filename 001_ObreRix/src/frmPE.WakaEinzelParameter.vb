@@ -91,7 +91,7 @@ Partial Public Class frmPE
 
         rsBtAdo = dbOpenRs(Cn, "SELECT * FROM tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
         rsBtAdo.MoveFirst()
-        rsBtAdo.Find("Parameter = '" & GrundDaten & "' ")
+        rsBtAdo.Find("Parameter = '" & Replace(GrundDaten, "'", "''") & "' ")
 
         strTyp = ConvertRtfToText(frmModule.RTBTypenschild.Rtf)
         strHst = ConvertRtfToText(frmModule.RTBHerstellerdaten.Rtf)
