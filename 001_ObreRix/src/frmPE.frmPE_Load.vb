@@ -47,6 +47,7 @@ Partial Public Class frmPE
             Dim PHeight As Integer = Image1.Height
             Dim LogoSize As Size
             LogoSize = Image1.Size
+            Image1.Dispose()
 
             PictureboxLOGO.Image = New Bitmap(PfadLogo)
             Dim ratio As Double = PWidth / PHeight
