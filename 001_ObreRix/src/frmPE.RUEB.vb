@@ -68,11 +68,11 @@ Partial Public Class frmPE
         Me.rsKAAdo = dbOpenRsTBL(Me.Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         ' Find searches forward from the current record, so MoveFirst comes before each lookup. If
         ' no record matches, the recordset is left at EOF.
-        rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'KläranlagenName' ", , ADODB.SearchDirectionEnum.adSearchForward)
+        If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'KläranlagenName' ", , ADODB.SearchDirectionEnum.adSearchForward)
         ' Appending "" turns a DBNull value into an empty string.
-        KAname = rsKAAdo.Fields("GdWerte").Value & ""
-        rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'NBNr' ", , ADODB.SearchDirectionEnum.adSearchForward)
-        NBNr = rsKAAdo.Fields("GdWerte").Value & ""
+        KAname = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
+        If Not (rsKAAdo.BOF And rsKAAdo.EOF) Then rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'NBNr' ", , ADODB.SearchDirectionEnum.adSearchForward)
+        NBNr = If(rsKAAdo.EOF, "", rsKAAdo.Fields("GdWerte").Value & "")
         rsKAAdo.Close() : rsKAAdo = Nothing
 
 
