@@ -551,9 +551,9 @@ Partial Public Class frmPE
 
             F.pTableDraw(T)
 
-            ' After the For above, row is always 16. So another page starts only when items is at
-            ' least 16; otherwise the loop ends and the closing text goes on this page.
-            If row <= items Then
+            ' After the For above, row is always 16, past the last copied row 15. So no further
+            ' page is started; the loop ends and the closing text goes on this page.
+            If row <= items And row <= 15 Then
                 Seitenzaehler = 0
                 Gridrows = row
                 '--------------------------------------------------------------
