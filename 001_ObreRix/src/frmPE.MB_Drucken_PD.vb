@@ -64,7 +64,7 @@ Partial Public Class frmPE
         If ComboAusrichtung.Text = "" Then
             QF = "Quer"
         End If
-        If ComboSeitengröße.Text = "Tabloid" Or RSGr = "A3" Or RSGr = "DIN A3" Then
+        If ComboSeitengröße.Text = "Tabloid" Or ComboSeitengröße.Text = "A3" Or ComboSeitengröße.Text = "DIN A3" Then
             RSGr = "A3"
         Else
             If ComboSeitengröße.Text = "Letter" Or RSGr = "A4" Or RSGr = "DIN A4" Then
@@ -220,12 +220,12 @@ Partial Public Class frmPE
                 ZeileHoeheSeite = CInt((LHö - acthHöA3) / 60)
             End If
         End If
-        ' The grid needs at least two rows, or this becomes zero and the division below fails.
+        ' The grid needs at least two rows, or this becomes zero.
         If ZeileHoeheSeite > frmBericht.Grid1.Rows.Count - 1 Then
             ZeileHoeheSeite = frmBericht.Grid1.Rows.Count - 1
         End If
         ' Number of row blocks. For example, 88 data rows with 44 rows per page gives 2 blocks.
-        SpaltenSeite = CInt(Spaltenzahl / ZeileHoeheSeite)
+        SpaltenSeite = CInt(Ceiling((Spaltenzahl + 1) / (ZeileHoeheSeite + 1)))
         If SpaltenSeite = 0 Then
             SpaltenSeite = 1
         End If
