@@ -104,7 +104,7 @@ labe:
         If (ohneAusrichtung) Then ausrichtung = "Quer" : GoTo labea
 labea:
 
-        Dim istA3 = ComboSeitengröße.Text = "Tabloid" Or seitenGroesse = "A3" Or seitenGroesse = "DIN A3"
+        Dim istA3 = ComboSeitengröße.Text = "Tabloid" Or ComboSeitengröße.Text = "A3" Or ComboSeitengröße.Text = "DIN A3"
         If (istA3) Then seitenGroesse = "A3" : GoTo labeb
         Dim istA4 = ComboSeitengröße.Text = "Letter" Or seitenGroesse = "A4" Or seitenGroesse = "DIN A4"
         If (istA4) Then seitenGroesse = "A4" : GoTo labeb
@@ -274,7 +274,7 @@ labec:
         ' Counts pages only for the "of N" part of the footer. Each page starts with the label
         ' column width and counts the following columns while the running sum stays below
         ' druckBreite. For example, starting at column 1 with three columns under the limit gives
-        ' letzteSpalte = 4. The drawing loop repeats this rule at each page break, so both must
+        ' letzteSpalte = 3. The drawing loop repeats this rule at each page break, so both must
         ' change together or the footer total will not match the pages printed.
         For seitenLauf = 0 To spaltenMax - 1
             If (letzteSpalte < spaltenMax) Then
@@ -282,13 +282,13 @@ labec:
                 ersteSpalte = letzteSpalte + 1
                 breiteSumme = ersteSpalteBreite
                 letzteSpalte = 0
-                For zaehler = ersteSpalte To spaltenMax - 1
+                For zaehler = ersteSpalte To spaltenMax
                     breiteSumme = breiteSumme + frmBericht.Grid1.Cols(zaehler).Width * breitenFaktor
                     If (breiteSumme < druckBreite) Then
                         letzteSpalte = letzteSpalte + 1
                     End If
                 Next zaehler
-                letzteSpalte = ersteSpalte + letzteSpalte
+                letzteSpalte = ersteSpalte + Max(letzteSpalte, 1) - 1
                 If (letzteSpalte > spaltenMax) Then
                     letzteSpalte = spaltenMax
                 End If
@@ -305,12 +305,13 @@ labec:
 
         ' Last column of the first page. This count starts at column 0 with a running sum of 0 and
         ' compares with <=. Later pages start from the label column width and compare with <.
-        For zaehler = 0 To spaltenMax - 1
+        For zaehler = 0 To spaltenMax
             breiteSumme = breiteSumme + frmBericht.Grid1.Cols(zaehler).Width * breitenFaktor
             If (breiteSumme <= druckBreite) Then
                 letzteSpalte = letzteSpalte + 1
             End If
         Next zaehler
+        letzteSpalte = Min(Max(letzteSpalte - 1, 1), spaltenMax)
 
         vorherWert = ""
         aktWert = ""
@@ -739,14 +740,14 @@ labec:
                 breiteSumme = ersteSpalteBreite
                 letzteSpalte = 0
 
-                For zaehler = ersteSpalte To spaltenMax - 1
+                For zaehler = ersteSpalte To spaltenMax
                     breiteSumme = breiteSumme + frmBericht.Grid1.Cols(zaehler).Width * breitenFaktor
                     If (breiteSumme < druckBreite) Then
                         letzteSpalte = letzteSpalte + 1
                     End If
                 Next zaehler
 
-                letzteSpalte = ersteSpalte + letzteSpalte
+                letzteSpalte = ersteSpalte + Max(letzteSpalte, 1) - 1
                 If (letzteSpalte > spaltenMax) Then
                     letzteSpalte = spaltenMax
                 End If
