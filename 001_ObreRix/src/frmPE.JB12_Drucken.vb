@@ -323,13 +323,12 @@ Partial Public Class frmPE
             PF = (frmBericht.GridJB.Rows.Count) - 1
         End If
 
-        ' Rounds the number of vertical blocks up, because CInt rounds half to even. Example: Z =
-        ' 70 and PF = 30 give 2.33, CInt makes 2, raised to 3; Z = 75 gives 2.5, CInt makes 2,
-        ' also raised to 3. With PF = 0, which happens when the grid has one row, the division is
-        ' not finite and CInt throws an OverflowException.
-        Seitenplatz = CInt(Z / PF)
+        ' Rounds the number of vertical blocks up, because CInt rounds half to even. Each block
+        ' holds PF + 1 of the Z + 1 rows. Example: Z = 70 and PF = 30 give 71 / 31 = 2.29, CInt
+        ' makes 2, raised to 3; Z = 61 gives 62 / 31 = 2 exactly, so 2 blocks.
+        Seitenplatz = CInt((Z + 1) / (PF + 1))
 
-        If Z / PF > Seitenplatz Then
+        If (Z + 1) / (PF + 1) > Seitenplatz Then
             Seitenplatz += 1
         End If
 
@@ -396,7 +395,7 @@ Partial Public Class frmPE
             End If
 
             SuTotal += SCPA(i)
-            If SuTotal > SCP Then
+            If SuTotal > SCP And i < PSeiten Then
                 TG += 1
                 SuTotal = 0
             End If
@@ -406,10 +405,11 @@ Partial Public Class frmPE
         If LWrran = True Then TG = 1
 
         ' Z1 is the total in "page x of Z1": horizontal blocks times vertical blocks, plus one for
-        ' the summary page on JB12KA. Example: TG 2 and Seitenplatz 3 give 6, or 7 on JB12KA.
+        ' the summary page on every report other than JB12. Example: TG 2 and Seitenplatz 3 give
+        ' 6, or 7 with the summary page.
         Z1 = TG * Seitenplatz
 
-        If frmMain.DSF = "JB12KA" Then
+        If frmMain.DSF <> "JB12" Then
             Z1 += 1
         End If
 
