@@ -41,6 +41,7 @@ Friend Class GetTime
         As String
 
         mvarSocket.Host = "ptbtime1.ptb.de"
+        Me.lineTimer = ""
         mvarSocket.Port = 37
         mvarSocket.IsTimeServer = True
 
@@ -62,8 +63,8 @@ Friend Class GetTime
             datTime = d.ToLongTimeString
         Else
             GetTimeDateNTP = "00.00.0000 00:00:00"
-            datDay = datDay.ToLongDateString()
             datTime = datDay.ToLongTimeString()
+            datDay = datDay.ToLongDateString()
         End If
 
         If (mvarSocket.Connected) Then
@@ -76,6 +77,7 @@ Friend Class GetTime
         ByRef datDay As Date, ByRef datTime As Date) As String
 
         mvarSocket.Host = Server
+        Me.lineTimer = ""
         mvarSocket.Port = 37
         mvarSocket.IsTimeServer = True
 
@@ -92,8 +94,8 @@ Friend Class GetTime
             datTime = d.ToLongTimeString
         Else
             GetTimeDateNTP = "00.00.0000 00:00:00"
-            datDay = datDay.ToLongDateString()
             datTime = datDay.ToLongTimeString()
+            datDay = datDay.ToLongDateString()
         End If
 
         If (mvarSocket.Connected) Then
