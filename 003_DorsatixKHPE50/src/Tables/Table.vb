@@ -150,6 +150,9 @@ Namespace Tables
                         oRow = New TableRow()
                         Call Add(oRow, True)
                     Next
+                Else
+                    mvarRows = Value
+                    If mvarIndexRow > Value Then mvarIndexRow = Value
                 End If
             End Set
         End Property
