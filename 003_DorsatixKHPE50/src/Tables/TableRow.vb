@@ -102,6 +102,8 @@ Namespace Tables
 				' Negative counts are stored as 0.
 				If Value < 0 Then Value = 0
 				ReDim Preserve mvarFeldCols(Value)
+				If Value < mvarCols Then mvarCols = Value
+				If mvarIndexCell > mvarCols Then mvarIndexCell = mvarCols
 				If Value > mvarCols Then
 					For i = mvarCols + 1 To Value
 						oCell = New TableCell()
