@@ -459,6 +459,7 @@ Friend Class cBarcode
             If InStr(1, strZeichenfolge, "&", CompareMethod.Binary) > 0 Then boolGefüllt = False
             If InStr(1, strZeichenfolge, "H", CompareMethod.Binary) > 0 Then boolGefüllt = False
             If InStr(1, strZeichenfolge, "h", CompareMethod.Binary) > 0 Then boolGefüllt = False
+            If Not GetIsNumeric_0to9(strZeichenfolge) Then boolGefüllt = False
         End If
 
         Try
@@ -602,8 +603,8 @@ Friend Class cBarcode
                     End If
 
                     'Da nur Ziffernabfolge leichter ist es, das Bit-Muster in Code C auf zu fassen und eine Ziffer an der Stelle links zu ergänzen
-                    If Len(strTmp3) Mod 2 > 0 Then strTmp3 = "0" & strTmp3
-                    ' The value is padded to even length before the AI is put in front, e.g. AI
+                    If (Len(mvarEAN128Data(intI).strAI) + Len(strTmp3)) Mod 2 > 0 Then strTmp3 = "0" & strTmp3
+                    ' The value is padded so that AI and value have even length together, e.g. AI
                     ' "10" and value "123" give "100123", which is then written as Code C pairs.
                     strTmp3 = mvarEAN128Data(intI).strAI & strTmp3
 
@@ -617,9 +618,16 @@ Friend Class cBarcode
                     strEAN = strEAN & strCode & strTmp2
                 Else
                     'AI geht in Code C
+                    If intCodeMode <> 3 Then
+                        intPos = intPos + 1
+                        strCode = strCode & strCode128(99)
+                        intProduct = intProduct + (99 * intPos)
+                        intCodeMode = 3
+                    End If
+                    strEAN = strEAN & strCode
                     If Len(mvarEAN128Data(intI).strAI) = 2 Then
-                        ' A two-character AI is one Code C symbol. Any other length is written as
-                        ' two pairs from characters 1-2 and 3-4.
+                        ' A two-character AI is one Code C symbol. Any other length writes
+                        ' characters 1-2 as one pair and passes the rest on ahead of the value.
                         intPos = intPos + 1
                         intTmp = Val(mvarEAN128Data(intI).strAI)
 
@@ -636,12 +644,7 @@ Friend Class cBarcode
                         'Prüfziffern Product+
                         intProduct = intProduct + (intTmp * intPos)
                         '2. Stelle
-                        intPos = intPos + 1
-                        intTmp = Val(Mid(mvarEAN128Data(intI).strAI, 3, 2))
-
-                        strEAN = strEAN & strCode128(intTmp)
-                        'Prüfziffern Product+
-                        intProduct = intProduct + (intTmp * intPos)
+                        strTmp3 = Mid(mvarEAN128Data(intI).strAI, 3) & strTmp3
                     End If
 
                     'Keine Direktumschaltung mehr möglich!!!
@@ -691,7 +694,7 @@ Friend Class cBarcode
                         End If
                     Next
 
-                    strEAN = strEAN & strCode & strTmp2
+                    strEAN = strEAN & strTmp2
                 End If
             Next
 
