@@ -3505,26 +3505,17 @@ Public NotInheritable Class KHPE
     End Sub
 
     ''' <summary>
-    ''' Adds one application identifier and value to the EAN-128 symbol begun by EAN128Start. If the
-    ''' add fails, for example before any EAN128Start, a new symbol is started and this value is not
-    ''' added, so call again to add it.
+    ''' Adds one application identifier and value to the EAN-128 symbol begun by EAN128Start. Before
+    ''' any EAN128Start a new symbol is started and this value is added to it.
     ''' </summary>
     <DebuggerHidden()> Public Sub EAN128Add(ByVal AI As String, ByVal Value As String)
-        On Error Resume Next
+        If cBarcodeEAN128 Is Nothing Then EAN128Start()
         cBarcodeEAN128.EAN128Add(AI, Value, False)
-        If Err.Number <> 0 Then
-            Err.Clear()
-            EAN128Start()
-        End If
     End Sub
 
     <DebuggerHidden()> Public Sub EAN128Add(ByVal AI As String, ByVal Value As String, ByVal FNC1 As Boolean)
-        On Error Resume Next
+        If cBarcodeEAN128 Is Nothing Then EAN128Start()
         cBarcodeEAN128.EAN128Add(AI, Value, FNC1)
-        If Err.Number <> 0 Then
-            Err.Clear()
-            EAN128Start()
-        End If
     End Sub
 
     ''' <summary>

@@ -104,7 +104,7 @@ Friend Class cBarcodePrint
 	Public Function EAN128Ende() As String
         Dim strBarcodeBitMuster As String = cBarcodeEAN128.EAN128Ende()
 
-        ' After this, the next EAN128Add falls into the error path and starts a new sequence.
+        ' After this, the next EAN128Add starts a new sequence.
         cBarcodeEAN128 = Nothing
 
         EAN128Ende = strBarcodeBitMuster
@@ -112,16 +112,11 @@ Friend Class cBarcodePrint
 
 	Public Sub EAN128Add(ByVal strAI As String, ByVal strValue As String, ByVal bolFNC1 As Boolean)
 
-        ' Any failure, including a missing EAN128Start, begins a fresh EAN-128 sequence. The item
-        ' that failed is not added again.
-        On Error Resume Next
+        ' A missing EAN128Start begins a fresh EAN-128 sequence before the item is added. A value
+        ' the encoder rejects raises its error to the caller and leaves earlier items in place.
+        If cBarcodeEAN128 Is Nothing Then EAN128Start()
 
 		cBarcodeEAN128.EAN128Add(strAI, strValue, bolFNC1)
-
-		If Err.Number <> 0 Then
-			Err.Clear()
-            EAN128Start()
-        End If
 
 	End Sub
 
