@@ -9,19 +9,19 @@ Friend Class cCompilerService
         If Value Is Nothing Then
             Return 0
         End If
-        Return CType(Value, Integer)
+        Return CType(Value, Double)
     End Function
 
     <System.Diagnostics.DebuggerHidden()> _
     Public Shared Function GetLong(ByRef Value As Object) As Long
-      ' Limited to the Int32 range despite the Long result. A larger value throws
+      ' Covers the Int64 range of the Long result. A larger value throws
       ' OverflowException.
-      Return CInt(Value)
+      Return CLng(Value)
     End Function
 
     <System.Diagnostics.DebuggerHidden()> _
     Public Shared Function GetLong(ByRef Value As String) As Long
-      Return CInt(Value)
+      Return CLng(Value)
     End Function
 
     <System.Diagnostics.DebuggerHidden()> _
