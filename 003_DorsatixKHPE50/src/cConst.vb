@@ -36,7 +36,7 @@ Friend Class cConst
   Public Const GCONCODE39ZEICHEN As String = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%"
   Public Const GCONCODABAR As String = "1234567890-$:/.+ABCD"
   Public Const GCONNULL15 As String = "000000000000000"
-  Public Const PCONCODE128BZEICHEN As String = " !""#$%&'()*+,_./0123456789:;<=>?@ABCDEFGHIJKLMNOPQRSTUVWXYZ[\]^_`abcdefghijklmnopqrstuvwxyz{|}~"
+  Public Const PCONCODE128BZEICHEN As String = " !""#$%&'()*+,-./0123456789:;<=>?@ABCDEFGHIJKLMNOPQRSTUVWXYZ[\]^_`abcdefghijklmnopqrstuvwxyz{|}~"
 
   ''' <summary>
   ''' Members carry explicit, non-contiguous numbers. Code that stores or compares these numbers
