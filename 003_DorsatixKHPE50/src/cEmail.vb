@@ -62,6 +62,7 @@ Friend Class cEmail
 
                     ' This must run first, because every lookup below reads mvarMailHeader.
                     ReadMailHeader()
+                    ReadMailBody()
                     strBuf = GetValueFromHeader(GetHeader.GetSubject, mvarMailHeader)
 
                     ' Folded subject lines come back as extra elements and are joined with no
@@ -70,16 +71,21 @@ Friend Class cEmail
 
                     strBuf = GetValueFromHeader(GetHeader.GetContenType, mvarMailHeader)
                     ' strBuf(0) is the value on the Content-Type line and strBuf(1) is its folded
-                    ' continuation line, where the boundary is read from. For example,
+                    ' continuation line. The boundary is read from whichever of them holds it. For example,
                     ' "multipart/mixed;" followed by " boundary=""abc""" gives the delimiter
                     ' "--abc". A message with two parts has two opening delimiters plus the
                     ' closing "--abc--", so three matches minus one gives a count of 2.
+                    mvarBoundary = ""
+                    mvarBoundaryCount = 0
                     If strBuf(0).IndexOf("multipart") > -1 Then
-                        If strBuf.Length > 1 Then
-                            mvarBoundary = Replace(strBuf(1), "boundary=", "", , , CompareMethod.Text)
-                            mvarBoundary = "--" & Replace(mvarBoundary, """", "")
-                            mvarBoundaryCount = cString.GetCountStringInString(mvarFileStream, mvarBoundary) - 1
-                        End If
+                        For i = 0 To strBuf.Length - 1
+                            i1 = InStr(strBuf(i), "boundary=", CompareMethod.Text)
+                            If i1 > 0 Then
+                                mvarBoundary = Mid(strBuf(i), i1 + 9).Trim
+                                mvarBoundary = "--" & Replace(mvarBoundary, """", "")
+                                mvarBoundaryCount = cString.GetCountStringInString(mvarFileStream, mvarBoundary) - 1
+                            End If
+                        Next
                     End If
 
                     ' These are case-sensitive substring tests. A type not listed here leaves
@@ -141,7 +147,7 @@ Friend Class cEmail
     ''' other encoding writes the stored text unchanged.
     ''' </summary>
     Public Function WriteAttachment(ByVal Index As Integer, ByVal FileName As String) As Boolean
-        If Index < 1 Or Index > mvarAttachments.Length Then Return False
+        If Index < 1 Or Index > mvarAttachments.Length - 1 Then Return False
         If mvarAttachments(Index).FileEncoding = "base64" Then
             Return cFile.WriteFileStream(FileName, cString.GetStringFromBytes(Convert.FromBase64String(mvarAttachments(Index).FileStream)), True)
         ElseIf mvarAttachments(Index).FileEncoding = "quoted-printable" Then
@@ -152,12 +158,12 @@ Friend Class cEmail
     End Function
 
     Public Function GetAttachmentName(ByVal Index As Integer) As String
-        If Index < 1 Or Index > mvarAttachments.Length Then Return ""
+        If Index < 1 Or Index > mvarAttachments.Length - 1 Then Return ""
         Return mvarAttachments(Index).FileName
     End Function
 
     Public Function GetAttachmentIsFile(ByVal Index As Integer) As Boolean
-        If Index < 1 Or Index > mvarAttachments.Length Then Return False
+        If Index < 1 Or Index > mvarAttachments.Length - 1 Then Return False
         Return Not (mvarAttachments(Index).FileName = "")
     End Function
 
@@ -211,11 +217,15 @@ Friend Class cEmail
                 mvarAttachments(i).FileContentType = strBuf1(0)
                 inPos = InStr(strFileHeader, "charset=", CompareMethod.Text)
                 If inPos > 0 Then
-                    ' The charset is taken from the folded continuation line of the part's
-                    ' Content-Type.
-                    If strBuf1.Length > 1 Then
-                        mvarAttachments(i).FileContentTypeCharSet = Replace(strBuf1(1), "charset=", "", , , CompareMethod.Text).Trim
-                    End If
+                    ' The charset is taken from whichever line of the part's Content-Type
+                    ' carries it.
+                    mvarAttachments(i).FileContentTypeCharSet = ""
+                    For Each strTypeLine As String In strBuf1
+                        Dim intCharSet As Integer = InStr(strTypeLine, "charset=", CompareMethod.Text)
+                        If intCharSet > 0 Then
+                            mvarAttachments(i).FileContentTypeCharSet = Mid(strTypeLine, intCharSet + 8).Trim
+                        End If
+                    Next
                     If mvarAttachments(i).FileContentTypeCharSet.StartsWith("""") Then mvarAttachments(i).FileContentTypeCharSet = mvarAttachments(i).FileContentTypeCharSet.Substring(1)
                     If mvarAttachments(i).FileContentTypeCharSet.EndsWith("""") Then mvarAttachments(i).FileContentTypeCharSet = mvarAttachments(i).FileContentTypeCharSet.Substring(0, mvarAttachments(i).FileContentTypeCharSet.Length - 1)
                 End If
@@ -229,9 +239,12 @@ Friend Class cEmail
                 If inPos > 0 Then
                     strBuf1 = GetValueFromHeader(GetHeader.GetContentDisposition, strFileHeader)
                     mvarAttachments(i).FileContenDisposition = strBuf1(0)
-                    ' The file name is expected on the continuation line after
-                    ' Content-Disposition. Surrounding quotes are stripped.
-                    mvarAttachments(i).FileName = cString.GetStringAfterFirstChar(strBuf1(1), "filename=", True)
+                    ' The file name is read from the Content-Disposition line or its
+                    ' continuation line. Surrounding quotes are stripped.
+                    mvarAttachments(i).FileName = ""
+                    If InStr(String.Join(" ", strBuf1), "filename=", CompareMethod.Text) > 0 Then
+                        mvarAttachments(i).FileName = cString.GetStringAfterFirstChar(String.Join(" ", strBuf1), "filename=", True)
+                    End If
                     If mvarAttachments(i).FileName.StartsWith("""") Then mvarAttachments(i).FileName = mvarAttachments(i).FileName.Substring(1)
                     If mvarAttachments(i).FileName.EndsWith("""") Then mvarAttachments(i).FileName = mvarAttachments(i).FileName.Substring(0, mvarAttachments(i).FileName.Length - 1)
                 Else
