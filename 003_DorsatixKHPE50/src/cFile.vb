@@ -190,6 +190,7 @@ Friend Class cFile
             Dlg.Filter = strFilter
             Dlg.Title = "Datei öffnen"
             Dlg.FileName = strFileName
+            Dlg.InitialDirectory = strDir
             DR = Dlg.ShowDialog()
 
             If DR = DialogResult.Cancel Then
@@ -300,9 +301,9 @@ Friend Class cFile
     ''' Compares the first 7 bytes case-insensitively with the RTF header. Any error returns False.
     ''' </summary>
     Public Shared Function IsRTF(ByVal strFile As String) As Boolean
+        Dim DateiNummer As Integer
         Try
             Dim strInhalt As String
-            Dim DateiNummer As Integer
             strInhalt = Space(7)
             DateiNummer = FreeFile()
             FileOpen(DateiNummer, strFile, OpenMode.Binary)
@@ -316,6 +317,12 @@ Friend Class cFile
                 Return True
             End If
         Catch exp As Exception
+            If DateiNummer <> 0 Then
+                Try
+                    FileClose(DateiNummer)
+                Catch
+                End Try
+            End If
         End Try
     End Function
 
