@@ -14,7 +14,7 @@ Friend Class cFormSetPos
   Public Shared Function SetPos(ByVal rRect As API.RECT, ByVal WS As FormWindowState) As Boolean
 
     Try
-      Dim PosKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Dorsatix\KHPE5\WinPos")
+      Using PosKey As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Dorsatix\KHPE5\WinPos")
       If PosKey.SubKeyCount = 0 Then
       End If
 
@@ -42,6 +42,7 @@ Friend Class cFormSetPos
           Return True
         End If
       End If
+      End Using
     Catch ex As Exception
       Return False
     End Try
@@ -71,6 +72,7 @@ Friend Class cFormSetPos
 
       Catch ex As Exception
       End Try
+      PosKey.Close()
 
     End If
     Return rRECT
@@ -94,6 +96,7 @@ Friend Class cFormSetPos
       Catch ex As Exception
 
       End Try
+      PosKey.Close()
     End If
 
     Return mWs
