@@ -60,6 +60,7 @@ Friend Class cGradient
         Dim hBrush As IntPtr
 
         Dim hDC As IntPtr = API.GetDC(mvarForm.Handle)
+        Try
 
         Dim iHoehe As Integer
         Dim iHDCBreite As Integer
@@ -97,12 +98,12 @@ Friend Class cGradient
         w = f.ClientRectangle.Width
 
         'Die einzelnen Schritte berechnen
-        rSchr = CInt((ColorRed(mvarColor1) - ColorRed(mvarColor2) + 1) / Schritte * 100)
+        rSchr = CInt(Fix((ColorRed(mvarColor1) - ColorRed(mvarColor2)) / Schritte * 100))
         ' The per-band change is in hundredths of a colour unit, so integer sums keep two
-        ' decimals. For example, red 0 to 255 over 256 bands gives (255-0+1)/256*100 = 100 per
-        ' band.
-        gSchr = CInt((ColorGreen(mvarColor1) - ColorGreen(mvarColor2) + 1) / Schritte * 100)
-        bSchr = ((ColorBlue(mvarColor1) - ColorBlue(mvarColor2) + 1) / Schritte * 100)
+        ' decimals. For example, red 0 to 255 over 256 bands gives (255-0)/256*100 = 99.6,
+        ' truncated to 99 per band.
+        gSchr = CInt(Fix((ColorGreen(mvarColor1) - ColorGreen(mvarColor2)) / Schritte * 100))
+        bSchr = CInt(Fix((ColorBlue(mvarColor1) - ColorBlue(mvarColor2)) / Schritte * 100))
 
         '********************************************************
         ' initial color value
@@ -174,10 +175,12 @@ Friend Class cGradient
         x = CShort(API.DeleteObject(hBrush))
 
         f = Nothing
+        Finally
         Dim xx As Integer
 
         ' A DC from GetDC must be released with ReleaseDC for the same window.
         xx = API.ReleaseDC(mvarForm.Handle, hDC)
+        End Try
     End Sub
 
     Private Shared Function ColorBlue(ByVal Color As Integer) As Int16
