@@ -176,6 +176,7 @@ Friend Class cKhrRead
         Catch ex As Exception
             cFile.ErrorFileWrite(mvarErrFile, ex.StackTrace & ": " & ex.TargetSite.ToString)
         End Try
+        mvarTypePen.Initialize = False
     End Sub
 #Region "--private Sub--"
 #Region "--private function set font--"
@@ -543,6 +544,8 @@ Friend Class cKhrRead
             ' in Metafile out Metafile
             picWidth = tmpImage.Width
             picHeigth = tmpImage.Height
+            tmpA = picWidth
+            tmpB = picHeigth
             ' After MaxSize, the placed size is taken from maxWidth and maxHeight, in the same
             ' units as X and Y.
             cPicture.MaxSize(tmpA, tmpB, maxWidth, maxHeight)
