@@ -369,6 +369,7 @@ Public NotInheritable Class KHPE
         With mvarStructure
             .T_LogigStructure.Kopie = 1
             .T_LogigStructure.JobName = "PrintEngine KHPE 5.0"
+            .T_LogigStructure.PdfStructure.Compress = True
         End With
         mvarcFontBufferNormal = New Font
         With mvarcFontBufferNormal
@@ -908,6 +909,7 @@ Public NotInheritable Class KHPE
     Public WriteOnly Property C_PdfCompress() As Boolean
         <DebuggerHidden()> Set(ByVal Value As Boolean)
             mvarPdfStructure.Compress = Value
+            mvarStructure.T_LogigStructure.PdfStructure.Compress = Value
         End Set
     End Property
 

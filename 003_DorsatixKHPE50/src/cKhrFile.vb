@@ -203,19 +203,23 @@ Friend Class cKhrFile
       ' Files of version 40 and below mark the entry with the Int32 1. Newer files use the Short
       ' 5678 and keep the pointer 19 bytes past the marker's last byte, which lands on +29.
       If FileVersion <= 40 Then
-        For l_Pos2 = intFont To 43 Step -48
+        For l_Pos2 = intFont To l_Pos + 48 + 9 Step -48
           FileGet(tFile.FFMethode, l_Pos, l_Pos2)
           If l_Pos = 1 Then Exit For
         Next
+        If l_Pos <> 1 Then intFont = 0 : Exit Sub
         FileGet(tFile.FFMethode, l_Pos, CInt(Loc(tFile.FFMethode)) + 17)
       Else
-        For l_Pos2 = intFont To 43 Step -48
+        For l_Pos2 = intFont To l_Pos + 48 + 9 Step -48
           FileGet(tFile.FFMethode, i, l_Pos2)
           If i = 5678 Then Exit For
         Next
+        If i <> 5678 Then intFont = 0 : Exit Sub
         FileGet(tFile.FFMethode, l_Pos, CInt(Loc(tFile.FFMethode)) + 17 + 2)
       End If
       FileGet(tFile.FFMethode, intFont, l_Pos)
+    Else
+      intFont = 0
     End If
   End Sub
 
@@ -230,20 +234,22 @@ Friend Class cKhrFile
       l_Pos = SetDataReaderPosition(FileReaderPosition.Pos_Logig)
       If FileVersion <= 40 Then
         intColor = l_Pos + ((48 + (((mvarSeiteAktuell - 2) * 48) + 17)))
-        For l_Pos2 = intColor To 43 Step -48
+        For l_Pos2 = intColor To l_Pos + 48 + 17 Step -48
           FileGet(tFile.FFMethode, l_Pos, l_Pos2)
           If l_Pos = 1 Then Exit For
         Next
+        If l_Pos <> 1 Then intColor = 0 : Exit Sub
         FileGet(tFile.FFMethode, l_Pos, CInt(Loc(tFile.FFMethode)) + 17)
         FileGet(tFile.FFMethode, intColor, l_Pos)
       Else
         ' The newer colour marker is at +11 and its pointer at +37, 25 bytes past the marker's
         ' last byte.
         intColor = l_Pos + ((48 + (((mvarSeiteAktuell - 2) * 48) + 11)))
-        For l_Pos2 = intColor To 43 Step -48
+        For l_Pos2 = intColor To l_Pos + 48 + 11 Step -48
           FileGet(tFile.FFMethode, i, l_Pos2)
           If i = 5678 Then Exit For
         Next
+        If i <> 5678 Then intColor = 0 : Exit Sub
         FileGet(tFile.FFMethode, l_Pos, CInt(Loc(tFile.FFMethode)) + 25)
         FileGet(tFile.FFMethode, intColor, l_Pos)
       End If
@@ -654,13 +660,15 @@ Friend Class cKhrFile
       'Nicht verändern!
       If mvarVersion <> 0 Then Return mvarVersion
       Dim bOkay As Boolean
+      Dim l2 As Integer
       Try
         Dim ss As String = Space(10)
         Dim l3 As Integer = CInt(FileLen(FileName))
-        Dim l2 As Integer = cFile.OpenFileBinaryGetFreeFile(FileName, False)
+        l2 = cFile.OpenFileBinaryGetFreeFile(FileName, False)
         Seek(l2, l3 - 49)
         FileGet(l2, ss, , True)
         FileClose(l2)
+        l2 = 0
         If ss = "khpe.dll20" Or ss = "khpe20.168" Or ss = "khpe21.000" Or ss = "khpe21.012" Or ss = "khpe40.000" Or ss = "khpe50.000" Then bOkay = True
         If bOkay Then
           ss = ss.Replace("khpe.", "")
@@ -672,6 +680,7 @@ Friend Class cKhrFile
           mvarVersion = -1
         End If
       Catch ex As Exception
+        If l2 <> 0 Then FileClose(l2)
         mvarVersion = -1
       End Try
       Return mvarVersion
@@ -851,12 +860,14 @@ Friend Class cKhrFile
       FileGet(ff, s, mvarDateigrößeMethode + 35)
       mvarRandUnten = s
       FileClose(ff)
+      ff = 0
       mvarRandLinks = CInt(mvarCPrinter.RandLinks)
       mvarRandOben = CInt(mvarCPrinter.RandOben)
       mvarRandRechts = CInt(mvarCPrinter.RandRechts)
       mvarRandUnten = CInt(mvarCPrinter.RandUnten)
       Return True
     Catch ex As Exception
+      If ff <> 0 Then FileClose(ff)
       Return False
     End Try
   End Function
@@ -948,6 +959,7 @@ Friend Class cKhrFile
           tFile.FFMethode = 0
         Catch Exx As Exception
         End Try
+        m_Stream.Dispose()
         Return False
       End Try
     Next
@@ -972,7 +984,7 @@ Friend Class cKhrFile
     GetPageSize(False)
     m_PdfStream.PaperXmm = CSng(PaperXzmm / 10)
     m_PdfStream.PaperYmm = CSng(PaperYzmm / 10)
-    m_PdfStream.Compress = True
+    m_PdfStream.Compress = s.T_LogigStructure.PdfStructure.Compress
     If Not m_PdfStream.C_PdfCreate() Then
       m_PdfStream = Nothing
       Call CloseMethode()
@@ -982,6 +994,7 @@ Friend Class cKhrFile
     Dim i_DrawText1 As Integer, i_DrawText2 As Integer, i_width As Integer, i_height As Integer, l_Format As Integer, l_Color As Integer
     Dim l_DrawText As Integer, l_lPos As Integer, l_nPos As Integer, l_nEnde As Integer, l_Startpos As Integer, l_Readerpos As cConst.KhrTypes
     Dim l_Y1 As Integer, l_Y2 As Integer, l_X1 As Integer, l_X2 As Integer, l_EllipseColor As Integer, l_DrawColor As Integer
+    Dim i_pic As Integer
     For l_IntPage = 1 To Seitenzahl
       SeiteAktuell = l_IntPage
       GetPageSize(False)
@@ -1047,9 +1060,8 @@ Friend Class cKhrFile
                     m_PdfStream.pPicturePdf(mvarPicturesRead.GetValueName(i_DrawText1 + 1), i_DrawText2, l_Format, i_width, i_height, l_Color)
                   Else
                     sP = cString.funcKryp(sP, False, 5) 'temporäre Pictures sind verschlüsselt 
-                    ' Static keeps the count across pages and later calls on this instance;
+                    ' The count runs across the pages of this export;
                     ' pictures are matched by their order in the file.
-                    Static i_pic As Integer
                     i_pic = i_pic + 1
                     If i_pic <= mvarPicturesRead.Count Then sP = mvarPicturesRead.GetValueName(i_pic)
                     m_PdfStream.pPicturePdf(sP, i_DrawText2, l_Format, i_width, i_height, l_Color)
