@@ -70,11 +70,12 @@ Friend Class cMailFunctionen
         Dim strMonthOfYear() As String = {"Jan", "Feb", "Mar", "Apr", "May", _
             "Jun", "Jul", "Aug", _
             "Sep", "Oct", "Nov", "Dec"}
-        Return strDayOfWeek(Now.DayOfWeek) & ", " & _
-            Format(Now.Day, "00") & " " & _
-            strMonthOfYear(Now.Month - 1) & " " & _
-            CStr(Now.Year) & " " & _
-            Now.ToLongTimeString & " GMT"
+        Dim datUtc As Date = datTime.ToUniversalTime()
+        Return strDayOfWeek(datUtc.DayOfWeek) & ", " & _
+            Format(datUtc.Day, "00") & " " & _
+            strMonthOfYear(datUtc.Month - 1) & " " & _
+            CStr(datUtc.Year) & " " & _
+            datUtc.ToLongTimeString & " GMT"
 
     End Function
 
@@ -168,6 +169,10 @@ Friend Class cMailFunctionen
             For lngASCII = 1 To Len(strValue)
                 If Asc(Mid(strValue, lngASCII, 1)) > 127 Then
                     strHex = strHex & "=" & Hex(Asc(Mid(strValue, lngASCII, 1)))
+                ElseIf Mid(strValue, lngASCII, 1) = " " Then
+                    strHex = strHex & "_"
+                ElseIf (InStr("=?_", Mid(strValue, lngASCII, 1)) > 0) Or (Asc(Mid(strValue, lngASCII, 1)) < 32) Then
+                    strHex = strHex & "=" & Right("0" & Hex(Asc(Mid(strValue, lngASCII, 1))), 2)
                 Else
                     strHex = strHex & Mid(strValue, lngASCII, 1)
                 End If
