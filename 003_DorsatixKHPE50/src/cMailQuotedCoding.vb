@@ -24,7 +24,9 @@ Friend Class cMailQuotedCoding
                 Return strDecoded.ToString()
             End If
 
-            Dim lngIndex As Integer = Value.IndexOf("?=", lngBeginIndex + 2)
+            Dim lngIndex As Integer = Value.IndexOf("?"c, lngBeginIndex + 2)
+            If (lngIndex <> -1) Then lngIndex = Value.IndexOf("?"c, lngIndex + 1)
+            lngIndex = Value.IndexOf("?=", If(lngIndex = -1, lngBeginIndex + 2, lngIndex + 1))
             ' An opening "=?" without a later "?=" returns the whole input undecoded, even if
             ' earlier words were already decoded.
             If (lngIndex = -1) Then
