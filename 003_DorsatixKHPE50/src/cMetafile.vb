@@ -67,13 +67,15 @@ Friend Class cMetafile
         'Parameter:     FileName        = Datei
         'Rückgabewert:  Temporargeneriter Dateiname
         Dim TempFileName As String = cFile.GetTempName
+        Dim Bild As Image = Nothing
         Try
             ' Image.FromFile keeps the source file locked until Dispose is called.
-            Dim Bild As Image = System.Drawing.Image.FromFile(FileName)
+            Bild = System.Drawing.Image.FromFile(FileName)
             Bild.Save(TempFileName, System.Drawing.Imaging.ImageFormat.Bmp)
             Bild.Dispose() : Bild = Nothing
             Return TempFileName
         Catch ex As Exception
+            If Bild IsNot Nothing Then Bild.Dispose()
         End Try
 
         'Fehler: Lösche die Datei und gibt einen leeren Text zurück
@@ -136,9 +138,10 @@ Friend Class cMetafile
                             ' returned.
                             hRes = SetClipboardData(14, hEMF2)
                             bResult = hRes.Equals(hEMF2)
-                            CloseClipboard()
                         End If
+                        CloseClipboard()
                     End If
+                    If Not bResult Then DeleteEnhMetaFile(hEMF2)
                 End If
                 ' Runs whether or not the clipboard step worked, so mf is unusable after this call
                 ' in every case.
