@@ -413,6 +413,15 @@ Friend Class cPdf
             'obtain first available file number and setup data for the new document
             mvarFileNumber = FreeFile()
             mvarFileName = strFileName
+            mvarPages = ""
+            mvarPAGECount = 0
+            mvarPageLabel = ""
+            mvarFNTResource = ""
+            mvarIMGResource = ""
+            mvarOBJResource = ""
+            mvarIMGCount = 0
+            mvarOBCount = 0
+            mvarPdfFont = New cPdfFont
 
             'create the file itself
             IO.File.Delete(mvarFileName) ' Binary mode does not truncate an older file
@@ -697,8 +706,9 @@ Friend Class cPdf
 
             Select Case FileGUID
 
-                Case ".GIF"
-                Case ".BMP"
+                Case ".GIF", ".BMP"
+                    mvarIMGCount = mvarIMGCount - 1
+                    Return
                 Case ".JPG"
                     '
                     'read jpeg header only to extracts image size
@@ -1021,11 +1031,11 @@ Friend Class cPdf
                             If (Align And DT_pdfTextAlignment.pdfCenter) = DT_pdfTextAlignment.pdfCenter Then
                                 _GESAMTTEXTLAENGE /= 2
                             End If
-                            LineXPosition(Lines) = X + Width / 2 - UnderlineLenght(Lines) / 2
                             If Indentation <> 0 And NewLine Then
                                 'Change width value for next run
                                 _GESAMTTEXTLAENGE += Indentation
                             End If
+                            LineXPosition(Lines) = X + _GESAMTTEXTLAENGE
                             CharPosition = cPdfFunction.ConvertDblToDot(cPdfFunction.ConvertValueToScaleGetSingle(_GESAMTTEXTLAENGE), 3) & " 0 Td "
                             UnderlinePosition = cPdfFunction.ConvertDblToDot(cPdfFunction.ConvertValueToScaleGetSingle(-_GESAMTTEXTLAENGE), 3) & " 0 Td "
 
@@ -1049,7 +1059,7 @@ Friend Class cPdf
                     End If
 
                     'check if current row line will ovelap bottom line of the box when an extra line would be plotted.
-                    If cPdfFunction.ConvertValueToScaleGetSingle(TextHeight()) * Lines > cPdfFunction.ConvertValueToScaleGetSingle(Height) Then
+                    If Height > 0 And cPdfFunction.ConvertValueToScaleGetSingle(TextHeight()) * Lines > cPdfFunction.ConvertValueToScaleGetSingle(Height) Then
 
                         'stop the current paragraph
                         Exit While
@@ -1065,7 +1075,7 @@ Friend Class cPdf
             End If
 
             'check if current row line will ovelap bottom line of the box before a new paragraph is created
-            If cPdfFunction.ConvertValueToScaleGetSingle(TextHeight()) * (Lines - 1) > cPdfFunction.ConvertValueToScaleGetSingle(Height) Then
+            If Height > 0 And cPdfFunction.ConvertValueToScaleGetSingle(TextHeight()) * (Lines - 1) > cPdfFunction.ConvertValueToScaleGetSingle(Height) Then
 
                 ' Once the lines used so far exceed the box height, the remaining paragraphs are
                 ' not processed.
@@ -1538,6 +1548,8 @@ Friend Class cPdf
         '
         'document catalog
         iPdfImgObj = zzObjInit()
+        cPdfFunction.WriteToPdfFile(mvarFileNumber, "null")
+        zzObjEnd()
         '
         'outline and page label dictionary
         zzObjInit(2)
@@ -1698,7 +1710,7 @@ Friend Class cPdf
         strBuilder.Append("trailer" & vbCr)
 
         'write trailer object
-        strBuilder.Append("<< /Size " & mvarXREFCount.ToString & " /Info " & 1 & " 0 R /Root " & 2 & " 0 R")
+        strBuilder.Append("<< /Size " & (mvarXREFCount + 1).ToString & " /Info " & 1 & " 0 R /Root " & 2 & " 0 R")
 
         cPdfFunction.WriteToPdfFile(mvarFileNumber, strBuilder.ToString)
 
