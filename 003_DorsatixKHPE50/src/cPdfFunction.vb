@@ -12,17 +12,18 @@ Friend Class cPdfFunction
     End Sub
     ''' <summary>
     ''' Builds a 14-digit stamp, year then month, day, hour, minute and second, each padded to two
-    ''' digits. Each part reads DateTime.Now on its own.
+    ''' digits. All parts come from a single read of DateTime.Now.
     ''' </summary>
     Public Shared Function GetTime() As String
         Dim value As String
+        Dim stamp As DateTime = DateTime.Now
 
-        value = DateTime.Now.Year.ToString
+        value = stamp.Year.ToString
 
-        value = value & Get2(DateTime.Now.Month.ToString)
-        value = value & Get2(DateTime.Now.Day.ToString)
+        value = value & Get2(stamp.Month.ToString)
+        value = value & Get2(stamp.Day.ToString)
 
-        value = value & GetSeconds()
+        value = value & Get2(stamp.Hour.ToString) & Get2(stamp.Minute.ToString) & Get2(stamp.Second.ToString)
         GetTime = value
     End Function
     ''' <summary>
@@ -54,8 +55,8 @@ Friend Class cPdfFunction
         Dim TempBufCount As Long
 
         TempBufCount = BufCount
-        ' Sized with 20% headroom over the input to leave room for run headers and the end marker.
-        ReDim tempOutBuf(Int(1.2 * (TempBufCount + 1)))
+        ' Sized at twice the input plus one to leave room for run headers and the end marker.
+        ReDim tempOutBuf(2 * (TempBufCount + 1))
         Counter = 0
 
         BufTemp = 0
@@ -67,7 +68,7 @@ Friend Class cPdfFunction
             If pointerIn = TempBufCount Then
                 tempOutBuf(pointerOut - 1) = &H0
                 tempOutBuf(pointerOut) = InBuf(pointerIn)
-                Counter = Counter + 2
+                Counter = pointerOut + 1
                 pointerIn = pointerIn + 1
             Else
                 If InBuf(pointerIn) = InBuf(pointerIn + 1) Then
@@ -94,7 +95,7 @@ Friend Class cPdfFunction
                         BufTemp = BufTemp + 1
                         If pointerIn = TempBufCount Then Exit Do
                     Loop
-                    If pointerIn = TempBufCount Then
+                    If pointerIn = TempBufCount And BufTemp < 128 Then
                         BufTemp = BufTemp + 1
                         Counter = Counter + 1
                         tempOutBuf(Counter - 1) = InBuf(TempBufCount)
