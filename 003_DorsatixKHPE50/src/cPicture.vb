@@ -75,6 +75,7 @@ Friend Class cPicture
             FileClose(FileNr)
             FileNr = 0
         Catch
+            If FileNr <> 0 Then FileClose(FileNr)
         End Try
         Return Result
     End Function
@@ -183,12 +184,14 @@ Friend Class cPicture
         ' Stretches the whole source picture to exactly w x h without keeping its aspect ratio.
         ' Returns True on success and False on any exception. If w or h is zero or less, the
         ' Bitmap constructor throws, which also gives False.
+        Dim imgSource As System.Drawing.Image = Nothing
+        Dim DestinationImage As Bitmap = Nothing
+        Dim d As System.Drawing.Graphics = Nothing
         Try
-            Dim imgSource As System.Drawing.Image
             imgSource = System.Drawing.Image.FromFile(src)
-            Dim DestinationImage As Bitmap = New Bitmap(w, h)
+            DestinationImage = New Bitmap(w, h)
             Dim drect As Rectangle = New Rectangle(0, 0, w, DestinationImage.Height)
-            Dim d As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(DestinationImage)
+            d = System.Drawing.Graphics.FromImage(DestinationImage)
             d.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
             d.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.AssumeLinear
             d.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.Low
@@ -218,6 +221,10 @@ Friend Class cPicture
             imgSource.Dispose()
             Return True
         Catch
+        Finally
+            If d IsNot Nothing Then d.Dispose()
+            If DestinationImage IsNot Nothing Then DestinationImage.Dispose()
+            If imgSource IsNot Nothing Then imgSource.Dispose()
         End Try
     End Function
 
