@@ -19,8 +19,8 @@ Friend Class cPictureConvert
     Private mvarHeight As Integer   'lokale Kopie
     Private mvarWidth As Integer   'lokale Kopie
     ''' <summary>
-    ''' Starts False and is set to True only after a successful save. It is never reset, so reusing
-    ''' an instance keeps an earlier True.
+    ''' Starts False and is set to True only after a successful save. It is reset to False at the
+    ''' start of each conversion.
     ''' </summary>
     Private mvarResult As Boolean
     Private mvarDelFile As Boolean
@@ -98,16 +98,20 @@ Friend Class cPictureConvert
     ''' Same drawing and encoding steps as cPicture.ConvertToJpg, with JPEG quality 10.
     ''' </summary>
     Private Sub ConvertToJpg(ByVal src As String, ByVal dest As String, ByVal w As Integer, ByVal h As Integer)
+        mvarResult = False
+        Dim imgSource As System.Drawing.Image = Nothing
+        Dim DestinationImage As Bitmap = Nothing
+        Dim d As System.Drawing.Graphics = Nothing
         Try
-            Dim imgSource As System.Drawing.Image
             imgSource = System.Drawing.Image.FromFile(src)
-            Dim DestinationImage As Bitmap = New Bitmap(w, h)
+            DestinationImage = New Bitmap(w, h)
             Dim drect As Rectangle = New Rectangle(0, 0, w, DestinationImage.Height)
-            Dim d As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(DestinationImage)
+            d = System.Drawing.Graphics.FromImage(DestinationImage)
             d.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
             d.CompositingQuality = System.Drawing.Drawing2D.CompositingQuality.AssumeLinear
             d.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.Low
             d.DrawImage(imgSource, drect, 0, 0, imgSource.Width, imgSource.Height, GraphicsUnit.Pixel)
+            d.Dispose()
 
             'Einstellungen 
             Dim enc As Encoder
@@ -133,6 +137,9 @@ Friend Class cPictureConvert
             If mvarDelFile = True Then cFile.KillFile(src)
         Catch
             ' On any failure, both source and destination are deleted regardless of DeleteFile.
+            If d IsNot Nothing Then d.Dispose()
+            If DestinationImage IsNot Nothing Then DestinationImage.Dispose()
+            If imgSource IsNot Nothing Then imgSource.Dispose()
             cFile.KillFile(src)
             cFile.KillFile(dest)
         End Try
