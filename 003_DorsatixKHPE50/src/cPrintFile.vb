@@ -37,9 +37,9 @@ Friend Class cPrintFile
         ' Settings are copied into a new document. RefreshPrinterProperty then re-reads resolution
         ' and margins for the copied settings.
         mvarPrintDocument = New cPrintDocument
-        mvarPrintDocument.PrinterSettings = pd.PrinterSettings
+        mvarPrintDocument.PrinterSettings = CType(pd.PrinterSettings.Clone(), PrinterSettings)
         mvarPrintDocument.DocumentName = pd.DocumentName
-        mvarPrintDocument.DefaultPageSettings = pd.DefaultPageSettings
+        mvarPrintDocument.DefaultPageSettings = CType(pd.DefaultPageSettings.Clone(), PageSettings)
         mvarPrintDocument.Zoom = pd.Zoom
         mvarPrintDocument.RefreshPrinterProperty()
         mvarErrFile = ErrFile
