@@ -180,7 +180,7 @@ Friend Class cSocket
         objEndPoint = Nothing
         Try
             objIPHost = System.Net.Dns.GetHostEntry(Me.Host)
-            ' Only the first resolved address is used, with an IPv4 stream socket.
+            ' Only the first resolved address is used, with a stream socket of its address family.
             IP = objIPHost.AddressList(0)
             objEndPoint = New IPEndPoint(IP, Me.Port)
             WriteLogFile(objIPHost.HostName)
@@ -191,7 +191,7 @@ Friend Class cSocket
         End Try
 
         Try
-            mvarSocket = New Socket(AddressFamily.InterNetwork, _
+            mvarSocket = New Socket(If(objEndPoint Is Nothing, AddressFamily.InterNetwork, objEndPoint.AddressFamily), _
                 SocketType.Stream, ProtocolType.Tcp)
             mvarSocket.Connect(CType(objEndPoint, EndPoint))
             WriteLogFile("Socket connected to " & _
@@ -276,7 +276,7 @@ Friend Class cSocket
 
                 ' Time Server
                 If (Me.WriteToLog) Then
-                    WriteLogFile(strBufferTotal.ToString())
+                    WriteLogFile(Encoding.ASCII.GetString(mvarBytes, 0, lngCount))
                 End If
                 strTimerValue = ""
                 ' Time server replies are binary, so each byte is mapped with Chr. ASCII decoding
@@ -300,12 +300,13 @@ Friend Class cSocket
     <System.Diagnostics.DebuggerHidden()> _
     Public Sub Disconnect()
 
-        ' Only a connected socket is shut down. A missing or already closed socket is ignored, and
-        ' so are errors.
+        ' Only a connected socket is shut down; any existing socket is then closed. A missing
+        ' socket is ignored, and so are errors.
         Try
-            If (Not (mvarSocket Is Nothing) AndAlso _
-                    mvarSocket.Connected) Then
-                mvarSocket.Shutdown(SocketShutdown.Both)
+            If (Not (mvarSocket Is Nothing)) Then
+                If (mvarSocket.Connected) Then
+                    mvarSocket.Shutdown(SocketShutdown.Both)
+                End If
                 mvarSocket.Close()
             End If
         Catch ex As Exception
