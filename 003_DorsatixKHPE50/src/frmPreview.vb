@@ -53,6 +53,11 @@ Partial Friend Class frmPreview
   '
   Private mvarDesktopPixelProMMY As Single
   '
+  Private mvarCursorRes101 As Object
+  Private mvarCursorRes102 As Object
+  Private mvarCursor101 As System.Windows.Forms.Cursor
+  Private mvarCursor102 As System.Windows.Forms.Cursor
+  '
   Public Sub frmPreview_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
     Dim reportCorrect As Boolean
     '
@@ -669,6 +674,7 @@ Partial Friend Class frmPreview
       x = picWidth
     Else
       y = picHeight
+      x = CInt(picHeight * ratio_should)
     End If
     '
     Return x
@@ -993,18 +999,25 @@ Partial Friend Class frmPreview
     '
     Dim scale As Single = GetPaperWidthResize()
     '
+    If mvarCursor101 Is Nothing Then
+      mvarCursorRes101 = My.Resources.cur101
+      mvarCursor101 = New System.Windows.Forms.Cursor(CType(mvarCursorRes101.Handle, IntPtr))
+      mvarCursorRes102 = My.Resources.cur102
+      mvarCursor102 = New System.Windows.Forms.Cursor(CType(mvarCursorRes102.Handle, IntPtr))
+    End If
+    '
     If EinsToEins = True Then
       ' With scale 0 from GetPaperWidthResize, 1:1 mode picks cur102 and zoom mode picks cur101.
       If scale > picV.Width * mvarZoomfaktor Then
-        picV.Cursor = New System.Windows.Forms.Cursor(My.Resources.cur101.Handle)
+        picV.Cursor = mvarCursor101
       Else
-        picV.Cursor = New System.Windows.Forms.Cursor(My.Resources.cur102.Handle)
+        picV.Cursor = mvarCursor102
       End If
     Else
       If scale < picV.Width * mvarZoomfaktor Then
-        picV.Cursor = New System.Windows.Forms.Cursor(My.Resources.cur101.Handle)
+        picV.Cursor = mvarCursor101
       Else
-        picV.Cursor = New System.Windows.Forms.Cursor(My.Resources.cur102.Handle)
+        picV.Cursor = mvarCursor102
       End If
     End If
     randlinks.Cursor = picV.Cursor
@@ -1077,10 +1090,10 @@ Partial Friend Class frmPreview
       ' Daten weiterleiten
       If cFile.FileExist(mvarKhrFile.FileName) = True Then
         Try
-          ' A failed copy is ignored without a message.
+          ' A failed copy is reported with its message.
           FileCopy(mvarKhrFile.FileName, dlg.FileName)
         Catch ex As Exception
-
+          MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
       End If
     End If
@@ -1125,7 +1138,7 @@ Partial Friend Class frmPreview
             Text = mvarStructure.T_FormPreviewStructur.Name + " [" + cFile.ExtractFile(dlg.FileName) + "]"
 
           Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
           End Try
         End If
       End If
@@ -1243,6 +1256,8 @@ Partial Friend Class frmPreview
       ToolStrip1.Enabled = True
       MenuStrip1.Enabled = True
       mvarSperreIsOn = False
+    Else
+      openfile.Dispose()
     End If
 
   End Sub
@@ -1325,9 +1340,15 @@ Partial Friend Class frmPreview
     If mvarKhrFile.SeiteAktuell = cmbSeiten.SelectedIndex + 1 Then
       Exit Sub
     End If
-    ' Only repaints. The paint handler then updates the navigation buttons.
+    ' Sets the page size and redraws like the page buttons. The paint handler then updates the
+    ' navigation buttons.
     mvarKhrFile.SeiteAktuell = cmbSeiten.SelectedIndex + 1
-    picV.Refresh()
+    mvarKhrRead.SetPageSize(mvarKhrFile.SeiteAktuell)
+    If mvarBolPrieviewIs1To1 Then
+      DrawPreviewEinstoEins()
+    Else
+      DrawPreviewZoom(1, 1)
+    End If
     '
   End Sub
   '
@@ -1425,6 +1446,7 @@ Partial Friend Class frmPreview
           mvarStructure.T_PrinterStructur.PixelProZoll_X = mvarPrintDocument.PixelProZoll_X
           mvarStructure.T_PrinterStructur.PixelProZoll_Y = mvarPrintDocument.PixelProZoll_Y
           mvarStopPaint = False
+          mvarSperreIsOn = False
           '
           Exit Sub
         End If
@@ -1749,8 +1771,9 @@ Partial Friend Class frmPreview
       ' Writes the page to a metafile file and puts it on the clipboard. Any failure is swallowed
       ' without a message.
       Dim file As String = mvarKhrRead.GetClipboardFile(mvarKhrFile.SeiteAktuell)
-      Dim img As New Imaging.Metafile(file)
-      cMetafile.PutEnhMetafileOnClipboard(Me.Handle, img)
+      Using img As New Imaging.Metafile(file)
+        cMetafile.PutEnhMetafileOnClipboard(Me.Handle, img)
+      End Using
     Catch ex As Exception
 
     End Try
