@@ -368,7 +368,7 @@ Partial Public NotInheritable Class Pop
         ' A message already marked is not sent a second DELE, and MessageCount is not lowered
         ' twice.
         If (Emails(Pos).IsDeleted = True) Then DelMessage = 0 : Exit Function
-        If (SendCommand(Pos.ToString(), AskedPOP.DelMessage_DELE_Number) = 1) Then
+        If (SendCommand(ID.ToString(), AskedPOP.DelMessage_DELE_Number) = 1) Then
             Emails(Pos).IsDeleted = True
             ' MessageCount drops at once, although the server removes the message only after QUIT.
             mvarMessageCount = mvarMessageCount - 1
@@ -494,7 +494,7 @@ Partial Public NotInheritable Class Pop
         If (Pos = 0) Then GetMailSubject = "" : Exit Function
 
         ' "TOP n 0" asks for the headers and zero body lines, which is enough to read the subject.
-        If (SendCommand(Pos.ToString & " 0", Pop.AskedPOP.Subject_TOP) = 1) Then
+        If (SendCommand(Id.ToString & " 0", Pop.AskedPOP.Subject_TOP) = 1) Then
             RetVal = cString.GetStringAfterFirstChar(mvarSubject, "Subject:", True)
             ' Only the first line of the Subject header is kept, so any folded continuation lines
             ' are left out.
@@ -510,8 +510,8 @@ Partial Public NotInheritable Class Pop
     <System.Diagnostics.DebuggerHidden()> Private Function SendCommand(Value As String, Answer As AskedPOP) As Integer
         'Keine Verbindung exisitert
         If (mvarSocket.Connected = False) Then Exit Function
-        ' Logging is turned back on for every command. Within this method only PASS turns it off,
-        ' so the password is not written to the log.
+        ' Logging is turned back on for every command. Within this method only PASS and RETR turn
+        ' it off, so neither the password nor a retrieved message is written to the log.
         mvarSocket.WriteToLog = True
         Try
             ' Per-command reply state is reset here, before the command is sent.
@@ -529,6 +529,7 @@ Partial Public NotInheritable Class Pop
                 Case AskedPOP.List_LIST
                     Value = "LIST " & Value
                 Case AskedPOP.GetMessage_RETR_Number
+                    mvarSocket.WriteToLog = False
                     Value = "RETR " & Value
                 Case AskedPOP.DelMessage_DELE_Number
                     'muss ausgefuellt sein
