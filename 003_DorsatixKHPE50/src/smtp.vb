@@ -374,7 +374,7 @@ Partial Public NotInheritable Class SMTP
         If (mvarSocket.Connected = False) Then Exit Function
 
         ' The envelope (MAIL FROM, RCPT TO and DATA) must be accepted before any header is sent.
-        If (MailSend_1() = False) Then Exit Function
+        If (MailSend_1() = False) Then SendCommand("RSET", True) : RaiseEvent MailSendComplete(Me, False) : Exit Function
 
 
         ' MAIL-TEXT 2007-07-22
@@ -443,7 +443,10 @@ Partial Public NotInheritable Class SMTP
         End If
         'Eml Mail in dir schreiben
         SendCommand(mailmsg.ToString, False)
-        cFile.WriteFileStream("c:\email.eml", mailmsg.ToString, False)
+        Try
+            cFile.WriteFileStream(System.IO.Path.Combine(System.IO.Path.GetTempPath(), "email.eml"), mailmsg.ToString, False)
+        Catch exp As Exception
+        End Try
         mailmsg.Length = 0
         ' A line holding only "." ends the DATA section. The server then answers 250 when it
         ' accepts the message.
