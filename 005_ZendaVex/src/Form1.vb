@@ -113,6 +113,7 @@ Partial Public Class frmMain
             ' each distinct AktuBTB gets its own Run entry.
             MyKey = My.Computer.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\")
             MyKey.SetValue("Logger_" & AktuBTB, ProgDir & "\" & ProgAss)
+            MyKey.Close()
 
         Else
 
@@ -122,6 +123,7 @@ Partial Public Class frmMain
             MyKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\", True)
             ' Passing False makes deleting an absent value a no-op instead of an exception.
             MyKey.DeleteValue("Logger_" & AktuBTB, False)
+            MyKey.Close()
 
         End If
     End Sub
