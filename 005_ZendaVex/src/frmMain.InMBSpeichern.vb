@@ -53,6 +53,8 @@ Partial Public Class frmMain
                 Dim AusgabeDatumdate As Date = CDate(AusgabeDatum)
                 DBDatum = AusgabeDatumdate.Date
             Else
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
                 Exit Sub
             End If
 
@@ -75,6 +77,7 @@ Partial Public Class frmMain
             rsKAAdo.Close()
             rsKAAdo = Nothing
 
+            rsBtAdo.Close()
             rsBtAdo = dbOpenRsTBL(Cn, "tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
             rsBtAdo.MoveFirst()
             rsBtAdo.Find("Parameterzuweisung = 'Fremdwasserzufluss_l/s' ")
@@ -118,6 +121,11 @@ Partial Public Class frmMain
 
             rsBtAdo.MoveFirst()
             rsBtAdo.Find("Parameter = '" & Parameter & "' ")
+            If rsBtAdo.EOF Then
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                Exit Sub
+            End If
             Dim DBKatID As String = rsBtAdo.Fields("KatID").Value & ""
             Dim DBNr As String = rsBtAdo.Fields("DBNr").Value & ""
             Dim DBkommastellen As String = rsBtAdo.Fields("eKommaStellen").Value & ""
@@ -198,7 +206,7 @@ Partial Public Class frmMain
                         ZeitwertOriginal = rsDatenAdo.Fields(DBNr).Value & ""
                     End If
                 End If
-                If DBWertFaktor = "" And IsNumeric(AusgabeWert) And IsNumeric(DBFaktor) Then
+                If DBWertFaktor <> "" And IsNumeric(AusgabeWert) And IsNumeric(DBFaktor) Then
                     Dim dblWert As Double = CDbl(AusgabeWert)
                     AusgabeWert = dblWert * CDbl(DBFaktor)
                 End If
@@ -224,17 +232,29 @@ Partial Public Class frmMain
             ' Types 0 and 1 accept only a number or an empty value. Other text ends the call
             ' without writing.
             If (DBTyp = "0" Or DBTyp = "1") And AusgabeWert <> "" And Not IsNumeric(AusgabeWert) Then
+                rsBtAdo.Close()
+                rsBtAdo = Nothing
+                rsDatenAdo.Close()
+                rsDatenAdo = Nothing
                 Exit Sub
             End If
             ' Values outside the range end the call without writing. A bound that is not numeric
             ' is not checked.
             If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMin) Then
                 If CSng(AusgabeWert) < CSng(DBWertebereichMin) Then
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
+                    rsDatenAdo.Close()
+                    rsDatenAdo = Nothing
                     Exit Sub
                 End If
             End If
             If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMax) Then
                 If CSng(AusgabeWert) > CSng(DBWertebereichMax) Then
+                    rsBtAdo.Close()
+                    rsBtAdo = Nothing
+                    rsDatenAdo.Close()
+                    rsDatenAdo = Nothing
                     Exit Sub
                 End If
             End If
@@ -268,7 +288,7 @@ Partial Public Class frmMain
                 ZeitwertOriginal = rsDatenAdo.Fields(DBNr).Value & ""
                 If ZeitwertOriginal <> "" Then
                     If CBWertÜberschreiben.Checked = True Then
-                        rsDatenAdo.Fields(DBNr).Value = AusgabeWert
+                        rsDatenAdo.Fields(DBNr).Value = Replace(AusgabeWert, ".", ",")
                         ' Set only when a value is actually written. It stays unchanged when an
                         ' existing value is kept.
                         InDBGeschriebenFlagMB = True

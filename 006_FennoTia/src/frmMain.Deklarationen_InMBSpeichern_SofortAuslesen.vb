@@ -26,7 +26,7 @@ Partial Public Class frmMain
         If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("DBNr = '" & AusgabeDBNr & "' ")
         If Not rsBtAdo.EOF Then Parameter = rsBtAdo.Fields("Parameter").Value & ""
-        If IsDate(AusgabeDatum) Then DBDatum = CDate(AusgabeDatum).Date Else Exit Sub
+        If IsDate(AusgabeDatum) Then DBDatum = CDate(AusgabeDatum).Date Else rsBtAdo.Close() : rsBtAdo = Nothing : Exit Sub
         Dim rsKA = dbOpenRsTBL(Cn, "tblKA", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If Not rsKA.EOF Then rsKA.MoveFirst()
         rsKA.Find("Grunddaten = 'FW_14TageAbstand' ")
@@ -44,7 +44,7 @@ Partial Public Class frmMain
         Dim CSVDatum As String = CDate(DBDatum).ToOADate()
         rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameter = '" & Parameter & "' ")
-        If rsBtAdo.EOF Then Exit Sub
+        If rsBtAdo.EOF Then rsBtAdo.Close() : rsBtAdo = Nothing : Exit Sub
         Dim DBKatID As String = rsBtAdo.Fields("KatID").Value & "", DBNr As String = rsBtAdo.Fields("DBNr").Value & ""
         Dim DBkommastellen As String = rsBtAdo.Fields("eKommaStellen").Value & ""
         If DBkommastellen = "" Then DBkommastellen = "0"
@@ -78,9 +78,9 @@ Partial Public Class frmMain
         If IsNumeric(AusgabeWert) And (DBTyp = "0" Or DBTyp = "1") AndAlso CInt(DBkommastellen) >= 0 AndAlso CInt(DBkommastellen) <= 4 Then
             AusgabeWert = Format(CDbl(AusgabeWert), If(CInt(DBkommastellen) = 0, "0", "0." & New String("0"c, CInt(DBkommastellen))))
         End If
-        If (DBTyp = "0" Or DBTyp = "1") And AusgabeWert <> "" And Not IsNumeric(AusgabeWert) Then Exit Sub
-        If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMin) Then If CSng(AusgabeWert) < CSng(DBWertebereichMin) Then Exit Sub
-        If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMax) Then If CSng(AusgabeWert) > CSng(DBWertebereichMax) Then Exit Sub
+        If (DBTyp = "0" Or DBTyp = "1") And AusgabeWert <> "" And Not IsNumeric(AusgabeWert) Then rsBtAdo.Close() : rsBtAdo = Nothing : rsDatenAdo.Close() : rsDatenAdo = Nothing : Exit Sub
+        If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMin) Then If CSng(AusgabeWert) < CSng(DBWertebereichMin) Then rsBtAdo.Close() : rsBtAdo = Nothing : rsDatenAdo.Close() : rsDatenAdo = Nothing : Exit Sub
+        If IsNumeric(AusgabeWert) And IsNumeric(DBWertebereichMax) Then If CSng(AusgabeWert) > CSng(DBWertebereichMax) Then rsBtAdo.Close() : rsBtAdo = Nothing : rsDatenAdo.Close() : rsDatenAdo = Nothing : Exit Sub
         If (ParameterUhrzeit = Parameter Or DBTyp = "3") And IsNumeric(AusgabeWert) Then
             ParameterZuordnung = AusgabeWert
             If Len(ParameterZuordnung) <= 2 Then ParameterZuordnung = ParameterZuordnung & ":00"
