@@ -39,6 +39,7 @@ Partial Public Class frmMain
                 Label20.Text = "Info: (date / value in row) '0' = automatic. Date is automatic determined from multiple rows. "
                 Label15.Text = "Date / value in row (0 = Autm.)"
                 Label16.Text = "Date in column (empty, if date from filenames)"
+                Label17.Text = "Parameter name (alias) column"
                 Label18.Text = "Value in column"
 
                 ToolTip1.SetToolTip(Label15, "Info:" & vbNewLine & "- Enter '0'. Then, the data is automatically searched from all rows in the date column." & vbNewLine & "- Row number. Enter, when the data row is always the same. ")
@@ -137,7 +138,6 @@ Partial Public Class frmMain
 
 
         ElseIf CBTypCSV.Text = "csv_4" Then         'CSV Datei !!
-            If CBZielCSV.Text = "Sonderbauwerk" Then CBZielCSV.Text = "Monatsbericht"
             If Sprache = "e" Then
                 Label20.Text = "Info:    Parameters and date - one row"
                 Label15.Text = "Date in row"
@@ -171,7 +171,7 @@ Partial Public Class frmMain
             TextBox4.Left = cbVerdichtungTB.Left
             TextBox4.Width = GroupBox1.Right - TextBox4.Left - 15
             TextBox5.Visible = True
-            TabControl2.SelectTab(0)
+            If CBZielCSV.Text <> "Sonderbauwerk" Then TabControl2.SelectTab(0)
             lbVerdichtung.Visible = True
             cbVerdichtungTB.Visible = True
             Label92.Visible = True
@@ -390,6 +390,7 @@ Partial Public Class frmMain
             Else
                 MsgBox("Es wurde kein Parameter aktiviert !", MsgBoxStyle.Information)
             End If
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
 
@@ -573,6 +574,8 @@ Partial Public Class frmMain
             TimerZeitsteuerungSetup.Start()
             TimerAbfrageZeiten.Start()
 
+            If Not IsNumeric(txtMinuten.Text) Then txtMinuten.Text = "60"
+            If Not IsNumeric(txtZyklusStartMinuteMB.Text) Then txtZyklusStartMinuteMB.Text = "0"
             strMinZyklus = txtMinuten.Text
             strMinzuStartMB = txtZyklusStartMinuteMB.Text
             NextStartZeit = Now().Date

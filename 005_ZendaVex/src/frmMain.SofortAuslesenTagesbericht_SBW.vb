@@ -282,6 +282,7 @@ Partial Public Class frmMain
             Else
                 MsgBox("Es wurde kein Parameter aktiviert !", MsgBoxStyle.Information)
             End If
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
         '******************************************************************************************
@@ -657,6 +658,7 @@ Partial Public Class frmMain
             Else
                 MsgBox("Es wurde kein Parameter aktiviert !", MsgBoxStyle.Information)
             End If
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
         '****************************************************************************************
