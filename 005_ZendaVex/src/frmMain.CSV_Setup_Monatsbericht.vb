@@ -595,6 +595,8 @@ Partial Public Class frmMain
                     ' of one minute cover more than a day.
                     For xx = 0 To 1500
                         If NextAusgabeStartMB > Now Then
+                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                            bolNextAusgabeStartFlagMB = True
                             ' The jump leaves both loops at once.
                             GoTo StartZeitGefunden
                         Else

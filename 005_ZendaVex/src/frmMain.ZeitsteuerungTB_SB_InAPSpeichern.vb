@@ -17,8 +17,8 @@ Partial Public Class frmMain
         Dim zminuten As String
         Dim ZyklusStartMinute As String
         Dim AktuellesDatum As Date
-        ' Any exception, such as CInt overflowing on a very large entry, is discarded. By then the
-        ' timers have already been started.
+        ' Any exception, such as CInt overflowing on a very large entry, switches the time control
+        ' off again, which also stops the timers that were already started.
         Try
 
             Dim dmz2 As Integer
@@ -55,15 +55,16 @@ Partial Public Class frmMain
                         For dmz2 = 0 To 1500
 
                             If NextAusgabeStartTB > Now Then
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                bolNextAusgabeStartFlagTB = True
                                 ' Leaves both loops at once.
                                 GoTo FoundMinuteStart
                             End If
 
                             NextAusgabeStartTB = DateAdd(DateInterval.Minute, CInt(zminuten), NextAusgabeStartTB)
 
-                            ' Label and flag are set only after at least one step, so a first
-                            ' candidate already in the future, shortly after midnight, leaves them
-                            ' unchanged.
+                            ' Label and flag are also set before leaving, so a first candidate
+                            ' already in the future, shortly after midnight, is shown as well.
                             lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
                             bolNextAusgabeStartFlagTB = True
                         Next
@@ -96,7 +97,7 @@ FoundMinuteStart:
                 End If
             End If
         Catch ex As Exception
-
+            If CBZeitsteuerungTB.Checked Then CBZeitsteuerungTB.Checked = False
         End Try
     End Sub
 
@@ -119,9 +120,9 @@ FoundMinuteStart:
             TimerZeitsteuerungSetupSB.Start()
             TimerAbfrageZeitenSB.Start()
 
-            ' Only empty text is replaced here, so the CInt calls below need numeric text, and no
+            ' Non-numeric text is replaced here before the CInt calls below, and no
             ' Try wraps this handler.
-            If txtMinutenSB.Text = "" Then txtMinutenSB.Text = "60"
+            If Not IsNumeric(txtMinutenSB.Text) Then txtMinutenSB.Text = "60"
             zminuten = txtMinutenSB.Text
             If Not IsNumeric(txtZyklusStartMinuteSB.Text) Then txtZyklusStartMinuteSB.Text = "0"
             ZyklusStartMinute = txtZyklusStartMinuteSB.Text
@@ -142,6 +143,8 @@ FoundMinuteStart:
                     For dmz2 As Integer = 0 To 1500
 
                         If NextAusgabeStartSB > Now Then
+                            lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                            bolNextAusgabeStartFlagSB = True
                             GoTo FoundMinuteStart
                         End If
 
@@ -209,18 +212,18 @@ FoundMinuteStart:
             strAnyF = Microsoft.VisualBasic.Left(AusgabeWert, 16)
             If (IsDate(strAnyF)) Then
                 strAny = Format(CDate(strAnyF), "dd.MM.yyy HH:mm")
-                strItem = Microsoft.VisualBasic.Right(AusgabeWert, Len(AusgabeWert) - 16).Trim
+                strItem = Mid(AusgabeWert, 17).Trim
             Else
                 strAnyE = Microsoft.VisualBasic.Left(AusgabeWert, 10)
                 If (IsDate(strAnyE)) Then
                     strAny = Format(CDate(strAnyE), "dd.MM.yyy")
                     ' A date without a time gets the current time.
                     strAny = strAny & " " & Format(Now, "HH:mm")
-                    strItem = Microsoft.VisualBasic.Right(AusgabeWert, Len(AusgabeWert) - 10).Trim
+                    strItem = Mid(AusgabeWert, 11).Trim
                 Else
                     strAnyD = Microsoft.VisualBasic.Left(AusgabeWert, 5)
                     If (IsDate(strAnyD)) Then
-                        strItem = Microsoft.VisualBasic.Right(AusgabeWert, Len(AusgabeWert) - 5).Trim
+                        strItem = Mid(AusgabeWert, 6).Trim
                         ' The parsed time is not used; the entry takes the current date and time.
                         strAny = Format(Now, "HH:mm")
                         strAny = Format(Now.Date, "dd.MM.yyy") & " " & strAny
@@ -242,7 +245,7 @@ FoundMinuteStart:
             If Not rsAPAdo.EOF Then
                 rsAPAdo.MoveFirst()
             End If
-            rsAPAdo.Find("DatumID = '" & Datum & "' ", , SearchDirectionEnum.adSearchForward)
+            rsAPAdo.Find("DatumID = '" & Replace(Datum.ToString, ".", ",") & "' ", , SearchDirectionEnum.adSearchForward)
             ' A record is added only when the key is missing. An existing entry for the same
             ' minute is left as it is.
             If rsAPAdo.EOF Then ' neuer Datensatz wird erzeugt

@@ -565,6 +565,8 @@ Partial Public Class frmMain
                     For ii As Integer = 0 To 1500
 
                         If NextAusgabeStartMB > VB.Now Then
+                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                            bolNextAusgabeStartFlagMB = True
                             GoTo Ende
                         End If
 
@@ -572,8 +574,8 @@ Partial Public Class frmMain
                         NextAusgabeStartMB = VB.DateAdd(VB.DateInterval.Minute, CInt(ZykVariable), NextAusgabeStartMB)
                         lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
 
-                        ' This is True only when at least one cycle was added, that is when
-                        ' today's first slot already lay in the past.
+                        ' This is also set before leaving, so a first slot already in the
+                        ' future counts as well.
                         bolNextAusgabeStartFlagMB = True
 
                     Next
@@ -657,6 +659,8 @@ Ende:
                         For ii As Integer = 0 To 1500
 
                             If NextAusgabeStartTB > VB.Now Then
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                bolNextAusgabeStartFlagTB = True
                                 GoTo Ende
                             End If
 

@@ -53,6 +53,8 @@ Partial Public Class frmMain
                     For i = 0 To 1500
                         'Solange Ausgabestartdatum kleiner ist als die aktuell Zeit
                         If NextAusgabeStartSB > Now Then
+                            lbNextZykSB.Text = (Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")).ToString
+                            bolNextAusgabeStartFlagSB = True
                             ' Leaves both loops at once.
                             GoTo Ausstieg1
                         End If
@@ -63,8 +65,8 @@ Partial Public Class frmMain
                         NextAusgabeStartSB = DateAdd(DateInterval.Minute, CInt(Minuten), NextAusgabeStartSB)
                         'Letzten Start des Zyklus ist gefunden
                         lbNextZykSB.Text = (Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")).ToString
-                        ' Label and flag are set only after at least one step, so a first
-                        ' candidate already in the future leaves both unchanged.
+                        ' Label and flag are also set before leaving, so a first candidate
+                        ' already in the future is shown as well.
                         bolNextAusgabeStartFlagSB = True
                     Next
                 End If
