@@ -65,6 +65,8 @@ Partial Public Class frmMain
 
                 Parameter1 = rsBtAdo.Fields("Parameter").Value & ""
             End If
+            rsBtAdo.Close()
+            rsBtAdo = Nothing
         End If
 
         ' Without a valid date nothing is stored. ZeitMBSB is that date at midnight.
@@ -363,12 +365,12 @@ LRaßchwerte:
             KatWert = rsDatenAdo.Fields(PAR).Value & ""
             If KatWert = "" Then
                 If cbTagInMonat.Checked Then
-                    rsDatenAdo.Fields(PAR).Value = Mittelwert
+                    rsDatenAdo.Fields(PAR).Value = Replace(Mittelwert, ".", ",")
                     rsDatenAdo.Update()
                 End If
             Else
                 If cbTagInMonat.Checked And cbMBWertÜberschreiben.Checked Then
-                    rsDatenAdo.Fields(PAR).Value = Mittelwert
+                    rsDatenAdo.Fields(PAR).Value = Replace(Mittelwert, ".", ",")
                     rsDatenAdo.Update()
                 End If
             End If

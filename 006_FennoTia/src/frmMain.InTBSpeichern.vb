@@ -619,14 +619,14 @@ FoundDataset8:
                 ' only when cbMBWertÜberschreiben is set as well.
                 If DBNrGesucht = "" Then
                     If cbTagInMonat.Checked = True Then
-                        rsDatenAdo.Fields(dbNr).Value = sWert
+                        rsDatenAdo.Fields(dbNr).Value = Replace(sWert, ".", ",")
                         rsDatenAdo.Update()
                     End If
 
                 Else
                     'Vorhandenen Wert ersetzen mit neuem Wert nur wenn die Option eingeschalte ist
                     If cbTagInMonat.Checked = True And cbMBWertÜberschreiben.Checked = True Then
-                        rsDatenAdo.Fields(dbNr).Value = sWert
+                        rsDatenAdo.Fields(dbNr).Value = Replace(sWert, ".", ",")
                         rsDatenAdo.Update()
                     End If
 
