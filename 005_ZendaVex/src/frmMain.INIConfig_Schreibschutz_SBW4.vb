@@ -20,7 +20,7 @@ Partial Public Class frmMain
         Dim ZugangSperre As String = ""
         Dim Antwort As Integer = MsgBox("JA - Datenlogger startet künftig MIT 'LoggerConfig.ini'" & vbCrLf & _
        "NEIN - Datenlogger startet OHNE 'LoggerConfig.ini'" & vbCrLf & vbCrLf & "Diese Einstellung können Sie auch direkt in der Konfigurationsdatei anpassen. " _
-       & vbCrLf & "[Sicherheit] ConfigIniDatei_verwenden(1,0)", vbCritical + vbYesNo + vbDefaultButton2 + vbQuestion, "Konfigurationsdatei")
+       & vbCrLf & "[Sicherheit] ConfigIniDatei_verwenden(1,0)", vbYesNo + vbDefaultButton2 + vbQuestion, "Konfigurationsdatei")
         If Antwort = vbNo Then
             ZugangSperre = 0
         Else
@@ -87,6 +87,7 @@ Partial Public Class frmMain
                    & vbCrLf & vbCrLf & "(Pfad...\Logger_*Anlage*\LoggerConfig.ini)")
 
         Catch ex As Exception
+            MsgBox("Die Konfigurationsdatei konnte nicht erstellt werden." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Konfigurationsdatei")
         End Try
     End Sub
 
@@ -103,7 +104,8 @@ Partial Public Class frmMain
             End If
             iniW("Logger_" & AktuBTB, "Bool2", cbSchreibschutz.Checked, BTBINIDatei)
         Catch ex As Exception
-
+            MsgBox("Die Einstellung konnte nicht gespeichert werden." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Datenlogger")
+            Exit Sub
         End Try
         If cbSchreibschutz.Checked = True Then
             MsgBox("Schreibschutz wurde aktiviert.")

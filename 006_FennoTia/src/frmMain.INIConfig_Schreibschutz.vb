@@ -25,7 +25,7 @@ Partial Public Class frmMain
     Private Sub btINIConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btINIConfig.Click
         Dim files As String = ""
         Dim benutzen As Boolean
-        benutzen = MsgBox("JA - Datenlogger startet künftig MIT 'LoggerConfig.ini'" & vbCrLf & "NEIN - Datenlogger startet OHNE 'LoggerConfig.ini'" & vbCrLf & vbCrLf & "Diese Einstellung können Sie auch direkt in der Konfigurationsdatei anpassen. " & vbCrLf & "[Sicherheit] ConfigIniDatei_verwenden(1,0)", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Konfigurationsdatei") = MsgBoxResult.No
+        benutzen = MsgBox("JA - Datenlogger startet künftig MIT 'LoggerConfig.ini'" & vbCrLf & "NEIN - Datenlogger startet OHNE 'LoggerConfig.ini'" & vbCrLf & vbCrLf & "Diese Einstellung können Sie auch direkt in der Konfigurationsdatei anpassen. " & vbCrLf & "[Sicherheit] ConfigIniDatei_verwenden(1,0)", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Konfigurationsdatei") = MsgBoxResult.No
 
         Dim benutzenIniStr As String
 
