@@ -70,13 +70,16 @@ Partial Public Class frmMain
         Dim inputFormat As New System.Globalization.CultureInfo(NameInputCulture)
         Dim outputFormat As CultureInfo = CultureInfo.CreateSpecificCulture(NameOutputCulture)
         Dim aktExecutionFormat As CultureInfo = System.Globalization.CultureInfo.CurrentCulture
+        Try
         System.Threading.Thread.CurrentThread.CurrentCulture = inputFormat
         input = DateTime.Parse(sDateTime, inputFormat, DateTimeStyles.NoCurrentDateDefault) 'Falls die Eingabe kein Datum enthält, Eingabe 1.1.0001 
         System.Threading.Thread.CurrentThread.CurrentCulture = outputFormat
         ' ToString without a format uses the thread's current culture, which is why the output
         ' culture is set just before it.
         ConvertDateTimeToCulture = input.ToString()
+        Finally
         System.Threading.Thread.CurrentThread.CurrentCulture = aktExecutionFormat 'wieder zurücksetzen ohne diese Zeile läuft das Logger nur bist zum nächsten Datumswechsel
+        End Try
     End Function
     Public Function IsAppRunning(sFilename As String, Optional ByVal bCompareFullPath As Boolean = False, Optional ByVal nAction As eActionState = eActionState.DoNothing) As Boolean
         Dim bRunning As Boolean
