@@ -203,12 +203,6 @@ Partial Public Class frmMain
         strBTB = lbBTB.SelectedItem & ""
 
         SaveSetting("DALTETECBtNet", "OPC", "_DatenloggerPath", strPfad)
-        ' These flags are written before the confirmation prompt below. They are already reset if
-        ' the user then cancels the close.
-        SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", False)
-        SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", False)
-        SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
-        SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
 
         ' The prompt appears only when neither "no notice on exit" nor "exit after reading" is
         ' checked.
@@ -226,7 +220,6 @@ Partial Public Class frmMain
                     "automatic data no longer for the operating log will be provided! " & vbCrLf & _
                     "Do you want to quit?", _
                     MsgBoxStyle.YesNo Or _
-                    MsgBoxStyle.Critical Or _
                     MsgBoxStyle.Question Or _
                     MsgBoxStyle.DefaultButton2, _
                     "Operating log NG")
@@ -239,7 +232,6 @@ Partial Public Class frmMain
                       "Daten mehr für das Betriebstagebuch zur Verfügung gestellt!" & vbCrLf & vbCrLf & _
                       "Möchten Sie wirklich beenden?", _
                       MsgBoxStyle.YesNo Or _
-                       MsgBoxStyle.Critical Or _
                        MsgBoxStyle.Question Or _
                         MsgBoxStyle.DefaultButton2, _
                                 "Sicherheitsabfrage")
@@ -248,6 +240,16 @@ Partial Public Class frmMain
                 ' Cancelling here keeps the form open, and FormClosed is then not raised.
                 If loggerEnde Then e.Cancel = True
             End If
+        End If
+
+        ' These flags are written only when the close goes ahead.
+        If Not e.Cancel Then
+            If strBTB <> "" Then
+                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", False)
+                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", False)
+            End If
+            SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
+            SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
         End If
 
     End Sub
@@ -373,14 +375,14 @@ Partial Public Class frmMain
         ' The registry value is used only when the INI file yields an empty name.
         If AktuBTB2 = "" Then AktuBTB2 = GetSetting("DALTETECBtNet", "frmMain", "AktuBTB", "")
 
-        bolLoggerAktiv = CBool(GetSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", False))
+        bolLoggerAktiv = AktuBTB2 <> "" AndAlso CBool(GetSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", False))
 
         If Not IsAppRunning(My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName, True, eActionState.DoNothing) Then
             bolLoggerAktiv = False
-            SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", False)
+            If AktuBTB2 <> "" Then SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", False)
         Else
             bolLoggerAktiv = True
-            SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", True)
+            If AktuBTB2 <> "" Then SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", True)
         End If
 
         If bolLoggerAktiv Then

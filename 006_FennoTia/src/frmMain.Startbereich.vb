@@ -354,11 +354,11 @@ Partial Public Class frmMain
                 If Sprache = "e" Then
                     ' DefaultButton2 makes "No" the default, so pressing Enter keeps the logger
                     ' running; only "No" cancels the close, any other answer lets it proceed.
-                    If MsgBoxResult.No = MsgBox("After completion of the data logger " + vbNewLine + "automatic data no longer for the operating log will be provided! " + vbNewLine + "Do you want to quit?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Operating log NG") Then
+                    If MsgBoxResult.No = MsgBox("After completion of the data logger " + vbNewLine + "automatic data no longer for the operating log will be provided! " + vbNewLine + "Do you want to quit?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Operating log NG") Then
                         e.Cancel = True
                     End If
                 Else
-                    If MsgBoxResult.No = MsgBox("Nach dem Beenden des Datenloggers werden keine automatischen " + vbNewLine + "Daten mehr für das Betriebstagebuch zur Verfügung gestellt!" + vbNewLine + vbNewLine + "Möchten Sie wirklich beenden?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Sicherheitsabfrage") Then
+                    If MsgBoxResult.No = MsgBox("Nach dem Beenden des Datenloggers werden keine automatischen " + vbNewLine + "Daten mehr für das Betriebstagebuch zur Verfügung gestellt!" + vbNewLine + vbNewLine + "Möchten Sie wirklich beenden?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, "Sicherheitsabfrage") Then
                         e.Cancel = True
                     End If
                 End If
