@@ -183,10 +183,10 @@ Partial Public Class frmMain
         Start()
 
         If Sprache = "e" Then
-            ' The branches are tested in order. With stop-after-readout set, any one unset start
-            ' readout selects this first text, so the third text appears only when all three start
-            ' readouts are set.
-            If cbLoggerNachAuslesenBeenden.Checked = True And (cbLoggerBeimStartAuslesen.Checked = False Or cbLoggerBeimStartAuslesenTB.Checked = False Or cbLoggerBeimStartAuslesenSB.Checked = False) Then
+            ' The branches are tested in order. With stop-after-readout set, this first text appears
+            ' only when no start readout is set, and the third text appears when any start readout
+            ' is set.
+            If cbLoggerNachAuslesenBeenden.Checked = True And (cbLoggerBeimStartAuslesen.Checked = False And cbLoggerBeimStartAuslesenTB.Checked = False And cbLoggerBeimStartAuslesenSB.Checked = False) Then
                 ToolStripStatusLabel1.Text = "Data logger automatically stop after the readout.     (Click to Stop)"
             ElseIf cbLoggerNachAuslesenBeenden.Checked = False And (cbLoggerBeimStartAuslesen.Checked = True Or cbLoggerBeimStartAuslesenTB.Checked = True Or cbLoggerBeimStartAuslesenSB.Checked = True) Then
                 ToolStripStatusLabel1.Text = "The readout of the source data starts in 10 seconds     (Click to Stop)"
@@ -196,7 +196,7 @@ Partial Public Class frmMain
                 ToolStripStatusLabel1.Text = ""
             End If
         Else
-            If cbLoggerNachAuslesenBeenden.Checked = True And (cbLoggerBeimStartAuslesen.Checked = False Or cbLoggerBeimStartAuslesenTB.Checked = False Or cbLoggerBeimStartAuslesenSB.Checked = False) Then
+            If cbLoggerNachAuslesenBeenden.Checked = True And (cbLoggerBeimStartAuslesen.Checked = False And cbLoggerBeimStartAuslesenTB.Checked = False And cbLoggerBeimStartAuslesenSB.Checked = False) Then
                 ToolStripStatusLabel1.Text = "Datenlogger wird nach dem Auslesen automatisch beendet.     (Klick hier, um abzubrechen)"
             ElseIf cbLoggerNachAuslesenBeenden.Checked = False And (cbLoggerBeimStartAuslesen.Checked = True Or cbLoggerBeimStartAuslesenTB.Checked = True Or cbLoggerBeimStartAuslesenSB.Checked = True) Then
                 ToolStripStatusLabel1.Text = "Das Auslesen der Quelldaten startet in 10 s     (Klick hier, um abzubrechen)"
@@ -451,6 +451,7 @@ Partial Public Class frmMain
 
                 'Form Schließen
                 Me.Close()
+                Exit Sub
             Else
                 Cn = New ADODB.Connection
                 ' Jet 4.0 opens .mdb files only and runs only in a 32-bit process.
@@ -460,10 +461,21 @@ Partial Public Class frmMain
                 Cn.Properties("Data Source").Value = DBDatei
                 Cn.Open()
 
+                If Not IO.File.Exists(DBPfadTB) Then
+                    Cn.Close()
+                    If Sprache = "e" Then
+                        MsgBox("Database was not found. Operation is canceled", vbCritical, "Error")
+                    Else
+                        MsgBox("Datenbank wurde nicht gefunden. Vorgang wird abgebrochen", vbCritical, "Datenbankfehler")
+                    End If
+                    Me.Close()
+                    Exit Sub
+                End If
+
                 CnTB = New ADODB.Connection
                 CnTB.Provider = "Microsoft.Jet.OLEDB.4.0"
                 CnTB.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-                ' Only DBDatei was checked for existence before this point.
+                ' Both DBDatei and DBPfadTB were checked for existence before this point.
                 CnTB.Properties("Data Source").Value = DBPfadTB
                 CnTB.Open()
 
