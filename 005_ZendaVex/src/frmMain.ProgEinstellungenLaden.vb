@@ -374,7 +374,7 @@ Partial Public Class frmMain
             cbInArchivMB.Checked = (Buffer.ToString)
             INI.iniR("MonatsberichtAusgabe", "WertImBTBÜberschreiben(1,0)", "", Buffer, Buffer.Capacity, INIDatei)
             CBWertÜberschreiben.Checked = (Buffer.ToString)
-            If IsNumeric(MaskedUhrzeit.Text) = False Then
+            If IsDate(MaskedUhrzeit.Text) = False Then
                 MaskedUhrzeit.Text = "05:00"
             End If
             If IsNumeric(txtMinuten.Text) = False Then
@@ -430,7 +430,7 @@ Partial Public Class frmMain
             If CInt(txtMinutenTB.Text) < 15 Then
                 txtMinutenTB.Text = "60"
             End If
-            If IsNumeric(MaskedUhrzeitTB.Text) = False Then
+            If IsDate(MaskedUhrzeitTB.Text) = False Then
                 MaskedUhrzeitTB.Text = "05:00"
             End If
             If IsNumeric(txtZyklusStartMinuteTB.Text) = False Then
@@ -467,7 +467,7 @@ Partial Public Class frmMain
             If CInt(txtMinutenSB.Text) < 15 Then
                 txtMinutenSB.Text = "60"
             End If
-            If IsNumeric(MaskedUhrzeitSB.Text) = False Then
+            If IsDate(MaskedUhrzeitSB.Text) = False Then
                 MaskedUhrzeitSB.Text = "05:00"
             End If
             If IsNumeric(txtZyklusStartMinuteSB.Text) = False Then
