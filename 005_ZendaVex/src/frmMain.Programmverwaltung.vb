@@ -358,14 +358,16 @@ Partial Public Class frmMain
         If rsDatenAdo.EOF = False Then
             rsDatenAdo.MoveFirst()
         End If
-        ' Every setup row sets the selection, so the last row wins. FindString matches a
-        ' case-insensitive prefix and returns -1 when nothing matches.
+        ' Every setup row sets the selection, so the last row wins. FindStringExact matches the
+        ' whole name, ignoring case, and returns -1 when nothing matches.
         Do While Not rsDatenAdo.EOF
             sAusgWert = rsDatenAdo.Fields("CBEinzelParameter").Value & ""
-            CBEinParameter.SelectedIndex = CBEinParameter.FindString(sAusgWert)
+            CBEinParameter.SelectedIndex = CBEinParameter.FindStringExact(sAusgWert)
             sAusgWert = rsDatenAdo.Fields("cbOPCistTrueSB").Value & ""
             rsDatenAdo.MoveNext()
         Loop
+        rsDatenAdo.Close()
+        rsDatenAdo = Nothing
         StartFlag = False
     End Sub
 

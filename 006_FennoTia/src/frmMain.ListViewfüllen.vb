@@ -187,16 +187,18 @@ Partial Public Class frmMain
         If (Not rsDatenAdo.EOF) Then
             rsDatenAdo.MoveFirst()
         End If
-        ' When tblOPCSetup holds several rows, the last row decides. FindString returns -1 for no
-        ' match, and that clears the selection.
+        ' When tblOPCSetup holds several rows, the last row decides. FindStringExact matches the
+        ' whole name, ignoring case, and returns -1 for no match, and that clears the selection.
         While Not rsDatenAdo.EOF
             locEinParameter = CType(rsDatenAdo.Fields("CBEinzelParameter").Value & "", String)
-            CBEinParameter.SelectedIndex = CBEinParameter.FindString(locEinParameter)
+            CBEinParameter.SelectedIndex = CBEinParameter.FindStringExact(locEinParameter)
             locEinParameter = CType(rsDatenAdo.Fields("cbOPCistTrueSB").Value & "", String)
-            cbOPCistTrueSB.SelectedIndex = cbOPCistTrueSB.FindString(locEinParameter)
+            cbOPCistTrueSB.SelectedIndex = cbOPCistTrueSB.FindStringExact(locEinParameter)
             lbOPCistTrueDBNrSB.Text = CType(rsDatenAdo.Fields("lbOPCistTrueDBNrSB").Value & "", String)
             rsDatenAdo.MoveNext()
         End While
+        rsDatenAdo.Close()
+        rsDatenAdo = Nothing
         ' From here on, tick changes in ListView1 are written to tblOPC.
         StartFlag = False
 
