@@ -87,9 +87,11 @@ Partial Public Class frmMain
                     ListView1.Items(selLV1Idx).SubItems(4).Text = CBZielCSV.Text
 
                     ' With an empty path the method returns here. Every later field keeps its
-                    ' cleared state, and the code below, including the close at the end, does not
-                    ' run.
+                    ' cleared state, and the code below does not run; the recordset is closed
+                    ' before returning.
                     If txtQuellpfad_CSV.Text = "" Then
+                        rsOPCAdo.Close()
+                        rsOPCAdo = Nothing
                         Exit Sub
                     Else
                         strquellverzeichnis = System.IO.Path.GetDirectoryName(txtQuellpfad_CSV.Text)
@@ -299,6 +301,9 @@ Partial Public Class frmMain
                         txtQuellpfad_MDB.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
 
                         If txtQuellpfad_MDB.Text = "" Then
+                            rsOPCAdo.Close()
+                            rsOPCAdo = Nothing
+                            If IsNumeric(selLV1Idx) Then LV_SelectFocus(ListView1, selLV1Idx, True)
                             Exit Sub
                         Else
                             ' This comparison is case-sensitive, unlike the type test above. A SQL
@@ -349,6 +354,9 @@ Partial Public Class frmMain
                             txtQuellpfad_XLS.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
 
                             If txtQuellpfad_XLS.Text = "" Then
+                                rsOPCAdo.Close()
+                                rsOPCAdo = Nothing
+                                If IsNumeric(selLV1Idx) Then LV_SelectFocus(ListView1, selLV1Idx, True)
                                 Exit Sub
                             Else
                                 strquellverzeichnis = System.IO.Path.GetDirectoryName(txtQuellpfad_XLS.Text)
@@ -465,7 +473,7 @@ Partial Public Class frmMain
         Else
             AlleEingabefelderClear()
         End If
-        ' The recordset is closed and released only on paths that reach this point.
+        ' The recordset is closed and released here; the early returns above close it themselves.
         rsOPCAdo.Close()
 
         rsOPCAdo = Nothing
