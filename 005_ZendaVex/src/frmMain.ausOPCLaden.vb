@@ -373,7 +373,7 @@ Partial Public Class frmMain
 
                                 ' xls_2 fills the same SBW_ columns as csv_1, in the Excel tab
                                 ' set.
-                                If CBTypXLS.Text = "xls_2" And CBZielXLS.Text = "Sonderbauwerk" Then
+                                If (CBTypXLS.Text = "xls_2" Or CBTypXLS.Text = "xlsx_2") And CBZielXLS.Text = "Sonderbauwerk" Then
 
                                     TabControl4.SelectTab(1)
                                     txXLSBEBeginn.Text = rsOPCAdo.Fields("SBW_BEBeginn").Value & ""

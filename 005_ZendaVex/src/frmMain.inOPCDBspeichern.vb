@@ -47,6 +47,12 @@ Partial Public Class frmMain
             EXDatenZiel = rsOPCAdo.Fields("EXDatenZiel").Value & ""
             csvVerdichtungTB = rsOPCAdo.Fields("csvVerdichtungTB").Value & ""
             EXDatenEIN = rsOPCAdo.Fields("EXDatenEin").Value & ""
+            ' The row being saved counts with the values from this form, not the stored ones.
+            If rsOPCAdo.Fields("DBNr").Value & "" = selLV1DBNr & "" Then
+                EXDatenTyp = CBTypCSV.Text
+                EXDatenZiel = CBZielCSV.Text
+                csvVerdichtungTB = cbVerdichtungTB.Text
+            End If
 
             ' Only enabled ("1") daily-report imports of type csv_1 or csv_4 with a compression
             ' interval count toward the daily limit. Type and target are compared
@@ -77,8 +83,8 @@ Partial Public Class frmMain
         rsOPCAdo.Close()
         rsOPCAdo = Nothing
 
-        ' The budget is computed from the rows already stored in tblOPC, before this save writes
-        ' anything. Exactly 10000 rows still passes; only a negative remainder aborts.
+        ' The budget is computed from the rows in tblOPC, with this form's values in place of the
+        ' row being saved. Exactly 10000 rows still passes; only a negative remainder aborts.
         If fehlerTB < 0 Then
             MsgBox("Bitte beachten:" & vbCrLf &
                     "Die Tagesberichtdatenbank des Betriebstagebuchs ist nicht für übergroße Datenmengen ausgelegt.  " _
@@ -111,6 +117,9 @@ Partial Public Class frmMain
                     ' Without a CSV path the method leaves before any Update, so nothing from this
                     ' form reaches the record on this path.
                     If txtQuellpfad_CSV.Text = "" Then
+                        rsOPCAdo.CancelUpdate()
+                        rsOPCAdo.Close()
+                        rsOPCAdo = Nothing
                         Exit Sub
                     End If
                     rsOPCAdo.Fields("EXDatenTyp").Value = CBTypCSV.Text
@@ -283,7 +292,7 @@ Partial Public Class frmMain
                         rsOPCAdo.Fields("ExcelZelle").Value = txtXLSparameterSpalte.Text
                         rsOPCAdo.Update()
                     End If
-                    If CBTypXLS.Text = "xls_2" Then
+                    If CBTypXLS.Text = "xls_2" Or CBTypXLS.Text = "xlsx_2" Then
                         rsOPCAdo.Fields("SBW_BEBeginn").Value = txXLSBEBeginn.Text
                         rsOPCAdo.Fields("SBW_BEEnde").Value = txXLSBEEnde.Text
                         rsOPCAdo.Fields("SBW_BEDauer").Value = txXLSBEDauer.Text
