@@ -403,11 +403,8 @@ Partial Public Class frmMain
                                 ElseIf binCSV1 = "2" Then
                                     'neueste Datei
                                     If strAblageDatenbank = "" Then
-                                        ' Unlike the other modes, an empty path here leaves
-                                        ' the whole routine. It skips the remaining tblOPC
-                                        ' rows, the progress-bar reset and the delete flags at
-                                        ' the end.
-                                        Exit Sub
+                                        ' As in the other modes, an empty path skips the row.
+                                        GoTo naechster
                                     End If
 
                                     ' The path may name a file or a folder. With a .csv or
@@ -423,6 +420,7 @@ Partial Public Class frmMain
                                         strPfadService = strAblageDatenbank
                                     End If
 
+                                    LastModified = Nothing
                                     dateryy = New DirectoryInfo(strPfadService)
                                     dirary = dateryy.GetFiles()
 
@@ -531,8 +529,10 @@ Partial Public Class frmMain
                                                     End If
 
                                                     If intSuchAnfangJahr <> -1 Then
+                                                        If intSuchAnfangJahr + 4 > Len(strTemp) Then GoTo naechsterFahrMonatdir
                                                         strAnfangTempJahr = strTemp.Substring(intSuchAnfangJahr, 4) 'Falls vierstelliges Datum
                                                     ElseIf intSuchAnfangJahrP <> -1 Then
+                                                        If intSuchAnfangJahrP + 2 > Len(strTemp) Then GoTo naechsterFahrMonatdir
                                                         strAnfangTempJahr = strTemp.Substring(intSuchAnfangJahrP, 2) 'Falls zweistelliges Datum
                                                     End If
 
@@ -608,6 +608,7 @@ naechsterFahrMonatdir:
                                 End If
 
                                 'Alle Zeilen der Datei in ein Array einlesen
+                                arrInfo.Clear()
                                 Try
                                     ' The whole file is read into arrInfo using the system
                                     ' ANSI code page. A read error skips the row.
@@ -677,7 +678,7 @@ naechsterFahrMonatdir:
                                                 End If
 
                                                 ' Column numbers in the settings are 1-based.
-                                                If arrDaten.Length < (CInt(strCSVDatum) - 1) Then
+                                                If arrDaten.Length < CInt(strCSVDatum) Then
                                                     GoTo naechster
                                                 End If
 
@@ -1119,6 +1120,7 @@ naechsterFahrMonatdir:
                                                                     End If
 
                                                                     arrDaten = Split(arrInfo(intZaehler2), strTrenn)
+                                                                    If arrDaten.Length < CInt(strCSVWert) Then GoTo naechster
                                                                     tempWert = arrDaten(CInt(strCSVWert) - 1) & ""
 
                                                                     If Sprache = "e" Then
@@ -1335,6 +1337,7 @@ naechsterFahrMonatdir:
                                     strDatumVergleichsart = ""
 
                                     arrInfo4TB.Clear()
+                                    arrText4TB.Clear()
                                     ' Set before the scan because csv_4 never passes the
                                     ' places where the other types set the number.
                                     Me.AusgabeDBNr = strDBnummer
@@ -1875,11 +1878,15 @@ naechsterFahrMonatdir:
                                                         ' The time is rounded to ten decimals, matching the
                                                         ' StörID format used by the other sources.
                                                         dblStörDatum = CDbl(Format(CDate(AusgabeDatum).ToOADate, "0.0000000000"))
+                                                    Else
+                                                        Continue For
                                                     End If
                                                     ' Drops the first 24 characters, leaving only the
                                                     ' message.
                                                     AusgabeWert = Strings.Right(AusgabeWert, AusgabeWert.Length - 24)
                                                     AusgabeDBNr = strDBnummer
+                                                Else
+                                                    Continue For
                                                 End If
 
                                                 rsWakaAdo.AddNew()
@@ -2103,6 +2110,8 @@ naechsterFahrMonatdir:
                                                         AusgabeDatum = dtVortag.Date
                                                         AusgabeDBNr = strDBnummer
                                                         If strInfo = "Monatsbericht" Then
+                                                            xlDateDr.Close()
+                                                            xlDateCn.Close()
                                                             GoTo kamgleichraus
                                                         ElseIf strInfo = "Störungsmeldung" Then
 
@@ -2166,6 +2175,8 @@ naechsterFahrMonatdir:
                                                         AusgabeDatum = dtVortag.Date
                                                         AusgabeDBNr = strDBnummer
                                                         If strInfo = "Monatsbericht" Then
+                                                            xlsxDr.Close()
+                                                            xlsxCn.Close()
                                                             GoTo kamgleichraus
                                                         ElseIf strInfo = "Störungsmeldung" Then
 
