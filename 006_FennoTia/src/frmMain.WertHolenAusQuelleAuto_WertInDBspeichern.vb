@@ -1352,6 +1352,10 @@ naechsterFahrMonatdir:
                                         End If
 
                                         arrDaten = Split(arrInfo(zeilensprung), strTrenn)
+                                        If arrDaten.Length < CInt(strCSV4Format) Then
+                                            zeilensprung += 1
+                                            Continue For
+                                        End If
 
                                         ' In csv_4, CSVZeileDatum is a column holding the item
                                         ' name, not a line number. The name is matched
@@ -1376,7 +1380,7 @@ naechsterFahrMonatdir:
                                                             GoTo naechster
                                                         End If
 
-                                                        tempWert = arrDaten(CInt(strCSVWert) - 1) & ""
+                                                        If arrDaten.Length < CInt(strCSVWert) Then tempWert = "" Else tempWert = arrDaten(CInt(strCSVWert) - 1) & ""
 
                                                         If Sprache = "e" Then
                                                             If tempWert <> "" Then

@@ -93,8 +93,8 @@ Partial Public Class frmMain
                 ' back into the boxes, so the empty-box checks further down see the same value.
                 TextBox3.Text = txBEBeginn.Text     ' Count immer in Zeile 1
                 TextBox5.Text = txBEBeginn.Text
-                GesuchteZeile = txBEBeginn.Text
-                iCounter3 = txBEBeginn.Text
+                If IsNumeric(txBEBeginn.Text) Then GesuchteZeile = txBEBeginn.Text Else GesuchteZeile = 0
+                If IsNumeric(txBEBeginn.Text) Then iCounter3 = txBEBeginn.Text Else iCounter3 = 0
             End If
 
             If RBQuelleGleich.Checked = True Then
@@ -118,6 +118,7 @@ Partial Public Class frmMain
                 End If
 
                 Dim dirInfo As New System.IO.DirectoryInfo(strverzeichnis)
+                If Not dirInfo.Exists Then GoTo ExitSub
                 Dim arrFI() As System.IO.FileInfo
                 arrFI = dirInfo.GetFiles()
 
@@ -190,9 +191,11 @@ Partial Public Class frmMain
                             If posTag <> -1 Then
 
                                 ' Positions past the name length minus four, the extension, skip
-                                ' this file so that Substring has the two characters it reads.
+                                ' this file so that Substring has the characters it reads.
                                 If posTag > Len(file_name_As) - 4 Then GoTo NextFileCSV
                                 If posMonat > Len(file_name_As) - 4 Then GoTo NextFileCSV
+                                If posJahr > Len(file_name_As) - 4 Then GoTo NextFileCSV
+                                If posJahr2 > Len(file_name_As) - 4 Then GoTo NextFileCSV
                                 DateiTag = file_name_As.Substring(posTag, 2)
                                 If posMonat <> -1 Then
                                     DateiMonat = Trim(file_name_As.Substring(posMonat, 2))
@@ -347,10 +350,10 @@ NextFile:
                         ' the stamp is taken only from that row. Earlier rows leave it empty, so
                         ' CDate throws and the Catch just clears WertString.
                         If GesuchteSpalte = 0 Then       'csv KT Zeile umfassend definiert
-                            ZeitstempelCSV = alleSpaltenAlsArray(GesuchteZeile - 1)
+                            If GesuchteZeile <= alleSpaltenAlsArray.Length Then ZeitstempelCSV = alleSpaltenAlsArray(GesuchteZeile - 1)
                         Else
                             If CountCSVZeile = GesuchteSpalte Then
-                                ZeitstempelCSV = alleSpaltenAlsArray(GesuchteZeile - 1)
+                                If GesuchteZeile <= alleSpaltenAlsArray.Length Then ZeitstempelCSV = alleSpaltenAlsArray(GesuchteZeile - 1)
                             End If
                         End If
                     Else
@@ -556,6 +559,7 @@ WertAnzeigen_csv2:
                     alleSpaltenAlsArray = Split(alleCSVZeilenAlsArray(CountCSVZeile), strZeilenTrennerCSV)  'csv3_03  ' 
                     ' Hier neu eingefügt, um Spaltenabfrage mit Kennungen zuadressieren
                     'csv_konstant
+                    If alleSpaltenAlsArray.Length < GesuchteSpalte Then GoTo ExitSub
                     SpaltenInhaltZeitstempel = alleSpaltenAlsArray(GesuchteSpalte - 1)   'csv3_03  ' 
 
                     If gesuchteKennungCSV.ToLower = SpaltenInhaltZeitstempel.ToLower Then    'csv3_03
@@ -569,7 +573,7 @@ WertAnzeigen_csv2:
                                     ' The inner loop runs only once. Its first pass reads field
                                     ' iCounter3 of the key row and jumps to the display.
                                     For Each ZeitstempelCSVvergleich In alleCSVZeilenAlsArray
-                                        If alleCSVZeilenAlsArray.Count < iCounter3 - 1 Then GoTo ExitSub
+                                        If alleSpaltenAlsArray.Length < iCounter3 Then GoTo ExitSub
 
                                         'csv3_03  Hier kann nur noch gesuchter Zeitstempel oder konstanter Wert vorkommen
                                         WertString = alleSpaltenAlsArray(iCounter3 - 1) & ""
