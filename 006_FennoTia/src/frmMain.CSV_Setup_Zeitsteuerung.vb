@@ -331,8 +331,8 @@ Partial Public Class frmMain
         Else
             Me.Hide()
             NotifyIcon1.Visible = True
-            NotifyIcon1.Text = "DALTETEC Datenlogger" & vbCrLf & _
-            "BTB: " & lbBTB.SelectedItem
+            NotifyIcon1.Text = VB.Left("DALTETEC Datenlogger" & vbCrLf & _
+            "BTB: " & lbBTB.SelectedItem, 63)
 
             SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", True)
             SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktivImTray", True)
@@ -396,6 +396,7 @@ Partial Public Class frmMain
             Else
                 MsgBox("Es wurde kein Parameter aktiviert !", vbInformation)
             End If
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
 
@@ -546,7 +547,13 @@ Partial Public Class frmMain
             TimerZeitsteuerungSetup.Start()
             TimerAbfrageZeiten.Start()
 
+            If Not IsNumeric(txtMinuten.Text) Then
+                txtMinuten.Text = "60"
+            End If
             Dim ZykVariable As String = txtMinuten.Text
+            If Not IsNumeric(txtZyklusStartMinuteMB.Text) Then
+                txtZyklusStartMinuteMB.Text = "0"
+            End If
             Dim ZykVariable2 As String = txtZyklusStartMinuteMB.Text
             Dim NeuesDatum As Date
             NeuesDatum = VB.Now.Date
