@@ -87,7 +87,7 @@ Ausstieg1:
 
             TimerAbfrageZeitenSB.Stop()
 
-            NextAusgabeStartTB = Now.Date
+            NextAusgabeStartSB = Now.Date
 
             lbNextZykSB.Text = "-"
 
@@ -172,9 +172,11 @@ Ausstieg1:
 			NewDatumBT = CDate(AusgabeDatum).Date
 		Else
 			' Without a valid date nothing is stored.
+			rsBtAdo.Close()
 			Exit Sub
 		End If
 
+		rsBtAdo.Close()
 		rsBtAdo = dbOpenRsTBL(Cn, "tblBt", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
 
 		rsBtAdo.MoveFirst()
@@ -238,12 +240,14 @@ Ausstieg1:
                 ' non-numeric limit disables that side of the check.
                 If CSng(AusgabeWert) < CSng(eWMin) Then
 
+                    rsBtAdo.Close()
                     Exit Sub
                 End If
             End If
 
             If IsNumeric(AusgabeWert) And IsNumeric(eWMax) Then
                 If CSng(AusgabeWert) > CSng(eWMax) Then
+                    rsBtAdo.Close()
                     Exit Sub
                 End If
             End If
