@@ -201,6 +201,8 @@ Partial Public Class frmMain
                     ' a KatID, since there is no table to write into. The jump to naechster also
                     ' bypasses the cleanup at weiter.
                     If BtID = "36" Or BtKatID = "" Then
+                        rsBtAdo.Close()
+                        rsBtAdo = Nothing
                         GoTo naechster
                     End If
 
@@ -266,9 +268,9 @@ Partial Public Class frmMain
 
                     'DATUM IN EXCELLWERT WANDELN
                     Dim sDatum As String = BDay & "." & BMonth & "." & BYear
-                    ' CDate parses "day.month.year" using the current culture's date rules, so the
-                    ' conversion succeeds only where that order and separator are accepted.
-                    Dim dDatum As Date = CDate(sDatum)
+                    ' The Date is built from its parts, so the result does not depend on the
+                    ' current culture's date order or separator.
+                    Dim dDatum As Date = DateSerial(BYear, BMonth, BDay)
                     ' ToOADate gives the OLE Automation serial day used as the key in DatumWert.
                     ' For example, 1 January 2024 gives 45292. Because dDatum has no time part,
                     ' the value is a whole number, and its string form contains no decimal
@@ -343,6 +345,8 @@ Partial Public Class frmMain
                             End If
                             rsDatenAdo.MovePrevious()
                         Loop
+                        rsDatenAdo.Close()
+                        rsDatenAdo = Nothing
                         ' With carry forward, the value already stored today wins; otherwise the
                         ' most recent earlier value is used. A later formula branch may still
                         ' replace this. For example, Summe with all inputs empty sets it back to
@@ -386,8 +390,11 @@ Partial Public Class frmMain
 
                                 If rsDatenAdo.EOF = True Then
                                     ErgebnisString = ""
+                                    rsDatenAdo.Close()
+                                    rsDatenAdo = Nothing
                                 Else
                                     ErgebnisHeute = rsDatenAdo.Fields(BtZuweisungID2).Value & ""
+                                    If Sprache = "e" Then ErgebnisHeute = Replace(ErgebnisHeute, ",", ".")
                                     rsDatenAdo.Close()
                                     rsDatenAdo = Nothing
                                     rsDatenAdo = dbOpenRs(Cn, "SELECT DatumWert, [" & BtZuweisungID2 & "] FROM " & BtZuweisung2KatID & " WHERE DatumWert < '" & sDatumExcell & "' order by DatumWert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
@@ -460,6 +467,8 @@ Partial Public Class frmMain
 
                             If rsDatenAdo.EOF = True Then
                                 ErgebnisString = ""
+                                rsDatenAdo.Close()
+                                rsDatenAdo = Nothing
                             Else
                                 If Sprache = "e" Then
                                     ErgebnisHeute = Replace(rsDatenAdo.Fields(BtZuweisungID2).Value & "", ",", ".")
@@ -467,6 +476,8 @@ Partial Public Class frmMain
                                     ErgebnisHeute = rsDatenAdo.Fields(BtZuweisungID2).Value & ""
                                 End If
 
+                                rsDatenAdo.Close()
+                                rsDatenAdo = Nothing
                                 rsDatenAdo = dbOpenRs(Cn, "SELECT DatumWert, [" & BtID & "] FROM " & BtKatID & " WHERE DatumWert < '" & sDatumExcell & "' order by DatumWert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
                                 If rsDatenAdo.EOF = False Then
                                     rsDatenAdo.MoveLast()
@@ -1459,6 +1470,9 @@ Partial Public Class frmMain
 
                                                                         End If
 
+                                                                        rsDatenAdo.Close()
+                                                                        rsDatenAdo = Nothing
+
                                                                         ' One missing input abandons the whole user formula
                                                                         ' for this parameter. The jump leaves the inner Try
                                                                         ' and goes straight to cleanup, so nothing is
@@ -1692,7 +1706,7 @@ weiter:
                     ' Cleanup runs after every computed or skipped parameter. Both recordsets are
                     ' reopened for the next one.
                     ErgebnisString = ""
-                    rsDatenAdo2.Close()
+                    If rsDatenAdo2 IsNot Nothing Then rsDatenAdo2.Close()
 
                     rsDatenAdo2 = Nothing
 
