@@ -425,8 +425,11 @@ Partial Public Class frmMain
                                     ' cleared, even if mode "1" had set a fallback.
                                     If rsDatenAdo.EOF = True Then
                                         Zahl = ""
+                                        rsDatenAdo.Close()
+                                        rsDatenAdo = Nothing
                                     Else
                                         Zahl1 = rsDatenAdo.Fields(DBNummer2).Value & ""
+                                        If Sprache = "e" Then Zahl1 = Replace(Zahl1, ",", ".")
 
                                         rsDatenAdo.Close()
                                         rsDatenAdo = Nothing
@@ -512,6 +515,8 @@ Partial Public Class frmMain
                                     Else
                                         Zahl1 = rsDatenAdo.Fields(DBNummer2).Value & ""
                                     End If
+                                    rsDatenAdo.Close()
+                                    rsDatenAdo = Nothing
 
                                     ' Unlike the source value, the previous count is read from the
                                     ' target table and column, not from the source.
@@ -1453,6 +1458,7 @@ Partial Public Class frmMain
                                             If rsDatenAdo.EOF = False Then rsDatenAdo.MoveFirst()
 
                                             rsDatenAdo.Find("DatumWert LIKE '" & AktuellerTagString & "'", 0, SearchDirectionEnum.adSearchForward)
+                                            DBNr = ""
                                             If rsDatenAdo.EOF = False Then
 
                                                 If Sprache = "e" Then
@@ -1462,6 +1468,8 @@ Partial Public Class frmMain
                                                 End If
 
                                             End If
+                                            rsDatenAdo.Close()
+                                            rsDatenAdo = Nothing
 
                                             ' One input without a value for the day stops the
                                             ' whole custom formula. The jump goes straight to
@@ -1658,12 +1666,14 @@ Partial Public Class frmMain
 ' lookup table that the next parameter reopens.
 Weiter:
                         Zahl = ""
-                        rsDatenAdo2.Close()
-                        rsDatenAdo2 = Nothing
+                        RsSchliessen(rsDatenAdo2)
                         rsBtAdo.Close()
                         rsBtAdo = Nothing
                     End If
                 Catch ex As Exception
+                    RsSchliessen(rsDatenAdo)
+                    RsSchliessen(rsDatenAdo2)
+                    RsSchliessen(rsBtAdo)
                 End Try
             Next
             Durchlauf += 1
@@ -1679,6 +1689,14 @@ Weiter:
         Catch ex As Exception
         End Try
 
+    End Sub
+
+    Private Sub RsSchliessen(ByRef rs As Recordset)
+        Try
+            If rs IsNot Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then rs.Close()
+        Catch ex As Exception
+        End Try
+        rs = Nothing
     End Sub
 
 End Class
