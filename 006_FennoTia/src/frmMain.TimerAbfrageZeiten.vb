@@ -176,6 +176,7 @@ Partial Public Class frmMain
                     ' backlog of exports.
                     NextAusgabeStartMB = DateAdd(DateInterval.Minute, intDauerMinuten, NextAusgabeStartMB)
                     If NextAusgabeStartMB < Now Then                    ' nicht bei Sprung über 24:00 !
+                        UhrzAktuell = Now
                         ' Steps UhrzAktuell one minute at a time, at most 61 steps, until its
                         ' minute equals the start minute. It then adds the interval until the slot
                         ' lies ahead of now. A start minute outside 0 to 59 never matches, so no
@@ -251,6 +252,7 @@ Partial Public Class frmMain
                 ' also triggers the resync. The inner loop here is capped at 1450 steps instead of
                 ' 1500.
                 If NextAusgabeStartTB <= Now Then                       ' nicht bei Sprung über 24:00 ! 20.02.16
+                    UhrzAktuell = Now
                     For intLoopZaehler = 0 To 60
                         If UhrzAktuell.Minute <> CInt(StartMinute) Then
                             UhrzAktuell = DateAdd(DateInterval.Minute, 1, UhrzAktuell)
@@ -310,6 +312,7 @@ Partial Public Class frmMain
             If NextAusgabeStartSB < Now Then
                 NextAusgabeStartSB = DateAdd(DateInterval.Minute, intDauerMinuten, NextAusgabeStartSB)
                 If NextAusgabeStartSB < Now Then                    ' nicht bei Sprung über 24:00 !
+                    UhrzAktuell = Now
                     For intLoopZaehler = 0 To 60
                         If UhrzAktuell.Minute <> CInt(StartMinute) Then
                             UhrzAktuell = DateAdd(DateInterval.Minute, 1, UhrzAktuell)
@@ -465,6 +468,8 @@ Partial Public Class frmMain
                         End If
                     Next i
                 Else
+                    rsOPCAdo.Close()
+                    rsOPCAdo = Nothing
                     Exit Sub
                 End If
                 rsOPCAdo.Close()
