@@ -162,6 +162,9 @@ Partial Public Class frmMain
             If Not rsOPCAdo.EOF Then
                 rsOPCAdo.MoveFirst()
             Else
+                rsOPCAdo.Close()
+                rsOPCAdo = Nothing
+                TimerOPCaktualisieren.Start()
                 Exit Sub
             End If
 
@@ -517,7 +520,7 @@ Partial Public Class frmMain
 
                 If strExDatenZiel = "Sonderbauwerk" Then
                     If strDBStört = lbOPCistTrueDBNrSB.Text And rbOPCistTrueSB.Checked Then
-                        If CBool(strOPCValueAus) Or strOPCValueAus = "1" Then
+                        If (IsNumeric(strOPCValueAus) AndAlso CDbl(strOPCValueAus) <> 0) Or strOPCValueAus.ToLower = "true" Or strOPCValueAus.ToLower = "ein" Or strOPCValueAus = "1" Then
                             OPCistTrueSBFlag = True
                             ' The delay is entered in seconds and the timer takes milliseconds.
                             ' Example: 5 becomes 5000.
@@ -596,7 +599,10 @@ Partial Public Class frmMain
             rsOPCAdo = Nothing
 
         Catch eR As Exception
+            If rsOPCAdo IsNot Nothing AndAlso rsOPCAdo.State = ObjectStateEnum.adStateOpen Then rsOPCAdo.Close()
+            rsOPCAdo = Nothing
             MsgBox(eR.Message)
+            TimerOPCaktualisieren.Start()
         End Try
     End Sub
 
