@@ -68,7 +68,7 @@ Partial Public Class frmMain
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         WertHolenAusQuelleTest_MDB()
-        DateTimePickerCSV.Focus()
+        DateTimePickerMDB.Focus()
     End Sub
 
     ''' <summary>
@@ -143,7 +143,7 @@ Partial Public Class frmMain
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         WertHolenAusQuelleTest_XLS()
-        DateTimePickerCSV.Focus()
+        DateTimePickerXLS.Focus()
     End Sub
 
     ''' <summary>

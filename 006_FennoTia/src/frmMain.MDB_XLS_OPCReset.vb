@@ -107,7 +107,7 @@ Partial Public Class frmMain
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         WertHolenAusQuelleTest_MDB()
-        DateTimePickerCSV.Focus()
+        DateTimePickerMDB.Focus()
     End Sub
 
     Private Sub DateTimePickerMDB_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DateTimePickerMDB.KeyUp
@@ -169,7 +169,7 @@ Partial Public Class frmMain
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         WertHolenAusQuelleTest_XLS()
-        DateTimePickerCSV.Focus()
+        DateTimePickerXLS.Focus()
     End Sub
 
 
