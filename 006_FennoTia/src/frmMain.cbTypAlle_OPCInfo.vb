@@ -389,7 +389,7 @@ Partial Public Class frmMain
                 ElseIf cbOPCsummeEinheit.Text = "l/h in l" Then
                     lbInfo.Text = "Info: If the item raw value unit is [l/h]," & vbNewLine & "so this value is converted into Liter (l) , since the start"
                 ElseIf cbOPCsummeEinheit.Text = "kW in kWh" Then
-                    lbInfo.Text = "Info: Hat der Item-Rohwert die Einheit [kW], so" & vbNewLine & "wird dieser Wert umgerechnet in kWh  seit dem Start."
+                    lbInfo.Text = "Info: If the item raw value unit is [kW]," & vbNewLine & "so this value is converted into kWh, since the start"
                 ElseIf cbOPCsummeEinheit.Text = "Bh (Item= True,False)" Then
                     lbInfo.Text = "Info: Determination a duration (h)" & vbNewLine & "If item raw value is 'True', so runs the operating hours counter." & vbNewLine & "If item raw value is 'False', so the operating hours counter is stopped."
                 ElseIf cbOPCsummeEinheit.Text = "Bh (Item= Ein,Aus)" Then
