@@ -454,6 +454,8 @@ Partial Public Class frmMain
             rsDatenAdo.MoveFirst()
         Else
             '----------------------------- Datennsatz ist NULL ----------------
+            rsBtAdo.Close()
+            rsDatenAdo.Close()
             Exit Sub
             '-----------------------------
         End If
@@ -757,19 +759,19 @@ Partial Public Class frmMain
                 ' Unset array elements are Nothing. Adding "" makes them empty strings before they
                 ' go to Excel.
                 mworksht = myParameterArray2(aj, am) + ""
-                ' Application.Cells addresses the active sheet, which stays the new workbook's
-                ' sheet only as long as the user does not switch workbooks during the export.
-                excel.Cells(am + 1, aj + 1).value = mworksht
+                ' The cells are addressed on the new workbook's sheet, even if the user switches
+                ' workbooks during the export.
+                excel_worksheet.Cells(am + 1, aj + 1).value = mworksht
 
                 ' Array row 1 is the label row with the column titles. It appears on sheet row 2.
                 If am = 1 Then
-                    excel.Cells(am + 1, aj + 1).Interior.Color = ToOle(Color.PowderBlue)
+                    excel_worksheet.Cells(am + 1, aj + 1).Interior.Color = ToOle(Color.PowderBlue)
                 End If
                 ' And binds tighter than Or, so this reads as (row 13, column 0) Or (all of row
                 ' 14) Or (column 1 of every data row). It marks the warning cell, the header row
                 ' and the DBNr column, the cells the legend says not to change.
                 If (am = 13) And (aj = 0) Or (am = 14) Or (aj = 1) And (am > 14) Then
-                    excel.Cells(am + 1, aj + 1).Interior.Color = ToOle(Color.Pink)
+                    excel_worksheet.Cells(am + 1, aj + 1).Interior.Color = ToOle(Color.Pink)
                 End If
             Next
 
