@@ -440,22 +440,22 @@ weiter:
                 Zelle = AB(col, row) & ""
 
                 ' AB is 0-based and Excel cells are 1-based, so AB(0, 0) goes to A1. Cells refers
-                ' to the active sheet, which is the workbook just added.
-                objExcel.Cells(row + 1, col + 1).value = Zelle
+                ' to the sheet of the workbook just added.
+                objWorksheet.Cells(row + 1, col + 1).value = Zelle
 
                 ' Colours Excel rows 2 and 3, the column titles and their second line, across all
                 ' 41 written columns.
                 If row = 1 Or row = 2 Then
                     ' ToOle gives the colour in the OLE format that Excel's Interior.Color
                     ' expects.
-                    objExcel.Cells(row + 1, col + 1).Interior.Color = ColorTranslator.ToOle(Color.PowderBlue)
+                    objWorksheet.Cells(row + 1, col + 1).Interior.Color = ColorTranslator.ToOle(Color.PowderBlue)
                 End If
 
                 ' Pink marks cells that must not be edited: A14 (the warning text at row i-2), the
                 ' whole key row at Excel row 15, and the DBNr column B for every data row. These
                 ' indices assume data starts at row 15.
                 If (row = 13 And col = 0) Or row = 14 Or (col = 1 And row > 14) Then
-                    objExcel.Cells(row + 1, col + 1).Interior.Color = ColorTranslator.ToOle(Color.Pink)
+                    objWorksheet.Cells(row + 1, col + 1).Interior.Color = ColorTranslator.ToOle(Color.Pink)
                 End If
 
             Next
