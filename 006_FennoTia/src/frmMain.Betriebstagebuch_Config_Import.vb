@@ -97,6 +97,7 @@ Partial Public Class frmMain
          ' GetObject raises an error when no Excel instance is running. In that case the Catch
          ' starts one, and if that also fails, Excel is treated as not installed.
          xlApp = GetObject(, "Excel.Application")    'MS Excel bereits aktiv?
+         xlApp = Nothing   ' the running instance stays the user's; the import uses its own, which it quits
       Catch ex As Exception
          Try
             xlApp = CreateObject("Excel.Application", "")   'Anwendung starten
@@ -110,7 +111,7 @@ Partial Public Class frmMain
          End Try
       End Try
 
-      xlApp = CreateObject("Excel.Application", "")   'Anwendung starten
+      If xlApp Is Nothing Then xlApp = CreateObject("Excel.Application", "")   'Anwendung starten
       Pause(1.0)
       ' Workbooks.Add with a file name creates a new workbook based on that file, so the chosen
       ' file itself is not opened for editing.
@@ -133,7 +134,7 @@ Partial Public Class frmMain
          ToolStripProgressBar1.Visible = True
          ToolStripProgressBar1.Maximum = Zeilenzahl + 5
 
-         For i = 0 To Zeilenzahl
+         For i = 0 To Zeilenzahl - 15
             ToolStripProgressBar1.PerformStep()
             For j = 0 To 50
                ' Cell (row i + 15, column j + 1) is stored at RückgabeZelle(j, i). For example,
@@ -143,8 +144,13 @@ Partial Public Class frmMain
             Next
          Next
          xlApp.Workbooks().close()      'Workbook schliessen
+         xlApp.Quit()
          xlApp = Nothing
       Catch EX1 As Exception
+         Try
+            xlApp.Quit()
+         Catch
+         End Try
          MsgBox(EX1.Message)
          Exit Sub
 
@@ -167,7 +173,7 @@ Partial Public Class frmMain
                             ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
       ' If tblBt has no records, nothing is imported, but the restart message is still shown.
       If rsBtAdo.EOF = False Then
-         For i = 0 To Zeilenzahl
+         For i = 0 To Zeilenzahl - 16
             ' The import reads from offset i + 1, so spreadsheet row 15 is never written to the
             ' database.
             DBNr = RückgabeZelle(0, i + 1)
@@ -215,7 +221,7 @@ Partial Public Class frmMain
             rsBtAdo.MoveFirst()
             ' The record is matched by comparing the DBNr field with the value from the second
             ' spreadsheet column.
-            rsBtAdo.Find("DBNr = '" & TB_Datenp & "'")
+            rsBtAdo.Find("DBNr = '" & Replace(TB_Datenp, "'", "''") & "'")
 
             ' After Find, EOF means no record matched.
             If rsBtAdo.EOF = False Then

@@ -119,6 +119,7 @@ Partial Public Class frmMain
             ' This attaches to a running Excel if there is one. Otherwise a new instance is
             ' started, and if that also fails the import stops with a message.
             Excel = GetObject(, "Excel.Application")
+            Excel = Nothing   ' the running instance stays the user's; the import uses its own, which it quits
         Catch ex As Exception
             Try
                 Excel = CreateObject("Excel.Application")
@@ -134,7 +135,7 @@ Partial Public Class frmMain
             End Try
         End Try
 
-        Excel = CreateObject("Excel.Application")
+        If Excel Is Nothing Then Excel = CreateObject("Excel.Application")
 
         ' *** Schlummern
         Pause(1.0!)
@@ -162,7 +163,7 @@ Partial Public Class frmMain
             ToolStripProgressBar1.Maximum = I + 5
 
             ' Schleife über das Array und einlesen
-            For Spalte = 0 To I
+            For Spalte = 0 To I - 15
                 ToolStripProgressBar1.PerformStep()
                 For Zeile = 0 To 50
                     ' Appending "" turns an empty or Null cell into an empty string, so every
@@ -175,10 +176,15 @@ Partial Public Class frmMain
 
 
             Excel.Workbooks.close()
+            Excel.Quit()
             Excel = Nothing
 
         Catch ex As Exception
             ' bei Fehler
+            Try
+                Excel.Quit()
+            Catch
+            End Try
             MsgBox(ex.Message)
             Exit Sub
         End Try
@@ -199,7 +205,7 @@ Partial Public Class frmMain
         If rsDatenAdo.EOF = False Then          'Satz vorhanden
 
             ' Datenbkankeinträge verändern
-            For Index = 0 To I
+            For Index = 0 To I - 16
 
                 ' Index + 1 maps to sheet row Index + 16, so row 15 itself is never written to the
                 ' database.
@@ -214,7 +220,7 @@ Partial Public Class frmMain
                     ' first; otherwise a match before the cursor would be missed and a duplicate
                     ' DBNr added.
                     rsDatenAdo.MoveFirst()
-                    rsDatenAdo.Find("DBNr = '" & DBBNr & "'") 'Satz suchen
+                    rsDatenAdo.Find("DBNr = '" & Replace(DBBNr, "'", "''") & "'") 'Satz suchen
                     If rsDatenAdo.EOF = True Then
 
                         ' Only DBNr is set here; the remaining columns are filled by the second
@@ -235,7 +241,7 @@ Partial Public Class frmMain
         If rsDatenAdo.EOF = False Then          'Satz vorhanden
 
             ' Datenbkankeinträge verändern
-            For Index = 0 To I
+            For Index = 0 To I - 16
 
                 DBANr = ArrayTxX(0, Index + 1)
                 DBBNr = ArrayTxX(1, Index + 1)
@@ -295,7 +301,7 @@ Partial Public Class frmMain
                 If DBEXDatenEin = "1" Then
 
                     rsDatenAdo.MoveFirst()
-                    rsDatenAdo.Find("DBNr = '" & DBBNr & "'") 'Satz suchen
+                    rsDatenAdo.Find("DBNr = '" & Replace(DBBNr, "'", "''") & "'") 'Satz suchen
 
                     If rsDatenAdo.EOF = False Then
 

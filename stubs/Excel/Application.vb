@@ -53,6 +53,11 @@ Namespace Excel
             End Set
         End Property
 
+        ' Quit ends the host program: its books are closed without saving.
+        Public Sub Quit()
+            Workbooks.Close()
+        End Sub
+
         Private Shared Sub ShowWorkbook(wb As Workbook)
             If wb.FullName Is Nothing Then
                 Dim dir = IO.Path.GetDirectoryName(GetType(Application).Assembly.Location)
