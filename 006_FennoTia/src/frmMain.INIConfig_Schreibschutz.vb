@@ -102,7 +102,7 @@ Partial Public Class frmMain
             MsgBox("Die Konfigurationsdatei wurde im Programmordner des Datenloggers erstellt. " & vbCrLf & vbCrLf & "(Pfad...\Logger_*Anlage*\LoggerConfig.ini)")
 
         Catch ex As Exception
-
+            MsgBox("Die Konfigurationsdatei konnte nicht erstellt werden:" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "Konfigurationsdatei")
         End Try
 
     End Sub
@@ -189,6 +189,7 @@ Partial Public Class frmMain
             Else
                 ZugangAdmin = True
             End If
+            rsPWAdo.Close()
 
             If ZugangAdmin = True Then
                 Schreibschutzaktivieren()
@@ -242,12 +243,16 @@ Partial Public Class frmMain
 
             INI.iniW("My.Settings", "cbAutostartMitWin", cbDLWindowsAutostartPerRegistry.CheckState.ToString, INIDatei)
 
-            My.Computer.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\").SetValue("Logger_" & AktuBTB2, sp & "\" & [as])
+            Using runKey As RegistryKey = My.Computer.Registry.CurrentUser.CreateSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\")
+                runKey.SetValue("Logger_" & AktuBTB2, sp & "\" & [as])
+            End Using
         Else
 
             INI.iniW("My.Settings", "cbAutostartMitWin", cbDLWindowsAutostartPerRegistry.CheckState.ToString, INIDatei)
 
-            My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\", True).DeleteValue("Logger_" & AktuBTB2, False)
+            Using runKey As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run\", True)
+                runKey.DeleteValue("Logger_" & AktuBTB2, False)
+            End Using
         End If
     End Sub
 End Class
