@@ -340,10 +340,6 @@ Partial Public Class frmMain
         ' The executable path is stored under the fixed "OPC" section, while the activity flags go
         ' to the section named by the selected operating log.
         SaveSetting("DALTETECBtNet", "OPC", "_DatenloggerPath", AppPath)
-        SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktiv", CStr(False))
-        SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktivImTray", CStr(False))
-        SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
-        SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
 
         ' The prompt is skipped when either box is checked, so an automatic exit after reading is
         ' never held up by a dialog.
@@ -365,6 +361,15 @@ Partial Public Class frmMain
 
             End If
 
+        End If
+
+        If Not e.Cancel Then
+            If Saver <> "" Then
+                SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktiv", CStr(False))
+                SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktivImTray", CStr(False))
+            End If
+            SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
+            SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
         End If
 
         Exit Sub
@@ -408,13 +413,13 @@ Partial Public Class frmMain
         End If
 
         ' The result of IsAppRunning is written to the registry section of the current operating
-        ' log in both branches, before the user is asked anything.
+        ' log in both branches when a name is known, before the user is asked anything.
         If Not IsAppRunning(My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName, True, eActionState.DoNothing) Then
             bolLoggerNG_IstAktiv = False
-            SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", CStr(False))
+            If AktuBTB2 <> "" Then SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", CStr(False))
         Else
             bolLoggerNG_IstAktiv = True
-            SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", CStr(True))
+            If AktuBTB2 <> "" Then SaveSetting("DALTETECBtNet", AktuBTB2, "_LoggerIstAktiv", CStr(True))
         End If
 
         ' Answering "No" ends this instance; "Yes" continues loading next to the already running
