@@ -90,7 +90,7 @@ Partial Public Class frmMain
         CBTypDB.Items.Add("")
         CBTypDB.Items.Add("mdb")
         CBTypDB.Items.Add("accdb")
-        CBTypCSV.SelectedIndex = 0
+        CBTypDB.SelectedIndex = 0
 
         If Sprache = "e" Then
 
@@ -126,7 +126,7 @@ Partial Public Class frmMain
         CBTypOPC.Items.Add("")
         CBTypOPC.Items.Add("OPC(DA)")
         CBTypOPC.Items.Add("OPC(UA)")
-        CBTypCSV.SelectedIndex = 0
+        CBTypOPC.SelectedIndex = 0
 
         If Sprache = "e" Then
 
@@ -566,6 +566,7 @@ Partial Public Class frmMain
             End If
 
             Me.Close()
+            Exit Sub
         Else
 
             Cn = New ADODB.Connection
