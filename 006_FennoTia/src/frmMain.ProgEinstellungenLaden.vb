@@ -90,7 +90,7 @@ Partial Public Class frmMain
         If Not rsKAAdo.EOF Then rsKAAdo.MoveFirst()
         ' Every row writes the same controls, so with several rows the last one wins. An empty
         ' table leaves the controls as they were.
-        Do While Not rsKAAdo.EOF
+        Do While rsKAAdo IsNot Nothing AndAlso Not rsKAAdo.EOF
 
             ' A blank field falls back to the value in the Then branch. The defaults are time
             ' control off, single parameter, start by time of day, previous-day date and overwrite
@@ -404,7 +404,7 @@ Partial Public Class frmMain
             INI.iniR("MonatsberichtAusgabe", "WertImBTBÜberschreiben(1,0)", "", strValue, strValue.Capacity, INIDatei)
             CBWertÜberschreiben.Checked = CBool(strValue.ToString)
 
-            If Not IsNumeric(MaskedUhrzeit.Text) Then
+            If Not IsDate(MaskedUhrzeit.Text) Then
                 MaskedUhrzeit.Text = "05:00"
             End If
 
@@ -481,7 +481,7 @@ Partial Public Class frmMain
                 txtMinutenTB.Text = "60"
             End If
 
-            If Not IsNumeric(MaskedUhrzeitTB.Text) Then
+            If Not IsDate(MaskedUhrzeitTB.Text) Then
                 MaskedUhrzeitTB.Text = "05:00"
             End If
 
@@ -530,7 +530,7 @@ Partial Public Class frmMain
                 txtMinutenSB.Text = "60"
             End If
 
-            If Not IsNumeric(MaskedUhrzeitSB.Text) Then
+            If Not IsDate(MaskedUhrzeitSB.Text) Then
                 MaskedUhrzeitSB.Text = "05:00"
             End If
 
