@@ -85,7 +85,7 @@ Partial Public Class frmMain
                 DLDateiName.Close()
 
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show("Das Autostart-Skript konnte nicht erstellt werden: " & ex.Message)
             End Try
         Else
             ' A missing file is not an error here. Failures to write or delete the script are
