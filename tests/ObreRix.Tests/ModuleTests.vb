@@ -216,4 +216,18 @@ Public Class ModuleTests
         Assert.Equal("1060" & vbTab & "7,4" & vbTab & "50" & vbTab & "<" & vbCrLf, Clipboard.GetText())
         f.Close()
     End Sub
+
+    ' A fitter deleted in the maintenance file before any fitter or setting was saved (the setup table still
+    ' empty): nothing to find, the handler ends and refills the fitter list.
+    <Fact>
+    Public Sub FitterDeleteOnEmptySetupTable()
+        Dim f = Modul()
+        Rufe(f, "rbWaka_Click")
+        Feld(Of ComboBox)(f, "ComboMonteur").Text = "Schulz"
+        Dim t = DemoStart.MsgBoxenSchliessen() ' the question "Monteur 'Schulz' löschen?"
+        Rufe(f, "Button7_Click")
+        t.Stop()
+        Assert.Equal(1, Feld(Of ComboBox)(f, "ComboMonteur").Items.Count) ' the blank choice only
+        f.Close()
+    End Sub
 End Class
