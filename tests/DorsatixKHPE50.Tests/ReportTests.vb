@@ -135,6 +135,17 @@ Public Class ReportTests
         k.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ExportedPdfHasWholeObjectsAndXref()
+        Dim khr = Path.Combine(Dir, "struktur.khr"), pdf = Path.Combine(Dir, "struktur.pdf")
+        Dim k = Record(khr)
+        Assert.True(k.C_Export(khr, pdf, KHPE.ExportFormat.Pdf))
+        Dim inhalt = File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(1252))
+        Assert.Equal(Text.RegularExpressions.Regex.Matches(inhalt, "\d+ 0 obj").Count, Text.RegularExpressions.Regex.Matches(inhalt, "endobj").Count) ' each object closed
+        Assert.Equal(Text.RegularExpressions.Regex.Match(inhalt, "xref\s+0 (\d+)").Groups(1).Value, Text.RegularExpressions.Regex.Match(inhalt, "/Size (\d+)").Groups(1).Value) ' the trailer counts every xref entry
+        k.Dispose()
+    End Sub
+
     ''' <summary>The PDF's pages as pictures of 100 dpi (pdftoppm).</summary>
     Private Function Seiten(pdf As String) As List(Of Bitmap)
         Process.Start(New ProcessStartInfo("pdftoppm", "-r 100 -gray -png """ & pdf & """ """ & Path.Combine(Dir, "seite") & """") With {.UseShellExecute = False}).WaitForExit()
