@@ -179,4 +179,34 @@ Public Class LoggerTests
         Assert.Equal(Anlage.Wert(Db, "SELECT ID FROM tblSBWSetup WHERE AnlagenName = 'RÜB Nord'"),
                      Anlage.Wert(Db, "SELECT SetupID FROM tblSBW WHERE DBNr = '" & DBNr("Becken") & "'"))
     End Sub
+
+    ' A parameter with the formula "Faktor anwenden" (factor 2) gets the read value times the factor.
+    <Fact>
+    Public Sub FactorAppliedToTheMonthlyValue()
+        Anlage.Sql(Db, "UPDATE tblBt SET eFormel='Faktor anwenden', eFormelFaktor='2' WHERE Parameter='Zulauf'")
+        Try
+            Dim csv = Path.Combine(Root, "faktor.csv")
+            File.WriteAllLines(csv, {"2026-03-10;12.5"})
+            SetUpAndRead("Monatsbericht", csv, "ButtonSofort_Click", AddressOf MonthlyOn10March)
+            Assert.Equal("25", MonthlyValue("Zulauf"))
+        Finally
+            Anlage.Sql(Db, "UPDATE tblBt SET eFormel='', eFormelFaktor='' WHERE Parameter='Zulauf'")
+        End Try
+    End Sub
+
+    ' An xlsx_2 source for a special structure keeps its event columns: saved, and shown again when the
+    ' parameter is selected anew.
+    <Fact>
+    Public Sub XlsxSpecialStructureColumnsSavedAndLoaded()
+        Dim f = Start("Becken")
+        f.CBTypCSV.Text = "" : f.CBTypDB.Text = "" : f.CBTypXLS.Text = "xlsx_2" : f.CBZielXLS.Text = "Sonderbauwerk"
+        f.txtQuellpfad_XLS.Text = Path.Combine(Root, "becken.xlsx") : f.txtXLStabelle.Text = "Tabelle1"
+        f.txXLSBEBeginn.Text = "3" : f.txXLSBEEnde.Text = "4"
+        Run(f, "Button10_Speichern_Click")
+        Assert.Equal("3", Anlage.Wert(Db, "SELECT SBW_BEBeginn FROM tblOPC WHERE DBNr='" & DBNr("Becken") & "'"))
+        f.txXLSBEBeginn.Text = ""
+        Run(f, "ListView1_MouseUp")
+        Assert.Equal("3", f.txXLSBEBeginn.Text)
+        f.Dispose()
+    End Sub
 End Class
