@@ -135,6 +135,28 @@ Public Class ReadNowTests
         Assert.Equal("7|18", Monatswert("pH-Wert", Tag) & "|" & Monatswert("Temperatur", Tag))
     End Sub
 
+    ' Two sources in newest-file mode (csv_1), each naming a file in its own folder; the second folder's
+    ' newest file is older than the first's: each source reads its folder's newest file.
+    <Fact>
+    Public Sub NewestFileSourcesInTwoFoldersReadNow()
+        Dim a = Path.Combine(T, "a", "neu.csv"), b = Path.Combine(T, "b", "alt.csv")
+        Directory.CreateDirectory(Path.GetDirectoryName(a)) : Directory.CreateDirectory(Path.GetDirectoryName(b))
+        File.WriteAllLines(a, {"Datum;Zulauf", Tag.ToString("dd.MM.yyyy") & ";21"})
+        File.WriteAllLines(b, {"Datum;Temperatur", Tag.ToString("dd.MM.yyyy") & ";5"})
+        File.SetLastWriteTime(b, Now.AddDays(-2))
+        File.WriteAllLines(Path.Combine(T, "b", "neuer.csv"), {"Datum;Temperatur", Tag.ToString("dd.MM.yyyy") & ";17"})
+        File.SetLastWriteTime(Path.Combine(T, "b", "neuer.csv"), Now.AddDays(-1))
+        For Each q In {({"Menge", a}), ({"Temperatur", b})}
+            Quelle(q(0), Sub(f)
+                             f.CBTypCSV.Text = "csv_1" : f.CBZielCSV.Text = "Monatsbericht" : f.CBTrenner.Text = ";"
+                             f.txtQuellpfad_CSV.Text = q(1) : f.RBQuelleNeueste.Checked = True
+                             f.TextBox1.Text = "0" : f.TextBox3.Text = "1" : f.TextBox5.Text = "2"
+                         End Sub)
+        Next
+        ReadNow("ButtonSofort_Click", "DTPAbfrageDatum")
+        Assert.Equal("21|17", Monatswert("Menge", Tag) & "|" & Monatswert("Temperatur", Tag))
+    End Sub
+
     ' An OPC(DA) source set up in the logger (type, then server and item of the simulated server), saved
     ' and started without a restart: frmQuickOPCDA gets the item's value, its timer hands it to frmMain,
     ' which writes OPCData_<plant>.tmp; a read now during the capture puts the mean into the monthly
