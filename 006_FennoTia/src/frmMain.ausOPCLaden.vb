@@ -69,7 +69,7 @@ Partial Public Class frmMain
       Else
 
         eTyp = LCase(rsOPCAdo.Fields("EXDatenTyp").Value & "")
-        txBemerkungen.Text = LCase(rsOPCAdo.Fields("OPCBemerkungen").Value & "")
+        txBemerkungen.Text = rsOPCAdo.Fields("OPCBemerkungen").Value & ""
 
         ' The first three letters select the tab, so every csv_ variant lands here.
         If Strings.Left(LCase(eTyp), 3) = LCase("CSV") Then 'CSV
@@ -84,7 +84,7 @@ Partial Public Class frmMain
           ListView1.Items.Item(selLV1Idx).SubItems(4).Text = CBZielCSV.Text
 
           ' With no path, the rest of the fields and the list reselection at the end are skipped.
-          If txtQuellpfad_CSV.Text = "" Then Exit Sub
+          If txtQuellpfad_CSV.Text = "" Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
           dP = Path.GetDirectoryName(txtQuellpfad_CSV.Text)
           eFaNa = Path.GetFileName(txtQuellpfad_CSV.Text)
@@ -176,7 +176,7 @@ Partial Public Class frmMain
           ListView1.Items.Item(selLV1Idx).SubItems(4).Text = CBZielDB.Text
 
           txtQuellpfad_MDB.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
-          If (txtQuellpfad_MDB.Text = "") Then Exit Sub
+          If (txtQuellpfad_MDB.Text = "") Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
           dP = Path.GetDirectoryName(txtQuellpfad_MDB.Text)
           eFaNa = Path.GetFileName(txtQuellpfad_MDB.Text)
@@ -198,7 +198,7 @@ Partial Public Class frmMain
           ListView1.Items.Item(selLV1Idx).SubItems(4).Text = CBZielXLS.Text
 
           txtQuellpfad_XLS.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
-          If (txtQuellpfad_XLS.Text = "") Then Exit Sub
+          If (txtQuellpfad_XLS.Text = "") Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
           dP = Path.GetDirectoryName(txtQuellpfad_XLS.Text)
           eFaNa = Path.GetFileName(txtQuellpfad_XLS.Text)
@@ -237,7 +237,7 @@ Partial Public Class frmMain
 
           txtItemName.Text = rsOPCAdo.Fields("OPCItemName").Value & ""
 
-          ' This replaces the lowercased remarks set above with the stored text as written.
+          ' This sets the remarks again with the stored text as written.
           txBemerkungen.Text = rsOPCAdo.Fields("OPCBemerkungen").Value & ""
 
           'Radio-Button
