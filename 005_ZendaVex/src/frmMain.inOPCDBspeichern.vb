@@ -160,7 +160,7 @@ Partial Public Class frmMain
                     ' A csv_4 import into the monthly report is forced to 1440 minutes, i.e. one
                     ' value per day. The combo box is changed too, so the form shows the stored
                     ' value.
-                    If CBZielCSV.Text = "Monatsbericht" And CBTypCSV.Text = "csv_4" And cbVerdichtungTB.Text <> "1440" Then
+                    If (CBZielCSV.Text = "Monatsbericht" Or CBZielCSV.Text = "Monthly Report") And CBTypCSV.Text = "csv_4" And cbVerdichtungTB.Text <> "1440" Then
                         cbVerdichtungTB.Text = "1440"
                     End If
                     rsOPCAdo.Fields("csvVerdichtungTB").Value = cbVerdichtungTB.Text
@@ -266,7 +266,7 @@ Partial Public Class frmMain
 
                     ' A SQL Server import into the monthly report is forced to 1440 minutes, the
                     ' same as csv_4 above.
-                    If CBZielDB.Text = "Monatsbericht" And CBTypDB.Text = "SQL_Server" And cbSQLVerdichtungTB.Text <> "1440" Then
+                    If (CBZielDB.Text = "Monatsbericht" Or CBZielDB.Text = "Monthly Report") And CBTypDB.Text = "SQL_Server" And cbSQLVerdichtungTB.Text <> "1440" Then
                         cbSQLVerdichtungTB.Text = "1440"
                     End If
                     rsOPCAdo.Fields("csvVerdichtungTB").Value = cbSQLVerdichtungTB.Text
@@ -454,6 +454,7 @@ Partial Public Class frmMain
                     End If
                 Else
                     ' For an unrecognised type, no Update is called from this branch.
+                    rsOPCAdo.CancelUpdate()
                     Beep()
                 End If
             Else

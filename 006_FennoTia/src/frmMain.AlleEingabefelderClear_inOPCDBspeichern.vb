@@ -152,7 +152,12 @@ Partial Public Class frmMain
                 If Strings.Left(OPCTyp, 3) = LCase("CSV") Then
                     ' An empty CSV path leaves the method before any field of this branch is
                     ' written.
-                    If txtQuellpfad_CSV.Text = "" Then Exit Sub 'Exit sub, wenn Pfad leer
+                    If txtQuellpfad_CSV.Text = "" Then 'Exit sub, wenn Pfad leer
+                        rsOPCAdo.CancelUpdate()
+                        rsOPCAdo.Close()
+                        rsOPCAdo = Nothing
+                        Exit Sub
+                    End If
                     rsOPCAdo.Fields("EXDatenTyp").Value = CBTypCSV.Text
                     rsOPCAdo.Fields("EXDatenZiel").Value = CBZielCSV.Text
                     rsOPCAdo.Fields("EXTrennzeichen").Value = CBTrenner.Text
@@ -182,7 +187,7 @@ Partial Public Class frmMain
                     ' With csv_4 going to the monthly report, the compression is forced to 1440.
                     ' That is 24 × 60 minutes, so one value per day. The change is written back
                     ' into the combo, so the user sees it after saving.
-                    If CBZielCSV.Text = "Monatsbericht" And CBTypCSV.Text = "csv_4" And cbVerdichtungTB.Text <> "1440" Then cbVerdichtungTB.Text = "1440"
+                    If (CBZielCSV.Text = "Monatsbericht" Or CBZielCSV.Text = "Monthly Report") And CBTypCSV.Text = "csv_4" And cbVerdichtungTB.Text <> "1440" Then cbVerdichtungTB.Text = "1440"
                     rsOPCAdo.Fields("csvVerdichtungTB").Value = cbVerdichtungTB.Text
                     rsOPCAdo.Fields("csvVerdichtungsArtTB").Value = cbVerdichtungsArtTB.Text
 
@@ -274,6 +279,7 @@ Partial Public Class frmMain
 
                     rsOPCAdo.Update()
                 Else
+                    rsOPCAdo.CancelUpdate()
                     If Sprache = "e" Then
                         MsgBox("No selected 'Parameter'.")
                     Else

@@ -451,9 +451,9 @@ Partial Public Class frmMain
 
     Private Sub cbVerdichtungTB_LostFocus(sender As Object, e As EventArgs) Handles cbVerdichtungTB.LostFocus
 
-        ' With the target "Monatsbericht" the interval is always forced to 1440 on leaving the
+        ' With the monthly-report target the interval is always forced to 1440 on leaving the
         ' box.
-        If cbVerdichtungTB.Text <> "1440" And CBZielCSV.Text = "Monatsbericht" Then
+        If cbVerdichtungTB.Text <> "1440" And (CBZielCSV.Text = "Monatsbericht" Or CBZielCSV.Text = "Monthly Report") Then
             cbVerdichtungTB.Text = "1440"
         End If
 

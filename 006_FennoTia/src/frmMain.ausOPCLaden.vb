@@ -135,7 +135,7 @@ Partial Public Class frmMain
           End If
 
           'enstsprechend einstellen
-          If CBTypCSV.Text = "csv_4" And CBZielCSV.Text = "Monatsbericht" Then
+          If CBTypCSV.Text = "csv_4" And (CBZielCSV.Text = "Monatsbericht" Or CBZielCSV.Text = "Monthly Report") Then
             'csv_4 ist ein Monatsbericht. Dieser wird immer monatlich eingelesen, daher auf 1440 setzen
             'folglich sind alle Daten eines Monats aufsummiert, gemittelt oder momentan (Stand des letzten Monatstages)
             cbVerdichtungTB.Text = "1440"
