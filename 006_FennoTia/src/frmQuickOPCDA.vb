@@ -30,7 +30,9 @@ Public Class frmQuickOPCDA
 
             ' Each pass creates a new binder, extender and item binding, so every text box gets
             ' its own binding. The fields keep only the objects from the last pass.
-            Me.components = New System.ComponentModel.Container()
+            If Me.components Is Nothing Then
+                Me.components = New System.ComponentModel.Container()
+            End If
             Me.DaBinder1 = New OpcLabs.EasyOpc.DataAccess.LiveBinding.DABinder(Me.components)
             Me.BindingExtender1 = New OpcLabs.BaseLib.LiveBinding.BindingExtender(Me.components)
             txtValue(i) = New System.Windows.Forms.TextBox()
@@ -105,14 +107,15 @@ Public Class frmQuickOPCDA
             Me.BindingExtender1 = Nothing
             Me.DaItemBinding1 = Nothing
             Me.components = Nothing
+
+        Catch ex As Exception
+
+        Finally
             frmMain.txtValue.Clear()
             frmMain.txtAusgabeWert.Clear()
             frmMain.txtErfassteItem.Clear()
             frmMain.btStartQuickOPC.Text = "Start"
             Me.Dispose()
-
-        Catch ex As Exception
-
         End Try
 
     End Sub
