@@ -156,7 +156,7 @@ Public Class frmQuickOPCDA
 
             ' The first value gets no separator and is never cut to 200 characters. Later
             ' non-numeric values are cut.
-            If frmMain.OPCAktuWert = "" Then
+            If i = 0 Then
                 If Not IsNumeric(txtWert) Then
                     frmMain.OPCAktuWert = txtWert
                 Else

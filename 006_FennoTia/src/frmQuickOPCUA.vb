@@ -66,15 +66,15 @@ Public Class frmQuickOPCUA
 
     Private Sub frmQuickOPCUA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Each pass creates a new container and binder set, so after the loop the fields hold only
-        ' the last point's objects.
+        ' Each pass creates a new binder set in the shared container, so after the loop the fields
+        ' hold only the last point's objects.
         For intI As Integer = 0 To ITEMMAX - 1
 
             LVOPCServer = frmMain.OPCServerArrL(intI)
             LVOPCItem = frmMain.OPCItemArrL(intI)
 
             'OPC Stuff
-            Me.components = New System.ComponentModel.Container()
+            If Me.components Is Nothing Then Me.components = New System.ComponentModel.Container()
 
             Me.txtValue(intI) = New System.Windows.Forms.TextBox()
             Me.UaBinder1 = New OpcLabs.EasyOpc.UA.LiveBinding.UABinder(Me.components)
@@ -172,7 +172,7 @@ Public Class frmQuickOPCUA
             zeitOPC = dtwOPC.ToString
 
             ' The first value starts the record without a leading separator.
-            If frmMain.OPCAktuWert = "" Then
+            If i = 0 Then
                 If Not IsNumeric(Messwert) Then
                     frmMain.OPCAktuWert = Messwert
                 Else
@@ -199,8 +199,8 @@ Public Class frmQuickOPCUA
             'Letzter OPC tag durch und Daten abgeholt dann in DatenBank Speichern
             If i = ITEMMAX - 1 Then
                 ' A full record has one separator fewer than there are points; for example, 3
-                ' points give "1.5;2;ok" with 2. A value that itself contains ";", or an empty
-                ' first value, changes the count.
+                ' points give "1.5;2;ok" with 2. A value that itself contains ";" changes the
+                ' count.
                 Dim ImOPCroutineLaufen As Integer = AnzahlZeichenInString(";", frmMain.OPCAktuWert)
                 If Not ImOPCroutineLaufen = ITEMMAX - 1 Then
                     ' An incomplete record is dropped so that the next pass starts from an empty
