@@ -421,6 +421,8 @@ Partial Public Class frmMain
             Else
             End If
         End If
+        rsOPCAdo.Close()
+        rsOPCAdo = Nothing
     End Sub
 
     ''' <summary>
@@ -440,17 +442,22 @@ Partial Public Class frmMain
             If Not (rsOPCAdo.EOF = True) Then
                 If RBQuelleMitDatum.Checked = True Then
                     txtQuellpfad_CSV.Text = CType(rsOPCAdo.Fields("EXDatenPfad").Value & "", String)
-                    unterverz1 = New System.IO.FileInfo(txtQuellpfad_CSV.Text)
-                    If unterverz1.Exists = False Then
-                        txtQuellpfad_CSV.Text = ""
+                    If txtQuellpfad_CSV.Text = "" Then
                     Else
-                        locUnterverzeichnis = System.IO.Path.GetDirectoryName(txtQuellpfad_CSV.Text)
-                        txtQuellpfad_CSV.Text = locUnterverzeichnis
+                        unterverz1 = New System.IO.FileInfo(txtQuellpfad_CSV.Text)
+                        If unterverz1.Exists = False Then
+                            txtQuellpfad_CSV.Text = ""
+                        Else
+                            locUnterverzeichnis = System.IO.Path.GetDirectoryName(txtQuellpfad_CSV.Text)
+                            txtQuellpfad_CSV.Text = locUnterverzeichnis
+                        End If
                     End If
                 Else
 
                 End If
             End If
+            rsOPCAdo.Close()
+            rsOPCAdo = Nothing
 
         End If
     End Sub
