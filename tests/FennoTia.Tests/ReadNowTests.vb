@@ -192,6 +192,53 @@ Public Class ReadNowTests
         Assert.Equal("2", Monatswert("Temperatur", Date.Today))
     End Sub
 
+    ' Two OPC(DA) sources, the first one's item unknown to the server, so its value stays empty: the
+    ' capture still hands on each record, and the second source's value reaches OPCData_<plant>.tmp.
+    <Fact>
+    Public Sub OpcRecordWithAnEmptyFirstValueIsKept()
+        Dim sim = Path.Combine(T, "OpcSim.txt")
+        File.WriteAllLines(sim, {"[Sim.Server.1]", "Kessel.Druck = 2,25"})
+        Environment.SetEnvironmentVariable("OPCSIM_FILE", sim)
+        Anlage.Sql(Db, "DELETE FROM tblOPC")
+        Dim f = FennoTia.My.MyProject.Forms.frmMain
+        f.Show()
+        Application.DoEvents()
+        For Each q In {({"Menge", "Kessel.Fehlt"}), ({"Temperatur", "Kessel.Druck"})}
+            f.ListView1.Items.Cast(Of ListViewItem).First(Function(x) x.Text = q(0)).Selected = True
+            Rufe(f, "ListView1_MouseUp", Nothing, Nothing)
+            f.CBTypOPC.SelectedItem = "OPC(DA)"
+            Anlage.MitAntworten(Sub() Rufe(f, "CBTypOPC_SelectionChangeCommitted"))
+            f.txtServerName.Text = "Sim.Server.1" : f.txtItemName.Text = q(1)
+            Rufe(f, "Button10_Speichern_Click")
+        Next
+        Anlage.MitAntworten(Sub() Rufe(f, "butStartQuickOPC_Click"))
+        Dim bis = Now.AddSeconds(8)
+        While Now < bis : Application.DoEvents() : Threading.Thread.Sleep(50) : End While
+        Rufe(f, "butStartQuickOPC_Click")
+        f.Dispose()
+        Assert.Contains("2,25", File.ReadAllText(Path.Combine(Application.StartupPath, "OPCData_Demo-Version.tmp")))
+    End Sub
+
+    ' The source screen: remarks load as they were saved; "with date" on a ticked parameter that has no
+    ' stored path yet, a path typed but not saved, clears the field.
+    <Fact>
+    Public Sub SourceScreenLoadsRemarksAndWithDateOnNoStoredPath()
+        Quelle("Menge", Sub(f) f.txBemerkungen.Text = "Sonde B am Zulauf")
+        Using f As New FennoTia.frmMain()
+            f.Show()
+            Application.DoEvents()
+            For Each p In {"Menge", "Temperatur"}
+                Dim item = f.ListView1.Items.Cast(Of ListViewItem).First(Function(x) x.Text = p)
+                item.Checked = True : item.Selected = True
+                Rufe(f, "ListView1_MouseUp", Nothing, Nothing)
+                If p = "Menge" Then Assert.Equal("Sonde B am Zulauf", f.txBemerkungen.Text)
+            Next
+            f.txtQuellpfad_CSV.Text = Path.Combine(T, "werte.csv") : f.RBQuelleMitDatum.Checked = True
+            Rufe(f, "RBQuelleMitDatum_MouseUp", Nothing, Nothing)
+            Assert.Equal("", f.txtQuellpfad_CSV.Text)
+        End Using
+    End Sub
+
     ' The settings exported to .xls files (Export ->: tblOPC, Button15; tblBt, Button17) and imported
     ' back from them (Import <-, Button14 and Button16) give the rows they had.
     <Fact>

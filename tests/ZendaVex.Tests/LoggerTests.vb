@@ -132,6 +132,17 @@ Public Class LoggerTests
         Assert.Equal(before, Anlage.Wert(Db, Settings))
     End Sub
 
+    ' "With date" on a ticked parameter that has no stored path yet, a path typed but not saved: the field
+    ' is cleared.
+    <Fact>
+    Public Sub WithDateOnNoStoredPathClearsTheField()
+        Dim f = Start()
+        f.txtQuellpfad_CSV.Text = Path.Combine(Root, "werte.csv") : f.RBQuelleMitDatum.Checked = True
+        Run(f, "RBQuelleMitDatum_MouseUp")
+        f.Dispose()
+        Assert.Equal("", f.txtQuellpfad_CSV.Text)
+    End Sub
+
     ' "Konfigurationsdatei erstellen" (answered Yes: the logger starts with it) writes the monthly read's
     ' interval and the special structure's previous-day switch; the next start takes them from it.
     <Fact>
