@@ -237,9 +237,6 @@ Partial Public Class frmMain
 
           txtItemName.Text = rsOPCAdo.Fields("OPCItemName").Value & ""
 
-          ' This sets the remarks again with the stored text as written.
-          txBemerkungen.Text = rsOPCAdo.Fields("OPCBemerkungen").Value & ""
-
           'Radio-Button
           Opt0 = rsOPCAdo.Fields("OPCAusgabeOpt").Value & ""
           If Opt0 = ("OptMin") Then   'OptMin  OptMittel  OptMax  OptSum  OptMom

@@ -30,9 +30,6 @@ Public Class frmQuickOPCDA
 
             ' Each pass creates a new binder, extender and item binding, so every text box gets
             ' its own binding. The fields keep only the objects from the last pass.
-            If Me.components Is Nothing Then
-                Me.components = New System.ComponentModel.Container()
-            End If
             Me.DaBinder1 = New OpcLabs.EasyOpc.DataAccess.LiveBinding.DABinder(Me.components)
             Me.BindingExtender1 = New OpcLabs.BaseLib.LiveBinding.BindingExtender(Me.components)
             txtValue(i) = New System.Windows.Forms.TextBox()

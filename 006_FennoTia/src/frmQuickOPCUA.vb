@@ -66,7 +66,7 @@ Public Class frmQuickOPCUA
 
     Private Sub frmQuickOPCUA_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Each pass creates a new binder set in the shared container, so after the loop the fields
+        ' Each pass adds a new binder set to the designer's container, so after the loop the fields
         ' hold only the last point's objects.
         For intI As Integer = 0 To ITEMMAX - 1
 
@@ -74,8 +74,6 @@ Public Class frmQuickOPCUA
             LVOPCItem = frmMain.OPCItemArrL(intI)
 
             'OPC Stuff
-            If Me.components Is Nothing Then Me.components = New System.ComponentModel.Container()
-
             Me.txtValue(intI) = New System.Windows.Forms.TextBox()
             Me.UaBinder1 = New OpcLabs.EasyOpc.UA.LiveBinding.UABinder(Me.components)
             Me.BindingExtender1 = New OpcLabs.BaseLib.LiveBinding.BindingExtender(Me.components)
