@@ -11,7 +11,7 @@ Partial Public Class frmBericht
         Dim SelectedTableSQL As String
         Dim Parameter, Parameter1Zw, Wert, Sensor, Datum As String
         Dim Markierung, Markierung1, Markierung2 As String
-        Dim Summe, Conv, Min, Max, Ueberm, OZW, Bemerkungen, ck19 As String
+        Dim eKommaStellen, eTyp, eFormel, Max, Ueberm, OZW, ck9, ck19 As String
         Dim TWSum, TWMin, TWAvg, TWMax, TWNr As String
         Dim summeMB, minMB, avgMB, maxMB, summeTW, minTW, avgTW, maxTW As Double
         Dim nMB, nTW, ÜberMax, ÜberTW As Integer
@@ -481,18 +481,18 @@ L_1000:
 
                 ' Reset for every parameter so limits and flags from the previous one cannot
                 ' carry over when its tblBt lookup fails.
-                Min = ""
+                eFormel = ""
                 WetterEinheit = ""
-                Summe = "0"
+                eKommaStellen = "0"
                 Katalog = ""
-                Conv = ""
+                eTyp = ""
                 Markierung2 = ""
                 Markierung = ""
                 Markierung1 = ""
                 OZW = ""
                 Ueberm = ""
                 TWSum = ""
-                Bemerkungen = ""
+                ck9 = ""
                 TWMin = ""
                 TWAvg = ""
                 TWMax = ""
@@ -536,21 +536,21 @@ L_1000:
                         Markierung1 = Replace(Markierung1, ",", ".")
                         Markierung2 = Replace(Markierung2, ",", ".")
                     End If
-                    Summe = CStr(rsBtAdo.Fields.Item("eKommaStellen").Value & "")
-                    If Summe = Nothing Or Summe = "" Then
-                        Summe = "0"
+                    eKommaStellen = CStr(rsBtAdo.Fields.Item("eKommaStellen").Value & "")
+                    If eKommaStellen = Nothing Or eKommaStellen = "" Then
+                        eKommaStellen = "0"
                     End If
-                    Conv = CStr(rsBtAdo.Fields.Item("eTyp").Value & "")
-                    If Conv = Nothing Or Conv = "" Then
-                        Conv = "0"
+                    eTyp = CStr(rsBtAdo.Fields.Item("eTyp").Value & "")
+                    If eTyp = Nothing Or eTyp = "" Then
+                        eTyp = "0"
                     End If
-                    Min = CStr(rsBtAdo.Fields.Item("eFormel").Value & "")
-                    If Min = Nothing Or Min = "0" Then
-                        Min = ""
+                    eFormel = CStr(rsBtAdo.Fields.Item("eFormel").Value & "")
+                    If eFormel = Nothing Or eFormel = "0" Then
+                        eFormel = ""
                     End If
                     Ueberm = CStr(rsBtAdo.Fields.Item("ck3").Value & "")
                     TWSum = CStr(rsBtAdo.Fields.Item("ck4").Value & "")
-                    Bemerkungen = CStr(rsBtAdo.Fields.Item("ck9").Value & "")
+                    ck9 = CStr(rsBtAdo.Fields.Item("ck9").Value & "")
                     TWMin = CStr(rsBtAdo.Fields.Item("ck11").Value & "")
                     TWAvg = CStr(rsBtAdo.Fields.Item("ck12").Value & "")
                     TWMax = CStr(rsBtAdo.Fields.Item("ck13").Value & "")
@@ -629,14 +629,14 @@ L_1000:
                 Next
                 ' End Reporttyp
 
-                If Min <> "" Then
+                If eFormel <> "" Then
                     ' A non-empty eFormel other than "0" colours and centres the whole column.
                     Grid1.Cols(I).BackColorCell = FormelFarbe
                     Grid1.Cols(I).StringAlignHorz = dalneVia.eContentAlign.Center
                 End If
 
                 col = 4
-                If TWNr = "1" Or TWMax = "1" Or Min <> "" Then
+                If TWNr = "1" Or TWMax = "1" Or eFormel <> "" Then
                     ' ck14 wins over ck13 when both are set: a 2-pixel gray left border
                     ' instead of a 1-pixel black one.
                     If TWNr = "1" Then
@@ -676,17 +676,17 @@ L_1000:
 
                     ' Sensor changes only for a numeric value with 0 to 4 decimal places. For
                     ' 5 or more it keeps its last format, or "#" if none was set for this
-                    ' parameter. Example: Summe "2" turns 3.14159 into "3.14". The sums in
+                    ' parameter. Example: eKommaStellen "2" turns 3.14159 into "3.14". The sums in
                     ' rows 35 to 44 reuse the last format set.
-                    If IsNumeric(Wert) = True And CDbl(Summe) = 0 Then
+                    If IsNumeric(Wert) = True And CDbl(eKommaStellen) = 0 Then
                         Sensor = "0"
-                    ElseIf IsNumeric(Wert) = True And CDbl(Summe) = 1 Then
+                    ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 1 Then
                         Sensor = "0.0"
-                    ElseIf IsNumeric(Wert) = True And CDbl(Summe) = 2 Then
+                    ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 2 Then
                         Sensor = "0.00"
-                    ElseIf IsNumeric(Wert) = True And CDbl(Summe) = 3 Then
+                    ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 3 Then
                         Sensor = "0.000"
-                    ElseIf IsNumeric(Wert) = True And CDbl(Summe) = 4 Then
+                    ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 4 Then
                         Sensor = "0.0000"
                     End If
                     If IsNumeric(Wert) = True Then
@@ -699,7 +699,7 @@ L_1000:
 
                     Grid1.Cells(I, col).Value = Wert
 
-                    If Conv = "0" Then
+                    If eTyp = "0" Then
                         ' Mittelwert
                         If IsNumeric(Wert) = True Then
                             summeMB = summeMB + CDbl(Wert)
@@ -729,7 +729,7 @@ L_1000:
                         End If
 
                         ' Eingabemarkierung
-                        If IsNumeric(Markierung) = True And IsNumeric(Wert) = True And Bemerkungen = "1" Then
+                        If IsNumeric(Markierung) = True And IsNumeric(Wert) = True And ck9 = "1" Then
 
                             ' Upper-limit check, only when ck9 is "1". Both limits add to the
                             ' same ÜberMax count. The gold header cell in row 39 flags that
@@ -744,7 +744,7 @@ L_1000:
                         End If
 
                         ' Eingabemarkierung
-                        If IsNumeric(Markierung2) = True And IsNumeric(Wert) = True And Bemerkungen = "1" Then
+                        If IsNumeric(Markierung2) = True And IsNumeric(Wert) = True And ck9 = "1" Then
 
                             If CDbl(Markierung2) > CDbl(Wert) Then
                                 ÜberMax = ÜberMax + 1
@@ -785,7 +785,7 @@ L_1000:
 
                             ' Marked days are checked only against eGrenzwertMaxTW. The count
                             ' goes to ÜberTW and the row 44 header.
-                            If IsNumeric(Markierung1) = True And IsNumeric(Wert) = True And Bemerkungen = "1" Then
+                            If IsNumeric(Markierung1) = True And IsNumeric(Wert) = True And ck9 = "1" Then
                                 If CDbl(Markierung1) < CDbl(Wert) Then
 
                                     ÜberTW = ÜberTW + 1
@@ -797,7 +797,7 @@ L_1000:
                             End If
                         End If
 
-                    ElseIf Conv = "2" And Parameter1Zw = MethylenblauParameter Then
+                    ElseIf eTyp = "2" And Parameter1Zw = MethylenblauParameter Then
                         ' For the methylene-blue sample with eTyp "2", every numeric value
                         ' counts as an exceedance and every non-empty value as an entry. Sum,
                         ' min, average and max are not collected for it.
