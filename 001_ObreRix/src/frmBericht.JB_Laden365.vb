@@ -19,7 +19,7 @@ Partial Public Class frmBericht
         Dim qq As Integer
         Dim RZaehler, RDWZaehler As Integer
         Dim RGrenzwertMax, RGrenzwertMaxTW, RGrenzwertMin, RFormel As String
-        Dim RKommaStellen, REinheitZeile, RTyp, RGridInhalt As String
+        Dim RKommaStellen, REinheitZeile, RTyp, GenauigkeitsString As String
         Dim ck3, ck4, ck9, ck11, ck13, ck14, ck19 As String
         Dim RParameter, RFDParameter, RKategorie, RKategorie1, RKatId, RDatenKatId, RKategorieFarbe As String
         Dim RBtTag1 As String
@@ -374,7 +374,7 @@ SPRUNG1: '--------------------------------------------------------------------
                 RAnzExceed1 = 0
                 RDWAnzExceed1 = 0
                 RWert = "0"
-                RGridInhalt = "#"
+                GenauigkeitsString = "#"
             End If
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & RDatenKatId & " WHERE Datumwert >= '" & DatumAlt & "' and Datumwert <= '" & DatumEnd & "'  ORDER BY Datumwert", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
             If rsDatenAdo.EOF = False Then : rsDatenAdo.MoveFirst() : End If
@@ -419,20 +419,20 @@ SPRUNG1: '--------------------------------------------------------------------
                 ' An RKommaStellen beyond 4 keeps the previous pattern, at first "#", which rounds
                 ' to whole numbers and shows 0 as empty.
                 If IsNumeric(RWert) And RKommaStellen = 0 Then
-                    RGridInhalt = "0"
+                    GenauigkeitsString = "0"
                 ElseIf IsNumeric(RWert) And RKommaStellen = 1 Then
-                    RGridInhalt = "0.0"
+                    GenauigkeitsString = "0.0"
                 ElseIf IsNumeric(RWert) And RKommaStellen = 2 Then
-                    RGridInhalt = "0.00"
+                    GenauigkeitsString = "0.00"
                 ElseIf IsNumeric(RWert) And RKommaStellen = 3 Then
-                    RGridInhalt = "0.000"
+                    GenauigkeitsString = "0.000"
                 ElseIf IsNumeric(RWert) And RKommaStellen = 4 Then
-                    RGridInhalt = "0.0000"
+                    GenauigkeitsString = "0.0000"
                 End If
                 If IsNumeric(RWert) Then
                     ' Values are rounded to the column's decimals before display and before the
                     ' totals, e.g. with one decimal 2.46 enters the sum as 2.5.
-                    RWert = Format(CDbl(RWert), RGridInhalt)
+                    RWert = Format(CDbl(RWert), GenauigkeitsString)
                 End If
                 Grid1.Cells(RSpaltenzZaehler, C).Value = RWert
                 If RTyp = "0" Then
@@ -510,22 +510,22 @@ SPRUNG1: '--------------------------------------------------------------------
             If RSum = 0 Or ck4 <> "1" Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 4).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 4).Value = Format(RSum, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 4).Value = Format(RSum, GenauigkeitsString)
             End If
             If RMin = 1000000000 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 5).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 5).Value = Format(RMin, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 5).Value = Format(RMin, GenauigkeitsString)
             End If
             If RMittel = 0 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 6).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 6).Value = Format(RMittel, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 6).Value = Format(RMittel, GenauigkeitsString)
             End If
             If RMax = -1000000000 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 7).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 7).Value = Format(RMax, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 7).Value = Format(RMax, GenauigkeitsString)
             End If
             ' Shows the number of values, with the exceedances and the maximum limit appended,
             ' e.g. 350 values with 3 over a limit of 20 give "350 (3>20)".
@@ -543,22 +543,22 @@ SPRUNG1: '--------------------------------------------------------------------
             If RDWSum = 0 Or ck4 <> "1" Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 9).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 9).Value = Format(RDWSum, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 9).Value = Format(RDWSum, GenauigkeitsString)
             End If
             If RDWMin = 1000000000 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 10).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 10).Value = Format(RDWMin, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 10).Value = Format(RDWMin, GenauigkeitsString)
             End If
             If RDWMittel = 0 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 11).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 11).Value = Format(RDWMittel, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 11).Value = Format(RDWMittel, GenauigkeitsString)
             End If
             If RDWMax = -1000000000 Then
                 Grid1.Cells(RSpaltenzZaehler, gJahresTage + 12).Value = ""
             Else
-                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 12).Value = Format(RDWMax, RGridInhalt)
+                Grid1.Cells(RSpaltenzZaehler, gJahresTage + 12).Value = Format(RDWMax, GenauigkeitsString)
             End If
             If RDWAnzExceed1 = 0 Then
                 If RDWZaehler = 0 Then

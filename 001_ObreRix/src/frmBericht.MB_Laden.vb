@@ -9,7 +9,7 @@ Partial Public Class frmBericht
         Dim I, col, t As Integer
         Dim nSprungAnzahl As Integer
         Dim SelectedTableSQL As String
-        Dim Parameter, Parameter1Zw, Wert, Sensor, Datum As String
+        Dim Parameter, Parameter1Zw, Wert, GenauigkeitsString, Datum As String
         Dim Markierung, Markierung1, Markierung2 As String
         Dim eKommaStellen, eTyp, eFormel, Max, Ueberm, OZW, ck9, ck19 As String
         Dim TWSum, TWMin, TWAvg, TWMax, TWNr As String
@@ -578,7 +578,7 @@ L_1000:
                 ÜberMax = 0
                 ÜberTW = 0
                 Wert = "0"
-                Sensor = "#"
+                GenauigkeitsString = "#"
 
                 Grid1.Cells(I, 0).Value = I
                 Grid1.Cells(I, 1).Value = VorlageName2
@@ -674,27 +674,27 @@ L_1000:
                         Wert = Replace(Wert, ",", ".")
                     End If
 
-                    ' Sensor changes only for a numeric value with 0 to 4 decimal places. For
+                    ' GenauigkeitsString changes only for a numeric value with 0 to 4 decimal places. For
                     ' 5 or more it keeps its last format, or "#" if none was set for this
                     ' parameter. Example: eKommaStellen "2" turns 3.14159 into "3.14". The sums in
                     ' rows 35 to 44 reuse the last format set.
                     If IsNumeric(Wert) = True And CDbl(eKommaStellen) = 0 Then
-                        Sensor = "0"
+                        GenauigkeitsString = "0"
                     ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 1 Then
-                        Sensor = "0.0"
+                        GenauigkeitsString = "0.0"
                     ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 2 Then
-                        Sensor = "0.00"
+                        GenauigkeitsString = "0.00"
                     ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 3 Then
-                        Sensor = "0.000"
+                        GenauigkeitsString = "0.000"
                     ElseIf IsNumeric(Wert) = True And CDbl(eKommaStellen) = 4 Then
-                        Sensor = "0.0000"
+                        GenauigkeitsString = "0.0000"
                     End If
                     If IsNumeric(Wert) = True Then
                         ' The value is rounded to the display format and then parsed again. So
                         ' sum, min, average and max are built from the rounded numbers.
                         ' Example with one decimal: raw 1.04 and 1.04 show as 1.0 each and sum
                         ' to 2.0, not 2.08.
-                        Wert = Format(CDbl(Wert), Sensor)
+                        Wert = Format(CDbl(Wert), GenauigkeitsString)
                     End If
 
                     Grid1.Cells(I, col).Value = Wert
@@ -819,14 +819,14 @@ L_1000:
                 If summeMB = 0 Or TWSum <> "1" Then
                     Grid1.Cells(I, 35).Value = ""
                 Else
-                    Grid1.Cells(I, 35).Value = Format(summeMB, Sensor)
+                    Grid1.Cells(I, 35).Value = Format(summeMB, GenauigkeitsString)
                 End If
 
                 ' Min-Wert
                 If minMB = 1000000000 Then
                     Grid1.Cells(I, 36).Value = ""
                 Else
-                    Grid1.Cells(I, 36).Value = Format(minMB, Sensor)
+                    Grid1.Cells(I, 36).Value = Format(minMB, GenauigkeitsString)
                 End If
 
                 ' Mittelwert
@@ -834,7 +834,7 @@ L_1000:
                     If avgMB = 0 Then
                         Grid1.Cells(I, 37).Value = ""
                     Else
-                        Grid1.Cells(I, 37).Value = Format(avgMB, Sensor)
+                        Grid1.Cells(I, 37).Value = Format(avgMB, GenauigkeitsString)
                     End If
                 End If
 
@@ -842,7 +842,7 @@ L_1000:
                 If maxMB = -1000000000 Then
                     Grid1.Cells(I, 38).Value = ""
                 Else
-                    Grid1.Cells(I, 38).Value = Format(maxMB, Sensor)
+                    Grid1.Cells(I, 38).Value = Format(maxMB, GenauigkeitsString)
                 End If
 
                 If ÜberMax = 0 Then
@@ -869,14 +869,14 @@ L_1000:
                     If summeTW = 0 Or TWSum <> "1" Then
                         Grid1.Cells(I, 40).Value = ""
                     Else
-                        Grid1.Cells(I, 40).Value = Format(summeTW, Sensor)
+                        Grid1.Cells(I, 40).Value = Format(summeTW, GenauigkeitsString)
                     End If
 
                     ' Min-Wert
                     If minTW = 1000000000 Then
                         Grid1.Cells(I, 41).Value = ""
                     Else
-                        Grid1.Cells(I, 41).Value = Format(minTW, Sensor)
+                        Grid1.Cells(I, 41).Value = Format(minTW, GenauigkeitsString)
                     End If
 
                     ' Mittelwert
@@ -884,7 +884,7 @@ L_1000:
                         If avgTW = 0 Then
                             Grid1.Cells(I, 42).Value = ""
                         Else
-                            Grid1.Cells(I, 42).Value = Format(avgTW, Sensor)
+                            Grid1.Cells(I, 42).Value = Format(avgTW, GenauigkeitsString)
                         End If
                     End If
 
@@ -892,7 +892,7 @@ L_1000:
                     If maxTW = -1000000000 Then
                         Grid1.Cells(I, 43).Value = ""
                     Else
-                        Grid1.Cells(I, 43).Value = Format(maxTW, Sensor)
+                        Grid1.Cells(I, 43).Value = Format(maxTW, GenauigkeitsString)
                     End If
 
                     If ÜberTW = 0 Then

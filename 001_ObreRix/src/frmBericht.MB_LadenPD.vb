@@ -42,7 +42,7 @@ Partial Public Class frmBericht
         Dim gz1 As String, cz1 As String, ParameterName As String
         Dim DBNr As String, GrMinWert As String, GrMaxWert As String, TypW As String, DB As String, Kategorie As String, ParameterNr As String
         Dim eFormel As String, ck3 As String, ck4 As String, lk11 As String
-        Dim ck9 As String, ck13 As String, ck14 As String, MW As String
+        Dim ck9 As String, ck13 As String, ck14 As String, GenauigkeitsString As String
         Dim Einheit As String, Zuweisung As String
         Dim aDatum As Date
         Dim sRows(32) As String
@@ -394,7 +394,7 @@ Partial Public Class frmBericht
                 xCount = 0
                 Summe1 = "0"
 
-                MW = "#"
+                GenauigkeitsString = "#"
                 Grid1.Cells(0, RowCounter).Value = gz1
                 Grid1.Cells(1, RowCounter).Value = ParameterName
                 Grid1.Cells(2, RowCounter).Value = Einheit
@@ -432,23 +432,23 @@ Partial Public Class frmBericht
                     End If
                     If Summe1 = Nothing Then Summe1 = ""
 
-                    ' MW keeps the format of the last numeric value and is also used for the
+                    ' GenauigkeitsString keeps the format of the last numeric value and is also used for the
                     ' summary cells. With eKommaStellen above 4, or a row without numbers, it
                     ' stays "#".
                     If IsNumeric(Summe1) And ParameterNr = 0 Then
-                        MW = "0"
+                        GenauigkeitsString = "0"
                     ElseIf IsNumeric(Summe1) And ParameterNr = 1 Then
-                        MW = "0.0"
+                        GenauigkeitsString = "0.0"
                     ElseIf IsNumeric(Summe1) And ParameterNr = 2 Then
-                        MW = "0.00"
+                        GenauigkeitsString = "0.00"
                     ElseIf IsNumeric(Summe1) And ParameterNr = 3 Then
-                        MW = "0.000"
+                        GenauigkeitsString = "0.000"
                     ElseIf IsNumeric(Summe1) And ParameterNr = 4 Then
-                        MW = "0.0000"
+                        GenauigkeitsString = "0.0000"
                     End If
 
                     If IsNumeric(Summe1) Then
-                        Summe1 = Format(CDbl(Summe1), MW)
+                        Summe1 = Format(CDbl(Summe1), GenauigkeitsString)
                     End If
 
 
@@ -518,25 +518,25 @@ Partial Public Class frmBericht
                 If mysum = 0 Or ck4 <> "1" Then
                     Grid1.Cells(MaxZeile - 5, RowCounter).Value = ""
                 Else
-                    Grid1.Cells(MaxZeile - 5, RowCounter).Value = Format(mysum, MW)
+                    Grid1.Cells(MaxZeile - 5, RowCounter).Value = Format(mysum, GenauigkeitsString)
                 End If
 
                 If myMax = 1000000000.0 Then
                     Grid1.Cells(MaxZeile - 4, RowCounter).Value = ""
                 Else
-                    Grid1.Cells(MaxZeile - 4, RowCounter).Value = Format(myMax, MW)
+                    Grid1.Cells(MaxZeile - 4, RowCounter).Value = Format(myMax, GenauigkeitsString)
                 End If
 
                 If mymittel = 0 Then
                     Grid1.Cells(MaxZeile - 3, RowCounter).Value = ""
                 Else
-                    Grid1.Cells(MaxZeile - 3, RowCounter).Value = Format(mymittel, MW)
+                    Grid1.Cells(MaxZeile - 3, RowCounter).Value = Format(mymittel, GenauigkeitsString)
                 End If
 
                 If myMin = -1000000000.0 Then
                     Grid1.Cells(MaxZeile - 2, RowCounter).Value = ""
                 Else
-                    Grid1.Cells(MaxZeile - 2, RowCounter).Value = Format(myMin, MW)
+                    Grid1.Cells(MaxZeile - 2, RowCounter).Value = Format(myMin, GenauigkeitsString)
                 End If
 
                 If xAnzahl = 0 Then

@@ -44,7 +44,7 @@ Partial Public Class frmBericht
         Dim PGrenzwertMinTMP As String
         Dim KommastellenTMP As String
         Dim ZTypTMP As String
-        Dim Nummer As String
+        Dim GenauigkeitsString As String
         Dim Veraen As String
         Dim ZuweisungsTMP As String
         Dim Spalte As Integer
@@ -511,7 +511,7 @@ Partial Public Class frmBericht
 
                     WertTMP = "0"
 
-                    Nummer = "#"
+                    GenauigkeitsString = "#"
 
                     Grid1.Cells(0, VerSpalte).Value = Kat
                     Grid1.Cells(1, VerSpalte).Value = Veraen
@@ -554,15 +554,15 @@ Partial Public Class frmBericht
                         ' Display format taken from eKommaStellen. It stays "#" when no
                         ' reading is numeric or the decimals are outside 0 to 4.
                         If IsNumeric(WertTMP) And KommastellenTMP = 0 Then
-                            Nummer = "0"
+                            GenauigkeitsString = "0"
                         ElseIf IsNumeric(WertTMP) And KommastellenTMP = 1 Then
-                            Nummer = "0.0"
+                            GenauigkeitsString = "0.0"
                         ElseIf IsNumeric(WertTMP) And KommastellenTMP = 2 Then
-                            Nummer = "0.00"
+                            GenauigkeitsString = "0.00"
                         ElseIf IsNumeric(WertTMP) And KommastellenTMP = 3 Then
-                            Nummer = "0.000"
+                            GenauigkeitsString = "0.000"
                         ElseIf IsNumeric(WertTMP) And KommastellenTMP = 4 Then
-                            Nummer = "0.0000"
+                            GenauigkeitsString = "0.0000"
                         End If
 
 
@@ -691,7 +691,7 @@ Partial Public Class frmBericht
                     Array.Clear(ZeileInhalt2, 0, ZeileInhalt2.Length)
 
                     ' Day reports show minimum, maximum and sum unformatted and the mean with
-                    ' two decimals. Other reports use the Nummer format.
+                    ' two decimals. Other reports use the GenauigkeitsString format.
                     If BtnFlag = "Tag" Then
                         If EndeZellBerW7 = 1000000000 Then
                             Grid1.Cells(MonatEnde - 9, VerSpalte).Value = ""
@@ -731,7 +731,7 @@ Partial Public Class frmBericht
                         If EndeZellBerW7 = 1000000000 Then
                             Grid1.Cells(MonatEnde - 9, VerSpalte).Value = ""
                         Else
-                            Grid1.Cells(MonatEnde - 9, VerSpalte).Value = Format(EndeZellBerW7, Nummer)
+                            Grid1.Cells(MonatEnde - 9, VerSpalte).Value = Format(EndeZellBerW7, GenauigkeitsString)
                         End If
                         If EndeZellBerW7 = 1000000000 Then
                             Grid1.Cells(MonatEnde - 8, VerSpalte).Value = ""
@@ -741,7 +741,7 @@ Partial Public Class frmBericht
                         If EndeZellBerW6 = -1000000000 Then
                             Grid1.Cells(MonatEnde - 7, VerSpalte).Value = ""
                         Else
-                            Grid1.Cells(MonatEnde - 7, VerSpalte).Value = Format(EndeZellBerW6, Nummer)
+                            Grid1.Cells(MonatEnde - 7, VerSpalte).Value = Format(EndeZellBerW6, GenauigkeitsString)
                         End If
                         If EndeZellBerW6 = -1000000000 Then
                             Grid1.Cells(MonatEnde - 6, VerSpalte).Value = ""
@@ -752,13 +752,13 @@ Partial Public Class frmBericht
                         If EndeZellBerW5 = 0 Then
                             Grid1.Cells(MonatEnde - 5, VerSpalte).Value = ""
                         Else
-                            Grid1.Cells(MonatEnde - 5, VerSpalte).Value = Format(EndeZellBerW5, Nummer)
+                            Grid1.Cells(MonatEnde - 5, VerSpalte).Value = Format(EndeZellBerW5, GenauigkeitsString)
                         End If
 
                         If EndeZellBerW = 0 Or ck4TMP <> "1" Then
                             Grid1.Cells(MonatEnde - 4, VerSpalte).Value = ""
                         Else
-                            Grid1.Cells(MonatEnde - 4, VerSpalte).Value = Format(EndeZellBerW, Nummer)
+                            Grid1.Cells(MonatEnde - 4, VerSpalte).Value = Format(EndeZellBerW, GenauigkeitsString)
                         End If
                     End If
 
