@@ -41,7 +41,7 @@ Partial Public Class frmBericht
         Dim MaxZeile As Integer, SpNr As Integer, aspalte As Integer
         Dim gz1 As String, cz1 As String, ParameterName As String
         Dim DBNr As String, GrMinWert As String, GrMaxWert As String, TypW As String, DB As String, Kategorie As String, ParameterNr As String
-        Dim eFormel As String, ck3 As String, ck4 As String, lk11 As String
+        Dim eFormel As String, ck3 As String, ck4 As String, ck11 As String
         Dim ck9 As String, ck13 As String, ck14 As String, GenauigkeitsString As String
         Dim Einheit As String, Zuweisung As String
         Dim aDatum As Date
@@ -309,7 +309,7 @@ Partial Public Class frmBericht
                 ck3 = "" : ck4 = ""
 
 
-                ck9 = "" : lk11 = "" : ck13 = "" : ck14 = "" : ck19 = ""
+                ck9 = "" : ck11 = "" : ck13 = "" : ck14 = "" : ck19 = ""
 
                 With rsBtAdo
 
@@ -368,8 +368,8 @@ Partial Public Class frmBericht
                         ck9 = rsBtAdo("ck9").Value & ""
                         If ck9 = Nothing Then ck9 = ""
 
-                        lk11 = rsBtAdo("ck11").Value & ""
-                        If lk11 = Nothing Then lk11 = ""
+                        ck11 = rsBtAdo("ck11").Value & ""
+                        If ck11 = Nothing Then ck11 = ""
 
                         ck13 = rsBtAdo("ck13").Value & ""
                         If ck13 = Nothing Then ck13 = ""
