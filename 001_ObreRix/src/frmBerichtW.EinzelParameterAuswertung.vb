@@ -18,7 +18,7 @@ Partial Public Class frmBerichtW
 
         Dim rowH, NK1 As String
 
-        Dim stop1, ZRNr, Rec, CX, z, eingabereihe, WertAnzeigen, zwe, lp, sice, Anzahl As Integer
+        Dim stop1, ZRNr, Rec, CX, z, eingabereihe, WertAnzeigen, zwe, lp, WertLaenge, Anzahl As Integer
         Dim MessparameterZrEgrenzen, bel, ZeileNr, aga As String, MinGrenze, MaxGrenze As Double, ZRParameter As String
         Dim ZwGrenzeMin, ZwGrenzeMax, ag, masbegrenzungs, Minimalwert, Maximalwert, mw As Double
 
@@ -295,7 +295,7 @@ Partial Public Class frmBerichtW
         AnzEinZeilen = Ix2
         EoderW = ""
         WertAnzeigen = 0
-        sice = 0
+        WertLaenge = 0
 
         ' Wertebreich bestimmen, WertAnzeigen enthält die größte Länge
 
@@ -303,9 +303,9 @@ Partial Public Class frmBerichtW
 
             EoderW = rowTagesBericht(Y5) & ""
 
-            sice = Len(EoderW)
-            If sice > WertAnzeigen Then
-                WertAnzeigen = sice
+            WertLaenge = Len(EoderW)
+            If WertLaenge > WertAnzeigen Then
+                WertAnzeigen = WertLaenge
 
             End If
 

@@ -18,7 +18,7 @@ Partial Public Class frmBerichtW
         ' 381 slots cover a leap year plus the extra loop pass. Unused pTmMax2 entries stay 0.
         Dim pTmMax(380) As String, pTmMax2(380) As Double
         Dim TagesAbwAbfl As String, FWZufluss As String
-        Dim erstesdatum As Date, lezztesdatum As Date
+        Dim erstesdatum As Date, letztesdatum As Date
         Dim EndeMonat As Integer
         Dim Tagesabfluss As String   'string
         Dim minTagesAbflussHW As String, Summe As Double, z As Integer
@@ -202,15 +202,15 @@ Partial Public Class frmBerichtW
         '--------------------------
         erstesdatum = CDate("1.1." & Me.udDTPWeitere.Value.ToString())
         ' CDate parses these d.M.yyyy strings with the current culture.
-        lezztesdatum = CDate("31.12." & udDTPWeitere.Value.ToString())
+        letztesdatum = CDate("31.12." & udDTPWeitere.Value.ToString())
 
         ' This gives 365 or 366 days.
-        Monatstage = DateDiff(DateInterval.Day, erstesdatum, lezztesdatum) + 1
+        Monatstage = DateDiff(DateInterval.Day, erstesdatum, letztesdatum) + 1
         Label36.Text = Monatstage.ToString()
         ' These are OLE Automation day numbers, compared with Datumwert as text in the queries
         ' below.
         datumsstart = erstesdatum.ToOADate()
-        datumsende = lezztesdatum.ToOADate()
+        datumsende = letztesdatum.ToOADate()
 
         WetterKatNr = ""
         WetterDB = ""
