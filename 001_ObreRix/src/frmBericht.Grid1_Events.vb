@@ -261,7 +261,7 @@ Partial Public Class frmBericht
                     rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
                     rsAenderung.Fields("cDBNr").Value = DBNr
                     rsAenderung.Fields("cParameter").Value = Fbez
-                    rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
+                    rsAenderung.Fields("cBerichtName").Value = AktuBerichtName & ""
                     rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
                     rsAenderung.Fields("cNeuerWert").Value = ""
                     rsAenderung.Fields("cPerson").Value = frmMain.ZugangPerson & ""

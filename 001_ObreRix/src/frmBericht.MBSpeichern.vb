@@ -587,7 +587,7 @@ Partial Public Class frmBericht
             rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
             rsAenderung.Fields("cDBNr").Value = HZ
             rsAenderung.Fields("cParameter").Value = Parameter
-            rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
+            rsAenderung.Fields("cBerichtName").Value = AktuBerichtName & ""
 
             If Sprache = "e" Then
                 TextEditBox.Text = Replace(TextEditBox.Text, ".", ",")
@@ -595,8 +595,8 @@ Partial Public Class frmBericht
             End If
 
             rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
-            rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
-            rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
+            rsAenderung.Fields("cNeuerWert").Value = TextEditBox.Text
+            rsAenderung.Fields("cPerson").Value = frmMain.ZugangPerson & ""
             rsAenderung.Fields("cVorgang").Value = CStr("Neu")
             rsAenderung.Update(Missing.Value, Missing.Value)
 
@@ -616,7 +616,7 @@ Partial Public Class frmBericht
                     rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
                     rsAenderung.Fields("cDBNr").Value = HZ
                     rsAenderung.Fields("cParameter").Value = Parameter
-                    rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
+                    rsAenderung.Fields("cBerichtName").Value = AktuBerichtName & ""
 
                     If Sprache = "e" Then
                         TextEditBox.Text = Replace(TextEditBox.Text, ".", ",")
@@ -624,8 +624,8 @@ Partial Public Class frmBericht
                     End If
 
                     rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
-                    rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
-                    rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
+                    rsAenderung.Fields("cNeuerWert").Value = TextEditBox.Text
+                    rsAenderung.Fields("cPerson").Value = frmMain.ZugangPerson & ""
                     rsAenderung.Fields("cVorgang").Value = CStr("Änderung")
                     rsAenderung.Update(Missing.Value, Missing.Value)
 
@@ -644,7 +644,7 @@ Partial Public Class frmBericht
                 rsAenderung.Fields("dblAnderungszeitpunkt").Value = Now.ToOADate.ToString
                 rsAenderung.Fields("cDBNr").Value = HZ
                 rsAenderung.Fields("cParameter").Value = Parameter
-                rsAenderung.Fields("cBerichtName").Value = CStr(AktuBerichtName & "")
+                rsAenderung.Fields("cBerichtName").Value = AktuBerichtName & ""
 
                 If Sprache = "e" Then
                     TextEditBox.Text = Replace(TextEditBox.Text, ".", ",")
@@ -652,8 +652,8 @@ Partial Public Class frmBericht
                 End If
 
                 rsAenderung.Fields("cAlterWert").Value = AlterAenderungswert
-                rsAenderung.Fields("cNeuerWert").Value = CStr(TextEditBox.Text)
-                rsAenderung.Fields("cPerson").Value = CStr(frmMain.ZugangPerson & "")
+                rsAenderung.Fields("cNeuerWert").Value = TextEditBox.Text
+                rsAenderung.Fields("cPerson").Value = frmMain.ZugangPerson & ""
                 rsAenderung.Fields("cVorgang").Value = CStr("Gelöscht")
                 rsAenderung.Update(Missing.Value, Missing.Value)
 
