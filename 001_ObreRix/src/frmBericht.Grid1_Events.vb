@@ -167,11 +167,9 @@ Partial Public Class frmBericht
             TextEditBox.Dock = System.Windows.Forms.DockStyle.Fill
             Grid1.BeginEdit()
         End If
-        Dim aktRow As Integer
         Try
-            aktRow = FocusPunkt.Y
             ' Removes the current-row marker before the row changes.
-            BildEntfernen(aktRow)
+            BildEntfernen(FocusPunkt.Y)
             Me.Refresh()
         Catch ex As Exception
 

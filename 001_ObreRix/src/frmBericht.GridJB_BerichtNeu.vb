@@ -6,7 +6,6 @@ Partial Public Class frmBericht
         Dim i As Integer
         Dim text As String
         Dim textToSearch As String
-        Dim found As Integer
         Dim r As Point
 
         Try
@@ -38,8 +37,7 @@ Partial Public Class frmBericht
             For i = 0 To GridJB.Cols.Count - 1
                 text = GridJB.Cells(i, 1).Text
                 text = LCase(text)
-                found = text.IndexOf(LCase(textToSearch))
-                If found >= 0 Then
+                If text.IndexOf(LCase(textToSearch)) >= 0 Then
                     Exit For
                 End If
             Next i

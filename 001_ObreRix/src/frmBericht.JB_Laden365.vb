@@ -25,7 +25,6 @@ Partial Public Class frmBericht
         Dim RBtTag1 As String
         Dim REingabedatum As String
         Dim RTime5 As String
-        Dim RWochenTag As System.DayOfWeek
         Dim RParameterZuweisung As String
         Dim RBtTage(400) As String
         Dim RDateiTagesmittelwert, RFarbeParameterZuweisung, RSpaltenbreite As String
@@ -256,9 +255,8 @@ SPRUNG1: '--------------------------------------------------------------------
                 Grid1.Cells(0, C + 3).BackColorFixed = Drawing.Color.Gray
                 Grid1.Cells(0, C + 3).ForeColorFixed = Drawing.Color.White
             End If
-            RWochenTag = KalenderDatum.DayOfWeek
             ' Sundays get a black border instead of the grey fill given to other days.
-            If (RWochenTag) = DayOfWeek.Sunday Then
+            If KalenderDatum.DayOfWeek = DayOfWeek.Sunday Then
                 Grid1.Rows(C + 3).CellBorderList.Add(New GridCellBorder(CType(8, eCellBorderSide), Drawing.Color.Black, 1, CType(0, eDashStyle)))
             Else
                 Grid1.Rows(C + 3).BackColorFixed = Drawing.Color.Gainsboro

@@ -13,7 +13,6 @@ Partial Public Class frmBericht
     Private Sub MBSpeichern()
         'Wert in Tablle schreiben
         Dim AktuWetterwert As String = ""
-        Dim countLeadZero As Integer = 0
         Dim Zeit As String = ""
         Dim ParaZeitName As String = ""
         Dim LastDateWert As String
@@ -466,8 +465,7 @@ Partial Public Class frmBericht
         ' is cleared, and the empty text is then saved.
         If (ParaZeitName = Parameter Or iTyp = "3") And IsNumeric(TextEditBox.Text) Then
             Zeit = TextEditBox.Text
-            countLeadZero = Len(Zeit)
-            If (countLeadZero <= 2) Then Zeit = Zeit & ":00"
+            If (Len(Zeit) <= 2) Then Zeit = Zeit & ":00"
             Zeit = Replace(Zeit, ",", ":", 1)
             Zeit = Replace(Zeit, ".", ":", 1)
             Zeit = Replace(Zeit, "/", ":", 1)

@@ -21,7 +21,7 @@ Partial Public Class frmBericht
         Dim i, j, lbCount, iBtGes As Integer
         Dim Ergebnis, Differenz As Double
 
-        Dim WertString, sTabellenDB As String
+        Dim WertString As String
         ' Holds at most 1001 table numbers. More distinct FDDBNr values raise an index error.
         Dim TabellenDB() As String = New String(1000) {}
         ' Holds at most 401 formula parameters. More matches raise an index error.
@@ -48,7 +48,7 @@ Partial Public Class frmBericht
         ' Eigene Formel
         Dim iAnzahl, iVar As Integer
         Dim dFormelWert, dVarWert As Double
-        Dim sFormelText, sFormelNeu, sScript As String
+        Dim sFormelText, sFormelNeu As String
         Dim aVariablen As Array
         Dim Buchstaben() As String
         Dim sc As MSScriptControl.ScriptControl
@@ -146,10 +146,9 @@ Partial Public Class frmBericht
             BtDBNr = rsBtAdo3.Fields("DBNr").Value & ""
             If rsBtAdo3.Fields("eFormel").Value & "" <> "" Then
                 For j = 0 To TabellenDB.Count - 1
-                    sTabellenDB = TabellenDB(j)
                     ' A parameter is queued only if it has a formula and its DBNr appears among
                     ' the report table numbers collected above.
-                    If sTabellenDB = BtDBNr Then
+                    If TabellenDB(j) = BtDBNr Then
                         FeldDBNr = rsBtAdo3.Fields("Parameter").Value & ""
                         BtParaDateiName(lbCount) = FeldDBNr
                         lbCount = lbCount + 1
@@ -1162,8 +1161,7 @@ Partial Public Class frmBericht
                                                             ' so that VBScript reads them as decimals. Example:
                                                             ' "a*2+b" with a=12,5 and b=3 becomes "12.5*2+3" and
                                                             ' evaluates to 28.
-                                                            sScript = Replace(sFormelText, ",", ".")
-                                                            sWertNeu = CStr(sc.Eval(sScript))
+                                                            sWertNeu = CStr(sc.Eval(Replace(sFormelText, ",", ".")))
                                                         Catch ex As Exception
                                                             ' Any failure in the variable lookup or the
                                                             ' evaluation leaves the day empty and does not stop

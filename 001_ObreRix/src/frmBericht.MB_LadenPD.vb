@@ -44,11 +44,9 @@ Partial Public Class frmBericht
         Dim eFormel As String, ck3 As String, ck4 As String, ck11 As String
         Dim ck9 As String, ck13 As String, ck14 As String, GenauigkeitsString As String
         Dim Einheit As String, Zuweisung As String
-        Dim aDatum As Date
         Dim sRows(32) As String
 
 
-        Dim WochenTag As DayOfWeek
         Dim ck19 As String, AnzahlTage As Integer
         Dim mysum As Double, mycounter As Integer, myMin As Double, myMax As Double, mymittel As Double, mymittel2 As Double
         Dim Summe2 As Double, counter2 As Integer, Min2 As Double, Max2 As Double
@@ -269,10 +267,7 @@ Partial Public Class frmBericht
 
         For Z As Integer = 1 To AnzahlTage
 
-            aDatum = New Date(AktuJahr, AktuMonat, Z)
-            WochenTag = aDatum.DayOfWeek
-
-            If WochenTag = DayOfWeek.Sunday Then
+            If New Date(AktuJahr, AktuMonat, Z).DayOfWeek = DayOfWeek.Sunday Then
                 ' Day Z sits in column Z + 2, so this draws the line left of the column after each
                 ' Sunday, separating weeks. For a Sunday on the last day, the line falls on the
                 ' first summary column.

@@ -81,8 +81,6 @@ Partial Public Class frmBericht
         Dim EF As Double
         Dim WertTMP As String
         Dim ZeileBer As Integer
-        Dim NewTime As Date
-        Dim newtime2 As TimeSpan
         Dim Anzahl As Integer = 0
 
         OldParaName = ""
@@ -569,10 +567,8 @@ Partial Public Class frmBericht
                         If BtnFlag = "Tag" Then
                             WertZeitTMP = rsDatenAdo.Fields("DatumZeit").Value & ""
                             If IsDate(WertZeitTMP) = True Then
-                                NewTime = CDate(WertZeitTMP)
-                                newtime2 = NewTime.TimeOfDay
                                 ' Day reports show only the time of day of the extreme value.
-                                WertZeitTMP = newtime2.ToString
+                                WertZeitTMP = CDate(WertZeitTMP).TimeOfDay.ToString
                             End If
                         Else
                             WertZeitTMP = rsDatenAdo.Fields("Datum").Value & ""
