@@ -7,11 +7,9 @@ Partial Public Class frmBerichtW
     ''' </summary>
     Private Sub DateTimePicker3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim DTPstr As String
         Dim DTPstr1 As String
-        DTPstr = udDTPWeitere.Value.ToString
         ' fwJahr is compared as quoted text, so the year is passed as its string form.
-        rsFDAdo.Find("fwJahr = '" & DTPstr & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
+        rsFDAdo.Find("fwJahr = '" & udDTPWeitere.Value.ToString & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
         If Not rsFDAdo.EOF Then
             TextBox65.Text = rsFDAdo.Fields("fwMax").Value & ""
             TextBox67.Text = rsFDAdo.Fields("fwEW").Value & ""

@@ -63,7 +63,6 @@ Partial Public Class frmBerichtW
         Dim intTag As Integer
         Dim dt As Double
         Dim intDF As Integer
-        Dim dblQFd As Double
 
         intGültWert = 0
         dblQd = 0
@@ -390,8 +389,7 @@ Partial Public Class frmBerichtW
                     ' is Qd minus the mean daily volume: Qd 1100, intC 365000 and 365 days give
                     ' 1100 - 1000 = 100. The result is not limited to zero or above.
                     If intD <= intE Then
-                        dblQFd = (intD - (intC / (intTage)))
-                        strQFd = dblQFd.ToString
+                        strQFd = (intD - (intC / (intTage))).ToString
                         Me.GridGMBY.Cells(4, i + 1).Value = Format(CInt(strQFd), "0").ToString
                     End If
                 End If

@@ -36,7 +36,6 @@ Partial Public Class frmBerichtW
         PanEinzelParameter.Visible = False
 
         cbEinzParameterMonate.Items.Clear()
-        Dim DatTMP As Date
         Dim i As Integer
 
         cbEinzParameterMonate.Items.Clear()
@@ -47,8 +46,7 @@ Partial Public Class frmBerichtW
             ' March. This depends on a culture that reads dotted dates day first.
             cbEinzParameterMonate.Items.Add(Format(CDate("1." & i & "." & udDTPWeitere.Value), "MMMM"))
         Next i
-        DatTMP = Now()
-        i = DatTMP.Month
+        i = Now().Month
         ' Preselects the current month by name. Only the month of Now is used, and the year comes
         ' from udDTPWeitere.
         Me.cbEinzParameterMonate.Text = Format(CDate("1." & i & "." & udDTPWeitere.Value), "MMMM").ToString

@@ -47,7 +47,6 @@ Private Sub GridFW_MouseUp(ByVal sender As Object, ByVal e As System.Windows.For
         Dim col As Integer = ht.Column.ToString
         Dim row As Integer = ht.Row.ToString
         Dim s As String = ""
-        Dim sr As String
         ' Only row 9, columns 1 to 12 (one per month), can be edited; every other click is
         ' ignored.
         If row <> 9 Or col < 1 Or col > 12 Then Exit Sub
@@ -70,10 +69,9 @@ Private Sub GridFW_MouseUp(ByVal sender As Object, ByVal e As System.Windows.For
         End If
         rsFDAdo = dbOpenRsTBL(Cn, "tblFW", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If rsFDAdo.EOF = False Then rsFDAdo.MoveFirst()
-        sr = udDTPWeitere.Value.ToString
         ' The year from the spinner is matched as text against fwJahr. If no row has that year,
         ' nothing is stored, but the view is still reloaded.
-        rsFDAdo.Find("fwJahr = '" & sr & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
+        rsFDAdo.Find("fwJahr = '" & udDTPWeitere.Value.ToString & "' ", 0, ADODB.SearchDirectionEnum.adSearchForward)
         If rsFDAdo.EOF = False Then
             ' Column number maps to the month field: 1 is January through 12 is December.
             If col = 1 Then
