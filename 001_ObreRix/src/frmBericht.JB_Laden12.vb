@@ -108,8 +108,8 @@ Partial Public Class frmBericht
         Loop
         rsFD.Close()
         rsBt.Close()
-        GridJB.Cols(0).AutoWidth = CType(2, dalneVia.eWidthType)
-        GridJB.Cols(0).AutoWidth = CType(0, dalneVia.eWidthType)
+        GridJB.Cols(0).AutoWidth = dalneVia.eWidthType.AutoWidth
+        GridJB.Cols(0).AutoWidth = dalneVia.eWidthType.None
         If frmMain.DSF = "JB12KA" Then JB12KA_Seiten()
     End Sub
 

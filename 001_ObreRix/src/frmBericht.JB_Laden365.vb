@@ -213,32 +213,32 @@ SPRUNG1: '--------------------------------------------------------------------
         End If
 
         RSpaltenzZaehler = 0
-        Grid1.Rows(0).StringAlignHorz = CType(1, eContentAlign)
+        Grid1.Rows(0).StringAlignHorz = eContentAlign.Center
         Grid1.Rows(0).Font = New Font("Microsoft Sans Serif", 7, FontStyle.Regular)
         ' Cells takes the column first and the row second.
         Grid1.Cells(RSpaltenzZaehler, 1).Value = "Kategorie"
 
-        Grid1.Rows(1).StringAlignHorz = CType(1, eContentAlign)
+        Grid1.Rows(1).StringAlignHorz = eContentAlign.Center
         Grid1.Rows(1).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Bold)
         Grid1.Rows(1).BackColorFixed = Drawing.Color.Gray
         Grid1.Rows(1).ForeColorFixed = Drawing.Color.White
         Grid1.Cells(RSpaltenzZaehler, 2).Value = AktuJahr
         Grid1.Cells(RSpaltenzZaehler, 2).Font = New Font("Microsoft Sans Serif", 11, FontStyle.Bold)
-        Grid1.Cells(RSpaltenzZaehler, 2).StringAlignHorz = CType(1, eContentAlign)
+        Grid1.Cells(RSpaltenzZaehler, 2).StringAlignHorz = eContentAlign.Center
 
-        Grid1.Rows(2).StringAlignHorz = CType(4, eContentAlign)
+        Grid1.Rows(2).StringAlignHorz = eContentAlign.Default
         Grid1.Rows(2).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr, FontStyle.Regular)
         Grid1.Rows(2).BackColorFixed = Drawing.Color.Gainsboro
         Grid1.Cells(RSpaltenzZaehler, 3).Value = "Dimension"
 
-        Grid1.Rows(3).StringAlignHorz = CType(1, eContentAlign)
-        Grid1.Rows(3).StringAlignVert = CType(1, eContentAlign)
+        Grid1.Rows(3).StringAlignHorz = eContentAlign.Center
+        Grid1.Rows(3).StringAlignVert = eContentAlign.Center
         Grid1.Rows(3).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr - 1, FontStyle.Bold)
         Grid1.Rows(3).BackColorFixed = Drawing.Color.Gray
         Grid1.Rows(3).ForeColorFixed = Drawing.Color.White
 
         Grid1.Cols(0).Font = New Font("Microsoft Sans Serif", frmMain.SchriftGr - 1, FontStyle.Bold)
-        Grid1.Cols(0).StringAlignHorz = CType(0, eContentAlign)
+        Grid1.Cols(0).StringAlignHorz = eContentAlign.Near
         For C = 1 To gJahresTage
             Dim PGridItem7 As GridCell = Grid1.Cells(0, C + 3)
             ' C = 1 is 1 January, shown in row 4.
@@ -257,14 +257,14 @@ SPRUNG1: '--------------------------------------------------------------------
             End If
             ' Sundays get a black border instead of the grey fill given to other days.
             If KalenderDatum.DayOfWeek = DayOfWeek.Sunday Then
-                Grid1.Rows(C + 3).CellBorderList.Add(New GridCellBorder(CType(8, eCellBorderSide), Drawing.Color.Black, 1, CType(0, eDashStyle)))
+                Grid1.Rows(C + 3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Bottom, Drawing.Color.Black, 1, eDashStyle.Solid))
             Else
                 Grid1.Rows(C + 3).BackColorFixed = Drawing.Color.Gainsboro
             End If
             ' A red line at the start of every month except January separates the months.
             If AktuTag = 1 And AktuMonat > 1 Then
-                Grid1.Rows(C + 3).CellBorderList.Add(New GridCellBorder(CType(4, eCellBorderSide), Drawing.Color.Red, 2, CType(0, eDashStyle)))
-                Grid1.Cells(0, C + 3).CellBorderList.Add(New GridCellBorder(CType(4, eCellBorderSide), Drawing.Color.Red, 2, CType(0, eDashStyle)))
+                Grid1.Rows(C + 3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Top, Drawing.Color.Red, 2, eDashStyle.Solid))
+                Grid1.Cells(0, C + 3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Top, Drawing.Color.Red, 2, eDashStyle.Solid))
             End If
         Next C
         If Sprache = "e" Then
@@ -391,17 +391,17 @@ SPRUNG1: '--------------------------------------------------------------------
             If RKategCount1 = 35 Then : Grid1.Cells(RSpaltenzZaehler, 2).BackColorFixed = KatFarbe1 : Else : Grid1.Cells(RSpaltenzZaehler, 2).BackColorFixed = KatFarbe2 : End If
             If RFormel <> "" Then
                 Grid1.Cols(RSpaltenzZaehler).BackColorCell = FormelFarbe
-                Grid1.Cols(RSpaltenzZaehler).StringAlignHorz = CType(1, eContentAlign)
+                Grid1.Cols(RSpaltenzZaehler).StringAlignHorz = eContentAlign.Center
             End If
             C = 4
             ' ck14 draws a thick grey border and wins over ck13's thin black one. A formula alone
             ' adds no border.
             If ck14 = "1" Or ck13 = "1" Or RFormel <> "" Then
                 If ck14 = "1" Then
-                    Grid1.Cols(RSpaltenzZaehler).CellBorderList.Add(New GridCellBorder(CType(1, eCellBorderSide), Drawing.Color.Gray, 2, CType(0, eDashStyle)))
+                    Grid1.Cols(RSpaltenzZaehler).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Left, Drawing.Color.Gray, 2, eDashStyle.Solid))
                 Else
                     If ck13 = "1" Then
-                        Grid1.Cols(RSpaltenzZaehler).CellBorderList.Add(New GridCellBorder(CType(1, eCellBorderSide), Drawing.Color.Black, 1, CType(0, eDashStyle)))
+                        Grid1.Cols(RSpaltenzZaehler).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Left, Drawing.Color.Black, 1, eDashStyle.Solid))
                     End If
                 End If
             End If
@@ -570,9 +570,9 @@ SPRUNG1: '--------------------------------------------------------------------
                 End If
             End If
             If RParameterZuweisung = "Bemerkungen" Then
-                Grid1.Cols(RSpaltenzZaehler).AutoWidth = CType(2, eWidthType)
-                Grid1.Cols(RSpaltenzZaehler).StringAlignHorz = CType(0, eContentAlign)
-                Grid1.Cols(RSpaltenzZaehler).AutoWidth = CType(0, eWidthType)
+                Grid1.Cols(RSpaltenzZaehler).AutoWidth = eWidthType.AutoWidth
+                Grid1.Cols(RSpaltenzZaehler).StringAlignHorz = eContentAlign.Near
+                Grid1.Cols(RSpaltenzZaehler).AutoWidth = eWidthType.None
                 Grid1.Cols(RSpaltenzZaehler).Width = Grid1.Cols(RSpaltenzZaehler).Width + 30
             End If
             ' A stored MBSpaltenBr width overrides the width set above, including the Bemerkungen
@@ -590,21 +590,21 @@ SPRUNG3:    ' ------------------------------------------------------------------
         rsBtAdo = Nothing
         ToolStripProgressBar1.Visible = False
         ToolStripProgressBar1.Value = 0
-        Grid1.Rows(0).AutoHeight = CType(1, eHeightType)
-        Grid1.Rows(1).AutoHeight = CType(1, eHeightType)
+        Grid1.Rows(0).AutoHeight = eHeightType.AutoHeight
+        Grid1.Rows(1).AutoHeight = eHeightType.AutoHeight
         Grid1.Rows(1).CellMerge = True
-        Grid1.Rows(2).AutoHeight = CType(1, eHeightType)
+        Grid1.Rows(2).AutoHeight = eHeightType.AutoHeight
         '------------------------------------------
-        Grid1.Rows(2).StringAlignHorz = CType(4, eContentAlign)
+        Grid1.Rows(2).StringAlignHorz = eContentAlign.Default
         Grid1.Rows(3).Height = 23
         For C = 4 To gJahresTage + 13 Step 1
             Grid1.Rows(C).Height = 19
         Next
-        Grid1.Rows(gJahresTage + 4).CellBorderList.Add(New GridCellBorder(CType(4, eCellBorderSide), Drawing.Color.Black, 1, CType(0, eDashStyle)))
-        Grid1.Cols(0).AutoWidth = CType(2, eWidthType)
-        Grid1.Cols(0).AutoWidth = CType(0, eWidthType)
+        Grid1.Rows(gJahresTage + 4).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Top, Drawing.Color.Black, 1, eDashStyle.Solid))
+        Grid1.Cols(0).AutoWidth = eWidthType.AutoWidth
+        Grid1.Cols(0).AutoWidth = eWidthType.None
         Grid1.Cols(0).Width = Grid1.Cols(0).Width + 10
-        Grid1.Cols(0).StringAlignHorz = CType(0, eContentAlign)
+        Grid1.Cols(0).StringAlignHorz = eContentAlign.Near
 
     End Sub
 
