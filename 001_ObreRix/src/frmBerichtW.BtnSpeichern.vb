@@ -25,7 +25,7 @@ Partial Public Class frmBerichtW
         ' Find only searches forward from the current row, so rewind first. The EOF guard skips
         ' MoveFirst when the table has no rows.
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
-        rsFDAdo.Find("fwJahr = '" & V & "'", , 1)
+        rsFDAdo.Find("fwJahr = '" & V & "'", , ADODB.SearchDirectionEnum.adSearchForward)
 
         ' A year not yet in tblFW is created with the defaults 25, 0 and 0. The three text box
         ' values are not written in this branch.
@@ -50,7 +50,7 @@ Partial Public Class frmBerichtW
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
         ' Each block finds the year row again from the start, so it does not rely on where the
         ' previous Update left the cursor.
-        rsFDAdo.Find("fwJahr = '" & V & "' ", , 1)
+        rsFDAdo.Find("fwJahr = '" & V & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
         If Not rsFDAdo.EOF Then
             rsFDAdo.Fields("FWGM_SWAbfluss").Value = Replace(TextBox2.Text, ".", ",")
             rsFDAdo.Update()
@@ -62,7 +62,7 @@ Partial Public Class frmBerichtW
         End If
         '####FW Überprüfung Trinkwasserverbrauch########################################################################
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
-        rsFDAdo.Find("fwJahr = '" & V & "' ", , 1)
+        rsFDAdo.Find("fwJahr = '" & V & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
         If Not rsFDAdo.EOF Then
             rsFDAdo.Fields("FW_Res1").Value = Replace(tbQMMischwasserabfluss.Text, ".", ",")
             rsFDAdo.Update()
@@ -301,7 +301,7 @@ Partial Public Class frmBerichtW
         rsKAAdo.Update()
         '4 C Verbrauch wieder in die FWTagebuchtage
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
-        rsFDAdo.Find("fwJahr = '" & V & "' ", , 1)
+        rsFDAdo.Find("fwJahr = '" & V & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
         If Not rsFDAdo.EOF Then
             ' The drinking water results are also stored per year in tblFW, with a decimal comma,
             ' next to the measured value.
@@ -315,7 +315,7 @@ Partial Public Class frmBerichtW
         End If
 
         If Not rsFDAdo.EOF Then rsFDAdo.MoveFirst()
-        rsFDAdo.Find("fwJahr = '" & V & "' ", , 1)
+        rsFDAdo.Find("fwJahr = '" & V & "' ", , ADODB.SearchDirectionEnum.adSearchForward)
         If Not rsFDAdo.EOF Then
             rsFDAdo.Fields("FW_Res3").Value = Replace(FW_TW_Erg_EW, ".", ",")
             rsFDAdo.Update()
