@@ -293,7 +293,7 @@ L0:
 
     Public Sub JB_LadenSteuerung()
 
-        Grid1.SelectionType = 6
+        Grid1.SelectionType = dalneVia.eSelectionType.Free
         Grid1.SelectionMode = dalneVia.eSelectionMode.MultiExtended
 
         ' Layout is suspended while rows and columns are rebuilt and resumed only after

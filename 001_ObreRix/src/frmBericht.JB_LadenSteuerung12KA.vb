@@ -13,8 +13,8 @@ Partial Public Class frmBericht
     Public Sub JB_LadenSteuerung12KA()
 
         ' Setup Grid for Show
-        GridJB.SelectionType = 6
-        GridJB.SelectionMode = 4
+        GridJB.SelectionType = dalneVia.eSelectionType.Free
+        GridJB.SelectionMode = dalneVia.eSelectionMode.MultipleEx
         ' Layout stays suspended until ResumeLayout below, so clearing, loading and column sizing
         ' cause one relayout.
         GridJB.SuspendLayout()

@@ -300,7 +300,7 @@ Partial Public Class frmBericht
 
             Next
 
-            Grid1.Rows(0).StringAlignHorz = 1
+            Grid1.Rows(0).StringAlignHorz = eContentAlign.Center
             Grid1.Rows(0).Font = New System.Drawing.Font("Microsoft Sans Serif", 8, System.Drawing.FontStyle.Regular)
 
             If BtnFlag = "Tag" Then
@@ -378,7 +378,7 @@ Partial Public Class frmBericht
             Grid1.Cols(MonatEnde - 3).CellBorderList.Add(New GridCellBorder(eCellBorderSide.Left, Color.Gray, 2, eDashStyle.Solid))
 
 
-            Grid1.Rows(1).StringAlignHorz = 1
+            Grid1.Rows(1).StringAlignHorz = eContentAlign.Center
 
             Grid1.Rows(1).Font = New System.Drawing.Font("Microsoft Sans Serif", frmMain.SchriftGr, System.Drawing.FontStyle.Bold)
             Grid1.Rows(1).BackColorFixed = Color.Gray
@@ -386,12 +386,12 @@ Partial Public Class frmBericht
 
             Grid1.Cols(0).Font = New System.Drawing.Font("Microsoft Sans Serif", frmMain.SchriftGr, System.Drawing.FontStyle.Bold)
 
-            Grid1.Cols(0).StringAlignHorz = 0
+            Grid1.Cols(0).StringAlignHorz = eContentAlign.Near
 
             Grid1.Cols(1).Font = New System.Drawing.Font("Microsoft Sans Serif", frmMain.SchriftGr, System.Drawing.FontStyle.Bold)
-            Grid1.Cols(1).StringAlignHorz = 0
+            Grid1.Cols(1).StringAlignHorz = eContentAlign.Near
             Grid1.Cols(2).Font = New System.Drawing.Font("Microsoft Sans Serif", frmMain.SchriftGr, System.Drawing.FontStyle.Bold)
-            Grid1.Cols(2).StringAlignHorz = 0
+            Grid1.Cols(2).StringAlignHorz = eContentAlign.Near
 
             rsFDAdo.MoveFirst()
             Do While rsFDAdo.EOF = False
