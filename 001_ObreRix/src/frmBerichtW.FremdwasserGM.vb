@@ -137,13 +137,13 @@ Partial Public Class frmBerichtW
         Next
 
         GridWeitere.Rows(5).Height = 55
-        GridWeitere.Cols(0).StringAlignHorz = 0
+        GridWeitere.Cols(0).StringAlignHorz = dalneVia.eContentAlign.Near
         GridWeitere.Cols(0).Font = New System.Drawing.Font("Microsoft Sans Serif", 9, FontStyle.Regular)
         GridWeitere.Cols(0).BackColorFixed = Color.Gray
         GridWeitere.Cols(0).ForeColorFixed = Color.White
 
         For i0 = 0 To 9
-            GridWeitere.Cols(i0).StringAlignHorz = 1
+            GridWeitere.Cols(i0).StringAlignHorz = dalneVia.eContentAlign.Center
         Next
 
         If Sprache = "e" Then
@@ -704,13 +704,13 @@ Partial Public Class frmBerichtW
         rsFDAdo.Close()
         rsFDAdo = Nothing
 
-        GridWeitere.Cols(0).AutoWidth = 2
-        GridWeitere.Cols(1).AutoWidth = 2
-        GridWeitere.Cols(2).AutoWidth = 2
+        GridWeitere.Cols(0).AutoWidth = dalneVia.eWidthType.AutoWidth
+        GridWeitere.Cols(1).AutoWidth = dalneVia.eWidthType.AutoWidth
+        GridWeitere.Cols(2).AutoWidth = dalneVia.eWidthType.AutoWidth
 
-        GridWeitere.Cols(0).AutoWidth = 0
-        GridWeitere.Cols(1).AutoWidth = 0
-        GridWeitere.Cols(2).AutoWidth = 0
+        GridWeitere.Cols(0).AutoWidth = dalneVia.eWidthType.None
+        GridWeitere.Cols(1).AutoWidth = dalneVia.eWidthType.None
+        GridWeitere.Cols(2).AutoWidth = dalneVia.eWidthType.None
         GridWeitere.Cols(0).Width = GridWeitere.Cols(0).Width + 5
         GridWeitere.Cols(1).Width = GridWeitere.Cols(1).Width + 5
         GridWeitere.Cols(2).Width = GridWeitere.Cols(2).Width + 5
