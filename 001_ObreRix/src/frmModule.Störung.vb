@@ -13,7 +13,7 @@ Partial Public Class frmModule
     Public Sub StörungLaden()
         ' frmMain.DSF is also set by CheckBox3. Loading this list resets it to "WakaStoerungen".
         frmMain.DSF = "WakaStoerungen"
-        Dim Schicht, PRN As Integer
+        Dim Spalte, PRN As Integer
         Dim Maßnahme, Bearbeiter, ID, sql, LDate As String
         Dim Störung, WakaParameter, StörungStrg As String
         StörungStrg = ""
@@ -192,11 +192,11 @@ Partial Public Class frmModule
 
         ' Columns 0, 1 and 4 are sized once to their content, then frozen with 2 px of padding so
         ' later changes don't resize them.
-        For Schicht = 0 To 5
-            If Schicht = 0 Or Schicht = 1 Or Schicht = 4 Then
-                GridStörung.Cols(Schicht).AutoWidth = dalneVia.eWidthType.AutoWidth
-                GridStörung.Cols(Schicht).AutoWidth = dalneVia.eWidthType.None
-                GridStörung.Cols(Schicht).Width = GridStörung.Cols(Schicht).Width + 2
+        For Spalte = 0 To 5
+            If Spalte = 0 Or Spalte = 1 Or Spalte = 4 Then
+                GridStörung.Cols(Spalte).AutoWidth = dalneVia.eWidthType.AutoWidth
+                GridStörung.Cols(Spalte).AutoWidth = dalneVia.eWidthType.None
+                GridStörung.Cols(Spalte).Width = GridStörung.Cols(Spalte).Width + 2
             End If
         Next
 

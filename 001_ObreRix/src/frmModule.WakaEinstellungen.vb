@@ -149,17 +149,17 @@ Partial Public Class frmModule
 
             MyKategorie1 = rsBtAdo.Fields("Kategorien").Value & ""
 
-            Dim Consumtion1 As String = rsBtAdo.Fields("Kategorien").Value & ""
+            Dim Kategorie As String = rsBtAdo.Fields("Kategorien").Value & ""
             ' Rows of category "Intern_Data" are never listed, and i is not advanced for them.
             ' This keeps i equal to the index of the item just added.
-            If Not Consumtion1 = "Intern_Data" Then
+            If Not Kategorie = "Intern_Data" Then
                 Parameter1 = rsBtAdo.Fields("Parameter").Value & ""
                 DB_Nr = rsBtAdo.Fields("DBNr").Value & ""
 
                 ListView1.Groups.Add(MyKategorie1, MyKategorie1)
                 ' Items.Add returns the new item, which is then put into its category group. The
                 ' item text is the category name, and Parameter and DBNr follow as subitems.
-                ListView1.Groups(MyKategorie1).Items.Add(ListView1.Items.Add(Consumtion1))
+                ListView1.Groups(MyKategorie1).Items.Add(ListView1.Items.Add(Kategorie))
 
 
                 ListView1.Items(i).SubItems.Add(Parameter1)
