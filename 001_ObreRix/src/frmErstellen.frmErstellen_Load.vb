@@ -15,7 +15,7 @@ Partial Public Class frmErstellen
         Dim i As Integer
         Dim zz As Integer
         Dim xx(400) As String
-        Dim InhaltAAA As String
+        Dim ParameterKategorie As String
 
         ParkKatSortNeuSchreiben()
         Me.TreeView1.Visible = False
@@ -66,16 +66,16 @@ Partial Public Class frmErstellen
                 ' matching parameter, so a category without parameters gets no node.
                 Level = 0 'Flag zum Überprüfen, ob die Kategorie schon angefügt wurde
                 While Not rsBtAdo.EOF
-                    InhaltAAA = rsBtAdo.Fields("Kategorien").Value & "" 'DB Abfrage
+                    ParameterKategorie = rsBtAdo.Fields("Kategorien").Value & "" 'DB Abfrage
                     Parameter = rsBtAdo.Fields("Parameter").Value & "" 'DB Abfrage
                     'Kategorie hinzufügen
-                    If Kategorie = InhaltAAA And Level = 0 Then
+                    If Kategorie = ParameterKategorie And Level = 0 Then
                         MasterNode = Me.TreeView1.Nodes.Add(Kategorie)
 
                         MasterNode.Nodes.Add(Parameter)
 
                         Level = 1
-                    ElseIf Kategorie = InhaltAAA And Level = 1 Then
+                    ElseIf Kategorie = ParameterKategorie And Level = 1 Then
                         MasterNode.Nodes.Add(Parameter)
                     End If
 
