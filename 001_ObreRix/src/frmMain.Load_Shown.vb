@@ -414,7 +414,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Dim Anlage As String
         Dim DataInputOk As String = ""
-        Dim Satus As String = ""
+        Dim Status As String = ""
         Dim DL_LogOn As String
         Dim iKanal As Integer = 0
 
@@ -496,8 +496,8 @@ Partial Public Class frmMain
             DL_LogOn = GetSetting("DALTETECBtNet", Anlage, "DL_LaufzeitPrufung", CStr(False))
             If CBool(DL_LogOn) = True Then
 
-                Satus = GetSetting("DALTETECBtNet", Anlage, "_LoggerIstAktiv", CStr(False))
-                If CBool(Satus) = False Then
+                Status = GetSetting("DALTETECBtNet", Anlage, "_LoggerIstAktiv", CStr(False))
+                If CBool(Status) = False Then
                     MsgBox("Hinweis" & vbNewLine & "Der Datenlogger ist ausgeschaltet!", vbInformation)
                 End If
             End If
