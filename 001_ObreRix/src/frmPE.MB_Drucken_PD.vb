@@ -15,7 +15,7 @@ Partial Public Class frmPE
     ''' </summary>
     Sub MB_Drucken_PD()
         Dim spw As Boolean
-        Dim KantK As String
+        Dim AbgabenNummer As String
         Dim L As Integer
         Dim LBr, LHö As Double
         Dim ZY As Integer
@@ -154,7 +154,7 @@ Partial Public Class frmPE
         rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'NBNr' ", 0, SearchDirectionEnum.adSearchForward)
         AKey = rsKAAdo.Fields("GdWerte").Value & ""
         rsKAAdo.MoveFirst() : rsKAAdo.Find("Grunddaten = 'AbgabenNummer' ", 0, SearchDirectionEnum.adSearchForward)
-        KantK = rsKAAdo.Fields("GdWerte").Value & ""
+        AbgabenNummer = rsKAAdo.Fields("GdWerte").Value & ""
         rsKAAdo.Close() : rsKAAdo = Nothing
 
         LBr = 0
@@ -369,7 +369,7 @@ Partial Public Class frmPE
                     End If
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    pd.pTextOut("Plant: " & NB_Nam & "        No.: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
+                    pd.pTextOut("Plant: " & NB_Nam & "        No.: " & AbgabenNummer, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
                 Else
                     If cbNameAusBericht.Checked = True Then
                         If BDquer = True Then
@@ -419,7 +419,7 @@ Partial Public Class frmPE
                     End If
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
                     pd.sSetFontEasy("Arial", 10, 1, 0, 0)
-                    pd.pTextOut("Anlage: " & NB_Nam & "        Nr: " & KantK, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
+                    pd.pTextOut("Anlage: " & NB_Nam & "        Nr: " & AbgabenNummer, CInt(pd.gPrinter.PaperX_zmm / 2), CInt(acthHöA3 + 160), KHPE.gTO.cTO_CENTER)
                 End If
 
                 ' The table starts at the side margin and 225 below the top offset.

@@ -14,7 +14,7 @@ Partial Public Class frmPE
         ' with only one row gives -1, and then nothing but the empty header is printed.
         Dim maxWaka As Integer = frmModule.GridWaka.Rows.Count - 2
         Dim z As Integer
-        Dim LagNam, Nr As String
+        Dim KlaeranlagenName, Nr As String
 
         ' Indexed as (column, row), with columns 0 to 8 and rows 0 to 5000.
         Dim ZW(8, 5000) As String
@@ -40,7 +40,7 @@ Partial Public Class frmPE
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'KläranlagenName' ")
         ' Appending "" turns a database Null into an empty string.
-        LagNam = rsKAAdo.Fields("GdWerte").Value & ""
+        KlaeranlagenName = rsKAAdo.Fields("GdWerte").Value & ""
         rsKAAdo.MoveFirst()
         rsKAAdo.Find("Grunddaten = 'NBNr' ")
         Nr = rsKAAdo.Fields("GdWerte").Value & ""
@@ -78,7 +78,7 @@ Partial Public Class frmPE
                     .pTextOut("Maintenance tab, parameter list", .gPrinter.PaperX_zmm / 2, 100, gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Plant: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
+                    .pTextOut("Plant: " & KlaeranlagenName, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
                     If frmModule.CheckBox2.Checked = True Then
@@ -93,7 +93,7 @@ Partial Public Class frmPE
                     .pTextOut("Wartungskartei, Parameterliste", .gPrinter.PaperX_zmm / 2, 100, gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 12, 0, 0, 0)
-                    .pTextOut("Anlage: " & LagNam, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
+                    .pTextOut("Anlage: " & KlaeranlagenName, .gPrinter.PaperX_zmm / 2, 170, gTO.cTO_CENTER)
 
                     .sSetFontEasy("Arial", 9, 0, 0, 0)
                     If frmModule.CheckBox2.Checked = True Then
