@@ -219,11 +219,11 @@ Partial Public Class frmModule
                 Wert_Entn = Entn(i)
                 ' Withdrawal, yield and temperature are shown with two decimals. Water level and
                 ' level are shown as stored.
-                If IsNumeric(Wert_Entn) Then Wert_Entn = Strings.Format(CDbl(Wert_Entn), "0.00").ToString
+                If IsNumeric(Wert_Entn) Then Wert_Entn = Strings.Format(CDbl(Wert_Entn), "0.00")
                 Wert_Schüt = Schüt(i)
-                If IsNumeric(Wert_Schüt) Then Wert_Schüt = Strings.Format(CDbl(Wert_Schüt), "0.00").ToString
+                If IsNumeric(Wert_Schüt) Then Wert_Schüt = Strings.Format(CDbl(Wert_Schüt), "0.00")
                 Wert_Temp = Temp(i)
-                If IsNumeric(Wert_Temp) Then Wert_Temp = Strings.Format(CDbl(Wert_Temp), "0.00").ToString
+                If IsNumeric(Wert_Temp) Then Wert_Temp = Strings.Format(CDbl(Wert_Temp), "0.00")
 
                 If Not tmpWh = "" Then Wert_Wh = wh(i)
                 If Not tmpls = "" Then Wert_Ls = Pegel(i)
@@ -238,7 +238,7 @@ Partial Public Class frmModule
             For MonatNr = 0 To 11
                 ' The date is built from numbers, independent of the current culture; the names
                 ' come out in that culture's language.
-                MT(MonatNr) = Strings.Format(DateSerial(Now.Year, MonatNr + 1, 1), "MMMM").ToString
+                MT(MonatNr) = Strings.Format(DateSerial(Now.Year, MonatNr + 1, 1), "MMMM")
             Next
             lvBrunnen.Items.Clear()
             ' The month is seeded from the first row so that row does not count as a month change.

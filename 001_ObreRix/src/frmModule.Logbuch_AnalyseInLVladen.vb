@@ -404,7 +404,7 @@ Partial Public Class frmModule
             dDatum = DTPAnalyse.Value.Date
             ' ADatum keeps the readable date. ADatumWert is the key used for filtering and
             ' sorting.
-            strFeld = Format(dDatum.Date, "dd.MM.yyyy").ToString()
+            strFeld = Format(dDatum.Date, "dd.MM.yyyy")
             ' The key is location + day count + 4-character parameter. The laboratory is not part
             ' of it, so a second save for the same key overwrites the first, whichever laboratory
             ' is chosen.

@@ -434,7 +434,7 @@ Partial Public Class frmModule
                         GridPlaner.Cells(2, 0).Value = "Termin vom"
                     End If
 
-                    GridPlaner.Cells(1, ZeilenNR).Value = Format(TerminIst, "dd.MM.yyy  HH:mm  ddd.").ToString
+                    GridPlaner.Cells(1, ZeilenNR).Value = Format(TerminIst, "dd.MM.yyy  HH:mm  ddd.")
 
                 End If
 

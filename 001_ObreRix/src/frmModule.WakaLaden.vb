@@ -388,7 +388,7 @@ Partial Public Class frmModule
 								GridWaka.Cells(2, Zähler2).Value = WakaParameter
 								GridWaka.Cells(3, Zähler2).Value = WakaKategorie
 								GridWaka.Cells(4, Zähler2).Value = Waka1Param
-								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka1StartDatum), "dd.MM.yyy").ToString
+								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka1StartDatum), "dd.MM.yyy")
 								GridWaka.Cells(9, Zähler2).Value = Waka1StartDatum
 								GridWaka.Cells(10, Zähler2).Value = DatenDBNr
 								If Waka1Tage <> "" And Waka1Bh = "" Then
@@ -476,7 +476,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.LimeGreen
 											GridWaka.Cells(6, Zähler2).Value = ""
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -495,7 +495,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = ""
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -537,7 +537,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).Value = "3"     ' noch 'OK'
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.LimeGreen
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -559,7 +559,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).Value = "1"     ' bereits expired
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -694,7 +694,7 @@ Partial Public Class frmModule
 								GridWaka.Cells(2, Zähler2).Value = WakaParameter
 								GridWaka.Cells(3, Zähler2).Value = WakaKategorie
 								GridWaka.Cells(4, Zähler2).Value = Waka2Param
-								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka2StartDatum), "dd.MM.yyy").ToString
+								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka2StartDatum), "dd.MM.yyy")
 								GridWaka.Cells(9, Zähler2).Value = Waka2StartDatum
 								GridWaka.Cells(10, Zähler2).Value = DatenDBNr
 
@@ -758,7 +758,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(6, Zähler2).Value = ""
 
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
@@ -777,7 +777,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = ""
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
@@ -813,7 +813,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.LimeGreen
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
@@ -839,7 +839,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
@@ -964,7 +964,7 @@ Partial Public Class frmModule
 								GridWaka.Cells(2, Zähler2).Value = WakaParameter
 								GridWaka.Cells(3, Zähler2).Value = WakaKategorie
 								GridWaka.Cells(4, Zähler2).Value = Waka3Param
-								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka3StartDatum), "dd.MM.yyy").ToString
+								GridWaka.Cells(5, Zähler2).Value = Format(System.DateTime.FromOADate(Waka3StartDatum), "dd.MM.yyy")
 								GridWaka.Cells(9, Zähler2).Value = Waka3StartDatum
 								GridWaka.Cells(10, Zähler2).Value = DatenDBNr
 
@@ -1026,7 +1026,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.LimeGreen
 											GridWaka.Cells(6, Zähler2).Value = ""
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -1045,7 +1045,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = ""
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
 											End If
@@ -1078,7 +1078,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.LimeGreen
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest
@@ -1102,7 +1102,7 @@ Partial Public Class frmModule
 											GridWaka.Cells(0, Zähler2).BackColorCell = System.Drawing.Color.Pink
 											GridWaka.Cells(6, Zähler2).Value = Rest.ToString
 											'Runden auf Ganzzahl
-											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0").ToString
+											GridWaka.Cells(7, Zähler2).Value = Format(RestAlt, "0")
 
 											If Rest < 0 Then
 												Rest = 10000000 - Rest

@@ -532,9 +532,9 @@ Partial Public Class frmModule
                     ' 1.3.2024). Every other time gets eight decimals, for example 12:00 gives
                     ' "45352.50000000".
                     If Datum_K(i) = "0:00" Then
-                        sHH = Format(CDate(s2).ToOADate, "00000").ToString
+                        sHH = Format(CDate(s2).ToOADate, "00000")
                     Else
-                        sHH = Format(CDate(s2).ToOADate, "00000.00000000").ToString
+                        sHH = Format(CDate(s2).ToOADate, "00000.00000000")
                     End If
 
                     ' Fields are only written when a diary record already exists for this day.
@@ -564,9 +564,9 @@ Partial Public Class frmModule
 
                         If vglA = False Then
                             If Datum_K(i) = "0:00" Then
-                                sHH = Format(CDate(s2).ToOADate, "00000").ToString
+                                sHH = Format(CDate(s2).ToOADate, "00000")
                             Else
-                                sHH = Format(CDate(s2).ToOADate, "00000.00000000").ToString
+                                sHH = Format(CDate(s2).ToOADate, "00000.00000000")
                             End If
                             rsFDAdo.AddNew()
                             rsFDAdo.Fields("SetupID").Value = SBSetupID
@@ -581,10 +581,10 @@ Partial Public Class frmModule
                             If sCh1 = "0:00" Or sCh1 = "24:00" Then
                                 sCh1 = "23:59:59"
                                 sCh1 = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & sCh1
-                                sCh2 = Format(CDate(sCh1).ToOADate, "00000.00000000").ToString
+                                sCh2 = Format(CDate(sCh1).ToOADate, "00000.00000000")
                             Else
                                 sCh1 = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & sCh1
-                                sCh2 = Format(CDate(sCh1).ToOADate, "00000.00000000").ToString
+                                sCh2 = Format(CDate(sCh1).ToOADate, "00000.00000000")
                             End If
 
                             rsFDAdo.Fields("EinstauZeitAus").Value = sCh2 & ""
@@ -602,7 +602,7 @@ Partial Public Class frmModule
                                 ' decimal separator reads the value correctly.
                                 verBd = Replace(verBd, ".", ",")
                                 Try
-                                    rsFDAdo.Fields("EinstauZeitDauer").Value = Format(CDbl(verBd), "0.00").ToString
+                                    rsFDAdo.Fields("EinstauZeitDauer").Value = Format(CDbl(verBd), "0.00")
                                 Catch ex As Exception
 
                                 End Try
@@ -628,7 +628,7 @@ Partial Public Class frmModule
                                         End If
                                         d_1 = CInt(s_1) + CDbl(s_2)
                                         s_3 = d_1.ToString
-                                        rsFDAdo.Fields("EinstauZeitDauer").Value = Format(CDbl(s_3), "0.00").ToString
+                                        rsFDAdo.Fields("EinstauZeitDauer").Value = Format(CDbl(s_3), "0.00")
                                     End If
                                 Catch ex As Exception
 
@@ -645,7 +645,7 @@ Partial Public Class frmModule
                         ' with eight decimals.
                         If IsDate(sHH) Then
                             sHH = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & sHH
-                            sMM = Format(CDate(sHH).ToOADate, "00000.00000000").ToString
+                            sMM = Format(CDate(sHH).ToOADate, "00000.00000000")
                             rsFDAdo.Fields("Res1").Value = sMM & ""
                         End If
 
@@ -655,10 +655,10 @@ Partial Public Class frmModule
                             ' bare day number.
                             If verKBe = "0:00" Then
                                 verKBe = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verKBe
-                                Sp1_zt = Format(CDate(verKBe).ToOADate, "00000").ToString
+                                Sp1_zt = Format(CDate(verKBe).ToOADate, "00000")
                             Else
                                 verKBe = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verKBe
-                                Sp1_zt = Format(CDate(verKBe).ToOADate, "00000.00000000").ToString
+                                Sp1_zt = Format(CDate(verKBe).ToOADate, "00000.00000000")
                             End If
                             rsFDAdo.Fields("KlärÜberlaufZeitEin").Value = Sp1_zt & ""
                             rsFDAdo.Update()
@@ -668,10 +668,10 @@ Partial Public Class frmModule
                             If verKBa = "0:00" Or verKBa = "24:00" Then
                                 verKBa = "23:59:59"
                                 verKBa = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verKBa
-                                Sp4_zt = Format(CDate(verKBa).ToOADate, "00000.00000000").ToString
+                                Sp4_zt = Format(CDate(verKBa).ToOADate, "00000.00000000")
                             Else
                                 verKBa = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verKBa
-                                Sp4_zt = Format(CDate(verKBa).ToOADate, "00000.00000000").ToString
+                                Sp4_zt = Format(CDate(verKBa).ToOADate, "00000.00000000")
                             End If
                             rsFDAdo.Fields("KlärÜberlaufZeitAus").Value = Sp4_zt & ""
 
@@ -721,10 +721,10 @@ Partial Public Class frmModule
                         If IsDate(verUBe) Then
                             If verUBe = "0:00" Then
                                 verUBe = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verUBe
-                                Sp8_zt = Format(CDate(verUBe).ToOADate, "00000").ToString
+                                Sp8_zt = Format(CDate(verUBe).ToOADate, "00000")
                             Else
                                 verUBe = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verUBe
-                                Sp8_zt = Format(CDate(verUBe).ToOADate, "00000.00000000").ToString
+                                Sp8_zt = Format(CDate(verUBe).ToOADate, "00000.00000000")
                             End If
                             rsFDAdo.Fields("BeckenÜberlaufZeitEin").Value = Sp8_zt & ""
                             rsFDAdo.Update()
@@ -735,10 +735,10 @@ Partial Public Class frmModule
                             If verUBa = "0:00" Or verUBa = "24:00" Then
                                 verUBa = "23:59:59"
                                 verUBa = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verUBa
-                                Sp9_zt = Format(CDate(verUBa).ToOADate, "00000.00000000").ToString
+                                Sp9_zt = Format(CDate(verUBa).ToOADate, "00000.00000000")
                             Else
                                 verUBa = CStr(i + 1) & "." & udSBWMonatsZahl.Value & "." & udSBWMonatJahr.Value & " " & verUBa
-                                Sp9_zt = Format(CDate(verUBa).ToOADate, "00000.00000000").ToString
+                                Sp9_zt = Format(CDate(verUBa).ToOADate, "00000.00000000")
                             End If
                             rsFDAdo.Fields("BeckenÜberlaufZeitAus").Value = Sp9_zt & ""
                             verUBd = Dauer_BU(i) & ""
