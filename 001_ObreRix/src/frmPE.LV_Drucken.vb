@@ -186,8 +186,8 @@ Partial Public Class frmPE
             ' Only the year of the H end date is used. AuswTage is the length of that calendar
             ' year, 365 or 366, and scales the annual flow below. The "31.12." text parses
             ' only under a culture that reads the day before the month.
-            x_Von = CDate("1.1." & Format(.DTP_Hbis.Value, "yyyy").ToString)
-            x_Nach = CDate("31.12." & Format(.DTP_Hbis.Value, "yyyy").ToString)
+            x_Von = CDate("1.1." & Format(.DTP_Hbis.Value, "yyyy"))
+            x_Nach = CDate("31.12." & Format(.DTP_Hbis.Value, "yyyy"))
             AuswTage = CInt(DateDiff(DateInterval.Day, x_Von, x_Nach) + 1)
 
 

@@ -421,7 +421,7 @@ Partial Public Class frmPE
 
         rsFW = dbOpenRsTBL(Cn, "tblFW", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         If rsFW.EOF = False Then rsFW.MoveFirst()
-        FWJahr = frmBerichtW.udDTPWeitere.Value.ToString().ToString
+        FWJahr = frmBerichtW.udDTPWeitere.Value.ToString()
         ' The year comes from udDTPWeitere, not from the H range, and is matched as text
         ' against fwJahr. With no row for that year every extraneous-water value stays empty,
         ' and the printed share falls back to 0 through the IsNumeric checks in the print
@@ -2793,8 +2793,8 @@ Partial Public Class frmPE
                 DatZulauf(2, 4) = "kg/d"
                 ' The German table rounds the BSB and CSB inflow loads to whole kg/d; the
                 ' English table prints the unrounded means.
-                DatZulauf(3, 4) = Format(MittelFrBSB, "0").ToString
-                DatZulauf(4, 4) = Format(MittelFrCSB, "0").ToString
+                DatZulauf(3, 4) = Format(MittelFrBSB, "0")
+                DatZulauf(4, 4) = Format(MittelFrCSB, "0")
                 DatZulauf(5, 4) = ""
                 DatZulauf(6, 4) = ""
                 DatZulauf(7, 4) = ""
