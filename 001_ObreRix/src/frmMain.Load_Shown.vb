@@ -214,7 +214,7 @@ Partial Public Class frmMain
                 MyDaten = New FileInfo(AppPfadHelpOrdner)
 
                 MyVar = MyDaten.CreationTime
-                SaveSetting("DALTETECBtNet", "frmMain", "FirstSetup", MyVar.ToString)
+                SaveSetting("DALTETECBtNet", "frmMain", "FirstSetup", MyVar)
                 MyDaten = Nothing
             End If
 
