@@ -11,7 +11,7 @@ Partial Public Class frmPE
         ToolStripProgressBar1.Value = 0
         ToolStripProgressBar1.Visible = True
 
-        Dim HMNPQ, PDFPfad, DSF As String
+        Dim PDFPfad, DSF As String
 
         ' The bar was just reset to 0, so this always passes and the bar shows 20. The cap of 80
         ' keeps each step of 20 at or below 100.
@@ -52,8 +52,7 @@ Partial Public Class frmPE
 
         ' The archive root comes from the INI file, key ArchivPfad in section My.Settings.
         INI.iniR("My.Settings", "ArchivPfad", "", sb, sb.Capacity, INIDatei)
-        HMNPQ = sb.ToString
-        DestPath = HMNPQ
+        DestPath = sb.ToString
         DK = frmMain.ArchivAnlagenName
 
         ' With title "Monatsbericht" and Monat "3", the file name is "Monatsbericht 3.pdf".
