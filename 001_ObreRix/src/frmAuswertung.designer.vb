@@ -28,11 +28,11 @@ Partial Class frmAuswertung
         Me.btnAuswahlSpeichern = New System.Windows.Forms.Button
         Me.btnCBAufheben = New System.Windows.Forms.Button
         Me.ListView1 = New System.Windows.Forms.ListView
-        Me.ColHeader1_Par = DirectCast(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
+        Me.ColHeader1_Par = New System.Windows.Forms.ColumnHeader
         Me.ColHeader3_SpalteNr = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeaderKAT = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeaderEinheit = New System.Windows.Forms.ColumnHeader
-        Me.SumMinMax = DirectCast(New System.Windows.Forms.ColumnHeader, System.Windows.Forms.ColumnHeader)
+        Me.SumMinMax = New System.Windows.Forms.ColumnHeader
         Me.Label2 = New System.Windows.Forms.Label
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.udDTPJahr2AW = New System.Windows.Forms.NumericUpDown
