@@ -16,7 +16,6 @@ Partial Public Class frmModule
         Dim TagesAbstand As Double
         Dim DatumString1, DatumString2 As String
         Dim TempDate As Date
-        Dim ix As Integer
         Dim MyTime As DateTime
         Dim BackColor As System.Drawing.Color
 
@@ -277,12 +276,11 @@ Partial Public Class frmModule
                 ' numeric.
                 If IsNumeric(DatumWert) Then TerminIst = CDate(Format(Date.FromOADate(CDbl(DatumWert)), "yyyy-MM-dd HH:mm"))
 
-                ' DateDiff with interval 4 (DateInterval.Day) counts whole calendar days from
+                ' DateDiff with DateInterval.Day counts whole calendar days from
                 ' today's date to the due date, ignoring the time of day.
-                ix = 4
                 MyTime = Now()
 
-                TagesAbstand = DateDiff(CType(ix, DateInterval), MyTime.Date, TerminDatum.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                TagesAbstand = DateDiff(DateInterval.Day, MyTime.Date, TerminDatum.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
 
                 If IsNumeric(DatumID) Then
                     TagDivTagHeuteAlsDouble = CDbl(DatumID)
