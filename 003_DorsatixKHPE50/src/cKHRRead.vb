@@ -160,7 +160,7 @@ Friend Class cKhrRead
             CloseMetafile()
         End If
         ' With a zero hdc the page is only rendered and its file name returned; nothing is played.
-        If hdc.ToInt32 <> 0 Then Dim xy As Boolean = cMetafile.PlayEnhMetafile(aktFile, hdc, rDevice)
+        If hdc.ToInt32 <> 0 Then cMetafile.PlayEnhMetafile(aktFile, hdc, rDevice)
         WriteMetafileOnDevice = aktFile
     End Function
 #End Region
@@ -169,8 +169,7 @@ Friend Class cKhrRead
         Try
             API.SetTheOld(mvarHdc, mvarFontOld, mvarFontNew)
             '
-            Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, API.GetStockObject(API.WHITE_PEN), mvarTypePen.PenOld)
-            Dim erg As Boolean = API.DeleteObject(xytmpPenObject)
+            Dim erg As Boolean = API.DeleteObject(API.SetTheOld(mvarHdc, API.GetStockObject(API.WHITE_PEN), mvarTypePen.PenOld))
             '
             erg = cMetafile.NewMetafileClose(mvarHdc)
         Catch ex As Exception
@@ -358,13 +357,13 @@ Friend Class cKhrRead
             ' A pen is built on first use. After that the cached pen is reused while style, width
             ' and colour match; any difference hands the old pair to SetTheOld and builds a new
             ' pen.
-            If Not mvarTypePen.Initialize Then Dim tmpR01 As Boolean = CreatePenPrivate(Style, Width, Color)
+            If Not mvarTypePen.Initialize Then CreatePenPrivate(Style, Width, Color)
             If Color <> mvarTypePen.Color Then mvarTypePen.Initialize = False
             If Width <> mvarTypePen.Width Then mvarTypePen.Initialize = False
             If Style <> mvarTypePen.Style Then mvarTypePen.Initialize = False
             If Not mvarTypePen.Initialize Then
-                Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
-                Dim tmpR00 As Boolean = CreatePenPrivate(Style, Width, Color)
+                API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
+                CreatePenPrivate(Style, Width, Color)
             End If
             Top = cMath.GetInchFromMM(Top) * mvarPrinterPixelProZollY / 10
             X1 = cMath.GetInchFromMM(X1) * mvarPrinterPixelProZollX / 10
@@ -388,13 +387,13 @@ Friend Class cKhrRead
         If mvarMetafileExist Then Return True
         Try
             ' Same pen caching as in pLineX.
-            If Not mvarTypePen.Initialize Then Dim tmpR01 As Boolean = CreatePenPrivate(Style, Width, Color)
+            If Not mvarTypePen.Initialize Then CreatePenPrivate(Style, Width, Color)
             If Color <> mvarTypePen.Color Then mvarTypePen.Initialize = False
             If Width <> mvarTypePen.Width Then mvarTypePen.Initialize = False
             If Style <> mvarTypePen.Style Then mvarTypePen.Initialize = False
             If Not mvarTypePen.Initialize Then
-                Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
-                Dim tmpR00 As Boolean = CreatePenPrivate(Style, Width, Color)
+                API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
+                CreatePenPrivate(Style, Width, Color)
             End If
             Left = cMath.GetInchFromMM(Left) * mvarPrinterPixelProZollX / 10
             Y1 = cMath.GetInchFromMM(Y1) * mvarPrinterPixelProZollY / 10
@@ -419,13 +418,13 @@ Friend Class cKhrRead
         If mvarMetafileExist Then Return True
         Try
             ' Same pen caching as in pLineX.
-            If Not mvarTypePen.Initialize Then Dim tmpR01 As Boolean = CreatePenPrivate(Style, Width, Color)
+            If Not mvarTypePen.Initialize Then CreatePenPrivate(Style, Width, Color)
             If Color <> mvarTypePen.Color Then mvarTypePen.Initialize = False
             If Width <> mvarTypePen.Width Then mvarTypePen.Initialize = False
             If Style <> mvarTypePen.Style Then mvarTypePen.Initialize = False
             If Not mvarTypePen.Initialize Then
-                Dim xytmpPenObject As IntPtr = API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
-                Dim tmpR00 As Boolean = CreatePenPrivate(Style, Width, Color)
+                API.SetTheOld(mvarHdc, mvarTypePen.PenOld, mvarTypePen.PenNew)
+                CreatePenPrivate(Style, Width, Color)
             End If
             X1 = cMath.GetInchFromMM(X1) * mvarPrinterPixelProZollX / 10
             X2 = cMath.GetInchFromMM(X2) * mvarPrinterPixelProZollX / 10

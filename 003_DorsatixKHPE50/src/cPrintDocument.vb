@@ -401,7 +401,7 @@ Friend Class cPrintDocument
 
     Public Sub sSetFont(ByVal FontName As String, ByVal Height As Integer, ByVal Escapement As Integer, ByVal Weight As Integer, ByVal Italic As Integer, ByVal Underline As Integer, ByVal StrikeOut As Integer)
         ' The earlier font is put back before a new one is created and selected.
-        Dim tempINT As IntPtr = API.SetTheOld(mvarIntPtr, mvarFont.OldFontPointer, mvarFont.NewFontPointer)
+        API.SetTheOld(mvarIntPtr, mvarFont.OldFontPointer, mvarFont.NewFontPointer)
         Height = API.GetFontSize(mvarIntPtr, Height)
         ' 0 would let GDI choose a default height.
         If Height = 0 Then Height = -1
@@ -424,7 +424,7 @@ Friend Class cPrintDocument
     ''' </summary>
     Public Overloads Sub Dispose()
         Try
-            Dim tempInt As IntPtr = API.SetTheOld(mvarIntPtr, mvarFont.OldFontPointer, mvarFont.NewFontPointer)
+            API.SetTheOld(mvarIntPtr, mvarFont.OldFontPointer, mvarFont.NewFontPointer)
         Catch ex As Exception
         End Try
         Try
