@@ -343,14 +343,14 @@ Friend Class cFile
         Dim Antwort As String
         Dim i As Long
 
-        For i = 0 To nSize - 1 Step 32768
+        For i = 0 To nSize - 1 Step cConst.FileSplit
             Antwort = ""
             ' The last chunk is sized to the remainder. For example, nSize 70000 is copied as
             ' 32768, 32768 and 4464 bytes.
-            If nSize - i < 32768 Then
+            If nSize - i < cConst.FileSplit Then
                 Antwort = Space(nSize - i)
             Else
-                Antwort = Space(32768)
+                Antwort = Space(cConst.FileSplit)
             End If
             FileGet(lngGet, Antwort, -1, True)
             FilePut(lngPut, Antwort, -1, True)
