@@ -196,7 +196,7 @@ Friend Class cKhrRead
         If mvarMetafileExist Then Return True
         Height = API.GetFontSize(mvarHdc, Height)
         mvarFontNew = API.SetTheOld(mvarHdc, mvarFontOld, mvarFontNew)
-        mvarFontNew = API.CreateFont(Height, 0, Escapement, 0, Weight, Italic, Underline, StrikeOut, 1, 7, 0, 0, 2, FontName)
+        mvarFontNew = API.CreateFont(Height, 0, Escapement, 0, Weight, Italic, Underline, StrikeOut, API.DEFAULT_CHARSET, API.OUT_TT_ONLY_PRECIS, API.CLIP_DEFAULT_PRECIS, API.DEFAULT_QUALITY, API.VARIABLE_PITCH, FontName)
         ' mvarFontOld receives the font that SelectObject replaces. CloseMetafile hands it and
         ' mvarFontNew to SetTheOld when the page is closed.
         mvarFontOld = API.SelectObject(mvarHdc, mvarFontNew)
@@ -308,7 +308,7 @@ Friend Class cKhrRead
         tmpLPenO.lbHatch = 0
         tmpLPenO.lbStyle = 0
         ' temp inf holen/Style
-        lngStyle = lngStyle + KPStyle.PS_GEOMETRIC + 512
+        lngStyle = lngStyle + KPStyle.PS_GEOMETRIC + API.PS_ENDCAP_FLAT
         ' temp inf holen/Width
         lngWidth = cMath.Get100InchFromMM(lngWidth) * mvarPrinterPixelProZollX / 1000
         '
@@ -494,7 +494,7 @@ Friend Class cKhrRead
         Dim NewBrush As IntPtr = API.CreateSolidBrush(lngColorFill)
         Dim OldBrush As IntPtr = API.SelectObject(mvarHdc, NewBrush)
         '
-        Dim NewPen As IntPtr = GetPenExtCreatePen(0, 1, lngColorLine)
+        Dim NewPen As IntPtr = GetPenExtCreatePen(KPStyle.PS_SOLID, 1, lngColorLine)
         Dim OldPen As IntPtr = API.SelectObject(mvarHdc, NewPen)
         '
         Dim zRet As Boolean = (API.Rectangle(mvarHdc, Left, Top, Right, Bottom) <> 0)

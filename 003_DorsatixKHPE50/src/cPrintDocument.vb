@@ -405,7 +405,7 @@ Friend Class cPrintDocument
         Height = API.GetFontSize(mvarIntPtr, Height)
         ' 0 would let GDI choose a default height.
         If Height = 0 Then Height = -1
-        mvarFont.NewFontPointer = API.CreateFont(Height, 0, Escapement, 0, Weight, Italic, Underline, StrikeOut, 1, 7, 0, 0, 2, FontName)
+        mvarFont.NewFontPointer = API.CreateFont(Height, 0, Escapement, 0, Weight, Italic, Underline, StrikeOut, API.DEFAULT_CHARSET, API.OUT_TT_ONLY_PRECIS, API.CLIP_DEFAULT_PRECIS, API.DEFAULT_QUALITY, API.VARIABLE_PITCH, FontName)
         mvarFont.OldFontPointer = API.SelectObject(mvarIntPtr, mvarFont.NewFontPointer)
     End Sub
 
