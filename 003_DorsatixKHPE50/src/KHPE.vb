@@ -961,7 +961,7 @@ Public NotInheritable Class KHPE
 
         Try
             mvarCPrintDocument.PrinterSettings.Duplex = Duplex
-            bStatus = CBool(mvarCPrintDocument.PrinterSettings.Duplex = Duplex)
+            bStatus = (mvarCPrintDocument.PrinterSettings.Duplex = Duplex)
         Catch ex As Exception
 
         End Try
@@ -984,7 +984,7 @@ Public NotInheritable Class KHPE
 
         Try
             mvarCPrintDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Kind = Quality
-            bStatus = CBool(mvarCPrintDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Kind = Quality)
+            bStatus = (mvarCPrintDocument.PrinterSettings.DefaultPageSettings.PrinterResolution.Kind = Quality)
         Catch ex As Exception
 
         End Try
@@ -1005,7 +1005,7 @@ Public NotInheritable Class KHPE
 
         Try
             mvarCPrintDocument.PrinterSettings.DefaultPageSettings.Color = ColorMode
-            bStatus = CBool(mvarCPrintDocument.PrinterSettings.DefaultPageSettings.Color = ColorMode)
+            bStatus = (mvarCPrintDocument.PrinterSettings.DefaultPageSettings.Color = ColorMode)
         Catch ex As Exception
 
         End Try
@@ -1088,7 +1088,7 @@ Public NotInheritable Class KHPE
 
         Try
             mvarCPrintDocument.DefaultPageSettings.PaperSource.RawKind = CInt(Paperbin)
-            bStatus = CBool(mvarCPrintDocument.DefaultPageSettings.PaperSource.RawKind = CInt(Paperbin))
+            bStatus = (mvarCPrintDocument.DefaultPageSettings.PaperSource.RawKind = CInt(Paperbin))
         Catch ex As Exception
 
         End Try
@@ -1182,7 +1182,7 @@ Public NotInheritable Class KHPE
         End Try
 
 
-        Return CBool(PrinterName = C_GetDefaultPrinter())
+        Return PrinterName = C_GetDefaultPrinter()
 
     End Function
 

@@ -40,7 +40,7 @@ Friend Class cMetafile
         'Funktion:      Schließe eine Metafile
         'Parameter:     hdc         = Handle
         'Rückgabewert:  API.CloseMeta (= IntPtr)
-        Return CBool(API.CloseMeta(hdc) <> 0)
+        Return API.CloseMeta(hdc) <> 0
     End Function
 
     ''' <summary>
@@ -53,7 +53,7 @@ Friend Class cMetafile
         '               hdc         = Handle
         '               rRect       = Bereich
         'Rückgabewert:  API.PlayMeta
-        PlayEnhMetafile = CBool(CInt(API.PlayMeta(hdc, Filename, rRect)) <> 0)
+        PlayEnhMetafile = CInt(API.PlayMeta(hdc, Filename, rRect)) <> 0
     End Function
 
     ''' <summary>

@@ -193,9 +193,9 @@ Friend Class cSocket
         Try
             mvarSocket = New Socket(If(objEndPoint Is Nothing, AddressFamily.InterNetwork, objEndPoint.AddressFamily), _
                 SocketType.Stream, ProtocolType.Tcp)
-            mvarSocket.Connect(CType(objEndPoint, EndPoint))
+            mvarSocket.Connect(objEndPoint)
             WriteLogFile("Socket connected to " & _
-                CStr(mvarSocket.RemoteEndPoint.ToString()))
+                mvarSocket.RemoteEndPoint.ToString())
         Catch ex As Exception
             mvarError = ex.Message
             WriteLogFile(mvarError)
