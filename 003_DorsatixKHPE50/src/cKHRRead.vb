@@ -459,13 +459,13 @@ Friend Class cKhrRead
             Dim NewBrush As IntPtr = API.CreateSolidBrush(Color)
             Dim OldBrush As IntPtr = API.SelectObject(mvarHdc, NewBrush)
             ' Mit Rechteck füllen
-            Dim xyOLD, xyNew As IntPtr
+            Dim OldPen, NewPen As IntPtr
             ' The outline pen is solid with width 1, independent of the cached line pen.
-            xyNew = API.CreatePen(KPStyle.PS_SOLID, 1, ColorLine)
-            xyOLD = API.SelectObject(mvarHdc, xyNew)
+            NewPen = API.CreatePen(KPStyle.PS_SOLID, 1, ColorLine)
+            OldPen = API.SelectObject(mvarHdc, NewPen)
             Dim Erg As Boolean = (API.Ellipse(mvarHdc, Left, Top, Right, Bottom) <> 0)
             ' Farbe zurücksetzen
-            API.SetTheOld(mvarHdc, xyOLD, xyNew)
+            API.SetTheOld(mvarHdc, OldPen, NewPen)
             API.SetTheOld(mvarHdc, OldBrush, NewBrush)
             '
             pEllipse = Erg

@@ -2958,7 +2958,7 @@ Friend Class cPdf
         End Select
 
         'store initial object info 
-        Dim aval As Integer = zzObjInit()
+        Dim ImageObjID As Integer = zzObjInit()
 
         'build image object header
         cPdfFunction.WriteToPdfFile(mvarFileNumber, "<< /Type /XObject /Subtype /Image /Name " & Name & " /Width " & ImgWidth & " /Height " & ImgHeight)
@@ -2969,7 +2969,7 @@ Friend Class cPdf
             cPdfFunction.WriteToPdfFile(mvarFileNumber, "/BitsPerComponent 8 /ColorSpace /" & ImgSpaceColorLenght)
         ElseIf BitColor <= 8 Then
             'For 2, 4 and 8 bit images, define object as variable pallette images
-            cPdfFunction.WriteToPdfFile(mvarFileNumber, "/BitsPerComponent " & BitColor & " /ColorSpace [/Indexed /" & ImgSpaceColorLenght & " " & (2 ^ BitColor - 1) & " " & (aval + 1) & " 0 R]")
+            cPdfFunction.WriteToPdfFile(mvarFileNumber, "/BitsPerComponent " & BitColor & " /ColorSpace [/Indexed /" & ImgSpaceColorLenght & " " & (2 ^ BitColor - 1) & " " & (ImageObjID + 1) & " 0 R]")
 
         End If
 
@@ -2996,7 +2996,7 @@ Friend Class cPdf
         End If
 
         'return the image object ID to the function
-        WriteImage = aval
+        WriteImage = ImageObjID
 
 
     End Function

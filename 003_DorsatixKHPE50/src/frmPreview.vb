@@ -1416,21 +1416,21 @@ Partial Friend Class frmPreview
       ' Painting of picV stays suspended until the print finishes.
       mvarStopPaint = True
       filename = ""
-      Dim fromp, top As Integer
+      Dim fromPage, toPage As Integer
       Select Case cPrintDLG.PrinterSettings.PrintRange
         Case PrintRange.AllPages
-          fromp = 1
-          top = mvarKhrFile.Seitenzahl
+          fromPage = 1
+          toPage = mvarKhrFile.Seitenzahl
         Case PrintRange.CurrentPage
-          fromp = mvarKhrFile.SeiteAktuell
-          top = mvarKhrFile.SeiteAktuell
+          fromPage = mvarKhrFile.SeiteAktuell
+          toPage = mvarKhrFile.SeiteAktuell
         ' A selection is printed like the current page.
         Case PrintRange.Selection
-          fromp = mvarKhrFile.SeiteAktuell
-          top = mvarKhrFile.SeiteAktuell
+          fromPage = mvarKhrFile.SeiteAktuell
+          toPage = mvarKhrFile.SeiteAktuell
         Case PrintRange.SomePages
-          fromp = cPrintDLG.PrinterSettings.FromPage
-          top = cPrintDLG.PrinterSettings.ToPage
+          fromPage = cPrintDLG.PrinterSettings.FromPage
+          toPage = cPrintDLG.PrinterSettings.ToPage
       End Select
 
       If cPrintDLG.PrintToFile Then
@@ -1454,7 +1454,7 @@ Partial Friend Class frmPreview
 
       pages = New cFileCollection()
 
-      For p = fromp To top
+      For p = fromPage To toPage
         pages.AddValue(p.ToString, 0, False)
       Next
 
