@@ -3006,9 +3006,7 @@ Public NotInheritable Class KHPE
     Public ReadOnly Property C_PageCount() As Integer
         <DebuggerHidden()> Get
             If mvarKhrFile Is Nothing Then Return 0
-            Dim tmpPageCount As Integer
-            tmpPageCount = mvarKhrFile.Seitenzahl
-            Return tmpPageCount
+            Return mvarKhrFile.Seitenzahl
         End Get
     End Property
 

@@ -136,12 +136,9 @@ Friend Class cMailQuotedCoding
 
     Public Shared Function GetTextEncodingNameDefault() As String
 
-        Dim enc As System.Text.Encoding
-
         ' Code page 0 is the system default ANSI code page, and BodyName gives its mail charset
         ' name.
-        enc = System.Text.Encoding.GetEncoding(0)
-        Return enc.BodyName
+        Return System.Text.Encoding.GetEncoding(0).BodyName
 
     End Function
 

@@ -2936,10 +2936,8 @@ Friend Class cPdf
         'send data to output file. This implementation of PDF does not use the object streams to save resources,
         'but simply open an object, apply the right filter(s) and dump the resources.
         Dim ImgSpaceColorLenght As String = ""
-        Dim TipoCR As String
 
-        TipoCR = ImageType
-        Select Case TipoCR
+        Select Case ImageType
 
             Case "BMP"
                 ImgSpaceColorLenght = "DeviceRGB"
