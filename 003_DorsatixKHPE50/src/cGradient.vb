@@ -176,10 +176,8 @@ Friend Class cGradient
 
         f = Nothing
         Finally
-        Dim xx As Integer
-
         ' A DC from GetDC must be released with ReleaseDC for the same window.
-        xx = API.ReleaseDC(mvarForm.Handle, hDC)
+        API.ReleaseDC(mvarForm.Handle, hDC)
         End Try
     End Sub
 
