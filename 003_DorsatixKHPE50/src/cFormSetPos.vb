@@ -27,12 +27,12 @@ Friend Class cFormSetPos
         PosKey.SetValue("right", rRect.Right)
         PosKey.SetValue("bottom", rRect.Bottom)
 
-        Dim rRectRed As API.RECT
-        rRectRed.Left = CInt(PosKey.GetValue("left", 50))
-        rRectRed.Top = CInt(PosKey.GetValue("top", 50))
-        rRectRed.Right = CInt(PosKey.GetValue("right", 470))
-        rRectRed.Bottom = CInt(PosKey.GetValue("bottom", 550))
-        If rRectRed.Left = rRect.Left AndAlso rRectRed.Top = rRect.Top AndAlso rRectRed.Right = rRect.Right AndAlso rRectRed.Bottom = rRect.Bottom Then
+        Dim rRectRead As API.RECT
+        rRectRead.Left = CInt(PosKey.GetValue("left", 50))
+        rRectRead.Top = CInt(PosKey.GetValue("top", 50))
+        rRectRead.Right = CInt(PosKey.GetValue("right", 470))
+        rRectRead.Bottom = CInt(PosKey.GetValue("bottom", 550))
+        If rRectRead.Left = rRect.Left AndAlso rRectRead.Top = rRect.Top AndAlso rRectRead.Right = rRect.Right AndAlso rRectRead.Bottom = rRect.Bottom Then
           Return True
         End If
       Else
