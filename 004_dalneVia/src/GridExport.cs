@@ -269,8 +269,7 @@ namespace dalneVia
 			{
 				if (ForeColorFixed == string.Empty)
 				{
-					Color clr = cell._ForeColorFixed;
-					s = "#" + GetHexColor(clr);
+					s = "#" + GetHexColor(cell._ForeColorFixed);
 				}
 				else
 					s = ForeColorFixed;
@@ -598,8 +597,7 @@ namespace dalneVia
 			{
 				if (ForeColorFixed == string.Empty)
 				{
-					Color clr = cell._ForeColorFixed;
-					s = "#" + GetHexColor(clr);
+					s = "#" + GetHexColor(cell._ForeColorFixed);
 				}
 				else
 					s = ForeColorFixed;
