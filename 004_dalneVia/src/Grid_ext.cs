@@ -690,8 +690,7 @@ using System.Collections;
 		}
 
 		internal bool ShouldSerializeBackColorCell() {
-		 Color bc  = SystemColors.Window;
-			return( bc != vBackColorCell);
+			return( SystemColors.Window != vBackColorCell);
 		}
 
     [Browsable(true), Category("Color"), Description("Farbe für die Ebene")]
@@ -701,8 +700,7 @@ using System.Collections;
 		}
 
 		internal bool ShouldSerializeForeColorCell() {
-		 Color bc  = SystemColors.WindowText;
-			return( bc != vForeColorCell);
+			return( SystemColors.WindowText != vForeColorCell);
 		}
 
 	} // End Class GridColor
