@@ -408,11 +408,9 @@ namespace dalneVia
         /// <param name="m">Ein Win32-Nachricht auf der Ausführung der Operation prüfen werden.
         /// wird. (Ein Message-Referenz, für Visual Basic: ByRef)</param>
         public override bool PreProcessMessage(ref Message m) { // PreProcessMessage
-            const int WM_KEYDOWN = 0x0100;
-
             // While UseTabKey is on, each WM_KEYDOWN is consumed here and never reaches the normal
             // key processing. The selection collapses to the focus cell.
-            if (UseTabKey && m.Msg == WM_KEYDOWN) {
+            if (UseTabKey && m.Msg == (int)Win32.WM_MSG.WM_KEYDOWN) {
                 Keys keyCode = (Keys)(int)m.WParam;
                 Point newCell = FocusCell;
 
