@@ -157,8 +157,8 @@ namespace dalneVia
 			ArrayList xRefs = new ArrayList(256);
 			string eol = Environment.NewLine;
 			int chunkCnt = 0;
-			long iF_p = 0;
-			long iZ_p = 0;
+			long iFont = 0;
+			long endPos = 0;
 			Size dim;
 			long iResources = 0;
 			int offset;
@@ -210,7 +210,7 @@ namespace dalneVia
 			dim.Height = vGrid[0, vGrid.Rows.Count - 1].vTmpPdfPage.Y + 1;
 			// Every combination of horizontal and vertical page is emitted. A grid spanning 3
 			// pages across and 2 down gives 6 pages.
-			int X_pages = dim.Width * dim.Height;
+			int pageCount = dim.Width * dim.Height;
 
 			// Genera el contenido del archivo PDF
 			// ---------------------------------------------------------------
@@ -242,9 +242,9 @@ namespace dalneVia
 
 			GridExport.WriteString(stream, "  <<" + eol);
 			GridExport.WriteString(stream, "  /Type /Pages" + eol);
-			GridExport.WriteString(stream, "  /Count " + X_pages.ToString("0") + eol);
+			GridExport.WriteString(stream, "  /Count " + pageCount.ToString("0") + eol);
 			GridExport.WriteString(stream, "  /Kids [");
-			for (i = 0; i < X_pages; i++)
+			for (i = 0; i < pageCount; i++)
 			{
 				// Page objects start right after the font and resources objects, so while this
 				// loop runs page i is object chunkCnt + i + 3. With chunkCnt at 3 the first page
@@ -252,7 +252,7 @@ namespace dalneVia
 				offset = chunkCnt + i + 3;
 				if (i % 8 == 0)  GridExport.WriteString(stream, eol + ROW_ITEM);
 				GridExport.WriteString(stream, offset.ToString("0") + " 0 R");
-				GridExport.WriteString(stream, (i == X_pages - 1) ? "" : " ");
+				GridExport.WriteString(stream, (i == pageCount - 1) ? "" : " ");
 			}
 			GridExport.WriteString(stream, "]" + eol);
 			GridExport.WriteString(stream, "  >>" + eol);
@@ -262,7 +262,7 @@ namespace dalneVia
 			// contienen la definición de las fuentes
 			AddXRef(xRefs, stream.Position, ref chunkCnt);
 			// The font object number is kept so that the resources dictionary can refer to it.
-			iF_p = chunkCnt;
+			iFont = chunkCnt;
 
 			GridExport.WriteString(stream, chunkCnt.ToString("0") + " 0 obj" + eol);
 			GridExport.WriteString(stream, "  <<" + eol);
@@ -279,13 +279,13 @@ namespace dalneVia
 			GridExport.WriteString(stream, chunkCnt.ToString("0") + " 0 obj" + eol);
 			GridExport.WriteString(stream, "  <<" + eol);
 			GridExport.WriteString(stream, "  /ProcSet [/PDF /Text]" + eol);
-			GridExport.WriteString(stream, "  /Font  << /F1 " + iF_p.ToString("0") + " 0 R >>" + eol);
+			GridExport.WriteString(stream, "  /Font  << /F1 " + iFont.ToString("0") + " 0 R >>" + eol);
 			GridExport.WriteString(stream, "  >>" + eol);
 			GridExport.WriteString(stream, "endobj" + eol + eol);
 
 			iResources = chunkCnt;
 
-			for (i = 0; i < X_pages; i++)
+			for (i = 0; i < pageCount; i++)
 			{
 				AddXRef(xRefs, stream.Position, ref chunkCnt);
 				GridExport.WriteString(stream, chunkCnt.ToString("0") + " 0 obj" + eol);
@@ -298,9 +298,9 @@ namespace dalneVia
 				GridExport.WriteString(stream, vMediaBox.Height.ToString() + "]" + eol);
 				GridExport.WriteString(stream, "  /Resources " + iResources.ToString() + " 0 R" + eol);
 				// Content streams are written after all page objects, so the stream for page i is
-				// object iResources + X_pages + i + 1. Any object inserted between the resources
+				// object iResources + pageCount + i + 1. Any object inserted between the resources
 				// and the contents shifts every /Contents reference.
-				GridExport.WriteString(stream, "  /Contents " + (iResources + X_pages + i + 1).ToString() + " 0 R" + eol);
+				GridExport.WriteString(stream, "  /Contents " + (iResources + pageCount + i + 1).ToString() + " 0 R" + eol);
 				GridExport.WriteString(stream, "  >>" + eol);
 				GridExport.WriteString(stream, "endobj" + eol + eol);
 			}
@@ -351,18 +351,18 @@ namespace dalneVia
 					GridExport.WriteString(stream, "endstream" + eol);
 					GridExport.WriteString(stream, "endobj" + eol + eol);
 
-					iZ_p = stream.Position;
+					endPos = stream.Position;
 					// Seeking back to patch /Length needs a seekable stream. Restoring the
 					// position afterwards keeps the next object at the end of the file.
 					stream.Position = zeroP;
 					GridExport.WriteString(stream, bodyP.ToString("00000000"));
-					stream.Position = iZ_p;
+					stream.Position = endPos;
 				}
 
 			// conecta los distintos elementos del documento mediante punteros
 			AddXRef(xRefs, stream.Position, ref chunkCnt);
-			// iF_p is reused here to hold the info dictionary number for the trailer.
-			iF_p = chunkCnt; 
+			// iFont is reused here to hold the info dictionary number for the trailer.
+			iFont = chunkCnt; 
 
 			GridExport.WriteString(stream, chunkCnt.ToString("0") + " 0 obj" + eol);
 			GridExport.WriteString(stream, "  <<" + eol); 
@@ -379,7 +379,7 @@ namespace dalneVia
 			GridExport.WriteString(stream, "endobj" + eol + eol);
 
 			// end of the file
-			iZ_p = stream.Position;
+			endPos = stream.Position;
 
 			GridExport.WriteString(stream, "xref" + eol); 
 			GridExport.WriteString(stream, "0 " + (chunkCnt + 1).ToString() + eol); 
@@ -389,11 +389,11 @@ namespace dalneVia
 			GridExport.WriteString(stream, "trailer" + eol);
 			GridExport.WriteString(stream, "  <<" + eol); 
 			GridExport.WriteString(stream, "  /Root 1 0 R" + eol); //% at object 1 0 there is a /Type /Catalog
-			GridExport.WriteString(stream, "  /Info " + iF_p.ToString("0") + " 0 R" + eol);
+			GridExport.WriteString(stream, "  /Info " + iFont.ToString("0") + " 0 R" + eol);
 			GridExport.WriteString(stream, "  /Size " + (chunkCnt + 1).ToString("0") + eol); 
 			GridExport.WriteString(stream, "  >>" + eol);
 			GridExport.WriteString(stream, "startxref" + eol); 
-			GridExport.WriteString(stream, iZ_p.ToString("0") + eol); 
+			GridExport.WriteString(stream, endPos.ToString("0") + eol); 
 			GridExport.WriteString(stream, "%%EOF"); 
 		}
 
@@ -515,7 +515,7 @@ namespace dalneVia
 		{
 			get
 			{
-				Hashtable hFiles = new Hashtable(16);
+				Hashtable hFonts = new Hashtable(16);
 				string key;
 				Font fnt;
 
@@ -527,15 +527,15 @@ namespace dalneVia
 						// cells use that font.
 						key = fnt.ToString();
 
-						if (hFiles.Contains(key))
+						if (hFonts.Contains(key))
 						{
-							int idx = (int)hFiles[key];
-							hFiles[key] = idx + 1;
+							int idx = (int)hFonts[key];
+							hFonts[key] = idx + 1;
 						}
-						else hFiles.Add(key, 1);
+						else hFonts.Add(key, 1);
 					}
 
-				return hFiles;
+				return hFonts;
 			}
 		}
 	}
