@@ -1322,7 +1322,7 @@ namespace dalneVia
 					if (vColList[col].OutlineMode || vRowList[row].OutlineMode)
 					{
 						GridCellPadding cp = this[col, row]._CellPadding;
-						int indAuf = Outline.Indent;
+						int indent = Outline.Indent;
 
 						Bitmap bmp = this[col, row]._OutlinePicturePlusMinusEmpty;
 
@@ -1334,14 +1334,14 @@ namespace dalneVia
 						if (Cols[col].OutlineMode)
 						{
 							int level = vRowList[row].Outline.Level;
-							r.X = rClick.Left + (level * indAuf) + cp.Left + vOffsetX;
+							r.X = rClick.Left + (level * indent) + cp.Left + vOffsetX;
 							r.Y = rClick.Top + cp.Top + vOffsetY;
 						}
 						else if (Rows[row].OutlineMode)
 						{
 							int level = vColList[col].Outline.Level;
 							r.X = rClick.Left + cp.Left + vOffsetX;
-							r.Y = rClick.Top + (level * indAuf) + cp.Top + vOffsetY;
+							r.Y = rClick.Top + (level * indent) + cp.Top + vOffsetY;
 						}
 
 						if (bmp == null)
