@@ -710,7 +710,7 @@ namespace dalneVia
                 len = Convert.ToUInt16(2 + fm.vFormat.Length + 1);
                 WriteEmptyRecord(vGbStream, 0x41E, len);
                 fm.vIndex = findex;
-                vGbStream.Write(Convert.ToUInt16(fm.vIndex));
+                vGbStream.Write(fm.vIndex);
                 WriteName(vGbStream, fm.vFormat);
                 findex++;
             }
@@ -720,13 +720,13 @@ namespace dalneVia
             {
                 if (!xf.vSave) continue;
                 WriteEmptyRecord(vGbStream, 0xE0, 16);
-                vGbStream.Write(Convert.ToUInt16(xf.vFontIndex));
-                vGbStream.Write(Convert.ToUInt16(xf.vFormatIndex));
-                vGbStream.Write(Convert.ToUInt16(xf.vProt));
-                vGbStream.Write(Convert.ToByte(xf.vAlign));
-                vGbStream.Write(Convert.ToByte(xf.vAttrib));
-                vGbStream.Write(Convert.ToUInt32(xf.vBorder1));
-                vGbStream.Write(Convert.ToUInt32(xf.vBorder2));
+                vGbStream.Write(xf.vFontIndex);
+                vGbStream.Write(xf.vFormatIndex);
+                vGbStream.Write(xf.vProt);
+                vGbStream.Write(xf.vAlign);
+                vGbStream.Write(xf.vAttrib);
+                vGbStream.Write(xf.vBorder1);
+                vGbStream.Write(xf.vBorder2);
             }
             // STYLES
             foreach (GridExportBiffStyle gs in StyleList)
@@ -734,15 +734,15 @@ namespace dalneVia
                 if (gs.vName == null)
                 {
                     WriteEmptyRecord(vGbStream, 0x293, 0x04);
-                    vGbStream.Write(Convert.ToUInt16(gs.vXfIndex));
-                    vGbStream.Write(Convert.ToByte(gs.vIdentifier));
-                    vGbStream.Write(Convert.ToByte(gs.vLevel));
+                    vGbStream.Write(gs.vXfIndex);
+                    vGbStream.Write(gs.vIdentifier);
+                    vGbStream.Write(gs.vLevel);
                 }
                 else
                 {
                     len = Convert.ToUInt16(2 + gs.vName.Length + 1);
                     WriteEmptyRecord(vGbStream, 0x293, len);
-                    vGbStream.Write(Convert.ToUInt16(gs.vXfIndex));
+                    vGbStream.Write(gs.vXfIndex);
                     WriteName(vGbStream, gs.vName);
                 }
             }
