@@ -12,7 +12,7 @@ Partial Public Class frmMain
 
         Dim endungtst As String = ""
 
-        Dim strDBAccessTst As String
+        Dim strEXDatenEin As String
 
 
         Label22.Text = ""
@@ -47,9 +47,9 @@ Partial Public Class frmMain
 
             ' Appending "" turns a DBNull field into an empty string, so the comparisons below
             ' never meet a null. Only the exact text "1" counts as active.
-            strDBAccessTst = rsOPCAdo.Fields("EXDatenEin").Value & ""
+            strEXDatenEin = rsOPCAdo.Fields("EXDatenEin").Value & ""
 
-            If strDBAccessTst <> "1" Then
+            If strEXDatenEin <> "1" Then
                 AlleEingabefelderClear()
             Else
 

@@ -35,13 +35,13 @@ Partial Public Class frmMain
   End Sub
 
   Public Sub ausOPCLaden()
-    Dim Quelle0 As String
+    Dim strEXDatenEin As String
     Dim idx0 As Integer
-    Dim dP As String = ""
+    Dim strquellverzeichnis As String = ""
     Label22.Text = ""
     LabelErmittelterWert.Text = ""
 
-    Dim eFaNa As String
+    Dim strQuellDatei As String
     Dim CSVVerdichtung As String
     Dim eTyp As String
     Dim Opt0 As String
@@ -63,8 +63,8 @@ Partial Public Class frmMain
 
       ' Appending "" turns a Null field into an empty string, so only the text "1" loads the
       ' entry.
-      Quelle0 = rsOPCAdo.Fields("EXDatenEin").Value & "" 'Datenmeldung
-      If Not Quelle0 = "1" Then
+      strEXDatenEin = rsOPCAdo.Fields("EXDatenEin").Value & "" 'Datenmeldung
+      If Not strEXDatenEin = "1" Then
         AlleEingabefelderClear()
       Else
 
@@ -86,11 +86,11 @@ Partial Public Class frmMain
           ' With no path, the rest of the fields and the list reselection at the end are skipped.
           If txtQuellpfad_CSV.Text = "" Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
-          dP = Path.GetDirectoryName(txtQuellpfad_CSV.Text)
-          eFaNa = Path.GetFileName(txtQuellpfad_CSV.Text)
-          ' dP is kept even when the box is emptied, and options 2 and 3 below refill the box with
+          strquellverzeichnis = Path.GetDirectoryName(txtQuellpfad_CSV.Text)
+          strQuellDatei = Path.GetFileName(txtQuellpfad_CSV.Text)
+          ' strquellverzeichnis is kept even when the box is emptied, and options 2 and 3 below refill the box with
           ' it.
-          If Not Directory.Exists(dP) Then txtQuellpfad_CSV.Text = ""
+          If Not Directory.Exists(strquellverzeichnis) Then txtQuellpfad_CSV.Text = ""
 
           Opt0 = rsOPCAdo.Fields("ExRadioButton").Value & ""
 
@@ -100,11 +100,11 @@ Partial Public Class frmMain
           ElseIf Opt0 = ("2") Then
             RBQuelleNeueste.Checked = True
             ' Options 2 and 3 show only the folder part. Example: C:\Daten\a.csv becomes C:\Daten.
-            txtQuellpfad_CSV.Text = dP
+            txtQuellpfad_CSV.Text = strquellverzeichnis
 
           ElseIf Opt0 = ("3") Then
             RBQuelleMitDatum.Checked = True
-            txtQuellpfad_CSV.Text = dP
+            txtQuellpfad_CSV.Text = strquellverzeichnis
 
           End If
 
@@ -178,10 +178,10 @@ Partial Public Class frmMain
           txtQuellpfad_MDB.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
           If (txtQuellpfad_MDB.Text = "") Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
-          dP = Path.GetDirectoryName(txtQuellpfad_MDB.Text)
-          eFaNa = Path.GetFileName(txtQuellpfad_MDB.Text)
+          strquellverzeichnis = Path.GetDirectoryName(txtQuellpfad_MDB.Text)
+          strQuellDatei = Path.GetFileName(txtQuellpfad_MDB.Text)
 
-          If Not Directory.Exists(dP) Then txtQuellpfad_MDB.Text = ""
+          If Not Directory.Exists(strquellverzeichnis) Then txtQuellpfad_MDB.Text = ""
 
           txtMDBtabelle.Text = rsOPCAdo.Fields("AccessTabelle").Value & ""
           txtMDBdatum.Text = rsOPCAdo.Fields("AccessDatum").Value & ""
@@ -200,10 +200,10 @@ Partial Public Class frmMain
           txtQuellpfad_XLS.Text = rsOPCAdo.Fields("EXDatenPfad").Value & ""
           If (txtQuellpfad_XLS.Text = "") Then rsOPCAdo.Close() : rsOPCAdo = Nothing : Exit Sub
 
-          dP = Path.GetDirectoryName(txtQuellpfad_XLS.Text)
-          eFaNa = Path.GetFileName(txtQuellpfad_XLS.Text)
+          strquellverzeichnis = Path.GetDirectoryName(txtQuellpfad_XLS.Text)
+          strQuellDatei = Path.GetFileName(txtQuellpfad_XLS.Text)
 
-          If Not Directory.Exists(dP) Then txtQuellpfad_XLS.Text = ""
+          If Not Directory.Exists(strquellverzeichnis) Then txtQuellpfad_XLS.Text = ""
 
 
           txtXLStabelle.Text = rsOPCAdo.Fields("ExcelBlatt").Value & ""
