@@ -22,7 +22,7 @@ Partial Public Class frmMain
         'in tblOPC - alle Eingaben speichern
         Dim Datentyp As String = ""
         Dim intZähler As Integer = 0
-        Dim MaxTS As String = ""
+        Dim TBFilterAlt As String = ""
         Dim fehlerTB As Integer = 10000
         Dim csvVerdichtungTB As String = ""
         Dim EXDatenTyp As String = ""
@@ -127,8 +127,8 @@ Partial Public Class frmMain
                     rsOPCAdo.Fields("EXTrennzeichen").Value = CBTrenner.Text
                     ' The path is stored only if the file exists or the text starts with "%".
                     ' Otherwise the field keeps its previous value.
-                    Dim lw As New IO.FileInfo(txtQuellpfad_CSV.Text)
-                    If lw.Exists = True Then
+                    Dim fi As New IO.FileInfo(txtQuellpfad_CSV.Text)
+                    If fi.Exists = True Then
                         rsOPCAdo.Fields("EXDatenPfad").Value = txtQuellpfad_CSV.Text
                     ElseIf Strings.Left(txtQuellpfad_CSV.Text, 1) = "%" Then
                         rsOPCAdo.Fields("EXDatenPfad").Value = txtQuellpfad_CSV.Text 'Übernahme von Variabler Pfad!
@@ -487,12 +487,12 @@ Partial Public Class frmMain
                 End If
                 rsOPCAdo.Find("DBNr = '" & selLV1DBNr & "'", 0, SearchDirectionEnum.adSearchForward)
                 If Not rsOPCAdo.EOF Then
-                    ' MaxTS only serves as a holder for the current TBFilter text here.
-                    MaxTS = rsOPCAdo.Fields("TBFilter").Value & ""
-                    If MaxTS = "" Then
+                    ' TBFilterAlt only serves as a holder for the current TBFilter text here.
+                    TBFilterAlt = rsOPCAdo.Fields("TBFilter").Value & ""
+                    If TBFilterAlt = "" Then
                         rsOPCAdo.Fields("TBFilter").Value = cbVerdichtungsArtTB.Text
                         rsOPCAdo.Update()
-                        MaxTS = ""
+                        TBFilterAlt = ""
                     End If
                 End If
                 rsOPCAdo.Close()
@@ -509,11 +509,11 @@ Partial Public Class frmMain
                 End If
                 rsOPCAdo.Find("DBNr = '" & selLV1DBNr & "'", 0, SearchDirectionEnum.adSearchForward)
                 If Not rsOPCAdo.EOF Then
-                    MaxTS = rsOPCAdo.Fields("TBFilter").Value & ""
-                    If MaxTS = "" Then
+                    TBFilterAlt = rsOPCAdo.Fields("TBFilter").Value & ""
+                    If TBFilterAlt = "" Then
                         rsOPCAdo.Fields("TBFilter").Value = cbSQLVerdichtungsArtTB.Text
                         rsOPCAdo.Update()
-                        MaxTS = ""
+                        TBFilterAlt = ""
                     End If
                 End If
                 rsOPCAdo.Close()

@@ -84,7 +84,7 @@ Partial Public Class frmMain
     Sub inOPCDBspeichern()
         Dim OPCTyp As String = ""
         Dim ZählerTagesParameter As Integer = 0
-        Dim IdentAlt As String = ""
+        Dim TBFilterAlt As String = ""
 
         ' First pass: this counts the rows whose type is csv_1 or csv_4 (ignoring case) and whose
         ' target is Tagesbericht. The recordset is closed afterwards and opened again for the
@@ -320,11 +320,11 @@ Partial Public Class frmMain
                 If rsOPCAdo.EOF = False Then rsOPCAdo.MoveFirst()
                 rsOPCAdo.Find("DBNr = '" & selLV1DBNr & "'", , ADODB.SearchDirectionEnum.adSearchForward)
                 If rsOPCAdo.EOF = False Then
-                    IdentAlt = rsOPCAdo.Fields("TBFilter").Value & ""
-                    If IdentAlt = "" Then  'nur bei Leerem eintrag -> eintragen
+                    TBFilterAlt = rsOPCAdo.Fields("TBFilter").Value & ""
+                    If TBFilterAlt = "" Then  'nur bei Leerem eintrag -> eintragen
                         rsOPCAdo.Fields("TBFilter").Value = cbVerdichtungsArtTB.Text
                         rsOPCAdo.Update()
-                        IdentAlt = ""
+                        TBFilterAlt = ""
                     End If
 
                 End If
