@@ -237,13 +237,13 @@ Partial Public Class frmMain
                 Dim sPath As String = Application.ExecutablePath
                 ' Appending "" turns a missing selection into an empty string; the project
                 ' entries below are then skipped, as an empty section cannot be written.
-                Dim sTrenner As String = lbBTB.SelectedItem & ""
+                Dim strBTB As String = lbBTB.SelectedItem & ""
                 SaveSetting("DALTETECBtNet", "OPC", "_DatenloggerPath", sPath)  'kompletter Pfadname des Datenloggers , abweichend vom lesepfad
                 ' These entries mark the logger as stopped in the registry, because this instance
                 ' is closing.
-                If sTrenner <> "" Then
-                    SaveSetting("DALTETECBtNet", sTrenner, "_LoggerIstAktiv", False) ' Datenlogger läuft in Projekt
-                    SaveSetting("DALTETECBtNet", sTrenner, "_LoggerIstAktivImTray", False) ' Datenlogger läuft Icon im Tray
+                If strBTB <> "" Then
+                    SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", False) ' Datenlogger läuft in Projekt
+                    SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", False) ' Datenlogger läuft Icon im Tray
                 End If
                 SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
                 SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")

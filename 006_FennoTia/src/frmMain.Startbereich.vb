@@ -312,7 +312,7 @@ Partial Public Class frmMain
     ''' <remarks></remarks>
     Private Sub frmMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Dim Saver As String
+        Dim strBTB As String
         Dim AppPath As String
 
         'Fenster speichern
@@ -335,7 +335,7 @@ Partial Public Class frmMain
 
         AppPath = System.Windows.Forms.Application.ExecutablePath
         ' Concatenating with an empty string turns a missing selection (Nothing) into "".
-        Saver = lbBTB.SelectedItem & ""
+        strBTB = lbBTB.SelectedItem & ""
 
         ' The executable path is stored under the fixed "OPC" section, while the activity flags go
         ' to the section named by the selected operating log.
@@ -364,9 +364,9 @@ Partial Public Class frmMain
         End If
 
         If Not e.Cancel Then
-            If Saver <> "" Then
-                SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktiv", CStr(False))
-                SaveSetting("DALTETECBtNet", Saver, "_LoggerIstAktivImTray", CStr(False))
+            If strBTB <> "" Then
+                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", CStr(False))
+                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", CStr(False))
             End If
             SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
             SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
