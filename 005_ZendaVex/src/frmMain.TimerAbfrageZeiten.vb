@@ -131,7 +131,7 @@ Partial Public Class frmMain
         ' An empty interval is written back as 60 so the textbox shows the value in use.
         If txtMinuten.Text = "" Then txtMinuten.Text = "60"
         Minuten = CLng(txtMinuten.Text)                                                         ' für die Minuten eintrag
-        Dim Line As Integer
+        Dim intLoopZaehler As Integer
         Dim iZaehler As Integer
 
         If IsNumeric(txtZyklusStartMinuteMB.Text) Then
@@ -167,7 +167,7 @@ Partial Public Class frmMain
                     ' Minuten 60 give 00:15, 01:15, 02:15, and so on, so every run falls on minute
                     ' 15.
                     If NextAusgabeStartMB < Now Then
-                        For Line = 0 To 60
+                        For intLoopZaehler = 0 To 60
                             If CTdatum.Minute <> CInt(StartMinuteText) Then
                                 CTdatum = DateAdd(DateInterval.Minute, 1, CTdatum)
                             Else
@@ -179,7 +179,7 @@ Partial Public Class frmMain
                                     bolNextAusgabeStartFlagMB = True
                                 Next iZaehler
                             End If
-                        Next Line
+                        Next intLoopZaehler
                     End If
 ZyklusGefunden:
                     ' The flag is only set inside the resync loop and is never cleared here. After
@@ -206,7 +206,7 @@ ZyklusGefunden:
         If lbTimerTickTB.Text = ":" Then lbTimerTickTB.Text = "" Else lbTimerTickTB.Text = ":"
         If txtMinutenTB.Text = "" Then txtMinutenTB.Text = "60"
         Minuten = CLng(txtMinutenTB.Text)
-        Dim Line As Integer
+        Dim intLoopZaehler As Integer
         Dim iZaehler As Integer
 
         If IsNumeric(txtZyklusStartMinuteTB.Text) Then
@@ -229,7 +229,7 @@ ZyklusGefunden:
             If NextAusgabeStartTB < Now Then
                 NextAusgabeStartTB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartTB)
                 If NextAusgabeStartTB < Now Then
-                    For Line = 0 To 60
+                    For intLoopZaehler = 0 To 60
                         If CTdatum.Minute <> CInt(StartMinuteText) Then
                             CTdatum = DateAdd(DateInterval.Minute, 1, CTdatum)
                         Else
@@ -241,7 +241,7 @@ ZyklusGefunden:
                                 bolNextAusgabeStartFlagTB = True
                             Next iZaehler
                         End If
-                    Next Line
+                    Next intLoopZaehler
                 End If
 ZyklusGefunden:
                 If bolNextAusgabeStartFlagTB Then
@@ -277,7 +277,7 @@ ZyklusGefunden:
 
         Dim StartMinuteText As String = txtZyklusStartMinuteSB.Text     ' Die Startminute für die Zyklusauswahl in Minuten wird Festgelegt
         If StartMinuteText = "" Then StartMinuteText = "0"              ' der defaultwert ist 0 für die Zyklusstartminute
-        Dim Line As Integer
+        Dim intLoopZaehler As Integer
         Dim iZaehler As Integer
 
         ' Unlike the MB and TB handlers, a non-numeric interval here skips the tick instead of
@@ -306,7 +306,7 @@ ZyklusGefunden:
             If NextAusgabeStartSB < Now Then
                 NextAusgabeStartSB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartSB)
                 If NextAusgabeStartSB < Now Then
-                    For Line = 0 To 60
+                    For intLoopZaehler = 0 To 60
                         If CTdatum.Minute <> CInt(StartMinuteText) Then
                             CTdatum = DateAdd(DateInterval.Minute, 1, CTdatum)
                         Else
@@ -318,7 +318,7 @@ ZyklusGefunden:
                                 bolNextAusgabeStartFlagSB = True
                             Next iZaehler
                         End If
-                    Next Line
+                    Next intLoopZaehler
                 End If
 ZyklusGefunden:
                 If bolNextAusgabeStartFlagSB Then
@@ -382,7 +382,7 @@ ZyklusGefunden:
         Dim AF1 As Integer
         Dim StartMinute As Integer
 
-        Dim Line As Integer
+        Dim intLoopZaehler As Integer
         Dim iZaehler As Integer
 
         Dim Buf1 As String = ""
