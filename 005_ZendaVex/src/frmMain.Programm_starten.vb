@@ -440,9 +440,9 @@ Partial Public Class frmMain
         If DBDatei = "" Then
             Exit Sub
         Else
-            Dim File = New IO.FileInfo(DBDatei)
+            Dim DBDateiInfo = New IO.FileInfo(DBDatei)
 
-            If File.Exists = False Then ' Existenz der Datei prüfen
+            If DBDateiInfo.Exists = False Then ' Existenz der Datei prüfen
                 If Sprache = "e" Then
                     MsgBox("Database was not found. Operation is canceled", vbCritical, "Error")
                 Else

@@ -554,9 +554,9 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim fmas As New FileInfo(DBDatei)
+        Dim DBDateiInfo As New FileInfo(DBDatei)
         ' If the main database is missing, the form closes and neither connection is opened.
-        If Not fmas.Exists Then
+        If Not DBDateiInfo.Exists Then
             If Sprache = "e" Then
 
                 MsgBox("Database was not found. Operation is canceled", MsgBoxStyle.Critical, "Error")
