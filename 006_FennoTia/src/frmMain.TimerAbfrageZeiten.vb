@@ -401,11 +401,11 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim Found5 As Integer
+        Dim MaxFeldIndex As Integer
         Dim selDBNr As String = selLV1DBNr
-        Dim str5 As String
+        Dim Buf As String
         ' Holds one value per column by position, indices 0 to 5000.
-        Dim arr1(5000) As String
+        Dim CopyField(5000) As String
         Dim i As Integer
         Dim max As Integer
         Dim Copystr = ""
@@ -433,25 +433,25 @@ Partial Public Class frmMain
                 rsKAAdo.Close()
                 rsKAAdo = Nothing
 
-                Found5 = 0
+                MaxFeldIndex = 0
                 rsOPCAdo = dbOpenRsTBL(Cn, "tblOPC", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                 If Not rsOPCAdo.EOF Then rsOPCAdo.MoveFirst()
                 ' Find starts at the current record, which is why the cursor is moved to the first
                 ' record beforehand.
                 rsOPCAdo.Find("DBNr = '" & selLV1DBNrCopy & "'")
-                ' When no source row matches, arr1 stays empty and every target field from index 2
+                ' When no source row matches, CopyField stays empty and every target field from index 2
                 ' is written as an empty string.
                 If Not rsOPCAdo.EOF Then    ' wenn gefunden 
                     For i = 0 To rsOPCAdo.Fields.Count - 1
-                        Found5 = i
+                        MaxFeldIndex = i
                         Copystr = rsOPCAdo.Fields(i).Value & ""
-                        arr1(i) = Copystr
+                        CopyField(i) = Copystr
                     Next i
                 End If
                 rsOPCAdo.Close()
                 rsOPCAdo = Nothing
 
-                max = Found5                                     ' ermittelte max Anzahl Records
+                max = MaxFeldIndex                                     ' ermittelte max Anzahl Records
 
                 rsOPCAdo = dbOpenRsTBL(Cn, "tblOPC", CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic, CursorLocationEnum.adUseClient)
                 If Not rsOPCAdo.EOF Then rsOPCAdo.MoveFirst()
@@ -461,8 +461,8 @@ Partial Public Class frmMain
                         ' Columns 0 and 1 keep the target's own values. Both recordsets come from
                         ' tblOPC, so position i names the same column in source and target.
                         If i >= 2 Then                                  ' ab 2 beginnen 
-                            str5 = arr1(i) & ""
-                            rsOPCAdo.Fields(i).Value = arr1(i) & ""
+                            Buf = CopyField(i) & ""
+                            rsOPCAdo.Fields(i).Value = CopyField(i) & ""
                             ' Each field is saved with its own Update.
                             rsOPCAdo.Update()
                         End If
