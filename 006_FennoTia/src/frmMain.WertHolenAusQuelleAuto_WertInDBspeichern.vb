@@ -96,7 +96,7 @@ Partial Public Class frmMain
         Dim MonatDatum As String
         Dim strExcelZelle As String
         Dim strExcelAuslesedatum As String
-        Dim binCSV1 As String
+        Dim strExRadioButton As String
         Dim intTag As Integer
         Dim zeilensprung As Integer
         Dim intZaehler2 As Integer
@@ -131,7 +131,7 @@ Partial Public Class frmMain
         Dim strKlaerUeberlaufMengeM3 As String
         Dim strEndeZeit As String
 
-        Dim dateryy As DirectoryInfo
+        Dim dirInfo As DirectoryInfo
         Dim sortdirary As FileInfo
         Dim dirary As FileInfo()
 
@@ -265,16 +265,16 @@ Partial Public Class frmMain
                     strCSVWert = rsOPC2Ado.Fields("SBW_BEBeginn").Value & ""
                 End If
 
-                binCSV1 = ""
+                strExRadioButton = ""
                 ' ExRadioButton selects how the csv file is found: "1" uses the configured
                 ' file, "2" the newest .csv/.txt file in the folder, "3" the file whose name
-                ' contains the read day. Any other value leaves binCSV1 empty.
+                ' contains the read day. Any other value leaves strExRadioButton empty.
                 If (rsOPC2Ado.Fields("ExRadioButton").Value & "") = "1" Then
-                    binCSV1 = "1"
+                    strExRadioButton = "1"
                 ElseIf (rsOPC2Ado.Fields("ExRadioButton").Value & "") = "2" Then
-                    binCSV1 = "2"
+                    strExRadioButton = "2"
                 ElseIf (rsOPC2Ado.Fields("ExRadioButton").Value & "") = "3" Then
-                    binCSV1 = "3"
+                    strExRadioButton = "3"
                 End If
 
                 strAblagepfad = rsOPC2Ado.Fields("EXDatenPfad").Value & ""
@@ -387,7 +387,7 @@ Partial Public Class frmMain
                             'Formatierung in csv-Format
                             If Strings.Left(strDatei, 3) = "csv".ToLower Then
 
-                                If binCSV1 = "1" Then
+                                If strExRadioButton = "1" Then
                                     If strAblageDatenbank = "" Then
                                         GoTo naechster
                                     End If
@@ -400,7 +400,7 @@ Partial Public Class frmMain
                                         GoTo naechster
                                     End If
 
-                                ElseIf binCSV1 = "2" Then
+                                ElseIf strExRadioButton = "2" Then
                                     'neueste Datei
                                     If strAblageDatenbank = "" Then
                                         ' As in the other modes, an empty path skips the row.
@@ -421,8 +421,8 @@ Partial Public Class frmMain
                                     End If
 
                                     LastModified = Nothing
-                                    dateryy = New DirectoryInfo(strPfadService)
-                                    dirary = dateryy.GetFiles()
+                                    dirInfo = New DirectoryInfo(strPfadService)
+                                    dirary = dirInfo.GetFiles()
 
                                     For Each sortdirary In dirary
                                         strTemp = sortdirary.Name.ToLower
@@ -451,7 +451,7 @@ Partial Public Class frmMain
                                         End If
                                     Next
 
-                                ElseIf binCSV1 = "3" Then
+                                ElseIf strExRadioButton = "3" Then
                                     'Datum und Zeit stehen im Namen der jeweiligen Datei
                                     If strAblageDatenbank = "" Then
                                         GoTo naechster
@@ -645,7 +645,7 @@ naechsterFahrMonatdir:
                                         ' In mode 3 with no date column, the date comes from
                                         ' the file name. Either a value column or a row number
                                         ' is still required.
-                                        If binCSV1 = "3" And strCSVDatum = "" Then
+                                        If strExRadioButton = "3" And strCSVDatum = "" Then
                                             'dann steht das Datum im Dateinamen
                                             If (strCSVWert = "" Or strCSVWert = "0") And strCSV4Format = "" Then GoTo naechster
                                             strDatumWert = ""
@@ -1103,7 +1103,7 @@ naechsterFahrMonatdir:
 
                                         arrDaten = Split(arrInfo(zeilensprung), strTrenn)
 
-                                        If binCSV1 = "1" Or binCSV1 = "2" Then
+                                        If strExRadioButton = "1" Or strExRadioButton = "2" Then
 
                                             If zeilensprung = CInt(strCSV4Format) - 1 Then
                                                 ' The date is read only if the date line has at
@@ -1171,7 +1171,7 @@ naechsterFahrMonatdir:
                                                 tempWert = ""
                                             End If
 
-                                        ElseIf binCSV1 = "3" Then
+                                        ElseIf strExRadioButton = "3" Then
 
                                             ' In mode 3 the date comes from the file name.
                                             ' intZaehler2 keeps counting across the outer
