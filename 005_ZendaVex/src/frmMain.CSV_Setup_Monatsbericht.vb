@@ -365,7 +365,7 @@ Partial Public Class frmMain
         TimerOPCaktualisieren.Stop()
 
         'Uhrzeit/Datum für Info für nächstes Einlesen
-        RowZeitTBMBSB = Format(Now, "HH:mm:ss").ToString
+        RowZeitTBMBSB = Format(Now, "HH:mm:ss")
 
         ProgressBar2.Visible = False
 
@@ -595,13 +595,13 @@ Partial Public Class frmMain
                     ' of one minute cover more than a day.
                     For xx = 0 To 1500
                         If NextAusgabeStartMB > Now Then
-                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagMB = True
                             ' The jump leaves both loops at once.
                             GoTo StartZeitGefunden
                         Else
                             NextAusgabeStartMB = DateAdd(DateInterval.Minute, CInt(strMinZyklus), NextAusgabeStartMB)
-                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagMB = True
                         End If
                     Next

@@ -305,11 +305,11 @@ Partial Public Class frmMain
                 ' If there is no row for the date yet, a new one is added. Datum holds the display
                 ' text and DatumWert holds the serial used for lookups.
                 rsDatenAdo.AddNew()
-                Dim StringDatumDT64 As String = Format(CDate(DBDatum), "dd.MM.yyyy").ToString
+                Dim StringDatumDT64 As String = Format(CDate(DBDatum), "dd.MM.yyyy")
                 If StringDatumDT64.Contains("/") Then
                     Try 'Fehlerbehandlung für falsche Datumsfomate
                         Dim rsDatumDT64 As Date = DateTime.FromOADate(CSVDatum)
-                        StringDatumDT64 = Format(rsDatumDT64, "dd.MM.yyy").ToString
+                        StringDatumDT64 = Format(rsDatumDT64, "dd.MM.yyy")
                     Catch ex As Exception
                         Beep()
                     End Try

@@ -341,15 +341,15 @@ LRaßchwerte:
         ElseIf Filter = "Mittelwert" Then
             ' A mKommaStellen outside 0 to 4 leaves Mittelwert empty.
             If CInt(mKommaStellen) = 0 Then
-                Mittelwert = Format(MittelTB, "0").ToString
+                Mittelwert = Format(MittelTB, "0")
             ElseIf CInt(mKommaStellen) = 1 Then
-                Mittelwert = Format(MittelTB, "0.0").ToString
+                Mittelwert = Format(MittelTB, "0.0")
             ElseIf CInt(mKommaStellen) = 2 Then
-                Mittelwert = Format(MittelTB, "0.00").ToString
+                Mittelwert = Format(MittelTB, "0.00")
             ElseIf CInt(mKommaStellen) = 3 Then
-                Mittelwert = Format(MittelTB, "0.000").ToString
+                Mittelwert = Format(MittelTB, "0.000")
             ElseIf CInt(mKommaStellen) = 4 Then
-                Mittelwert = Format(MittelTB, "0.0000").ToString
+                Mittelwert = Format(MittelTB, "0.0000")
             End If
         Else
             Mittelwert = ""
@@ -377,7 +377,7 @@ LRaßchwerte:
         Else
             ' A missing day row is always added, whatever the checkboxes say.
             rsDatenAdo.AddNew()
-            rsDatenAdo.Fields("Datum").Value = Format(ZeitMBSB, "dd.MM.yyyy").ToString
+            rsDatenAdo.Fields("Datum").Value = Format(ZeitMBSB, "dd.MM.yyyy")
             rsDatenAdo.Fields("DatumWert").Value = strDatumWert
             rsDatenAdo.Fields(PAR).Value = Replace(Mittelwert, ".", ",")
             rsDatenAdo.Update()

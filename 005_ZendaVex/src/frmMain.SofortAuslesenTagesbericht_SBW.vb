@@ -259,7 +259,7 @@ Partial Public Class frmMain
         TimerOPCaktualisieren.Stop()
 
         ' The start time of this read is stored in 24-hour form.
-        RowZeitTBMBSB = CStr(Format(Now, "HH:mm:ss"))
+        RowZeitTBMBSB = Format(Now, "HH:mm:ss")
         ProgressBar2.Visible = False
 
         '*****************************************************************************************
@@ -637,7 +637,7 @@ Partial Public Class frmMain
 
         TimerOPCaktualisieren.Stop()
 
-        RowZeitTBMBSB = CStr(Format(Now, "HH:mm:ss"))
+        RowZeitTBMBSB = Format(Now, "HH:mm:ss")
         ProgressBar2.Visible = False
 
         '*****************************************************************************************

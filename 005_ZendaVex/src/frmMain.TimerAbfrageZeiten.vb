@@ -175,7 +175,7 @@ Partial Public Class frmMain
                                 For iZaehler = 0 To 1500
                                     If NextAusgabeStartMB > Now Then GoTo ZyklusGefunden
                                     NextAusgabeStartMB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartMB)
-                                    lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                                    lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                                     bolNextAusgabeStartFlagMB = True
                                 Next iZaehler
                             End If
@@ -185,7 +185,7 @@ ZyklusGefunden:
                     ' The flag is only set inside the resync loop and is never cleared here. After
                     ' the first resync, every due tick runs the query.
                     If bolNextAusgabeStartFlagMB Then
-                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                         Call ButtonSofort_Click(Nothing, Nothing)
                     End If
                 End If
@@ -237,7 +237,7 @@ ZyklusGefunden:
                             For iZaehler = 0 To 1450
                                 If NextAusgabeStartTB > Now Then GoTo ZyklusGefunden
                                 NextAusgabeStartTB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartTB)
-                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagTB = True
                             Next iZaehler
                         End If
@@ -245,7 +245,7 @@ ZyklusGefunden:
                 End If
 ZyklusGefunden:
                 If bolNextAusgabeStartFlagTB Then
-                    lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                    lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                     Call ButtonSofortTB_Click(Nothing, Nothing)
                 End If
                 ' An extra run in the last minute of the day picked in DTPAbfrageDatumTB, between
@@ -314,7 +314,7 @@ ZyklusGefunden:
                             For iZaehler = 0 To 1450
                                 If NextAusgabeStartSB > Now Then GoTo ZyklusGefunden
                                 NextAusgabeStartSB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartSB)
-                                lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagSB = True
                             Next iZaehler
                         End If
@@ -322,7 +322,7 @@ ZyklusGefunden:
                 End If
 ZyklusGefunden:
                 If bolNextAusgabeStartFlagSB Then
-                    lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                    lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                     Call ButtonSofortSB_Click(Nothing, Nothing)
                 End If
             End If

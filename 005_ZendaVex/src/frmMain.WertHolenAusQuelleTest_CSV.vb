@@ -180,8 +180,8 @@ Partial Public Class frmMain
                                 Else
                                     ThisYY = CStr(DateTimePickerCSV.Value.Year)
                                 End If
-                                ThisDD = Format(DateTimePickerCSV.Value.Day, "00").ToString
-                                ThisMM = Format(DateTimePickerCSV.Value.Month, "00").ToString
+                                ThisDD = Format(DateTimePickerCSV.Value.Day, "00")
+                                ThisMM = Format(DateTimePickerCSV.Value.Month, "00")
 
                                 If PosDD <> -1 Then ' Kennung mit dd
                                     ' A placeholder lying past the dot of the extension skips this

@@ -55,7 +55,7 @@ Partial Public Class frmMain
                         For dmz2 = 0 To 1500
 
                             If NextAusgabeStartTB > Now Then
-                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagTB = True
                                 ' Leaves both loops at once.
                                 GoTo FoundMinuteStart
@@ -65,7 +65,7 @@ Partial Public Class frmMain
 
                             ' Label and flag are also set before leaving, so a first candidate
                             ' already in the future, shortly after midnight, is shown as well.
-                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagTB = True
                         Next
                     End If
@@ -143,14 +143,14 @@ FoundMinuteStart:
                     For dmz2 As Integer = 0 To 1500
 
                         If NextAusgabeStartSB > Now Then
-                            lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagSB = True
                             GoTo FoundMinuteStart
                         End If
 
                         NextAusgabeStartSB = DateAdd(DateInterval.Minute, CInt(zminuten), NextAusgabeStartSB)
 
-                        lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                        lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                         bolNextAusgabeStartFlagSB = True
                     Next
                 End If

@@ -380,7 +380,7 @@ Partial Public Class frmMain
         AusgabeTBFlag = False
         AusgabeSBFlag = False
         TimerOPCaktualisieren.Stop()
-        RowZeitTBMBSB = Format(VB.Now, "HH:mm:ss").ToString
+        RowZeitTBMBSB = Format(VB.Now, "HH:mm:ss")
         ProgressBar2.Visible = False
 
         For Each foundItem As ListViewItem In ListView1.Items
@@ -572,14 +572,14 @@ Partial Public Class frmMain
                     For ii As Integer = 0 To 1500
 
                         If NextAusgabeStartMB > VB.Now Then
-                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagMB = True
                             GoTo Ende
                         End If
 
                         'bis die nähste Ausgabe erreicht ist 
                         NextAusgabeStartMB = VB.DateAdd(VB.DateInterval.Minute, CInt(ZykVariable), NextAusgabeStartMB)
-                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
 
                         ' This is also set before leaving, so a first slot already in the
                         ' future counts as well.
@@ -666,14 +666,14 @@ Ende:
                         For ii As Integer = 0 To 1500
 
                             If NextAusgabeStartTB > VB.Now Then
-                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagTB = True
                                 GoTo Ende
                             End If
 
                             'bis die nähste Ausgabe erreicht ist 
                             NextAusgabeStartTB = VB.DateAdd(VB.DateInterval.Minute, CInt(ZykVariable), NextAusgabeStartTB)
-                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
 
                             bolNextAusgabeStartFlagTB = True
 

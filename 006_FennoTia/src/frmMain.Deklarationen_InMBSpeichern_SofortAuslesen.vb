@@ -98,7 +98,7 @@ Partial Public Class frmMain
             End If
         Else
             rsDatenAdo.AddNew()
-            rsDatenAdo.Fields("Datum").Value = Format(CDate(DBDatum), "dd.MM.yyyy").ToString.Replace("/", ".")
+            rsDatenAdo.Fields("Datum").Value = Format(CDate(DBDatum), "dd.MM.yyyy").Replace("/", ".")
             rsDatenAdo.Fields("DatumWert").Value = CSVDatum
             rsDatenAdo.Fields(DBNr).Value = Replace(AusgabeWert, ".", ",")
             InDBGeschriebenFlagMB = True

@@ -53,7 +53,7 @@ Partial Public Class frmMain
                     For i = 0 To 1500
                         'Solange Ausgabestartdatum kleiner ist als die aktuell Zeit
                         If NextAusgabeStartSB > Now Then
-                            lbNextZykSB.Text = (Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")).ToString
+                            lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagSB = True
                             ' Leaves both loops at once.
                             GoTo Ausstieg1
@@ -64,7 +64,7 @@ Partial Public Class frmMain
                         ' never passes Now.
                         NextAusgabeStartSB = DateAdd(DateInterval.Minute, CInt(Minuten), NextAusgabeStartSB)
                         'Letzten Start des Zyklus ist gefunden
-                        lbNextZykSB.Text = (Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")).ToString
+                        lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                         ' Label and flag are also set before leaving, so a first candidate
                         ' already in the future is shown as well.
                         bolNextAusgabeStartFlagSB = True
@@ -592,15 +592,15 @@ FoundDataset8:
             ElseIf TBFilter = "Mittelwert" Then
                 ' A place count above 4 leaves sWert empty.
                 If CInt(eKommaStellen) = 0 Then
-                    sWert = Format(dblGleitwertMW, "0").ToString
+                    sWert = Format(dblGleitwertMW, "0")
                 ElseIf CInt(eKommaStellen) = 1 Then
-                    sWert = Format(dblGleitwertMW, "0.0").ToString
+                    sWert = Format(dblGleitwertMW, "0.0")
                 ElseIf CInt(eKommaStellen) = 2 Then
-                    sWert = Format(dblGleitwertMW, "0.00").ToString
+                    sWert = Format(dblGleitwertMW, "0.00")
                 ElseIf CInt(eKommaStellen) = 3 Then
-                    sWert = Format(dblGleitwertMW, "0.000").ToString
+                    sWert = Format(dblGleitwertMW, "0.000")
                 ElseIf CInt(eKommaStellen) = 4 Then
-                    sWert = Format(dblGleitwertMW, "0.0000").ToString
+                    sWert = Format(dblGleitwertMW, "0.0000")
                 End If
             Else
                 sWert = ""
@@ -642,7 +642,7 @@ FoundDataset8:
                 rsDatenAdo.AddNew()
 
                 'Ausgabe-Monatsberichtsdatum
-                rsDatenAdo.Fields("Datum").Value = Format(NewDatumBT, "dd.MM.yyyy").ToString
+                rsDatenAdo.Fields("Datum").Value = Format(NewDatumBT, "dd.MM.yyyy")
 
                 'Ausgabe-Datumswert
                 rsDatenAdo.Fields("DatumWert").Value = s

@@ -656,7 +656,7 @@ Partial Public Class frmMain
                             ' The daily label uses the fixed format dd.MM.yyyy HH:mm. The monthly
                             ' and SB labels use the default DateTime.ToString, which follows the
                             ' current culture.
-                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                            lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                             bolNextAusgabeStartFlagTB = True
                         Else
                             Exit Do

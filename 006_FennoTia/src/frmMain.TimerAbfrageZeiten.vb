@@ -192,7 +192,7 @@ Partial Public Class frmMain
                                         Exit For
                                     End If
                                     NextAusgabeStartMB = DateAdd(DateInterval.Minute, intDauerMinuten, NextAusgabeStartMB)
-                                    lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                                    lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                                     bolNextAusgabeStartFlagMB = True
                                     intLoopZaehler1 += 1
                                 Loop Until intLoopZaehler1 > 1500
@@ -202,7 +202,7 @@ Partial Public Class frmMain
                     ' Within this handler the flag is set only by the resync loop. Until one
                     ' resync has run, a due slot advances the schedule without exporting.
                     If bolNextAusgabeStartFlagMB = True Then
-                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm").ToString
+                        lbNextZykMB.Text = Format(NextAusgabeStartMB, "dd.MM.yyyy HH:mm")
                         ButtonSofort_Click(Nothing, Nothing)     ' Aufruf 
                     End If
                 End If
@@ -264,7 +264,7 @@ Partial Public Class frmMain
                                     Exit For
                                 End If
                                 NextAusgabeStartTB = DateAdd(DateInterval.Minute, intDauerMinuten, NextAusgabeStartTB)
-                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagTB = True
                                 intLoopZaehler1 += 1
                             Loop Until intLoopZaehler1 > 1450
@@ -272,7 +272,7 @@ Partial Public Class frmMain
                     Next intLoopZaehler ' langt 60 Minuten
                 End If
                 If bolNextAusgabeStartFlagTB = True Then
-                    lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm").ToString
+                    lbNextZykTB.Text = Format(NextAusgabeStartTB, "dd.MM.yyyy HH:mm")
                     ButtonSofortTB_Click(Nothing, Nothing)     ' Aufruf 
                 End If
             End If
@@ -324,7 +324,7 @@ Partial Public Class frmMain
                                     Exit For
                                 End If
                                 NextAusgabeStartSB = DateAdd(DateInterval.Minute, intDauerMinuten, NextAusgabeStartSB)
-                                lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                                lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                                 bolNextAusgabeStartFlagSB = True
                                 intLoopZaehler1 += 1
                             Loop Until intLoopZaehler1 > 1500
@@ -332,7 +332,7 @@ Partial Public Class frmMain
                     Next intLoopZaehler ' langt 60 Minuten
                 End If
                 If bolNextAusgabeStartFlagSB = True Then
-                    lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm").ToString
+                    lbNextZykSB.Text = Format(NextAusgabeStartSB, "dd.MM.yyyy HH:mm")
                     ButtonSofortSB_Click(Nothing, Nothing)     ' Aufruf 
                 End If
             End If

@@ -499,8 +499,8 @@ Partial Public Class frmMain
                                                 strAnfangJahr = dtVortag.Year
                                             End If
 
-                                            strAnfangTag = Format(dtVortag.Day, "00").ToString
-                                            strAnfangMonat = Format(dtVortag.Month, "00").ToString
+                                            strAnfangTag = Format(dtVortag.Day, "00")
+                                            strAnfangMonat = Format(dtVortag.Month, "00")
 
                                             If intSuchAnfang <> -1 Then
                                                 ' A marker position beyond the name length minus the
@@ -740,7 +740,7 @@ naechsterFahrMonatdir:
                                                     AusgabeWert = tempWert
 
                                                     If IsDate(strDatumWert) = True Then
-                                                        Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy").ToString
+                                                        Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy")
                                                     End If
 
                                                     AusgabeDBNr = strDBnummer
@@ -1137,7 +1137,7 @@ naechsterFahrMonatdir:
 
                                                                     AusgabeWert = tempWert
                                                                     If IsDate(strDatumWert) = True Then
-                                                                        Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy").ToString
+                                                                        Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy")
                                                                     End If
                                                                     AusgabeDBNr = strDBnummer
 
@@ -1209,7 +1209,7 @@ naechsterFahrMonatdir:
                                                         ' reaches kamgleichraus after the loops.
                                                         AusgabeWert = tempWert
                                                         If IsDate(strDatumWert) = True Then
-                                                            Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy").ToString
+                                                            Me.AusgabeDatum = Format(CDate(strDatumWert).Date, "dd.MM.yyyy")
                                                         Else
                                                             AusgabeDatum = ""
                                                         End If

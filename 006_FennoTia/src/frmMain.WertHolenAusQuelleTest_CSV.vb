@@ -185,8 +185,8 @@ Partial Public Class frmMain
                             Else
                                 Jahr = DateTimePickerCSV.Value.Year
                             End If
-                            Tag = Format(DateTimePickerCSV.Value.Day, "00").ToString
-                            Monat = Format(DateTimePickerCSV.Value.Month, "00").ToString
+                            Tag = Format(DateTimePickerCSV.Value.Day, "00")
+                            Monat = Format(DateTimePickerCSV.Value.Month, "00")
 
                             If posTag <> -1 Then
 
