@@ -305,7 +305,7 @@ Partial Public Class frmMain
       Select Case e.KeyChar
          ' Chr(8) is Backspace. Only digits and Backspace pass, and every other key is discarded.
          ' Text that is pasted in is not checked here, only in Validating.
-         Case Chr(8), "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
+         Case ControlChars.Back, "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
          Case Else
             e.Handled = True
       End Select
@@ -322,7 +322,7 @@ Partial Public Class frmMain
 
    Private Sub txtZyklusStartMinuteSB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtZyklusStartMinuteSB.KeyPress
       Select Case e.KeyChar
-         Case Chr(8), "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
+         Case ControlChars.Back, "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
          Case Else
             e.Handled = True
       End Select
@@ -339,7 +339,7 @@ Partial Public Class frmMain
 
    Private Sub txtZyklusStartMinuteMB_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtZyklusStartMinuteMB.KeyPress
       Select Case e.KeyChar
-         Case Chr(8), "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
+         Case ControlChars.Back, "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
          Case Else
             e.Handled = True
       End Select
@@ -416,7 +416,7 @@ Partial Public Class frmMain
       Select Case e.KeyChar
          ' The comma is accepted as the decimal separator. The minus sign is accepted at any
          ' position, and Validated catches misplaced ones.
-         Case Chr(8), ",", "-", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
+         Case ControlChars.Back, ",", "-", "0", "1", "2", "3", "4", "5", "6", "7", "8", "9"
          Case Else
             e.Handled = True
       End Select

@@ -466,7 +466,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TBKennung.KeyPress
         Select Case e.KeyChar
-            Case "x"c, "d"c, "m"c, "y"c, Chr(8) 'löschen mit der rücktaste
+            Case "x"c, "d"c, "m"c, "y"c, ControlChars.Back 'löschen mit der rücktaste
             Case Else
                 e.Handled = True
         End Select
@@ -476,14 +476,14 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         Select Case e.KeyChar
-            Case "0"c To "9"c, Chr(8) 'löschen mit der rücktaste
+            Case "0"c To "9"c, ControlChars.Back 'löschen mit der rücktaste
             Case Else
                 e.Handled = True
         End Select
     End Sub
     Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
         Select Case e.KeyChar
-            Case "0"c To "9"c, Chr(8) 'löschen mit der rücktaste
+            Case "0"c To "9"c, ControlChars.Back 'löschen mit der rücktaste
             Case Else
                 e.Handled = True
         End Select
@@ -492,7 +492,7 @@ Partial Public Class frmMain
         ' With type csv_4, any key is accepted in TextBox4.
         If CBTypCSV.Text <> "csv_4" Then
             Select Case e.KeyChar
-                Case "0"c To "9"c, Chr(8) 'löschen mit der rücktaste
+                Case "0"c To "9"c, ControlChars.Back 'löschen mit der rücktaste
                 Case Else
                     e.Handled = True
             End Select
