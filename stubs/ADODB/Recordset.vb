@@ -56,7 +56,7 @@ Namespace Global.ADODB
             End Using
         End Sub
 
-        Private ReadOnly Property D_ As Data
+        Private ReadOnly Property OpenData As Data
             Get
                 If d Is Nothing Then Throw New InvalidOperationException("Operation is not allowed when the object is closed.")
                 Return d
@@ -65,11 +65,11 @@ Namespace Global.ADODB
 
         ' A pending edit or AddNew is discarded, as when ADO's recordset is released.
         Public Sub Close()
-            D_.Edit = Nothing : d = Nothing
+            OpenData.Edit = Nothing : d = Nothing
         End Sub
 
         Public Function Clone(Optional LockType As LockTypeEnum = LockTypeEnum.adLockUnspecified) As Recordset
-            Return New Recordset With {.d = D_, .pos = pos}
+            Return New Recordset With {.d = OpenData, .pos = pos}
         End Function
 
         Public ReadOnly Property Fields As Fields
@@ -86,17 +86,17 @@ Namespace Global.ADODB
 
         Public ReadOnly Property EOF As Boolean
             Get
-                Return pos >= D_.Rows.Count
+                Return pos >= OpenData.Rows.Count
             End Get
         End Property
         Public ReadOnly Property BOF As Boolean
             Get
-                Return pos < 0 OrElse D_.Rows.Count = 0
+                Return pos < 0 OrElse OpenData.Rows.Count = 0
             End Get
         End Property
         Public ReadOnly Property RecordCount As Integer
             Get
-                Return D_.Rows.Where(Function(r) Not r.Deleted).Count()
+                Return OpenData.Rows.Where(Function(r) Not r.Deleted).Count()
             End Get
         End Property
 
@@ -193,14 +193,14 @@ Namespace Global.ADODB
 
         ' Drops the pending edit: a new row goes, an edited row takes its stored values again.
         Public Sub CancelUpdate()
-            Dim row = D_.Edit
+            Dim row = OpenData.Edit
             If row Is Nothing Then Return
             If row.IsNew Then d.Rows.Remove(row) : pos = Math.Min(pos, d.Rows.Count) Else ReRead(row)
             row.Changed.Clear() : d.Edit = Nothing
         End Sub
         Public ReadOnly Property EditMode As EditModeEnum
             Get
-                If D_.Edit Is Nothing Then Return EditModeEnum.adEditNone
+                If OpenData.Edit Is Nothing Then Return EditModeEnum.adEditNone
                 Return If(d.Edit.IsNew, EditModeEnum.adEditAdd, EditModeEnum.adEditInProgress)
             End Get
         End Property
@@ -212,7 +212,7 @@ Namespace Global.ADODB
 
         ' Writes the pending edit or new row: on Update, on any move, Find or AddNew.
         Private Sub Commit()
-            Dim row = D_.Edit
+            Dim row = OpenData.Edit
             If row Is Nothing OrElse row.Deleted Then d.Edit = Nothing : Return
             Dim ch = row.Changed.OrderBy(Function(i) i).ToList()
             Using cmd = JetSql.Command(d.Cn, "")
@@ -243,7 +243,7 @@ Namespace Global.ADODB
         End Sub
 
         Private Sub CheckUpdatable()
-            If D_.Table Is Nothing Then Throw New NotSupportedException("Current Recordset does not support updating. This may be a limitation of the provider, or of the selected locktype.")
+            If OpenData.Table Is Nothing Then Throw New NotSupportedException("Current Recordset does not support updating. This may be a limitation of the provider, or of the selected locktype.")
         End Sub
 
         Private Function Current() As Row
@@ -252,7 +252,7 @@ Namespace Global.ADODB
         End Function
 
         Friend Function IndexOf(Index As Object) As Integer
-            Dim names = D_.Names
+            Dim names = OpenData.Names
             If TypeOf Index Is String Then
                 Dim s = CStr(Index).Trim("["c, "]"c)
                 Dim i = Array.FindIndex(names, Function(n) String.Equals(n, s, StringComparison.OrdinalIgnoreCase))
@@ -264,7 +264,7 @@ Namespace Global.ADODB
         End Function
 
         Friend Function FieldCount() As Integer
-            Return D_.Names.Length
+            Return OpenData.Names.Length
         End Function
         Friend Function GetValue(i As Integer) As Object
             Return Current().Values(i)
