@@ -20,7 +20,7 @@ Namespace Global.ADODB
 
         ' Source: a SELECT or a bare table name. A single-table SELECT without DISTINCT/GROUP BY/JOIN is updatable.
         Public Sub Open(Source As Object, ActiveConnection As Object, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenDynamic,
-                        Optional LockType As LockTypeEnum = LockTypeEnum.adLockOptimistic, Optional Options As Integer = -1)
+                        Optional LockType As LockTypeEnum = LockTypeEnum.adLockOptimistic, Optional Options As Integer = CommandTypeEnum.adCmdUnspecified)
             Dim cn = TryCast(ActiveConnection, Connection)
             Dim sql = CStr(Source).Trim()
             If Not Regex.IsMatch(sql, "^select\b", RegexOptions.IgnoreCase) Then sql = "SELECT * FROM [" & sql.Trim("["c, "]"c) & "]"
