@@ -104,18 +104,18 @@ Public NotInheritable Class Gdi
         Return d
     End Function
     ''' <summary>Runs a drawing step on the DC: recorded for a page, drawn at once on a real DC.</summary>
-    Private Shared Sub Draw(hdc As IntPtr, step1 As Action(Of Graphics))
+    Private Shared Sub Draw(hdc As IntPtr, drawStep As Action(Of Graphics))
         Dim d = TryCast(GetObj(hdc), DC)
         If d IsNot Nothing Then
             If d.G Is Nothing Then Return
-            d.Ops.Add(step1)
-            step1(d.G)
+            d.Ops.Add(drawStep)
+            drawStep(d.G)
             Return
         End If
         If hdc = IntPtr.Zero Then Return
         Using g = Graphics.FromHdc(hdc)
             g.PageUnit = GraphicsUnit.Pixel
-            step1(g)
+            drawStep(g)
         End Using
     End Sub
     Private Shared Function Measure(hdc As IntPtr, f As Func(Of Graphics, Object)) As Object
