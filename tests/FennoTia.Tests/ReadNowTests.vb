@@ -9,8 +9,8 @@ Imports System.Windows.Forms
 Public Class ReadNowTests
     Implements IDisposable
 
-    Private Shared ReadOnly T As String = Path.Combine(Path.GetTempPath(), "fennotia-" & Guid.NewGuid.ToString("N"))
-    Private Shared ReadOnly Db As String = Anlage.DemoStart(Path.Combine(T, "home"))
+    Private Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "fennotia-" & Guid.NewGuid.ToString("N"))
+    Private Shared ReadOnly Db As String = Anlage.DemoStart(Path.Combine(Root, "home"))
     Private Shared ReadOnly DbTB As String = Replace(GetSetting("DALTETECBtNet", "Liz0", "DBPfadTB", ""), "\", "/")
     Private Shared ReadOnly DBNr As Dictionary(Of String, String) = Anlage.ParameterAnlegen("Zulauf", "Menge", "pH-Wert", "Temperatur")
     Private Shared ReadOnly KatID As String = Anlage.Wert(Db, "SELECT KatID FROM tblBt WHERE Parameter = 'Menge'")
@@ -23,7 +23,7 @@ Public Class ReadNowTests
         ' The program folder here is the test runner's: a LoggerConfig.ini left there by another run would
         ' replace the settings under test.
         File.Delete(Path.Combine(Application.StartupPath, "LoggerConfig.ini"))
-        Dim csv = Path.Combine(T, "werte.csv")
+        Dim csv = Path.Combine(Root, "werte.csv")
         File.WriteAllLines(csv, {"Datum;Zulauf;pH", Tag.AddDays(-1).ToString("dd.MM.yyyy") & ";11,5;7,1", Tag.ToString("dd.MM.yyyy") & ";12,25;7,3",
                                  Tag.AddDays(1).ToString("dd.MM.yyyy") & ";13;7,5", Date.Today.ToString("dd.MM.yyyy") & ";14;7,7"})
         Anlage.Sql(Db, "DELETE FROM tblOPC; DELETE FROM [" & KatID & "]")
@@ -112,7 +112,7 @@ Public Class ReadNowTests
     ' (.accdb, table Messwerte), both read now into the monthly report.
     <Fact>
     Public Sub XlsAndAccdbSourcesReadNowIntoMonthlyReport()
-        Dim xls = Path.Combine(T, "quelle.xls"), accdb = Path.Combine(T, "quelle.accdb")
+        Dim xls = Path.Combine(Root, "quelle.xls"), accdb = Path.Combine(Root, "quelle.accdb")
         Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook()
         Dim sheet = book.CreateSheet("Tabelle1")
         sheet.CreateRow(0).CreateCell(0).SetCellValue("Datum")
@@ -139,13 +139,13 @@ Public Class ReadNowTests
     ' newest file is older than the first's: each source reads its folder's newest file.
     <Fact>
     Public Sub NewestFileSourcesInTwoFoldersReadNow()
-        Dim a = Path.Combine(T, "a", "neu.csv"), b = Path.Combine(T, "b", "alt.csv")
+        Dim a = Path.Combine(Root, "a", "neu.csv"), b = Path.Combine(Root, "b", "alt.csv")
         Directory.CreateDirectory(Path.GetDirectoryName(a)) : Directory.CreateDirectory(Path.GetDirectoryName(b))
         File.WriteAllLines(a, {"Datum;Zulauf", Tag.ToString("dd.MM.yyyy") & ";21"})
         File.WriteAllLines(b, {"Datum;Temperatur", Tag.ToString("dd.MM.yyyy") & ";5"})
         File.SetLastWriteTime(b, Now.AddDays(-2))
-        File.WriteAllLines(Path.Combine(T, "b", "neuer.csv"), {"Datum;Temperatur", Tag.ToString("dd.MM.yyyy") & ";17"})
-        File.SetLastWriteTime(Path.Combine(T, "b", "neuer.csv"), Now.AddDays(-1))
+        File.WriteAllLines(Path.Combine(Root, "b", "neuer.csv"), {"Datum;Temperatur", Tag.ToString("dd.MM.yyyy") & ";17"})
+        File.SetLastWriteTime(Path.Combine(Root, "b", "neuer.csv"), Now.AddDays(-1))
         For Each q In {({"Menge", a}), ({"Temperatur", b})}
             Quelle(q(0), Sub(f)
                              f.CBTypCSV.Text = "csv_1" : f.CBZielCSV.Text = "Monatsbericht" : f.CBTrenner.Text = ";"
@@ -163,7 +163,7 @@ Public Class ReadNowTests
     ' report; Stop ends the capture.
     <Fact>
     Public Sub OpcSourceSavedAndStartedWithoutRestart()
-        Dim sim = Path.Combine(T, "OpcSim.txt")
+        Dim sim = Path.Combine(Root, "OpcSim.txt")
         File.WriteAllLines(sim, {"[Sim.Server.1]", "Kessel.Druck = 2,25"})
         Environment.SetEnvironmentVariable("OPCSIM_FILE", sim)
         Anlage.Sql(Db, "DELETE FROM tblOPC")
@@ -196,7 +196,7 @@ Public Class ReadNowTests
     ' capture still hands on each record, and the second source's value reaches OPCData_<plant>.tmp.
     <Fact>
     Public Sub OpcRecordWithAnEmptyFirstValueIsKept()
-        Dim sim = Path.Combine(T, "OpcSim.txt")
+        Dim sim = Path.Combine(Root, "OpcSim.txt")
         File.WriteAllLines(sim, {"[Sim.Server.1]", "Kessel.Druck = 2,25"})
         Environment.SetEnvironmentVariable("OPCSIM_FILE", sim)
         Anlage.Sql(Db, "DELETE FROM tblOPC")
@@ -233,7 +233,7 @@ Public Class ReadNowTests
                 Rufe(f, "ListView1_MouseUp", Nothing, Nothing)
                 If p = "Menge" Then Assert.Equal("Sonde B am Zulauf", f.txBemerkungen.Text)
             Next
-            f.txtQuellpfad_CSV.Text = Path.Combine(T, "werte.csv") : f.RBQuelleMitDatum.Checked = True
+            f.txtQuellpfad_CSV.Text = Path.Combine(Root, "werte.csv") : f.RBQuelleMitDatum.Checked = True
             Rufe(f, "RBQuelleMitDatum_MouseUp", Nothing, Nothing)
             Assert.Equal("", f.txtQuellpfad_CSV.Text)
         End Using
