@@ -26,7 +26,7 @@ Public Class ErstellenTests
         Next
     End Sub
 
-    Private Function Db_(Sql As String) As ADODB.Recordset
+    Private Function Abfrage(Sql As String) As ADODB.Recordset
         Dim cn As New ADODB.Connection
         cn.Provider = "Microsoft.Jet.OLEDB.4.0"
         cn.Properties("Data Source").Value = Db
@@ -76,10 +76,10 @@ Public Class ErstellenTests
     Public Sub ParameterCreatedWithSettingsAndFormula()
         Dim f = Erstellen()
         ParameterAnlegen(f, "Belebung", "Sauerstoff")
-        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
+        Dim rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
         Assert.Equal("Belebung", rs.Fields("Kategorien").Value)
         Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
-        Dim Daten = Db_("SELECT Datum, DatumWert, [" & DBNr & "] FROM [" & KatID & "]") ' the category's table and the parameter's column
+        Dim Daten = Abfrage("SELECT Datum, DatumWert, [" & DBNr & "] FROM [" & KatID & "]") ' the category's table and the parameter's column
         Assert.Equal(3, Daten.Fields.Count)
         Assert.Contains("Sauerstoff", f.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Belebung").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
 
@@ -88,7 +88,7 @@ Public Class ErstellenTests
         f.ComboBox5.SelectedIndex = 1 ' Faktor anwenden
         f.TextBox14.Text = "1.2"
         Rufe(f, "Button10_Click")
-        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
+        rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Sauerstoff'")
         Assert.Equal("2,5", rs.Fields("eGrenzwertMax").Value)
         Assert.Equal("Faktor anwenden", rs.Fields("eFormel").Value)
         Assert.Equal("1,2", rs.Fields("eFormelFaktor").Value)
@@ -130,8 +130,8 @@ Public Class ErstellenTests
         Next
         b.Close()
         For Each w In {({"CSB-Fracht", 25.0}), ({"Summe MC", 350.0})}
-            Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = '" & w(0) & "'")
-            Assert.Equal(w(1), CDbl(Db_("SELECT [" & rs.Fields("DBNr").Value & "] FROM [" & rs.Fields("KatID").Value & "] WHERE DatumWert = '45371'").Fields(0).Value)) ' 20.03.2024
+            Dim rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = '" & w(0) & "'")
+            Assert.Equal(w(1), CDbl(Abfrage("SELECT [" & rs.Fields("DBNr").Value & "] FROM [" & rs.Fields("KatID").Value & "] WHERE DatumWert = '45371'").Fields(0).Value)) ' 20.03.2024
         Next
     End Sub
 
@@ -149,9 +149,9 @@ Public Class ErstellenTests
         f.UpDownNKS.Value = 2
         Rufe(f, "Button10_Click")
         Einstellen(f, "Leitwert", Sub() f.UpDownNKS.Value = 2)
-        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Pegel'")
+        Dim rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Pegel'")
         Assert.Equal("10/500", rs.Fields("eGrenzwertMin").Value & "/" & rs.Fields("eGrenzwertMax").Value)
-        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Leitwert'")
+        rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Leitwert'")
         Assert.Equal("/ 2", rs.Fields("eGrenzwertMin").Value & "/" & rs.Fields("eGrenzwertMax").Value & " " & rs.Fields("eKommaStellen").Value)
         f.Close()
     End Sub
@@ -194,7 +194,7 @@ Public Class ErstellenTests
         t.Stop()
         f.btFarbenSchriftSpeichern.PerformClick()
         f.Close()
-        Assert.Equal(Archiv, Db_("SELECT GdWerte FROM tblKA WHERE Grunddaten = 'PfadZumArchiv'").Fields(0).Value)
+        Assert.Equal(Archiv, Abfrage("SELECT GdWerte FROM tblKA WHERE Grunddaten = 'PfadZumArchiv'").Fields(0).Value)
         DemoStart.Neu().Show()
         DemoStart.Haupt().ToolStripButtonArchiv.PerformClick()
         Assert.True(IO.Directory.Exists(IO.Path.Combine(Archiv, "Demo-Kläranlage", CStr(Now.Year))))
@@ -215,18 +215,18 @@ Public Class ErstellenTests
         Rufe(f, "Button25_Click")
         Assert.Equal("7", f.TextBox3.Text)
         Rufe(f, "Button10_Click")
-        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'")
+        Dim rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'")
         Assert.Equal("7", rs.Fields("eGrenzwertMin").Value)
         Assert.Equal("m3", rs.Fields("eEinheit").Value)
 
-        rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'Menge'")
+        rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Menge'")
         Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
         f.CBKategorien.Text = "Zulauf"
         f.CBParameter.Text = "Menge"
         Rufe(f, "Button3_Click")
-        Assert.True(Db_("SELECT * FROM tblBt WHERE Parameter = 'Menge'").EOF)
-        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT [" & DBNr & "] FROM [" & KatID & "]"))
-        Assert.False(Db_("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'").EOF)
+        Assert.True(Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Menge'").EOF)
+        Assert.ThrowsAny(Of Exception)(Function() Abfrage("SELECT [" & DBNr & "] FROM [" & KatID & "]"))
+        Assert.False(Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Temperatur'").EOF)
         f.Close()
     End Sub
 
@@ -237,14 +237,14 @@ Public Class ErstellenTests
     Public Sub DBreparierenAddsDroppedColumnAndMissingTable()
         Dim f = Erstellen()
         ParameterAnlegen(f, "Ablauf")
-        Dim KatID As String = Db_("SELECT KatID FROM tblKat WHERE KategorieName = 'Ablauf'").Fields("KatID").Value
-        Db_("ALTER TABLE tblWartung DROP COLUMN DBNr")
-        Db_("INSERT INTO [" & KatID & "] (Datum, DatumWert) VALUES ('', '45292')")
-        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT DBNr FROM tblWartung"))
+        Dim KatID As String = Abfrage("SELECT KatID FROM tblKat WHERE KategorieName = 'Ablauf'").Fields("KatID").Value
+        Abfrage("ALTER TABLE tblWartung DROP COLUMN DBNr")
+        Abfrage("INSERT INTO [" & KatID & "] (Datum, DatumWert) VALUES ('', '45292')")
+        Assert.ThrowsAny(Of Exception)(Function() Abfrage("SELECT DBNr FROM tblWartung"))
         Rufe(f, "btDBreparieren_Click")
-        Assert.True(Db_("SELECT DBNr FROM tblWartung").EOF)
-        Assert.True(Db_("SELECT * FROM tblTB").EOF)
-        Assert.Equal("01.01.2024", Db_("SELECT Datum FROM [" & KatID & "]").Fields("Datum").Value)
+        Assert.True(Abfrage("SELECT DBNr FROM tblWartung").EOF)
+        Assert.True(Abfrage("SELECT * FROM tblTB").EOF)
+        Assert.Equal("01.01.2024", Abfrage("SELECT Datum FROM [" & KatID & "]").Fields("Datum").Value)
         f.Close()
     End Sub
 
@@ -252,8 +252,8 @@ Public Class ErstellenTests
     ' compacted copy (JRO) over the plant database: the space of deleted rows is gone, the rows stay.
     <Fact>
     Public Sub CompactionAtNextStartWritesACompactedCopy()
-        Db_("INSERT INTO tblKA (Grunddaten, GdWerte) VALUES ('Notiz', '" & New String("x"c, 200000) & "')")
-        Db_("DELETE FROM tblKA WHERE Grunddaten = 'Notiz'")
+        Abfrage("INSERT INTO tblKA (Grunddaten, GdWerte) VALUES ('Notiz', '" & New String("x"c, 200000) & "')")
+        Abfrage("DELETE FROM tblKA WHERE Grunddaten = 'Notiz'")
         Dim Vorher As Long = New FileInfo(Db).Length
         Dim f = Erstellen()
         Rufe(f, "Button11_Click")
@@ -261,7 +261,7 @@ Public Class ErstellenTests
         Global.ObreRix.My.MyProject.Forms.frmMain.DBPress()
         Assert.True(New FileInfo(Db).Length < Vorher / 2)
         Assert.Equal("", GetSetting("DALTETECBtNet", "frmMain", "AktuDBPress", ""))
-        Assert.False(Db_("SELECT * FROM tblKat WHERE KategorieName = 'Intern_Data'").EOF)
+        Assert.False(Abfrage("SELECT * FROM tblKat WHERE KategorieName = 'Intern_Data'").EOF)
         Assert.Empty(Directory.GetFiles(Ordner, "*new6234*").Concat(Directory.GetFiles(Ordner, "Backup*")))
     End Sub
     ' A parameter in two month templates moved (Button8, then a click on the target category in the tree): both
@@ -281,8 +281,8 @@ Public Class ErstellenTests
         Dim Ziel = f.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = "Nachklärung")
         Rufe(f, "TreeView1_MouseUp", f.TreeView1, New MouseEventArgs(MouseButtons.Left, 1, Ziel.Bounds.X + 2, Ziel.Bounds.Y + 2, 0))
         f.Close()
-        Assert.Equal("Nachklärung", Db_("SELECT * FROM tblBt WHERE Parameter = 'Trübung'").Fields("Kategorien").Value)
-        Dim rs = Db_("SELECT FDVorlagenName, FDKategorie FROM tblFD WHERE FDParameter = 'Trübung' ORDER BY FDVorlagenName")
+        Assert.Equal("Nachklärung", Abfrage("SELECT * FROM tblBt WHERE Parameter = 'Trübung'").Fields("Kategorien").Value)
+        Dim rs = Abfrage("SELECT FDVorlagenName, FDKategorie FROM tblFD WHERE FDParameter = 'Trübung' ORDER BY FDVorlagenName")
         Dim Zeilen As New List(Of String)
         Do Until rs.EOF
             Zeilen.Add(rs.Fields("FDVorlagenName").Value & " " & rs.Fields("FDKategorie").Value)
@@ -301,7 +301,7 @@ Public Class ErstellenTests
         f.TextBox70.Text = "90"
         Rufe(f, "Button22_Click")
         f.Close()
-        Dim rs = Db_("SELECT Grunddaten FROM tblKA WHERE GdWerte = '90'")
+        Dim rs = Abfrage("SELECT Grunddaten FROM tblKA WHERE GdWerte = '90'")
         Assert.True(rs.EOF, If(rs.EOF, "", rs.Fields("Grunddaten").Value & " overwritten"))
     End Sub
 
@@ -328,15 +328,15 @@ Public Class ErstellenTests
     Public Sub DeletedParameterWithUnderscoreLeavesTheSimilarOne()
         Dim f = Erstellen()
         ParameterAnlegen(f, "Stickstoff", "NO3-N", "NO3_N")
-        Dim rs = Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3-N'")
+        Dim rs = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'NO3-N'")
         Dim DBNr As String = rs.Fields("DBNr").Value, KatID As String = rs.Fields("KatID").Value
-        Dim DBNr2 As String = Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").Fields("DBNr").Value
+        Dim DBNr2 As String = Abfrage("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").Fields("DBNr").Value
         f.CBKategorien.Text = "Stickstoff"
         f.CBParameter.Text = "NO3_N"
         Rufe(f, "Button3_Click")
         f.Close()
-        Assert.True(Db_("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").EOF)
-        Assert.ThrowsAny(Of Exception)(Function() Db_("SELECT [" & DBNr2 & "] FROM [" & KatID & "]"))
-        Assert.Equal(1, Db_("SELECT [" & DBNr & "] FROM [" & KatID & "]").Fields.Count)
+        Assert.True(Abfrage("SELECT * FROM tblBt WHERE Parameter = 'NO3_N'").EOF)
+        Assert.ThrowsAny(Of Exception)(Function() Abfrage("SELECT [" & DBNr2 & "] FROM [" & KatID & "]"))
+        Assert.Equal(1, Abfrage("SELECT [" & DBNr & "] FROM [" & KatID & "]").Fields.Count)
     End Sub
 End Class
