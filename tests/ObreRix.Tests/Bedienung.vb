@@ -113,7 +113,7 @@ Friend Module Bedienung
         b.GridTB.FocusCell = New Drawing.Point(0, Zeile)
         Rufe(b, "GridTB_CellDoubleClick", b.GridTB, Nothing)
         b.DTP_TB.Value = Zeit
-        Rufe(b, "DTP_TB_KeyPress", Nothing, New KeyPressEventArgs(ChrW(13)))
+        Rufe(b, "DTP_TB_KeyPress", Nothing, New KeyPressEventArgs(ControlChars.Cr))
         b.TextEditBoxTB.Text = Wert
         Rufe(b, "TextEditBoxTB_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
     End Sub

@@ -60,7 +60,7 @@ Public Class MainTests
         For i = 1 To 50 ' the stand-in, started by this process: its folder argument; its window is closed
             For Each p In Process.GetProcesses()
                 Try
-                    Dim a = IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ChrW(0))
+                    Dim a = IO.File.ReadAllText("/proc/" & p.Id & "/cmdline").Split(ControlChars.NullChar)
                     If p.StartTime >= Start AndAlso a.Contains("explorer.exe") AndAlso IO.File.ReadAllText("/proc/" & p.Id & "/stat").Split(" "c)(3) = CStr(Process.GetCurrentProcess().Id) Then Ordner = a(a.Length - 2) : p.Kill()
                 Catch ex As Exception
                 End Try
