@@ -15,10 +15,10 @@ Partial Public Class frmErstellen
         ' eEmail holds the table-exists result of IstTabelleInDBAdo.
         Dim eEmail As String
 
-        Dim Vergabe As ADOX.Catalog
+        Dim Katalog As ADOX.Catalog
         Dim t As ADOX.Table
 
-        Dim VergabeC As New ADOX.Column
+        Dim NeueSpalte As New ADOX.Column
         ToolStripProgressBar1.Visible = True
 
         ' From here on every failing statement is skipped and the next one runs. This is what lets
@@ -30,13 +30,13 @@ Partial Public Class frmErstellen
         ToolStripStatusLabel4.Text = "Datenbanküberprüfung läuft    ..bitte warten"
         ToolStripProgressBar1.PerformStep()
 
-        Vergabe = New ADOX.Catalog
+        Katalog = New ADOX.Catalog
 
-        Vergabe.ActiveConnection = Cn
+        Katalog.ActiveConnection = Cn
 
         ' If a column is already gone, its Delete errors and is skipped. If tblBt itself is
         ' absent, t stays Nothing and every Delete below is skipped the same way.
-        t = Vergabe.Tables("tblBt")
+        t = Katalog.Tables("tblBt")
         t.Columns.Delete("eMonatSpaltenbreite")
         t.Columns.Delete("eMonatSpaltenbreite2")
         t.Columns.Delete("eMonatSpaltenbreite3")
@@ -61,24 +61,24 @@ Partial Public Class frmErstellen
 
         t = Nothing
 
-        Vergabe = Nothing
+        Katalog = Nothing
 
 
         ' Fails and is skipped when tblPARWeg does not exist.
         Cn.Execute("DROP TABLE [tblPARWeg] ")
 
-        Vergabe = New ADOX.Catalog
+        Katalog = New ADOX.Catalog
 
-        Vergabe.ActiveConnection = Cn
+        Katalog.ActiveConnection = Cn
 
         ' Each block builds its own catalog and column and releases both afterwards, so a block
         ' can be added, removed or moved without touching its neighbours. Appending a column that
         ' already exists errors and is skipped. Zero-length strings are allowed on these text
         ' columns because the data passes later in this routine write "" into several of them.
-        VergabeC = CreateObject("ADOX.Column")
+        NeueSpalte = CreateObject("ADOX.Column")
 
-        With VergabeC
-            .ParentCatalog = Vergabe
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "eFormelToParameter5"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             ' For adVarWChar, DefinedSize counts characters. 150 caps a stored value at 150
@@ -89,21 +89,21 @@ Partial Public Class frmErstellen
         End With
 
         ' tblBT and tblBt name the same table, since Access object names are not case-sensitive.
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
         '-----------------------------------------------------------------------
         '                   ADOX - Objekte wieder zerstören 
         '-----------------------------------------------------------------------
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
+        NeueSpalte = CreateObject("ADOX.Column")
 
-        With VergabeC
-            .ParentCatalog = Vergabe
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "eFormelToParameter6"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
@@ -111,19 +111,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "KatID"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
@@ -131,19 +131,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "MBSpaltenBr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 15
@@ -151,18 +151,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "TBFilter"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -170,18 +170,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK29"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -189,18 +189,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK30"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -208,18 +208,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK31"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -227,18 +227,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK32"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -246,18 +246,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK33"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -265,18 +265,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK34"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -284,18 +284,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK35"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -303,18 +303,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK37"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -322,18 +322,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CK38"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -341,18 +341,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "WakaWartungsarbeiten"
             ' adLongVarWChar is a memo column without a length limit, so no DefinedSize is set.
             .Type = ADOX.DataTypeEnum.adLongVarWChar
@@ -360,37 +360,37 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "WakaMedien"
             .Type = ADOX.DataTypeEnum.adLongVarWChar
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblBT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblBT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         ' Adds jBericht to tblJahr.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "jBericht"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 60
@@ -398,19 +398,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblJahr").Columns.Append(VergabeC, _
+        Katalog.Tables("tblJahr").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         ' Adds columns to tblAmt.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AmtTyp"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -418,18 +418,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblAmt").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAmt").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AmtBemerkungen"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 220
@@ -437,19 +437,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblAmt").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAmt").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         ' Adds columns to tblWartungSetup.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "VorgabeSicherheit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -457,20 +457,20 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartungSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartungSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
         '-----------------------------------------------------------------------
         '                   ADOX - Objekte wieder zerstören 
         '-----------------------------------------------------------------------
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "VorgabeAufgabe"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -478,18 +478,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartungSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartungSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "VorgabeMaterial"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -497,18 +497,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartungSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartungSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "VorgabeWerkzeug"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -516,18 +516,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartungSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartungSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "WakaListeDBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -535,37 +535,37 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartungSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartungSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
+        NeueSpalte = CreateObject("ADOX.Column")
         ' Adds an autoincrement ID to tblWartung. If the table already has an ID column, the
         ' append errors and is skipped.
-        With VergabeC
-            .ParentCatalog = Vergabe
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "ID"
             .Type = ADOX.DataTypeEnum.adInteger
             .Properties("Autoincrement").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             ' The data passes near the end fill this DBNr column by matching tblWartung Parameter
             ' against tblBt.
             .Name = "DBNr"
@@ -575,18 +575,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "BeiTage"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -594,18 +594,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "BeiBh"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -613,18 +613,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "Res200"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -632,18 +632,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "Res20"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -651,18 +651,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblWartung").Columns.Append(VergabeC, _
+        Katalog.Tables("tblWartung").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             ' The data pass near the end fills this column from Störung.
             .Name = "Parameter"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
@@ -671,19 +671,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblStörbuchNeu").Columns.Append(VergabeC, _
+        Katalog.Tables("tblStörbuchNeu").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         ' Adds columns to tblFD.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDDBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 5
@@ -691,18 +691,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDJBTyp"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
@@ -710,18 +710,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDDatumAufBlatt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
@@ -729,19 +729,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDA"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
@@ -749,18 +749,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
@@ -768,18 +768,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDC"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
@@ -787,19 +787,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDD200"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -807,18 +807,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDE200"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -826,18 +826,18 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDDruckSeite"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
@@ -845,54 +845,54 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FDID"
             .Type = ADOX.DataTypeEnum.adInteger
             .Properties("Autoincrement").Value = True
         End With
 
-        Vergabe.Tables("tblFD").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFD").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         ' Adds KatID as an autoincrement integer to tblKAT. In tblBT, KatID is a text column of 10
         ' characters.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "KatID"
             .Type = ADOX.DataTypeEnum.adInteger
             .Properties("Autoincrement").Value = True
         End With
 
-        Vergabe.Tables("tblKAT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblKAT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "KatSort"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
@@ -900,14 +900,14 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblKAT").Columns.Append(VergabeC, _
+        Katalog.Tables("tblKAT").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
         ' Creates tblTB. When it already exists, Tables.Append errors and the existing table is
         ' kept unchanged.
@@ -917,7 +917,7 @@ Partial Public Class frmErstellen
         '------------------------------------------------------------
         With t
             .Name = "tblTB"
-            .ParentCatalog = Vergabe
+            .ParentCatalog = Katalog
 
             .Columns.Append("ID", ADOX.DataTypeEnum.adInteger)
             With .Columns("ID")
@@ -973,22 +973,22 @@ Partial Public Class frmErstellen
             End With
         End With
 
-        Vergabe.Tables.Append(t)
+        Katalog.Tables.Append(t)
 
         t = Nothing
-        Vergabe.ActiveConnection = Nothing
-        Vergabe = Nothing
+        Katalog.ActiveConnection = Nothing
+        Katalog = Nothing
 
 
         ' These appends bring an older tblTB up to the column set created above. On a freshly
         ' created tblTB they all error and are skipped.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "dblDatumUhrzeit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
@@ -996,19 +996,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblTB").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTB").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "DatumZeit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
@@ -1016,19 +1016,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblTB").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTB").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "Wert"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -1036,19 +1036,19 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblTB").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTB").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
 
 
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "DBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
@@ -1056,11 +1056,11 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
 
-        Vergabe.Tables("tblTB").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTB").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
         Dim richtig As String
         richtig = ""
@@ -1084,75 +1084,75 @@ Partial Public Class frmErstellen
 
 
         ' Adds columns to tblÄnderungen. cBerichtName for the same table is appended further down.
-        Vergabe = New ADOX.Catalog
+        Katalog = New ADOX.Catalog
         '------------------------------------------------
         '              tblÄnderungen
         '------------------------------------------------
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "ID"
             .Type = ADOX.DataTypeEnum.adInteger
             .Properties("Autoincrement").Value = True
         End With
-        Vergabe.Tables("tblÄnderungen").Columns.Append(VergabeC, _
+        Katalog.Tables("tblÄnderungen").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
         'ID -Ende
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "dblAnderungszeitpunkt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 40
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblÄnderungen").Columns.Append(VergabeC, _
+        Katalog.Tables("tblÄnderungen").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cPerson"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblÄnderungen").Columns.Append(VergabeC, _
+        Katalog.Tables("tblÄnderungen").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cDBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblÄnderungen").Columns.Append(VergabeC, _
+        Katalog.Tables("tblÄnderungen").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
         'tblOPC anlegen, falls nicht vorhanden
         eEmail = IstTabelleInDBAdo("tblOPC", Cn)
 
@@ -1163,8 +1163,8 @@ Partial Public Class frmErstellen
 
         Else
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
             t = New ADOX.Table
             '------------------------------------------------------------    
@@ -1172,7 +1172,7 @@ Partial Public Class frmErstellen
             '------------------------------------------------------------
             With t
                 .Name = "tblOPC"
-                .ParentCatalog = Vergabe
+                .ParentCatalog = Katalog
 
 
                 ' The table is created with ID and a few base columns only. The remaining columns
@@ -1217,19 +1217,19 @@ Partial Public Class frmErstellen
             ' Appending the table commits it to the database. The columns appended next inside
             ' this branch must exist before tblOPC is opened for the copy, because the copy writes
             ' to every one of them.
-            Vergabe.Tables.Append(t)
+            Katalog.Tables.Append(t)
 
             t = Nothing
-            Vergabe.ActiveConnection = Nothing
-            Vergabe = Nothing
+            Katalog.ActiveConnection = Nothing
+            Katalog = Nothing
 
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDatenTyp"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 200
@@ -1237,18 +1237,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDatenPfad"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 250
@@ -1256,18 +1256,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDatenZiel"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 50
@@ -1275,18 +1275,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXTrennzeichen"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 10
@@ -1294,18 +1294,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "ExRadioButton"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 10
@@ -1313,18 +1313,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDaten_DK_ein"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 20
@@ -1332,18 +1332,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDaten_DK_Text"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1351,18 +1351,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "EXDaten_DK_DateiErweiterung"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 20
@@ -1370,18 +1370,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "ExcelBlatt"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1389,19 +1389,19 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "ExcelZelle"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 20
@@ -1409,18 +1409,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "ExcelAusleseDatum"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1428,18 +1428,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "AccessTabelle"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1447,18 +1447,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "AccessDatum"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1466,18 +1466,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "AccessParameter"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 150
@@ -1485,18 +1485,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "AccessFeldName"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 150
@@ -1504,18 +1504,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "CSVZeileDatum"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 30
@@ -1523,18 +1523,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "CSVDatum"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 30
@@ -1542,18 +1542,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "CSVZeileW"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 30
@@ -1561,18 +1561,18 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
-            VergabeC = CreateObject("ADOX.Column")
-            With VergabeC
-                .ParentCatalog = Vergabe
+            NeueSpalte = CreateObject("ADOX.Column")
+            With NeueSpalte
+                .ParentCatalog = Katalog
                 .Name = "CSVWert"
                 .Type = ADOX.DataTypeEnum.adVarWChar '202
                 .DefinedSize = 100
@@ -1580,11 +1580,11 @@ Partial Public Class frmErstellen
                 .Properties("Jet OLEDB:Allow Zero Length").Value = True
             End With
 
-            Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+            Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                     ADOX.DataTypeEnum.adVarWChar, 0)
 
-            Vergabe = Nothing
-            VergabeC = Nothing
+            Katalog = Nothing
+            NeueSpalte = Nothing
 
             '-----------------------------------------------------------------------------------
             '------------------------------------------------------------------------------------
@@ -1760,9 +1760,9 @@ Partial Public Class frmErstellen
             ' These tblBt columns are the source of the copy above. They may only be dropped after
             ' the copy has run without any failed row, and only in this branch, so a re-run never
             ' deletes them before they are read.
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
-            t = Vergabe.Tables("tblBt")
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
+            t = Katalog.Tables("tblBt")
             If mErg = 0 Then
             t.Columns.Delete("ck39")
             t.Columns.Delete("ck44")
@@ -1778,466 +1778,466 @@ Partial Public Class frmErstellen
             t.Columns.Delete("DDE_CSVWert")
             End If
             t = Nothing
-            Vergabe = Nothing
+            Katalog = Nothing
         End If
 
 
         ' These tblOPC columns sit outside the If. They are therefore appended both to a tblOPC
         ' created just above and to one that already existed.
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCTyp"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCBTBZiel"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCServerName"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCUpdateRate"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCItemName"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCAusgabeOpt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCSummeOpt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCFaktorOpt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCckNegIstNull"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCtxNegIstNull"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCBemerkungen"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 250
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCBoolInvert"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "csvVerdichtungTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "csvVerdichtungsArtTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLPort"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLBenName"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLPW"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 100
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLFeldParameterAlias"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLParameterAlias"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLVerdichtungsArt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLVerdichtung"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SQLErgebnisMalFaktor"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4cbNiveauKU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4cbNiveauBU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4ParNameNiveauKU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4ParNameNiveauBU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 150
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
         '-------------------------------------------------
@@ -2254,13 +2254,13 @@ Partial Public Class frmErstellen
 
         Else
 
-            Vergabe = New ADOX.Catalog
-            Vergabe.ActiveConnection = Cn
+            Katalog = New ADOX.Catalog
+            Katalog.ActiveConnection = Cn
 
             t = New ADOX.Table
             With t
                 .Name = "tblOPCSetup"
-                .ParentCatalog = Vergabe
+                .ParentCatalog = Katalog
 
                 .Columns.Append("ID", ADOX.DataTypeEnum.adInteger)
                 With .Columns("ID")
@@ -2270,865 +2270,865 @@ Partial Public Class frmErstellen
 
             End With
 
-            Vergabe.Tables.Append(t)
+            Katalog.Tables.Append(t)
 
             t = Nothing
-            Vergabe.ActiveConnection = Nothing
-            Vergabe = Nothing
+            Katalog.ActiveConnection = Nothing
+            Katalog = Nothing
         End If
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBZeitsteuerungEin"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBAufVortag"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageAlleMinuten"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBEinParameter"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleParameter"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBUhrzeit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleMinuten"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBWertÜberschreiben"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBEinzelParameter"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "rbOPCistTrueMB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CopyDBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "OPCUpdateRate"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBZeitsteuerungEinTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBAufVortagTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeitTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageAlleMinutenTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBEinParameterTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleParameterTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBUhrzeitTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleMinutenTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBWertÜberschreibenTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBEinzelParameterTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "rbOPCistTrueTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBZeitsteuerungEinSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBAufVortagSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeitSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageAlleMinutenSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBEinParameterSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleParameterSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBUhrzeitSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "RBAlleMinutenSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "rbOPCistTrueSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBWertÜberschreibenSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "CBEinzelParameterSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cbOPCistTrueSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cbOPCistTrueTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cbOPCistTrueMB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "lbOPCistTrueDBNrMB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "lbOPCistTrueDBNrTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "lbOPCistTrueDBNrSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "txOPCistTrueDelaySB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeitZyklusMB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeitZyklusTB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AbfrageUhrzeitZyklusSB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPCSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPCSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
         '----------------------------------------------
 
-        Vergabe = New ADOX.Catalog
+        Katalog = New ADOX.Catalog
         ' Adds columns to tblAnalyseSetup.
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AProbenbehandlung"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblAnalyseSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAnalyseSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "ASprache"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblAnalyseSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAnalyseSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "resA"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblAnalyseSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAnalyseSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "resB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblAnalyseSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblAnalyseSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FWAnteilGM_JSM"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 40
@@ -3136,101 +3136,101 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
         ' Adds columns to tblFW.
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FW_Res1"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 40
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FW_Res2"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FW_Res3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FW_Res4"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FW_Res5"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblFW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblFW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "PersonA"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -3239,51 +3239,51 @@ Partial Public Class frmErstellen
         End With
         ' Adds columns to tblTagebuch. TagTextMemo must exist before the move pass at the end of
         ' the routine.
-        Vergabe.Tables("tblTagebuch").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTagebuch").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "PersonB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblTagebuch").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTagebuch").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "TagTextMemo"
             .Type = ADOX.DataTypeEnum.adLongVarWChar
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblTagebuch").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTagebuch").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "TBVorlage"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 250
@@ -3291,16 +3291,16 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
         ' Adds TBVorlage to tblTagebuchSetup.
-        Vergabe.Tables("tblTagebuchSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblTagebuchSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FeldA"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
@@ -3308,48 +3308,48 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
         ' Adds columns to tblArbeit.
-        Vergabe.Tables("tblArbeit").Columns.Append(VergabeC, _
+        Katalog.Tables("tblArbeit").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "FeldB"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblArbeit").Columns.Append(VergabeC, _
+        Katalog.Tables("tblArbeit").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "PlanerBemerkungen"
             .Type = ADOX.DataTypeEnum.adLongVarWChar
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblArbeit").Columns.Append(VergabeC, _
+        Katalog.Tables("tblArbeit").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "cBerichtName"
 
             .Type = ADOX.DataTypeEnum.adVarWChar '202
@@ -3357,16 +3357,16 @@ Partial Public Class frmErstellen
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblÄnderungen").Columns.Append(VergabeC, _
+        Katalog.Tables("tblÄnderungen").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "DBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar
             .DefinedSize = 20
@@ -3374,17 +3374,17 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
         ' Adds DBNr to tblSBW.
-        Vergabe.Tables("tblSBW").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBW").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AlleSBWDBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 80
@@ -3392,325 +3392,325 @@ Partial Public Class frmErstellen
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
         ' Adds columns to tblSBWSetup.
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "DBNr"
             .Type = ADOX.DataTypeEnum.adVarWChar
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
 
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AnlagenNr"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBEBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBEEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBEDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBEHmax"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBEHmaxZeitpunkt"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBUBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBUEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBUDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameBUm3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameKUBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameKUEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameKUDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 50
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameKUm3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "NameNiederschlag"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
         '--------------------------------------------------------------
         '                  Messprüfung tblSBWSetup
         '------------------------------------------------------------------
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AllMessPrüfung"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
         '------------------------------------------
         '------------------------------------------------------------------
 
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AllWRErlaubnis"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AllRÜoberhalb"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "AllRÜBoberhalb"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblSBWSetup").Columns.Append(VergabeC, _
+        Katalog.Tables("tblSBWSetup").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BEBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
@@ -3719,448 +3719,448 @@ Partial Public Class frmErstellen
         End With
         ' These SBW columns go to tblOPC, not to tblSBWSetup. Like the other tblOPC appends
         ' outside the If, they apply whether or not the table was just created.
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BEEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BEDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BEHmaxM"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BEHmaxZeit"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BUBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BUEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BUDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BUls"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_BUm3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_KUBeginn"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_KUEnde"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_KUDauer"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_KUls"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW_KUm3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4Niederschlag"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4Zeitstempel"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4Nutzwert"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4PAR"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 10
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4Faktor"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 20
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4BENullM"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4KUm"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4BUm"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 30
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4ParNameHöhenstand"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4ParNameKU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4ParNameBU"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 200
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4rbUberlaufMengeLS"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 6
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4rbUberlaufMengeM3"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 6
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = Nothing
+        NeueSpalte = Nothing
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4rbM"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 6
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
-        Vergabe = New ADOX.Catalog
-        Vergabe.ActiveConnection = Cn
-        VergabeC = CreateObject("ADOX.Column")
-        With VergabeC
-            .ParentCatalog = Vergabe
+        Katalog = New ADOX.Catalog
+        Katalog.ActiveConnection = Cn
+        NeueSpalte = CreateObject("ADOX.Column")
+        With NeueSpalte
+            .ParentCatalog = Katalog
             .Name = "SBW4rbCM"
             .Type = ADOX.DataTypeEnum.adVarWChar '202
             .DefinedSize = 6
             'Erlaubt Text mit leerer Länge, d.h. leere Zeichenfolgen.
             .Properties("Jet OLEDB:Allow Zero Length").Value = True
         End With
-        Vergabe.Tables("tblOPC").Columns.Append(VergabeC, _
+        Katalog.Tables("tblOPC").Columns.Append(NeueSpalte, _
                                 ADOX.DataTypeEnum.adVarWChar, 0)
-        Vergabe = Nothing
-        VergabeC = Nothing
+        Katalog = Nothing
+        NeueSpalte = Nothing
 
 
         ' From here on the routine repairs data. Every column these passes write was added earlier
