@@ -71,20 +71,20 @@ Partial Public Class frmBericht
             AktuMonat = Date.Now.Month
         End If
 
-        ED = "01." & AktuMonat & "." & AktuJahr
+        SD = "01." & AktuMonat & "." & AktuJahr
         ' Day 0 of the following month is the last day of this month, e.g. the 29th for month 2 of
-        ' a leap year. ED holds the first day and SD the last.
-        SD = DateSerial(AktuJahr, AktuMonat + 1, 0)
+        ' a leap year.
+        ED = DateSerial(AktuJahr, AktuMonat + 1, 0)
 
-        AnzahlTage = DaysInMonth(ED)
+        AnzahlTage = DaysInMonth(SD)
         ' The columns are three fixed ones, one per day and five summary columns. For 31 days
         ' MaxZeile is 39: days sit in columns 3 to 33 and the summaries in 34 to 38.
         MaxZeile = AnzahlTage + 8
         SpNr = 0
         ' OLE Automation dates at midnight are whole day numbers, so both bounds fit in Integer
         ' and cover the whole month.
-        SDD = ED.ToOADate
-        EDD = SD.ToOADate
+        SDD = SD.ToOADate
+        EDD = ED.ToOADate
 
 
         rsBtAdo = dbOpenRsTBL(Cn, "tblBt", ADODB.CursorTypeEnum.adOpenDynamic, _
@@ -198,7 +198,7 @@ Partial Public Class frmBericht
         Grid1.Rows(0).StringAlignHorz = dalneVia.eContentAlign.Center
         Grid1.Rows(0).Font = New Font("Microsoft Sans Serif", 7.0!, FontStyle.Regular)
 
-        Grid1.Cells(0, 1).Value = Format(ED, "MMMM " & " yyyy")
+        Grid1.Cells(0, 1).Value = Format(SD, "MMMM " & " yyyy")
         Grid1.Cells(1, 1).Value = "Parameter"
         Grid1.Cells(2, 1).Value = "Dimension"
 
