@@ -15,7 +15,7 @@ Partial Public Class frmBerichtW
         End If
     End Sub
 
-    ' frmBericht takes this window's place in frmMain, docked as frmMain.LizenzAbfrage_Menu.vb:511-517 shows it (the
+    ' frmBericht takes this window's place in frmMain, docked as frmMain.LizenzAbfrage_Menu.vb shows it (the
     ' mirror of frmBericht's BtnWeitere).
     Private Sub BerichtAndocken()
         If MdiParent IsNot Nothing Then frmBericht.MdiParent = MdiParent : frmBericht.FormBorderStyle = FormBorderStyle.None
@@ -34,7 +34,7 @@ Partial Public Class frmBerichtW
         GBAmt.BringToFront()
     End Sub
 
-    ' Opens the settings module on the plant's sampling page (the Probenahme* keys, frmErstellen.OptionenEinlesen.vb:856-895).
+    ' Opens the settings module on the plant's sampling page (the Probenahme* keys, frmErstellen.OptionenEinlesen.vb).
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
         If Sprache = "e" Then
             MsgBox("The module 'settings' is now open: the sampling settings are on the page 'sampling type'.")

@@ -2,7 +2,7 @@
 Partial Public Class frmErstellen
 
     ' A new category: a tblKAT row (KatID is its AutoNumber) and the category's data table, named by
-    ' the KatID, with the two date columns DBUmstellen gives it (frmErstellen.DBUmstellen.vb:955-969). The tree shows it
+    ' the KatID, with the two date columns DBUmstellen gives it (frmErstellen.DBUmstellen.vb). The tree shows it
     ' with its first parameter (TreeviewFüllen); CBKategorien offers it at once.
     Private Sub btKatNeu_Click(sender As Object, e As EventArgs) Handles btKatNeu.Click
         Dim Kat As String = InputBox(IIf(Sprache = "e", "Please enter the name of the new category.", "Geben Sie bitte den Namen der neuen Kategorie ein."), IIf(Sprache = "e", "New category", "Neue Kategorie"))
@@ -131,7 +131,7 @@ Partial Public Class frmErstellen
         txtLizenzNr.Enabled = ComboBox8.Text <> "Demo-Version"
     End Sub
 
-    ' The maintenance number is taken only by the rule that frmMain's Load applies (frmMain.Load_Shown.vb:56-101).
+    ' The maintenance number is taken only by the rule that frmMain's Load applies (frmMain.Load_Shown.vb).
     Private Sub btPflegeNrFreischalten_Click(sender As Object, e As EventArgs) Handles btPflegeNrFreischalten.Click
         Dim Nr As String = Trim(txPW.Text), Ok As Boolean = False
         For j = -1 To 2
@@ -179,7 +179,7 @@ Partial Public Class frmErstellen
     End Sub
 
     Private Sub btFarbenSchriftSpeichern_Click(sender As Object, e As EventArgs) Handles btFarbenSchriftSpeichern.Click
-        ' frmMain.MainFarbe reads the scheme "0".."8" and the icon style "0"/"1" (frmMain.MainFarbe.vb:29-113).
+        ' frmMain.MainFarbe reads the scheme "0".."8" and the icon style "0"/"1" (frmMain.MainFarbe.vb).
         INI.iniW("My.Settings", "Menüfarbe", CStr(Math.Max(cbFarben.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüfarbeIcons", CStr(Math.Max(cbFarbenIcons.SelectedIndex, 0)), INIDatei)
         INI.iniW("My.Settings", "MenüSchriftGr", CStr(udGridSchrift.Value), INIDatei)
@@ -205,7 +205,7 @@ Partial Public Class frmErstellen
         SaveSetting("DALTETECBtNet", "frmMain", "BrandZ4", txBrandZ4.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandLogoPfad", txBrandLogo.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFensterFix", cbBrandFensterFixieren.Checked)
-        ' frmMain reads BrandFeTop into Left and BrandFeLeft into Top (frmMain.Load_Shown.vb:304-306).
+        ' frmMain reads BrandFeTop into Left and BrandFeLeft into Top (frmMain.Load_Shown.vb).
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeTop", frmMain.Left)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", frmMain.Top)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeHoehe", frmMain.Height)

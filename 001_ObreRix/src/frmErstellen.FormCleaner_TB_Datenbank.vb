@@ -65,7 +65,7 @@ Partial Public Class frmErstellen
 
     ' Copies the day readings into the new daily-report database, one table per parameter (named by its
     ' DBNr, columns as Button7 makes them): those of the old daily-report database and those an older
-    ' plant database kept in its own tblTB (same columns, frmErstellen.DBreparieren.vb:912); then binds the plant to the new file.
+    ' plant database kept in its own tblTB (same columns, frmErstellen.DBreparieren.vb); then binds the plant to the new file.
     Sub TB_AlteDatenInNeueTBDatenbankKopieren()
         If TBNeuDatei = "" Then Exit Sub
         Dim CnNeu As New ADODB.Connection
@@ -109,7 +109,7 @@ Partial Public Class frmErstellen
 
     ' The last repair of DBreparieren: in each category's data table (named by its KatID) the text
     ' date Datum gets the dd.MM.yyyy of its day number DatumWert, as the reports write it
-    ' (frmBericht.MBSpeichern.vb:545, frmErstellen.DBUmstellen.vb:1029), where the two disagree.
+    ' (frmBericht.MBSpeichern.vb, frmErstellen.DBUmstellen.vb), where the two disagree.
     Sub DatumInDBkorrigieren()
         Dim rsK As ADODB.Recordset = dbOpenRs(Cn, "SELECT KatID FROM tblKAT", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Do Until rsK.EOF

@@ -161,10 +161,10 @@ CREATE TABLE tblÄnderungen (ID INTEGER PRIMARY KEY AUTOINCREMENT, [cAlterWert] 
   DATETIME, [cDatumWert] TEXT COLLATE NOCASE, [cDBNr] TEXT COLLATE NOCASE, [cNeuerWert] TEXT COLLATE NOCASE, [cParameter] TEXT COLLATE NOCASE,
   [cPerson] TEXT COLLATE NOCASE, [cVorgang] TEXT COLLATE NOCASE, [dblAnderungszeitpunkt] TEXT COLLATE NOCASE, [cBemerkung] TEXT COLLATE NOCASE);
 -- Jet AutoNumbers beside the key: a new category's KatID and a new parameter's DBNr are the row's number
--- when the code writes none (frmErstellen.ParameterNeu.vb reads DBNr back after AddNew; frmErstellen.DBUmstellen.vb:729 KatID Autoincrement).
+-- when the code writes none (frmErstellen.ParameterNeu.vb reads DBNr back after AddNew; frmErstellen.DBUmstellen.vb KatID Autoincrement).
 CREATE TRIGGER tblKat_KatID AFTER INSERT ON tblKat WHEN NEW.KatID IS NULL BEGIN UPDATE tblKat SET KatID = NEW.ID WHERE ID = NEW.ID; END;
 CREATE TRIGGER tblBt_DBNr AFTER INSERT ON tblBt WHEN NEW.DBNr IS NULL BEGIN UPDATE tblBt SET DBNr = NEW.ID WHERE ID = NEW.ID; END;
--- The template row that copying a parameter's settings writes and pasting reads (frmErstellen.frm.vb, frmErstellen.ParameterEinstellungenKopierte_Einfügen.vb:13),
+-- The template row that copying a parameter's settings writes and pasting reads (frmErstellen.frm.vb, frmErstellen.ParameterEinstellungenKopierte_Einfügen.vb),
 -- in the internal category that the reports leave out.
 INSERT INTO tblKat (KategorieName, KatSort) VALUES ('Intern_Data', '999');
 INSERT INTO tblBt (Parameter, Kategorien, KatID, ParKatSort) SELECT 'ParameterKopieren', 'Intern_Data', KatID, '999' FROM tblKat WHERE KategorieName = 'Intern_Data';
