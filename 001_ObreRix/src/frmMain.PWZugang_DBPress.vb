@@ -145,7 +145,7 @@ Partial Public Class frmMain
 
                 If PwName = "Adm" Then
 
-                    GefundenZugang = ReadProcessArguments("Login_" & Pw)
+                    GefundenZugang = ReadProcessArguments("Login_" & Pw & "_" & rsPWAdo.Fields("GdWerte").Value)
 
                     If GefundenZugang = True Then
                         ZugangPerson = Pw
@@ -154,7 +154,7 @@ Partial Public Class frmMain
                         Exit While
                     End If
                 ElseIf PwName = "Ben" Then
-                    GefundenZugang = ReadProcessArguments("Login_" & Pw)
+                    GefundenZugang = ReadProcessArguments("Login_" & Pw & "_" & rsPWAdo.Fields("GdWerte").Value)
 
                     If GefundenZugang = True Then
                         ZugangPerson = Pw
@@ -163,7 +163,7 @@ Partial Public Class frmMain
                         Exit While
                     End If
                 ElseIf PwName = "Les" Then
-                    GefundenZugang = ReadProcessArguments("Login_" & Pw)
+                    GefundenZugang = ReadProcessArguments("Login_" & Pw & "_" & rsPWAdo.Fields("GdWerte").Value)
 
                     If GefundenZugang = True Then
                         ZugangPerson = Pw

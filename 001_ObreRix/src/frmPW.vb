@@ -1,5 +1,5 @@
 ' The login dialog of the operating log (frmMain.PWZugang opens it when tblKA holds login rows
-' and no "Login_<user>" argument matched). It is not 002's frmPW (the updater's unlock dialog).
+' and no "Login_<user>_<password>" argument matched). It is not 002's frmPW (the updater's unlock dialog).
 ' tblKA login rows: Grunddaten = name, GdWerte = password, GdBemerkungen = the access level
 ' (MP master password, Adm, Ben, BenTB daily report user, BenWK maintenance user, Les read-only).
 Public Class frmPW
