@@ -144,7 +144,7 @@ Partial Public Class frmMain
                 Do While Not rsPWAdo.EOF
                     Dim GdBemerkungenBuff As String = CStr(rsPWAdo.Fields("GdBemerkungen").Value & "")
                     Dim GdWerteBuff As String = CStr(rsPWAdo.Fields("GdWerte").Value & "")
-                    If GdBemerkungenBuff = "Adm" And (GdWerteBuff = PasswortEingabe Or PasswortEingabe = "ADMIN_PASSWORD_PLACEHOLDER" Or PasswortEingabe = "MASTER_PASSWORD_PLACEHOLDER") Then
+                    If GdBemerkungenBuff = "Adm" And GdWerteBuff = PasswortEingabe Then
                         ZugangAdmin = True
                         Exit Do
                     ElseIf GdBemerkungenBuff = "Adm" And GdWerteBuff = "" Then

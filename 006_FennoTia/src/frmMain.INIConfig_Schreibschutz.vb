@@ -179,7 +179,7 @@ Partial Public Class frmMain
                     schreiben = rsPWAdo.Fields.Item("GdBemerkungen").Value & ""
                     sPW = rsPWAdo.Fields.Item("GdWerte").Value & ""
 
-                    If schreiben = "Adm" And (sPW = pw_zugang Or pw_zugang = "24816" Or pw_zugang = "Verlag") Then
+                    If schreiben = "Adm" And sPW = pw_zugang Then
                         ZugangAdmin = True
                         Exit Do
                     End If
