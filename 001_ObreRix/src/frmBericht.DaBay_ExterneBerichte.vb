@@ -13,24 +13,24 @@ Partial Public Class frmBericht
     ''' </summary>
     Private Sub btDaBayStart_Click(sender As System.Object, e As System.EventArgs) Handles btDaBayStart.Click
 
-        ' Show(Me) is modeless and runs the dialog's first Load before returning, so DSF still
-        ' holds the previous key there.
-        Call frmDaBay.Show(Me)
+        ' Show(Me) is modeless and lists the report on its first showing before returning, so the
+        ' key is set before.
         frmMain.DSF = "DaBayJB"
+        Call frmDaBay.Show(Me)
 
     End Sub
 
     Private Sub btExterneBerichte_Click(sender As System.Object, e As System.EventArgs) Handles btExterneBerichte.Click
 
-        Call frmDaBay.Show(Me)
         frmMain.DSF = "SachsenAnhaltJB"
+        Call frmDaBay.Show(Me)
 
     End Sub
 
     Private Sub btnSÜVO_Click_1(sender As System.Object, e As System.EventArgs) Handles btnSÜVO.Click
 
-        Call frmDaBay.Show(Me)
         frmMain.DSF = "SachsenAnhaltSUEVO"
+        Call frmDaBay.Show(Me)
 
     End Sub
 

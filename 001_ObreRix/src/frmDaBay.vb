@@ -1,5 +1,5 @@
 ' frmDaBay, from its callers: frmBericht's year-report export buttons (DaBay, the
-' Saxony-Anhalt Excel export and SÜVO; frmMain.DSF, set right after Show, says which) and frmBerichtW's
+' Saxony-Anhalt Excel export and SÜVO; frmMain.DSF, set before Show, says which) and frmBerichtW's
 ' measuring-program lists (ArrDaBayListeCSB/Nges/Pges, "in das DaBay-Modul übernommen"). It lists what goes
 ' out - the year report's columns (parameter, column, unit, year value, the 12 months) and the lists - and
 ' writes it as a semicolon file.
@@ -17,7 +17,7 @@ Public Class frmDaBay
         Controls.Add(btExport)
     End Sub
 
-    ' Filled when shown and again at the export: the caller sets DSF only after Show.
+    ' Filled when shown and again at the export, so the file holds the year report as it is then.
     Private Sub frmDaBay_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
         Auflisten()
     End Sub

@@ -235,6 +235,22 @@ Public Class BerichtTests
         f.Close()
     End Sub
 
+    ' The year report's DaBay button, clicked after a month report: the export dialog lists the DaBay key at once.
+    <Fact>
+    Public Sub DaBayButtonListsTheDaBayKey()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Monatsbericht("MB1", 2024, 3).Close()
+        Dim f = Bericht("Jahr", "JB1")
+        Rufe(f, "btDaBayStart_Click", Nothing, EventArgs.Empty)
+        Application.DoEvents()
+        Dim d = Global.ObreRix.My.MyProject.Forms.frmDaBay
+        Dim Kopf = d.Controls.OfType(Of TextBox).First().Lines(0)
+        d.Close()
+        f.Close()
+        t.Stop()
+        Assert.StartsWith("DaBayJB;", Kopf)
+    End Sub
+
     ' Readings that sum to zero have the mean 0, which the month report shows blank: as typed (the column's
     ' summary rows) and when the month is loaded again.
     <Fact>
