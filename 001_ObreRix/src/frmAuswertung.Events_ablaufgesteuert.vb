@@ -602,9 +602,8 @@ Partial Public Class frmAuswertung
             row3.Height = 19
             row3.StringAlignHorz = dalneVia.eContentAlign.Near
             row3.Outline.AddChilds(down)
-            ' Categories are read from index 1 upward, while the loop above starts filling at
-            ' index 0.
-            row3(0).Value = Kategorie(k)
+            ' Category k sits in slot k - 1, as the loop above starts filling at index 0.
+            row3(0).Value = Kategorie(k - 1)
 
             For i = k + Jumper + 1 To k + Jumper + AnzZeilenGesamt
                 row3 = GridGrafik.Rows(i)

@@ -70,6 +70,18 @@ Public Class AuswertungTests
         f.Close()
     End Sub
 
+    ' The outline tree of the settings' categories (Button1_Click_1): each category row carries its own name.
+    <Fact>
+    Public Sub OutlineTreeNamesEachCategory()
+        Dim f As New ObreRix.frmAuswertung
+        f.Show()
+        Application.DoEvents()
+        Rufe(f, "Button1_Click_1")
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridGrafik")
+        Assert.Equal({"Zulauf", "Zulaufmenge", "CSB"}, {g.Cells(0, 1).Value & "", g.Cells(0, 2).Value & "", g.Cells(0, 3).Value & ""})
+        f.Close()
+    End Sub
+
     ' A click on the up arrow of the month view's year, of the comparison year and of the year view's year redraws their chart.
     <Fact>
     Public Sub YearSpinnerArrowsRedrawTheirChart()
