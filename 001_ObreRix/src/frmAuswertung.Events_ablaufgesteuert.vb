@@ -527,6 +527,7 @@ Partial Public Class frmAuswertung
         ' Both arrays have 1001 slots (0 to 1000), so tblBt must not have more rows than that.
         Dim Parameter(1000) As String
         Dim Kategorie(1000) As String
+        Dim KatAnzahl(1000) As Integer
         Dim iKategorie As Integer
 
         ReDim Kategorie(1000)
@@ -553,6 +554,7 @@ Partial Public Class frmAuswertung
                 TextAlt = Text
                 iKategorie = iKategorie + 1
             End If
+            KatAnzahl(iKategorie - 1) = KatAnzahl(iKategorie - 1) + 1
             i = i + 1
 
             rsBtAdo.MoveNext()
@@ -564,12 +566,11 @@ Partial Public Class frmAuswertung
         GridGrafik.Cols.Clear()
         GridGrafik.Rows.Clear()
 
-        Dim anz, down As Integer
+        Dim anz As Integer
         Dim ColorIndex As Color
         Dim AnzZeilenGesamt, Jumper As Integer
 
         anz = iKategorie
-        down = 5
 
         GridGrafik.AddCols(1)
         GridGrafik.Cols(0).Width = 200
@@ -583,9 +584,8 @@ Partial Public Class frmAuswertung
         GridGrafik.Rows(0).Height = 20
         GridGrafik.CellFrameColor = Color.White
 
-        ' Each category is given exactly five child rows. Parameters are handed out in recordset
-        ' order, five per category, whatever their real category is.
-        AnzZeilenGesamt = 5
+        ' Each category is given one child row per parameter counted for it above. Parameters are
+        ' handed out in recordset order.
         index = 0
         Jumper = 0
 
@@ -596,12 +596,13 @@ Partial Public Class frmAuswertung
 
         For k = 1 To anz
 
-            ' Category k sits at row k + (k-1)*5. So k=1 is row 1 with children in rows 2 to 6,
-            ' and k=2 is row 7 with children in rows 8 to 12.
+            ' Category k sits after the rows of the categories before it and of their parameters.
+            ' So with two parameters in k=1, k=1 is row 1 with children in rows 2 and 3, and k=2 is row 4.
+            AnzZeilenGesamt = KatAnzahl(k - 1)
             row3 = GridGrafik.Rows(k + Jumper)
             row3.Height = 19
             row3.StringAlignHorz = dalneVia.eContentAlign.Near
-            row3.Outline.AddChilds(down)
+            row3.Outline.AddChilds(AnzZeilenGesamt)
             ' Category k sits in slot k - 1, as the loop above starts filling at index 0.
             row3(0).Value = Kategorie(k - 1)
 
@@ -615,7 +616,7 @@ Partial Public Class frmAuswertung
 
             Next
 
-            Jumper = k * AnzZeilenGesamt
+            Jumper = Jumper + AnzZeilenGesamt
 
         Next
 

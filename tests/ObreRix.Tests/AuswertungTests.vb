@@ -70,15 +70,17 @@ Public Class AuswertungTests
         f.Close()
     End Sub
 
-    ' The outline tree of the settings' categories (Button1_Click_1): each category row carries its own name.
+    ' The outline tree of the settings' categories (Button1_Click_1): each category row carries its own name, and
+    ' only its own parameters as children ("Zulauf" has two; the next row is the next category).
     <Fact>
-    Public Sub OutlineTreeNamesEachCategory()
+    Public Sub OutlineTreeNamesEachCategoryOverItsParameters()
         Dim f As New ObreRix.frmAuswertung
         f.Show()
         Application.DoEvents()
         Rufe(f, "Button1_Click_1")
         Dim g = Feld(Of dalneVia.Grid)(f, "GridGrafik")
         Assert.Equal({"Zulauf", "Zulaufmenge", "CSB"}, {g.Cells(0, 1).Value & "", g.Cells(0, 2).Value & "", g.Cells(0, 3).Value & ""})
+        Assert.Equal(g.Rows(1).Outline.Level, g.Rows(4).Outline.Level)
         f.Close()
     End Sub
 
