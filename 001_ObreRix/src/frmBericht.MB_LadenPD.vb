@@ -417,11 +417,16 @@ Partial Public Class frmBericht
                           ADODB.LockTypeEnum.adLockOptimistic, _
                           ADODB.CursorLocationEnum.adUseClient)
 
-                ' The n-th record of the month goes into day column n. The record's Datumwert is
-                ' not read here, so this expects one record per day, in date order.
+                ' Each day column takes the record whose Datumwert is that day. A day without a
+                ' record stays empty.
                 For MonatTag As Integer = 1 To AnzahlTage Step 1
 
-                    Summe1 = rsDatenAdo.Fields(DBNr).Value & ""
+                    Summe1 = ""
+                    If rsDatenAdo.RecordCount > 0 Then
+                        rsDatenAdo.MoveFirst()
+                        rsDatenAdo.Find("Datumwert = '" & (SDD + MonatTag - 1) & "' ")
+                        If Not rsDatenAdo.EOF Then Summe1 = rsDatenAdo.Fields(DBNr).Value & ""
+                    End If
                     If Sprache = "e" Then
                         Summe1 = Replace(Summe1, ",", ".")
                     End If
@@ -499,7 +504,6 @@ Partial Public Class frmBericht
                         End If
 
                     End If
-                    rsDatenAdo.MoveNext()
                 Next
                 With rsDatenAdo
 

@@ -288,6 +288,27 @@ Public Class BerichtTests
         Assert.Equal("-6", Median(1) & "")
     End Sub
 
+    ' The month report in the PD layout (RB2MB) of a month that holds one day only (a day report's day value taken
+    ' over): the value stands in the column of its day.
+    <Fact>
+    Public Sub PDLayoutPutsADayValueIntoItsDay()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim d = Tagesbericht("TB1", New Date(2026, 6, 10))
+        Ablesung(d, 4, New Date(2026, 6, 10, 8, 0, 0), "12")
+        Feld(Of CheckBox)(d, "CheckBox4").Checked = True
+        Rufe(d, "ButtonTBinMB_Click", Nothing, EventArgs.Empty)
+        d.Close()
+        Dim f = Bericht("Monat", "MB1")
+        Feld(Of RadioButton)(f, "RB2MB").Checked = True
+        f.udMonat.Value = 2026
+        Rufe(f, "btnMonatX_Click", f.GetType().GetProperty("btnMonat6", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), EventArgs.Empty)
+        Dim g = f.Grid1
+        Dim Zeile = {g.Cells(1, 2).Value & "", g.Cells(1 + 2, 2).Value & "", g.Cells(10 + 2, 2).Value & ""} ' Zulauf: the 1st and the 10th
+        f.Close()
+        t.Stop()
+        Assert.Equal({"Zulauf", "", "12"}, Zeile)
+    End Sub
+
     ' A weather key held for one day only (a day report's day value taken over into its month): the month report (as
     ' typed and when loaded) and the 365-day year report count that day as the dry-weather (TW) day, not the first of
     ' the range. The key parameter "Wetter" is made in the settings in a category of its own (assignment
