@@ -256,9 +256,9 @@ Partial Public Class frmMain
                 My.Settings.BrandLogoPfad = GetSetting("DALTETECBtNet", "frmMain", "BrandLogoPfad", "")
 
                 BrandLogoPfad = My.Settings.BrandLogoPfad
-                MyFile = New FileInfo(BrandLogoPfad)
+                If BrandLogoPfad <> "" Then MyFile = New FileInfo(BrandLogoPfad)
 
-                If MyFile.Exists = True Then
+                If MyFile IsNot Nothing AndAlso MyFile.Exists = True Then
 
                     Dim BrandLogoFile As FileInfo
                     BrandLogoFile = New FileInfo(BrandLogoPfad)
