@@ -205,9 +205,8 @@ Partial Public Class frmErstellen
         SaveSetting("DALTETECBtNet", "frmMain", "BrandZ4", txBrandZ4.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandLogoPfad", txBrandLogo.Text)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFensterFix", cbBrandFensterFixieren.Checked)
-        ' frmMain reads BrandFeTop into Left and BrandFeLeft into Top (frmMain.Load_Shown.vb).
-        SaveSetting("DALTETECBtNet", "frmMain", "BrandFeTop", frmMain.Left)
-        SaveSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", frmMain.Top)
+        SaveSetting("DALTETECBtNet", "frmMain", "BrandFeLeft", frmMain.Left)
+        SaveSetting("DALTETECBtNet", "frmMain", "BrandFeTop", frmMain.Top)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeHoehe", frmMain.Height)
         SaveSetting("DALTETECBtNet", "frmMain", "BrandFeBreite", frmMain.Width)
     End Sub

@@ -166,6 +166,30 @@ Public Class ErstellenTests
         f.Close()
     End Sub
 
+    ' Branding saved (btnEntwicklerSpeichern, no logo) with the window fixed while frmMain stands at 150,60: frmMain,
+    ' moved and restarted, stands there again (not at 60,150, nor where it was closed).
+    <Fact>
+    Public Sub FixedBrandedWindowKeepsItsPlace()
+        Dim m = DemoStart.Haupt()
+        m.WindowState = FormWindowState.Normal
+        m.Left = 150 : m.Top = 60
+        Dim f = Erstellen()
+        f.cbBrandAktivieren.Checked = True
+        f.cbBrandFensterFixieren.Checked = True
+        Rufe(f, "btnEntwicklerSpeichern_Click")
+        Try
+            m.Left = 300 : m.Top = 200
+            DemoStart.Neu().Show()
+            Application.DoEvents()
+            Assert.Equal("150,60", DemoStart.Haupt().Left & "," & DemoStart.Haupt().Top)
+        Finally
+            f.cbBrandAktivieren.Checked = False
+            f.cbBrandFensterFixieren.Checked = False
+            Rufe(f, "btnEntwicklerSpeichern_Click")
+            f.Close()
+        End Try
+    End Sub
+
     ' The archive folder chosen on the Menü tab (btArchivPfadSuchen: in the folder dialog's tree the folder opened
     ' from the root folder down and clicked, OK) and saved with the tab's save (btFarbenSchriftSpeichern) is stored in
     ' tblKA and is the one the restarted program's archive button fills.
