@@ -123,6 +123,70 @@ Public Class ModuleTests
         f.Close()
     End Sub
 
+    ' Two counters (type "Zähler"), each with a task of 100 operating hours done on 1 March 2024, read 10, 20, 30 and
+    ' 1000, 1025, 1050 on the first three days of March: the maintenance list leaves each the hours its own readings
+    ' do not use (80 and 50).
+    <Fact>
+    Public Sub MaintenanceListCountsEachCounterFromItsOwnFirstReading()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Zähler", "Zähler A", "Zähler B")
+        For Each p In {"Zähler A", "Zähler B"}
+            Einstellen(e, p, Sub() e.ComboBox3.SelectedIndex = 1)
+        Next
+        e.Close()
+        Vorlage("Monat", "MBZ", "Zähler A", "Zähler B")
+        Dim b = Monatsbericht("MBZ", 2024, 3)
+        For d = 1 To 3
+            Eingabe(b, 1, d, CStr(d * 10))
+            Eingabe(b, 2, d, CStr(975 + d * 25))
+        Next
+        b.Close()
+        Dim f = Modul()
+        Rufe(f, "btWakaEinstellungen_Click")
+        For Each i As ListViewItem In f.ListView1.Items
+            i.Selected = i.SubItems(1).Text.StartsWith("Zähler ")
+        Next
+        Rufe(f, "Button3_Click")
+        For i = 0 To 1
+            f.ListView2.SelectedItems.Clear()
+            f.ListView2.Items(i).Selected = True
+            f.TextBox10.Text = "Ölwechsel" : f.TextBox16.Text = "100"
+            Rufe(f, "Button10_Click")
+        Next
+        Rufe(f, "rbWaka_Click")
+        f.DTPWartungsDatum.Value = New Date(2024, 3, 1)
+        Dim g = Feld(Of dalneVia.Grid)(f, "GridWaka")
+        Dim Zeile = Function(p As String) Enumerable.Range(1, g.Rows.Count - 1).First(Function(r) g.Cells(2, r).Value & "" = p)
+        For Each p In {"Zähler A", "Zähler B"}
+            g.FocusCell = New Drawing.Point(2, Zeile(p))
+            Rufe(f, "Button23_Click") ' the task done: its interval starts on that day
+        Next
+        Rufe(f, "rbWaka_Click")
+        t.Stop()
+        Try
+            Assert.Equal("80 50", g.Cells(7, Zeile("Zähler A")).Value & " " & g.Cells(7, Zeile("Zähler B")).Value)
+        Finally
+            Rufe(f, "btWakaEinstellungen_Click") ' the counters taken out of the maintenance file again (Button11, answered Yes)
+            Dim Ja As New Timer With {.Interval = 200}
+            AddHandler Ja.Tick, Sub()
+                                    For Each o In Application.OpenForms.Cast(Of Form).Where(Function(m) m.GetType().Name = "MessageBoxForm").ToList()
+                                        o.Controls.OfType(Of Button).First(Function(k) {"Yes", "Ja"}.Contains(k.Text.Replace("&", ""))).PerformClick()
+                                    Next
+                                End Sub
+            Ja.Start()
+            For Each p In {"Zähler A", "Zähler B"}
+                f.ListView2.SelectedItems.Clear()
+                f.ListView2.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = p).Selected = True
+                Rufe(f, "Button11_Click")
+            Next
+            Ja.Stop()
+            f.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub FilterEntryStoredAndEvaluated()
         Dim f = Modul()
