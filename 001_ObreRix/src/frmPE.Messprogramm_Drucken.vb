@@ -43,10 +43,11 @@ Partial Public Class frmPE
 
         ' A short grid is clamped so the first page stops at the last row.
         If xMaxNeu > xMax Then : xMaxNeu = xMax : End If
-        ' Page count for the footer, e.g. xMax = 100: 100 / 41 = 2.44, rounded up to 3.
-        xDiv = CDbl(xMax / xMaxNeu)
+        ' Page count for the footer: the first page and then one page per 42 further rows (a
+        ' later page runs from its start to start + 41), e.g. xMax = 125: 1 + (125 - 41) / 42 = 3.
+        xDiv = CDbl((xMax - xMaxNeu) / 42)
         xDiv = Math.Ceiling(xDiv)
-        xDiv2 = (CInt(xDiv))
+        xDiv2 = (CInt(xDiv)) + 1
         ' At least one page is always announced.
         If xDiv2 < 1 Then : xDiv2 = 1 : End If
         ' Only columns 0 to 7 are read, matching the eight table columns.

@@ -207,6 +207,43 @@ Public Class PETests
         Zu(w)
     End Sub
 
+    ' The measuring program of 2024 with 124 sampling days (January to April and 1 to 3 May, the 2h sample typed
+    ' into the month report): the printout's pages hold rows 1-40, 41-82 and 83-124, and its footer counts three.
+    <Fact>
+    Public Sub MeasuringProgramPrintoutCountsItsPages()
+        Daten()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Labor", "Probenart") ' a text parameter, the effluent's sample type with the 2h marker
+        Einstellen(e, "Probenart", Sub() e.ComboBox3.SelectedItem = "Text")
+        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
+        e.TextBox72.Text = "2h"
+        e.cbAblProbenahme.Text = "Probenart"
+        Rufe(e, "Button20_Click")
+        e.Close()
+        Vorlage("Monat", "MP", "Probenart")
+        For Monat = 1 To 5
+            Dim b = Monatsbericht("MP", 2024, Monat)
+            For Tag = 1 To If(Monat = 5, 3, Date.DaysInMonth(2024, Monat))
+                Eingabe(b, 1, Tag, "2h")
+            Next
+            b.Close()
+        Next
+        Dim w = Global.ObreRix.My.MyProject.Forms.frmBerichtW
+        w.Show()
+        w.udDTPWeitere.Value = 2024
+        w.rbMessprogramm.Checked = True
+        Rufe(w, "rbMessprogramm_Click")
+        w.ComboBox1.SelectedIndex = 1
+        Rufe(w, "Button28_Click") ' Jahr
+        t.Stop()
+        Assert.Equal(126, w.GridAmt3.Rows.Count)
+        Assert.Contains("Seite 3 von 3", PdfText("Weitere_Messprogramm"))
+        Zu(w)
+    End Sub
+
     ' The storm overflow printout of frmModule's structure: the summary table (GridSBAuswertung) above the events.
     <Fact>
     Public Sub StormOverflowPrintoutHoldsTheSummary()
