@@ -311,7 +311,7 @@ Partial Public Class frmModule
                 If IsNumeric(Wert_Entn) Then
                     ' For this code the withdrawal column is averaged instead of summed. For
                     ' example, 2 and 3 give 5 / 2 = "2.50".
-                    If cbBQE_BQKennzahl.Text = "1131_Pegel" Then
+                    If Strings.Left(cbBQE_BQKennzahl.Text, 4) = "1131" Then
                         Sum_Entn_je_Monat = CDbl(Sum_Entn_je_Monat) + CDbl(Wert_Entn)
                         Anz_Entn = Anz_Entn + 1
                         Entn_Monat = Strings.Format(CDbl(Sum_Entn_je_Monat) / Anz_Entn, "0.00")

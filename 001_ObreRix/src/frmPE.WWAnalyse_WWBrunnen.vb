@@ -292,7 +292,7 @@ Partial Public Class frmPE
                         ' 5 × 300 = 1695).
                         iPictureX = CInt((.gPrinter.PaperX_zmm - 300) / 12)
                         iMA = 6
-                    ElseIf Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4120" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1230" Then
+                    ElseIf Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "4120" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1230" Or Microsoft.VisualBasic.Left(frmModule.cbBQE_BQKennzahl.Text, 4) = "1131" Then
                         .pTextOut("Wells and springs  (deduction)", CInt(.gPrinter.PaperX_zmm / 2), 105, KHPE.gTO.cTO_CENTER)
                         ' Fewer columns get a unit 1.5 times wider, so four columns span about the
                         ' same width. At PaperX_zmm = 2100 the unit is 225, and the columns are

@@ -265,6 +265,42 @@ Public Class PETests
         Zu(m)
     End Sub
 
+    ' A level gauge (code 1131) on an English workstation: the wells printout of its monthly values has its title
+    ' and its row, the month's level being the mean of its readings (2 and 4 in May 2024 give 3.00).
+    <Fact>
+    Public Sub LevelGaugePrintoutInEnglishHoldsTheMonthlyMean()
+        Daten()
+        Monatswerte(5, (1, 2, "2"), (1, 3, "4"))
+        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e") ' English picked in frmMain, the program started again
+        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Try
+            DemoStart.Neu().Show()
+            Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
+            m.Show()
+            Application.DoEvents()
+            m.RBWasserWerk.PerformClick()
+            m.TabControl4.SelectedTab = m.TabWWBrunnen
+            Rufe(m, "TabControl4_Click")
+            m.cbBQE_BQBez.Text = "Pegel 1" ' the gauge set up, its level read from Zulaufmenge
+            m.cbBQE_BQKennzahl.SelectedItem = "1131_Level"
+            m.cbBQE_Entnahme.Text = "Zulaufmenge"
+            Rufe(m, "butBQE_Speichern_Click")
+            m.rbBQ_MonatsWerte.Checked = True
+            m.DTPBQmonat.Value = New Date(2024, 5, 15)
+            m.cbBQ_Bez.SelectedItem = "Pegel 1"
+            t.Stop()
+            Dim text = PdfText("WWBrunnen")
+            Assert.Contains("Wells and springs", text)
+            Assert.Matches("May\s+3\.00", text)
+            Zu(m)
+        Finally
+            t.Stop()
+            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
+            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
+        End Try
+    End Sub
+
     ' Survey sheet 2 through btnDWABetrieb into a new book from the DWA Excel template (INI DWABetrieb): the
     ' template's rows stay, the sheet's rows follow them.
     <Fact>
