@@ -10,8 +10,8 @@ Partial Public Class frmPE
         Dim i As Integer
         Dim j As Integer
 
-        ' Holds columns 0 to 7 and row indices 0 to 200.
-        Dim Wert(10, 200) As String
+        ' Holds columns 0 to 7 and one row index per grid row.
+        Dim Wert(10, frmBerichtW.GridAmt3.Rows.Count - 1) As String
 
 
         'Kopfdaten aus Tabelle lesen

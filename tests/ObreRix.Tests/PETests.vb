@@ -207,8 +207,9 @@ Public Class PETests
         Zu(w)
     End Sub
 
-    ' The measuring program of 2024 with 124 sampling days (January to April and 1 to 3 May, the 2h sample typed
-    ' into the month report): the printout's pages hold rows 1-40, 41-82 and 83-124, and its footer counts three.
+    ' The measuring program of 2024 with 205 sampling days (January to June and 1 to 23 July, the 2h sample typed
+    ' into the month report): the printout's pages hold rows 1-40, 41-82, 83-124, 125-166 and 167-205, and its
+    ' footer counts five.
     <Fact>
     Public Sub MeasuringProgramPrintoutCountsItsPages()
         Daten()
@@ -224,9 +225,9 @@ Public Class PETests
         Rufe(e, "Button20_Click")
         e.Close()
         Vorlage("Monat", "MP", "Probenart")
-        For Monat = 1 To 5
+        For Monat = 1 To 7
             Dim b = Monatsbericht("MP", 2024, Monat)
-            For Tag = 1 To If(Monat = 5, 3, Date.DaysInMonth(2024, Monat))
+            For Tag = 1 To If(Monat = 7, 23, Date.DaysInMonth(2024, Monat))
                 Eingabe(b, 1, Tag, "2h")
             Next
             b.Close()
@@ -239,8 +240,8 @@ Public Class PETests
         w.ComboBox1.SelectedIndex = 1
         Rufe(w, "Button28_Click") ' Jahr
         t.Stop()
-        Assert.Equal(126, w.GridAmt3.Rows.Count)
-        Assert.Contains("Seite 3 von 3", PdfText("Weitere_Messprogramm"))
+        Assert.Equal(207, w.GridAmt3.Rows.Count)
+        Assert.Contains("Seite 5 von 5", PdfText("Weitere_Messprogramm"))
         Zu(w)
     End Sub
 
