@@ -230,15 +230,14 @@ FortsetzungHLNUG:
             MytblKA = "" & rsBtAdo.Fields("DBNr").Value
 
             ' KatID names the table and DBNr the column that hold this parameter. Both date bounds
-            ' are inclusive. ORDER BY Datumwert puts row i in date order, and the position-based
-            ' day pairing depends on that.
+            ' are inclusive.
             rsDatenAdo = dbOpenRs(Cn, "SELECT * FROM " & MytblBt & " WHERE Datumwert >= '" & MinDat & "' and Datumwert <= '" & MaxDat & "'  ORDER BY Datumwert", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
 
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
-            ' Rows fill consecutive slots. A table with more than TagDiff + 1 rows in the range
-            ' runs past the array and raises IndexOutOfRangeException.
+            ' Each row fills the slot of its own day, Datumwert - MinDat.
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     ' For Sprache "e" a decimal comma becomes a point, so IsNumeric and CDbl below
                     ' can read the value. Both parse with the current culture, so this assumes the
@@ -278,6 +277,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     FlL(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -304,7 +304,7 @@ FortsetzungHLNUG:
         ReDim Zul_BSB(TagDiff)
 
         rsBtAdo.MoveFirst()
-        ' Row i of this query fills Zul_BSB(i). Strip 2 evaluates it into row 5.
+        ' The row of day i fills Zul_BSB(i). Strip 2 evaluates it into row 5.
         rsBtAdo.Find("Parameterzuweisung = 'Zulauf_BSB5'")
         If rsBtAdo.EOF <> True Then
 
@@ -318,6 +318,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_BSB(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -339,7 +340,7 @@ FortsetzungHLNUG:
         ReDim Zul_CSB(TagDiff)
 
         rsBtAdo.MoveFirst()
-        ' Row i fills Zul_CSB(i). Strip 1 evaluates it into row 4, the first Zulauf row.
+        ' The row of day i fills Zul_CSB(i). Strip 1 evaluates it into row 4, the first Zulauf row.
         rsBtAdo.Find("Parameterzuweisung = 'Zulauf_CSB'")
         If rsBtAdo.EOF <> True Then
 
@@ -353,6 +354,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_CSB(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -388,6 +390,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_NH4(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -423,6 +426,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_NO2(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -458,6 +462,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_NO3(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -493,6 +498,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_TKN(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -528,6 +534,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_Nges(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -563,6 +570,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_TNb(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -598,6 +606,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_Pges(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -633,6 +642,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Zul_oPO4(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -670,6 +680,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_BSB(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -705,6 +716,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_CSB(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -740,6 +752,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_NH4(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -776,6 +789,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_NO3(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -811,6 +825,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_NO2(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -846,6 +861,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_TKN(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -881,6 +897,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_Nges(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -916,6 +933,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_TNb(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -951,6 +969,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_Pges(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -986,6 +1005,7 @@ FortsetzungHLNUG:
             i = 0
             If rsDatenAdo.EOF <> True Then rsDatenAdo.MoveFirst()
             Do Until rsDatenAdo.EOF = True
+                i = CInt(Fix(CDbl(rsDatenAdo.Fields("Datumwert").Value))) - MinDat
                 If Sprache = "e" Then
                     Abl_oPO4(i) = Replace(CStr("" & rsDatenAdo.Fields(MytblKA).Value), ",", ".")
                 Else
@@ -1422,9 +1442,8 @@ REDIM_ZUL:
                     sSteuerzeichen = ""
                     iLcase_i2 = 0
                     iLcase_i1 = 0
-                    ' Day iExtrakt takes row iExtrakt from each of the separate query results, not
-                    ' a matching Datumwert. FuL, FlL and the 20 value arrays therefore describe
-                    ' the same day only when every table has the same dated rows in the range.
+                    ' Slot iExtrakt of FuL, FlL and the 20 value arrays holds day MinDat + iExtrakt
+                    ' of each table; a day missing from a table leaves its slot empty.
                     sSteuerzeichen = "" & FuL(iExtrakt)
                     sSteuerzeichen = LCase(sSteuerzeichen)
                     wert_2 = "" & FlL(iExtrakt)
@@ -1497,7 +1516,7 @@ REDIM_ZUL:
 
                         wert_1 = ""
                         ' Zul_CSB is the value and the test_Zul flags are the type. Both refer to
-                        ' position iExtrakt in their own query results.
+                        ' day iExtrakt of the period.
                         wert_1 = "" & Zul_CSB(iExtrakt)
                         If IsNumeric(wert_1) = True Then
                             ' A day flagged by wSpTypSp or wSpTyp2hZul joins the first group: k,

@@ -138,4 +138,46 @@ Public Class BerichtWTests
         Assert.Equal("20,000", f.GridEKVO.Cells(8, 4).Value)
         f.Close()
     End Sub
+
+    ' The sample type and the influent COD in two categories whose tables hold different days: the type "2h"
+    ' on 3 and 4 January, the COD also on 2 January, a day without a type. Each value goes with its own
+    ' day's type, so the 2h mean is that of 10 and 20.
+    <Fact>
+    Public Sub EkvoPairsEachLabValueWithItsOwnDaysSampleType()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Labor", "Probenart")
+        ParameterAnlegen(e, "Zulauflabor", "CSB Zulauf")
+        Einstellen(e, "CSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_CSB")
+        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
+        e.TextBox72.Text = "2h"
+        e.cbZulProbenahme.Text = "Probenart"
+        Rufe(e, "Button20_Click")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Ort As New Dictionary(Of String, String())
+        Do Until bt.EOF
+            Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
+            bt.MoveNext()
+        Loop
+        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 1, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 1, Tag).ToOADate) & "', '" & Wert & "')")
+        Eintrag("Probenart", 3, "2h") : Eintrag("Probenart", 4, "2h")
+        Eintrag("CSB Zulauf", 2, "100") : Eintrag("CSB Zulauf", 3, "10") : Eintrag("CSB Zulauf", 4, "20")
+        cn.Close()
+
+        Dim f = Fenster()
+        Feld(Of RadioButton)(f, "rbEKVO").Checked = True
+        Rufe(f, "rbEKVO_Click", Nothing, EventArgs.Empty)
+        Rufe(f, "btQ1_EKVO_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(2, CInt(f.GridEKVO.Cells(4, 4).Value))
+        Assert.Equal("15,000", f.GridEKVO.Cells(6, 4).Value)
+        f.Close()
+    End Sub
 End Class
