@@ -160,19 +160,18 @@ Partial Public Class frmBerichtW
                 If rsDatenAdo.EOF = False Then rsDatenAdo.MoveFirst()
                 Do While Not rsDatenAdo.EOF
                     If Sprache = "e" Then
-                        rowTagesBericht(Ix2) = Replace(rsDatenAdo.Fields(PD).Value & "", ",", ".")
+                        PaYN = Replace(rsDatenAdo.Fields(PD).Value & "", ",", ".")
                     Else
                         PaYN = rsDatenAdo.Fields(PD).Value & ""
-                        rowH = rsDatenAdo.Fields("Datum").Value & ""
-                        ' Empty readings are skipped, so Ix2 counts only filled values and the
-                        ' grid numbering has no gaps.
-                        If PaYN <> "" Then
+                    End If
+                    rowH = rsDatenAdo.Fields("Datum").Value & ""
+                    ' Empty readings are skipped, so Ix2 counts only filled values and the
+                    ' grid numbering has no gaps.
+                    If PaYN <> "" Then
 
-                            rowTagesBericht(Ix2) = rsDatenAdo.Fields(PD).Value & ""
-                            DatumZtagesBericht(Ix2) = rsDatenAdo.Fields("Datum").Value & ""
-                            Ix2 = Ix2 + 1
-                        End If
-
+                        rowTagesBericht(Ix2) = PaYN
+                        DatumZtagesBericht(Ix2) = rsDatenAdo.Fields("Datum").Value & ""
+                        Ix2 = Ix2 + 1
                     End If
                     rsDatenAdo.MoveNext()
                 Loop
@@ -206,16 +205,15 @@ Partial Public Class frmBerichtW
                     If rsDatenAdo.EOF = False Then rsDatenAdo.MoveFirst()
                     Do While Not rsDatenAdo.EOF
                         If Sprache = "e" Then
-                            rowTagesBericht(Ix2) = Replace(rsDatenAdo.Fields(PD).Value & "", ",", ".")
+                            PaYN = Replace(rsDatenAdo.Fields("Wert").Value & "", ",", ".")
                         Else
                             PaYN = rsDatenAdo.Fields("Wert").Value & ""
-                            rowH = rsDatenAdo.Fields("DatumZeit").Value & ""
-                            If PaYN <> "" Then
-                                rowTagesBericht(Ix2) = PaYN
-                                DatumZtagesBericht(Ix2) = rowH
-                                Ix2 = Ix2 + 1
-                            End If
-
+                        End If
+                        rowH = rsDatenAdo.Fields("DatumZeit").Value & ""
+                        If PaYN <> "" Then
+                            rowTagesBericht(Ix2) = PaYN
+                            DatumZtagesBericht(Ix2) = rowH
+                            Ix2 = Ix2 + 1
                         End If
                         rsDatenAdo.MoveNext()
                     Loop
