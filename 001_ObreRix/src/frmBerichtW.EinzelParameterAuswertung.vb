@@ -60,61 +60,61 @@ Partial Public Class frmBerichtW
             GroupBox19.Text = "Einzelparameter - Auswertungszeitraum  -  Jahr " & CX
         ElseIf MessprogZR = "Monat" Then
             GroupBox19.Text = "Einzelparameter - Auswertungszeitraum  -  " & cbEinzParameterMonate.Text & " " & CX
-            If cbEinzParameterMonate.Text = "Januar" Then
+            If cbEinzParameterMonate.SelectedIndex = 0 Then
                 Startdatum = "1.1." & CX
                 ' The offset is one less than the DaysInMonth result, so ZielDatum is the
                 ' inclusive last day of the month. The end is made exclusive further down.
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Februar" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 1 Then
                 Startdatum = "1.2." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "März" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 2 Then
                 Startdatum = "1.3." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "April" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 3 Then
                 Startdatum = "1.4." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Mai" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 4 Then
                 Startdatum = "1.5." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Juni" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 5 Then
                 Startdatum = "1.6." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Juli" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 6 Then
                 Startdatum = "1.7." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "August" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 7 Then
                 Startdatum = "1.8." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "September" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 8 Then
                 Startdatum = "1.9." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Oktober" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 9 Then
                 Startdatum = "1.10." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "November" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 10 Then
                 Startdatum = "1.11." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
-            ElseIf cbEinzParameterMonate.Text = "Dezember" Then
+            ElseIf cbEinzParameterMonate.SelectedIndex = 11 Then
                 Startdatum = "1.12." & CX
                 Dim Januar As Integer = DaysInMonth(Startdatum) - 1
                 ZielDatum = DateAdd(DateInterval.Day, Januar, Startdatum)
             End If
         End If
 
-        ' An empty period type leaves the screen unchanged. A month name that matches none of the
-        ' branches leaves both dates at the Date default.
+        ' An empty period type leaves the screen unchanged. With no month chosen both dates stay at
+        ' the Date default.
         If MessprogZR = "" Then Exit Sub
         Para = cbxParaAuswahl.Text
         ' One day is added so the period end is exclusive, matching the "Datumwert < EndLong"
