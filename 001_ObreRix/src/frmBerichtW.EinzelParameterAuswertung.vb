@@ -150,6 +150,7 @@ Partial Public Class frmBerichtW
             ckEeinheit = rsBtAdo.Fields("eEinheit").Value & ""
             ck4 = rsBtAdo.Fields("ck4").Value & ""
             NK = rsBtAdo.Fields("eKommaStellen").Value & ""
+            If NK = "" Then NK = "0"
             If rbEinzParaMonatsbericht.Checked = True Then ' Monatsbericht
                 ' In the month report the table is named by KatID and the value column by DBNr.
                 ' Datumwert is compared against the OADate numbers as quoted literals.
@@ -243,8 +244,8 @@ Partial Public Class frmBerichtW
         rsBtAdo = Nothing
 
         ' eKommaStellen 0 to 4 becomes the matching number format pattern. Any other value is
-        ' passed to Format unchanged. If the parameter is not found in tblBt, NK keeps its initial
-        ' "0".
+        ' passed to Format unchanged. If the parameter is not found in tblBt or has no decimal
+        ' places set, NK is "0".
         If NK = 0 Then
             NK = "0"
         ElseIf NK = 1 Then

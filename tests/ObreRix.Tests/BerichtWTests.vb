@@ -180,4 +180,49 @@ Public Class BerichtWTests
         Assert.Equal("15,000", f.GridEKVO.Cells(6, 4).Value)
         f.Close()
     End Sub
+
+    ' With the English language setting (saved as frmMain's language choice saves it, the program started
+    ' again) the single-parameter evaluation of the month report values of January lists each filled day
+    ' with its date and its value (rounded to whole numbers, as no decimal places are set).
+    <Fact>
+    Public Sub SingleParameterInEnglishListsEachDayOfTheMonth()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Labor", "Sichttiefe")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Parameter = 'Sichttiefe'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .V = "2,4"}, New With {.D = "03.01.2024", .W = 45294, .V = "2"}}
+            cn.Execute("INSERT INTO [" & bt.Fields("KatID").Value & "] (Datum, DatumWert, [" & bt.Fields("DBNr").Value & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '" & Tag.V & "')")
+        Next
+        cn.Close()
+
+        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e")
+        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
+        Try
+            DemoStart.Neu().Show()
+            Dim f = Fenster()
+            Feld(Of RadioButton)(f, "rbEinzelParameter").Checked = True
+            Rufe(f, "rbEinzelParameter_Click", Nothing, EventArgs.Empty)
+            f.rbEinzParaMonatsbericht.Checked = True
+            f.cbxParaAuswahl.SelectedItem = "Sichttiefe"
+            f.cbEinzParameterMonate.SelectedIndex = 0
+            Dim g = f.GridEinzParameter
+            Assert.Equal(3, g.Rows.Count)
+            Assert.Equal("02.01.2024", g.Cells(1, 1).Value)
+            Assert.Equal("2", g.Cells(2, 1).Value)
+            Assert.Equal("03.01.2024", g.Cells(1, 2).Value)
+            f.Close()
+        Finally
+            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
+            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
+            DemoStart.Neu().Show()
+        End Try
+    End Sub
 End Class
