@@ -632,7 +632,7 @@ nächsterMonat:
         ' for the selected year. This runs after the save, so the selected year shows the share
         ' just computed. "n. def." marks a year without a share and leaves its slot blank.
         For nZFM = 0 To 4
-            If rsFDAdo.EOF = False Then rsFDAdo.MoveFirst()
+            If Not (rsFDAdo.BOF And rsFDAdo.EOF) Then rsFDAdo.MoveFirst()
             Wert7 = udDTPWeitere.Value.ToString : Wert7 = (CInt(Wert7) - nZFM).ToString : rsFDAdo.Find("fwJahr = '" & Wert7 & "' ")
             If rsFDAdo.EOF = False Then
                 Wert11 = rsFDAdo.Fields("fwAnteil").Value & ""

@@ -97,6 +97,23 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
+    ' The extraneous-water report of 2024 in a new plant (no figures of 2023): the estimate of 20 % typed
+    ' into January's share (row 9, through the InputBox) makes the year's share, which the chart of recent
+    ' years shows under 2024.
+    <Fact>
+    Public Sub ExtraneousWaterChartShowsTheYearWhenThePreviousYearIsMissing()
+        Dim f = Fenster()
+        f.rbFWBericht.Checked = True
+        Rufe(f, "rbFWBericht_Click", Nothing, EventArgs.Empty)
+        Dim g = f.GridFW
+        Dim y = Enumerable.Range(0, 9).Sum(Function(r) g.Rows(r).Height) + 3
+        Eingeben({"20"}, Sub() Rufe(f, "GridFW_MouseUp", g, New MouseEventArgs(MouseButtons.Left, 1, g.Cols(0).Width + 3, y, 0)))
+        Assert.Equal("20,00", f.Label20.Text)
+        Assert.Equal(1, f.Chart3.Series(0).Points.Count)
+        Assert.Equal(20.0, f.Chart3.Series(0).Points(0).YValues(0))
+        f.Close()
+    End Sub
+
     ' The EKVO report of the first quarter: three 2h samples of the influent COD (10, 30, 20) have the
     ' median 20. In the settings: category "Labor" with "Probenart" (the influent's sample type) and
     ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
