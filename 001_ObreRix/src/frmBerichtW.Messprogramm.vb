@@ -184,7 +184,7 @@ Partial Public Class frmBerichtW
         Dim ZielID As String = ""
         Dim ZielDbNr As String = ""
 
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         ' The sample-type row is found by its Parameter name, while the lab parameters further
         ' down are found by Parameterzuweisung. With no match the recordset is at EOF, the block
         ' is skipped and rsZiele keeps only empty slots, so no day passes the sample-type filter.
@@ -235,7 +235,7 @@ Partial Public Class frmBerichtW
 
         ' Same bound as rsZiele, so one index addresses the same day in both.
         Dim rsAmtBsb(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         ' Each lab parameter is located by its fixed Parameterzuweisung key. When none matches,
         ' its array stays empty and every listed day shows a blank value for it.
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_BSB5'")
@@ -279,7 +279,7 @@ Partial Public Class frmBerichtW
         Dim AmtCsbGrenzW As String = ""
 
         Dim rsAmtCsb(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_CSB'")
 
         If Not rsBtAdo.EOF Then
@@ -322,7 +322,7 @@ Partial Public Class frmBerichtW
 
 
         Dim rsAmtNh4(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_NH4-N'")
 
         If Not rsBtAdo.EOF Then
@@ -364,7 +364,7 @@ Partial Public Class frmBerichtW
         Dim AmtNo3GrenzW As String = ""
 
         Dim rsAmtNo3(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_NO3-N'")
 
         If Not rsBtAdo.EOF Then
@@ -405,7 +405,7 @@ Partial Public Class frmBerichtW
         Dim AmtNo2GrenzW As String = ""
 
         Dim rsAmtNo2(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_NO2-N'")
 
         If Not rsBtAdo.EOF Then
@@ -446,7 +446,7 @@ Partial Public Class frmBerichtW
         Dim AmtNgGrenzW As String = ""
 
         Dim rsAmtNg(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_Nges'")
 
         If Not rsBtAdo.EOF Then
@@ -489,7 +489,7 @@ Partial Public Class frmBerichtW
         Dim AmtGntnGrenzW As String = ""
 
         Dim rsAmtGntn(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_GesN_(TN)'")
 
         If Not rsBtAdo.EOF Then
@@ -532,7 +532,7 @@ Partial Public Class frmBerichtW
         Dim AmtPgGrenzW As String = ""
 
         Dim rsAmtPg(AnzGesamtTage) As String
-        If Not rsBtAdo.EOF Then rsBtAdo.MoveFirst()
+        If Not (rsBtAdo.BOF And rsBtAdo.EOF) Then rsBtAdo.MoveFirst()
         rsBtAdo.Find("Parameterzuweisung = 'Ablauf_Pges'")
 
         If Not rsBtAdo.EOF Then

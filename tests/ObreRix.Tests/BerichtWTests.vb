@@ -198,6 +198,47 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
+    ' The measuring programme of the first quarter for the effluent COD in a plant that has no parameter
+    ' assigned Ablauf_BSB5 (looked up before Ablauf_CSB): the 2h sample of 2 January (effluent sample type
+    ' "Probenart") shows its COD.
+    <Fact>
+    Public Sub MeasuringProgrammeShowsCodWithoutBod5Parameter()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Labor", "Probenart", "CSB Ablauf")
+        Einstellen(e, "CSB Ablauf", Sub() e.ComboBox4.Text = "Ablauf_CSB")
+        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
+        e.TextBox72.Text = "2h"
+        e.cbAblProbenahme.Text = "Probenart"
+        Rufe(e, "Button20_Click")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Kategorien = 'Labor'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Nr As New Dictionary(Of String, String), Tabelle As String = ""
+        Do Until bt.EOF
+            Nr(bt.Fields("Parameter").Value) = bt.Fields("DBNr").Value
+            Tabelle = bt.Fields("KatID").Value
+            bt.MoveNext()
+        Loop
+        cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Ablauf") & "]) VALUES ('02.01.2024', '45293', '2h', '25')")
+        cn.Close()
+
+        Dim f = Fenster()
+        Feld(Of RadioButton)(f, "rbMessprogramm").Checked = True
+        Rufe(f, "rbMessprogramm_Click", Nothing, EventArgs.Empty)
+        f.ComboBox1.SelectedIndex = 1
+        Rufe(f, "Button24_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("02.01.2024", f.GridAmt3.Cells(1, 2).Value)
+        Assert.Equal("25", f.GridAmt3.Cells(4, 2).Value)
+        f.Close()
+    End Sub
+
     ' With the English language setting (saved as frmMain's language choice saves it, the program started
     ' again) the single-parameter evaluation of the month report values of January lists each filled day
     ' with its date and its value (rounded to whole numbers, as no decimal places are set).
