@@ -217,6 +217,7 @@ Partial Public Class frmBerichtW
             ' Per-month reset. 1e9 and 1000 are start values for the lowest night inflow and the
             ' lowest share, which the first valid day is compared against.
             NachtZulaufEW = "1000000000" : WerteVorhanden = 0 : MinFWAnteil = "1000" : NachtZulaufVerwendGesaZahl = 0 : NachtZulaufIndustr = 0 : SumTagesFWAbfluss = 0 : GesamtMonFW = 0
+            Array.Clear(MessungsTage, 0, 33) : Array.Clear(MonatsPZuflussOhneFW, 0, 33) : Array.Clear(FWWerte, 0, 33) : Array.Clear(MessDatum, 0, 33)
 
             Tmp2 = RcDatum1
             Datum3 = DateSerial(RcDatum2, Tmp2, 1)
@@ -238,6 +239,7 @@ Partial Public Class frmBerichtW
 
                 rsDatenAdo.MoveFirst()
                 Do While rsDatenAdo.EOF = False
+                    Zeile = CInt(rsDatenAdo.Fields("Datumwert").Value) - Datum1
                     Wert11 = ""
                     Wert11 = (rsDatenAdo.Fields(WetterSchlüsselDBNr).Value & "")
                     If Sprache = "e" Then Wert11 = Replace(Wert11, ",", ".")
@@ -246,9 +248,8 @@ Partial Public Class frmBerichtW
                         WerteVorhanden = WerteVorhanden + 1
                     End If
 
-                    ' The arrays are indexed by row position within the month, not by day of
-                    ' month. The weather, inflow and FW series line up only when each table holds
-                    ' one row per day in the same date order. Up to 33 rows (0–32) fit.
+                    ' The arrays are indexed by day of month, 0 for the 1st, so the weather, inflow
+                    ' and FW series line up by date; a day missing from a table stays empty.
                     MessungsTage(Zeile) = Wert11
 
                     rsDatenAdo.MoveNext()
@@ -266,6 +267,7 @@ Partial Public Class frmBerichtW
 
                 rsDatenAdo.MoveFirst()
                 Do While rsDatenAdo.EOF = False
+                    Zeile = CInt(rsDatenAdo.Fields("Datumwert").Value) - Datum1
                     Wert11 = ""
                     Wert11 = (rsDatenAdo.Fields(MonatsDurchflussDBNr).Value & "")
                     If Sprache = "e" Then Wert11 = Replace(Wert11, ",", ".")
@@ -285,6 +287,7 @@ Partial Public Class frmBerichtW
                 Wert11 = ""
                 If rsDatenAdo.EOF = False Then rsDatenAdo.MoveFirst()
                 Do While rsDatenAdo.EOF = False
+                    Zeile = CInt(rsDatenAdo.Fields("Datumwert").Value) - Datum1
                     Wert11 = ""
                     Wert11 = (rsDatenAdo.Fields(FWDBNr).Value & "")
                     If Sprache = "e" Then Wert11 = Replace(Wert11, ",", ".")

@@ -114,6 +114,46 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
+    ' The extraneous-water report of January 2024 with dry weather (key 1, category "Wetter") and the daily
+    ' inflow (category "Zulauf") on 1 and 2 January and the night inflow (category "Kanal") on 2 January
+    ' only: the night's 5 l/s (432 m3/d) is set against the 2000 m3/d of its own day, 21.60 %.
+    <Fact>
+    Public Sub ExtraneousWaterSharePairsTheNightWithItsOwnDaysInflow()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Wetter", "Wetter")
+        ParameterAnlegen(e, "Zulauf", "Q Tag")
+        ParameterAnlegen(e, "Kanal", "FW Nacht")
+        Einstellen(e, "Wetter", Sub() e.ComboBox4.Text = "Wetterschlüssel")
+        Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
+        Einstellen(e, "FW Nacht", Sub() e.ComboBox4.Text = "Fremdwasserzufluss_l/s")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Ort As New Dictionary(Of String, String())
+        Do Until bt.EOF
+            Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
+            bt.MoveNext()
+        Loop
+        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 1, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 1, Tag).ToOADate) & "', '" & Wert & "')")
+        Eintrag("Wetter", 1, "1") : Eintrag("Wetter", 2, "1")
+        Eintrag("Q Tag", 1, "1000") : Eintrag("Q Tag", 2, "2000") : Eintrag("FW Nacht", 2, "5")
+        cn.Close()
+
+        Dim f = Fenster()
+        f.rbFWBericht.Checked = True
+        Rufe(f, "rbFWBericht_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("02.01", f.GridFW.Cells(1, 1).Value)
+        Assert.Equal("21,60", f.GridFW.Cells(1, 9).Value & "")
+        f.Close()
+    End Sub
+
     ' The EKVO report of the first quarter: three 2h samples of the influent COD (10, 30, 20) have the
     ' median 20. In the settings: category "Labor" with "Probenart" (the influent's sample type) and
     ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
