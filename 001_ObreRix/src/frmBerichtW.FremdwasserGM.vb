@@ -265,6 +265,7 @@ Partial Public Class frmBerichtW
                 rsDatenAdo.MoveFirst()
             End If
             Do While rsDatenAdo.EOF = False
+                a = CInt(rsDatenAdo.Fields("Datumwert").Value) - datumsstart
                 Wert = rsDatenAdo.Fields(WetterDB).Value & ""
                 If Wert = "1" Or Wert = "2" Then
                     zaehler1 = zaehler1 + 1
@@ -288,6 +289,7 @@ Partial Public Class frmBerichtW
                 rsDatenAdo.MoveFirst()
             End If
             Do While rsDatenAdo.EOF = False
+                a = CInt(rsDatenAdo.Fields("Datumwert").Value) - datumsstart
                 Wert = rsDatenAdo.Fields(BT).Value & ""
                 If Sprache = "e" Then
                     Wert = Replace(Wert, ",", ".")
@@ -330,6 +332,7 @@ Partial Public Class frmBerichtW
                 rsDatenAdo.MoveFirst()
             End If
             Do While rsDatenAdo.EOF = False
+                a = CInt(rsDatenAdo.Fields("Datumwert").Value) - datumsstart
                 Wert = rsDatenAdo.Fields(FWA).Value & ""
                 If Sprache = "e" Then
                     Wert = Replace(Wert, ",", ".")

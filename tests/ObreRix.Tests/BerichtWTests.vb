@@ -154,6 +154,40 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
+    ' The extraneous-water report by sliding minimum for 2024 with the daily inflow (assigned
+    ' Tagesabwasserdurchfluss_m3/d) kept from 2 January on: the row of 1 January stays empty and 2 January
+    ' shows its 2000 m3/d.
+    <Fact>
+    Public Sub SlidingMinimumReportShowsEachInflowOnItsOwnDay()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim e As New ObreRix.frmErstellen
+        e.Show()
+        Application.DoEvents()
+        ParameterAnlegen(e, "Zulauf", "Q Tag")
+        Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
+        e.Close()
+        t.Stop()
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Parameter = 'Q Tag'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .Q = "2000"}, New With {.D = "03.01.2024", .W = 45294, .Q = "3000"}}
+            cn.Execute("INSERT INTO [" & bt.Fields("KatID").Value & "] (Datum, DatumWert, [" & bt.Fields("DBNr").Value & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '" & Tag.Q & "')")
+        Next
+        cn.Close()
+
+        Dim f = Fenster()
+        f.rbFWBerichtGM.Checked = True
+        Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
+        Dim g = f.GridWeitere
+        Assert.Equal("01.01.2024", g.Cells(1, 6).Value)
+        Assert.Equal("", g.Cells(3, 6).Value & "")
+        Assert.Equal("02.01.2024", g.Cells(1, 7).Value)
+        Assert.Equal("2000", g.Cells(3, 7).Value & "")
+        f.Close()
+    End Sub
+
     ' The EKVO report of the first quarter: three 2h samples of the influent COD (10, 30, 20) have the
     ' median 20. In the settings: category "Labor" with "Probenart" (the influent's sample type) and
     ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
