@@ -673,9 +673,9 @@ Partial Public Class frmBerichtW
                 ' Each month covers EndeMonat rows. FWGM then moves on by exactly EndeMonat, so
                 ' the next month starts on its own first day.
                 For i0 = FWGM + 6 To FWGM + EndeMonat + 5
-                    ' The field name is built from the month abbreviation of the current culture.
-                    ' March is written to FWMär by name instead.
-                    Monate = "FW" & Format(DateSerial(Jahr, MNr, 1), "MMM")
+                    ' The field name is built from the German month abbreviation, as the columns
+                    ' are named in every language. March is written to FWMär by name instead.
+                    Monate = "FW" & DateSerial(Jahr, MNr, 1).ToString("MMM", New Globalization.CultureInfo("de-DE"))
                     Wert = ""
                     Wert = GridWeitere.Cells(8, i0).Value
                     If IsNumeric(Wert) Then

@@ -188,6 +188,35 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
+    ' With the English language setting the sliding-minimum report of 2024 stores every month's share in
+    ' tblFW, whose month columns carry German names (FWMai, fwOkt, FWDez): December's as January's.
+    <Fact>
+    Public Sub SlidingMinimumReportInEnglishStoresEveryMonth()
+        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e")
+        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
+        Try
+            DemoStart.Neu().Show()
+            Dim f = Fenster()
+            f.rbFWBerichtGM.Checked = True
+            Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
+            f.Close()
+        Finally
+            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
+            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
+            DemoStart.Neu().Show()
+        End Try
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim fw = ObreRix.dbOpenRs(cn, "SELECT * FROM tblFW WHERE fwJahr = '2024'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Jan As String = fw.Fields("FWJan").Value & ""
+        Assert.NotEqual("", Jan)
+        Assert.Equal(Jan, fw.Fields("FWMai").Value & "")
+        Assert.Equal(Jan, fw.Fields("FWDez").Value & "")
+        cn.Close()
+    End Sub
+
     ' The EKVO report of the first quarter: three 2h samples of the influent COD (10, 30, 20) have the
     ' median 20. In the settings: category "Labor" with "Probenart" (the influent's sample type) and
     ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
