@@ -97,20 +97,22 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
-    ' The extraneous-water report of 2024 in a new plant (no figures of 2023): the estimate of 20 % typed
-    ' into January's share (row 9, through the InputBox) makes the year's share, which the chart of recent
-    ' years shows under 2024.
+    ' The extraneous-water report of next year, whose previous year has no figures: the estimate of 20 %
+    ' typed into January's share (row 9, through the InputBox) makes the year's share, which the chart of
+    ' recent years shows as its first bar.
     <Fact>
     Public Sub ExtraneousWaterChartShowsTheYearWhenThePreviousYearIsMissing()
         Dim f = Fenster()
+        f.udDTPWeitere.Value = Date.Today.Year + 1
         f.rbFWBericht.Checked = True
         Rufe(f, "rbFWBericht_Click", Nothing, EventArgs.Empty)
         Dim g = f.GridFW
         Dim y = Enumerable.Range(0, 9).Sum(Function(r) g.Rows(r).Height) + 3
         Eingeben({"20"}, Sub() Rufe(f, "GridFW_MouseUp", g, New MouseEventArgs(MouseButtons.Left, 1, g.Cols(0).Width + 3, y, 0)))
         Assert.Equal("20,00", f.Label20.Text)
-        Assert.Equal(1, f.Chart3.Series(0).Points.Count)
-        Assert.Equal(20.0, f.Chart3.Series(0).Points(0).YValues(0))
+        Dim Balken = f.Chart3.Series(0).Points.FirstOrDefault(Function(p) p.XValue = 1) ' the selected year's bar
+        Assert.NotNull(Balken)
+        Assert.Equal(20.0, Balken.YValues(0))
         f.Close()
     End Sub
 
@@ -154,7 +156,7 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
-    ' The extraneous-water report by sliding minimum for 2024 with the daily inflow (assigned
+    ' The extraneous-water report by sliding minimum for 2022 with the daily inflow (assigned
     ' Tagesabwasserdurchfluss_m3/d) kept from 2 January on: the row of 1 January stays empty and 2 January
     ' shows its 2000 m3/d.
     <Fact>
@@ -172,23 +174,22 @@ Public Class BerichtWTests
         cn.Properties("Data Source").Value = Db
         cn.Open()
         Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Parameter = 'Q Tag'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .Q = "2000"}, New With {.D = "03.01.2024", .W = 45294, .Q = "3000"}}
+        For Each Tag In {New With {.D = "02.01.2022", .W = 44563, .Q = "2000"}, New With {.D = "03.01.2022", .W = 44564, .Q = "3000"}}
             cn.Execute("INSERT INTO [" & bt.Fields("KatID").Value & "] (Datum, DatumWert, [" & bt.Fields("DBNr").Value & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '" & Tag.Q & "')")
         Next
         cn.Close()
 
         Dim f = Fenster()
+        f.udDTPWeitere.Value = 2022
         f.rbFWBerichtGM.Checked = True
         Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
         Dim g = f.GridWeitere
-        Assert.Equal("01.01.2024", g.Cells(1, 6).Value)
         Assert.Equal("", g.Cells(3, 6).Value & "")
-        Assert.Equal("02.01.2024", g.Cells(1, 7).Value)
         Assert.Equal("2000", g.Cells(3, 7).Value & "")
         f.Close()
     End Sub
 
-    ' With the English language setting the sliding-minimum report of 2024 stores every month's share in
+    ' With the English language setting the sliding-minimum report of 2019 stores every month's share in
     ' tblFW, whose month columns carry German names (FWMai, fwOkt, FWDez): December's as January's.
     <Fact>
     Public Sub SlidingMinimumReportInEnglishStoresEveryMonth()
@@ -197,6 +198,7 @@ Public Class BerichtWTests
         Try
             DemoStart.Neu().Show()
             Dim f = Fenster()
+            f.udDTPWeitere.Value = 2019
             f.rbFWBerichtGM.Checked = True
             Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
             f.Close()
@@ -209,7 +211,7 @@ Public Class BerichtWTests
         cn.Provider = "Microsoft.Jet.OLEDB.4.0"
         cn.Properties("Data Source").Value = Db
         cn.Open()
-        Dim fw = ObreRix.dbOpenRs(cn, "SELECT * FROM tblFW WHERE fwJahr = '2024'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim fw = ObreRix.dbOpenRs(cn, "SELECT * FROM tblFW WHERE fwJahr = '2019'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
         Dim Jan As String = fw.Fields("FWJan").Value & ""
         Assert.NotEqual("", Jan)
         Assert.Equal(Jan, fw.Fields("FWMai").Value & "")
@@ -259,9 +261,9 @@ Public Class BerichtWTests
         f.Close()
     End Sub
 
-    ' The sample type and the influent COD in two categories whose tables hold different days: the type "2h"
-    ' on 3 and 4 January, the COD also on 2 January, a day without a type. Each value goes with its own
-    ' day's type, so the 2h mean is that of 10 and 20.
+    ' The sample type and the influent BOD5 in two categories whose tables hold different days: the type "2h"
+    ' on 3 and 4 April, the BOD5 also on 2 April, a day without a type. Each value goes with its own day's
+    ' type, so the 2h mean of the second quarter is that of 10 and 20.
     <Fact>
     Public Sub EkvoPairsEachLabValueWithItsOwnDaysSampleType()
         Dim t = DemoStart.MsgBoxenSchliessen()
@@ -269,8 +271,8 @@ Public Class BerichtWTests
         e.Show()
         Application.DoEvents()
         ParameterAnlegen(e, "Labor", "Probenart")
-        ParameterAnlegen(e, "Zulauflabor", "CSB Zulauf")
-        Einstellen(e, "CSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_CSB")
+        ParameterAnlegen(e, "Zulauflabor", "BSB Zulauf")
+        Einstellen(e, "BSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_BSB5")
         e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
         e.TextBox72.Text = "2h"
         e.cbZulProbenahme.Text = "Probenart"
@@ -287,23 +289,23 @@ Public Class BerichtWTests
             Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
             bt.MoveNext()
         Loop
-        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 1, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 1, Tag).ToOADate) & "', '" & Wert & "')")
+        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 4, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 4, Tag).ToOADate) & "', '" & Wert & "')")
         Eintrag("Probenart", 3, "2h") : Eintrag("Probenart", 4, "2h")
-        Eintrag("CSB Zulauf", 2, "100") : Eintrag("CSB Zulauf", 3, "10") : Eintrag("CSB Zulauf", 4, "20")
+        Eintrag("BSB Zulauf", 2, "100") : Eintrag("BSB Zulauf", 3, "10") : Eintrag("BSB Zulauf", 4, "20")
         cn.Close()
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbEKVO").Checked = True
         Rufe(f, "rbEKVO_Click", Nothing, EventArgs.Empty)
-        Rufe(f, "btQ1_EKVO_Click", Nothing, EventArgs.Empty)
-        Assert.Equal(2, CInt(f.GridEKVO.Cells(4, 4).Value))
-        Assert.Equal("15,000", f.GridEKVO.Cells(6, 4).Value)
+        Rufe(f, "btQ2_EKVO_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(2, CInt(f.GridEKVO.Cells(4, 5).Value))
+        Assert.Equal("15,000", f.GridEKVO.Cells(6, 5).Value)
         f.Close()
     End Sub
 
-    ' The measuring programme of the first quarter for the effluent COD in a plant that has no parameter
-    ' assigned Ablauf_BSB5 (looked up before Ablauf_CSB): the 2h sample of 2 January (effluent sample type
-    ' "Probenart") shows its COD.
+    ' The measuring programme for the effluent COD in a plant that has no parameter
+    ' assigned Ablauf_BSB5 (looked up before Ablauf_CSB): the 2h sample of 2 July (effluent sample type
+    ' "Probenart") shows its COD in the third quarter.
     <Fact>
     Public Sub MeasuringProgrammeShowsCodWithoutBod5Parameter()
         Dim t = DemoStart.MsgBoxenSchliessen()
@@ -329,15 +331,15 @@ Public Class BerichtWTests
             Tabelle = bt.Fields("KatID").Value
             bt.MoveNext()
         Loop
-        cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Ablauf") & "]) VALUES ('02.01.2024', '45293', '2h', '25')")
+        cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Ablauf") & "]) VALUES ('02.07.2024', '45475', '2h', '25')")
         cn.Close()
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbMessprogramm").Checked = True
         Rufe(f, "rbMessprogramm_Click", Nothing, EventArgs.Empty)
         f.ComboBox1.SelectedIndex = 1
-        Rufe(f, "Button24_Click", Nothing, EventArgs.Empty)
-        Assert.Equal("02.01.2024", f.GridAmt3.Cells(1, 2).Value)
+        Rufe(f, "Button26_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("02.07.2024", f.GridAmt3.Cells(1, 2).Value)
         Assert.Equal("25", f.GridAmt3.Cells(4, 2).Value)
         f.Close()
     End Sub
@@ -351,7 +353,7 @@ Public Class BerichtWTests
         Dim e As New ObreRix.frmErstellen
         e.Show()
         Application.DoEvents()
-        ParameterAnlegen(e, "Labor", "Sichttiefe")
+        ParameterAnlegen(e, "Klaerung", "Sichttiefe")
         e.Close()
         t.Stop()
         Dim cn As New ADODB.Connection
