@@ -49,6 +49,14 @@ Friend Module Bedienung
         Rufe(f, "Button10_Click")
     End Sub
 
+    ' On the options page the 2h marker "2h" and the parameter "Probenart" as the sample type in Feld, saved.
+    Friend Sub Probenahme(f As ObreRix.frmErstellen, Feld As ComboBox)
+        f.TabControl1.SelectedTab = f.TabControl1.TabPages("TabOptionen")
+        f.TextBox72.Text = "2h"
+        Feld.Text = "Probenart"
+        Rufe(f, "Button20_Click")
+    End Sub
+
     ' A formula's input picked on screen (on the formula page): a click on the field shows the picker ComboBox6, a
     ' choice fills it (the controls' events raised as a click and a choice raise them).
     Friend Sub Picken(f As ObreRix.frmErstellen, Feld As TextBox, Para As String)

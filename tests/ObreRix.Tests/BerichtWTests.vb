@@ -32,6 +32,28 @@ Public Class BerichtWTests
         Return f
     End Function
 
+    ' The values of a day, as the month report stores them: for each parameter named (name, value, name, value ...)
+    ' its column (DBNr) in its category's table (KatID), one row per table.
+    Private Sub Eintragen(Tag As Date, ParamArray NameWert() As String)
+        Dim cn As New ADODB.Connection
+        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
+        cn.Properties("Data Source").Value = Db
+        cn.Open()
+        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
+        Dim Ort As New Dictionary(Of String, String())
+        Do Until bt.EOF
+            Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
+            bt.MoveNext()
+        Loop
+        bt.Close()
+        Dim Paare = Enumerable.Range(0, NameWert.Length \ 2).Select(Function(i) (Ort:=Ort(NameWert(2 * i)), Wert:=NameWert(2 * i + 1)))
+        For Each Tabelle In Paare.GroupBy(Function(x) x.Ort(0))
+            cn.Execute("INSERT INTO [" & Tabelle.Key & "] (Datum, DatumWert, " & String.Join(", ", Tabelle.Select(Function(x) "[" & x.Ort(1) & "]")) & ") VALUES ('" &
+                       Format(Tag, "dd.MM.yyyy") & "', '" & CInt(Tag.ToOADate) & "', " & String.Join(", ", Tabelle.Select(Function(x) "'" & x.Wert & "'")) & ")")
+        Next
+        cn.Close()
+    End Sub
+
     <Fact>
     Public Sub OfficialMeasurementEnteredAndReloaded()
         Dim f = Fenster()
@@ -121,32 +143,16 @@ Public Class BerichtWTests
     ' only: the night's 5 l/s (432 m3/d) is set against the 2000 m3/d of its own day, 21.60 %.
     <Fact>
     Public Sub ExtraneousWaterSharePairsTheNightWithItsOwnDaysInflow()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Wetter", "Wetter")
-        ParameterAnlegen(e, "Zulauf", "Q Tag")
-        ParameterAnlegen(e, "Kanal", "FW Nacht")
-        Einstellen(e, "Wetter", Sub() e.ComboBox4.Text = "Wetterschlüssel")
-        Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
-        Einstellen(e, "FW Nacht", Sub() e.ComboBox4.Text = "Fremdwasserzufluss_l/s")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Ort As New Dictionary(Of String, String())
-        Do Until bt.EOF
-            Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
-            bt.MoveNext()
-        Loop
-        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 1, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 1, Tag).ToOADate) & "', '" & Wert & "')")
-        Eintrag("Wetter", 1, "1") : Eintrag("Wetter", 2, "1")
-        Eintrag("Q Tag", 1, "1000") : Eintrag("Q Tag", 2, "2000") : Eintrag("FW Nacht", 2, "5")
-        cn.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Wetter", "Wetter")
+                                 ParameterAnlegen(e, "Zulauf", "Q Tag")
+                                 ParameterAnlegen(e, "Kanal", "FW Nacht")
+                                 Einstellen(e, "Wetter", Sub() e.ComboBox4.Text = "Wetterschlüssel")
+                                 Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
+                                 Einstellen(e, "FW Nacht", Sub() e.ComboBox4.Text = "Fremdwasserzufluss_l/s")
+                             End Sub)
+        Eintragen(New Date(2024, 1, 1), "Wetter", "1", "Q Tag", "1000")
+        Eintragen(New Date(2024, 1, 2), "Wetter", "1", "Q Tag", "2000", "FW Nacht", "5")
 
         Dim f = Fenster()
         f.rbFWBericht.Checked = True
@@ -161,23 +167,12 @@ Public Class BerichtWTests
     ' shows its 2000 m3/d.
     <Fact>
     Public Sub SlidingMinimumReportShowsEachInflowOnItsOwnDay()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Zulauf", "Q Tag")
-        Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Parameter = 'Q Tag'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        For Each Tag In {New With {.D = "02.01.2022", .W = 44563, .Q = "2000"}, New With {.D = "03.01.2022", .W = 44564, .Q = "3000"}}
-            cn.Execute("INSERT INTO [" & bt.Fields("KatID").Value & "] (Datum, DatumWert, [" & bt.Fields("DBNr").Value & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '" & Tag.Q & "')")
-        Next
-        cn.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Zulauf", "Q Tag")
+                                 Einstellen(e, "Q Tag", Sub() e.ComboBox4.Text = "Tagesabwasserdurchfluss_m3/d")
+                             End Sub)
+        Eintragen(New Date(2022, 1, 2), "Q Tag", "2000")
+        Eintragen(New Date(2022, 1, 3), "Q Tag", "3000")
 
         Dim f = Fenster()
         f.udDTPWeitere.Value = 2022
@@ -193,20 +188,13 @@ Public Class BerichtWTests
     ' tblFW, whose month columns carry German names (FWMai, fwOkt, FWDez): December's as January's.
     <Fact>
     Public Sub SlidingMinimumReportInEnglishStoresEveryMonth()
-        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e")
-        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
-        Try
-            DemoStart.Neu().Show()
-            Dim f = Fenster()
-            f.udDTPWeitere.Value = 2019
-            f.rbFWBerichtGM.Checked = True
-            Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
-            f.Close()
-        Finally
-            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
-            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
-            DemoStart.Neu().Show()
-        End Try
+        DemoStart.Englisch(Sub()
+                               Dim f = Fenster()
+                               f.udDTPWeitere.Value = 2019
+                               f.rbFWBerichtGM.Checked = True
+                               Rufe(f, "rbFWBerichtGM_Click", Nothing, EventArgs.Empty)
+                               f.Close()
+                           End Sub)
         Dim cn As New ADODB.Connection
         cn.Provider = "Microsoft.Jet.OLEDB.4.0"
         cn.Properties("Data Source").Value = Db
@@ -224,33 +212,14 @@ Public Class BerichtWTests
     ' "CSB Zulauf" (assigned Zulauf_CSB), the 2h marker "2h"; the lab days as the month report stores them.
     <Fact>
     Public Sub EkvoMedianOfThreeSamplesIsTheMiddleValue()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Labor", "Probenart", "CSB Zulauf")
-        Einstellen(e, "CSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_CSB")
-        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
-        e.TextBox72.Text = "2h"
-        e.cbZulProbenahme.Text = "Probenart"
-        Rufe(e, "Button20_Click")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Kategorien = 'Labor'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Nr As New Dictionary(Of String, String), Tabelle As String = ""
-        Do Until bt.EOF
-            Nr(bt.Fields("Parameter").Value) = bt.Fields("DBNr").Value
-            Tabelle = bt.Fields("KatID").Value
-            bt.MoveNext()
-        Loop
-        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .CSB = "10"}, New With {.D = "03.01.2024", .W = 45294, .CSB = "30"}, New With {.D = "04.01.2024", .W = 45295, .CSB = "20"}}
-            cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Zulauf") & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '2h', '" & Tag.CSB & "')")
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Labor", "Probenart", "CSB Zulauf")
+                                 Einstellen(e, "CSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_CSB")
+                                 Probenahme(e, e.cbZulProbenahme)
+                             End Sub)
+        For Each Tag In {(2, "10"), (3, "30"), (4, "20")}
+            Eintragen(New Date(2024, 1, Tag.Item1), "Probenart", "2h", "CSB Zulauf", Tag.Item2)
         Next
-        cn.Close()
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbEKVO").Checked = True
@@ -266,33 +235,15 @@ Public Class BerichtWTests
     ' type, so the 2h mean of the second quarter is that of 10 and 20.
     <Fact>
     Public Sub EkvoPairsEachLabValueWithItsOwnDaysSampleType()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Labor", "Probenart")
-        ParameterAnlegen(e, "Zulauflabor", "BSB Zulauf")
-        Einstellen(e, "BSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_BSB5")
-        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
-        e.TextBox72.Text = "2h"
-        e.cbZulProbenahme.Text = "Probenart"
-        Rufe(e, "Button20_Click")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Ort As New Dictionary(Of String, String())
-        Do Until bt.EOF
-            Ort(bt.Fields("Parameter").Value & "") = {bt.Fields("KatID").Value & "", bt.Fields("DBNr").Value & ""}
-            bt.MoveNext()
-        Loop
-        Dim Eintrag = Sub(Para As String, Tag As Integer, Wert As String) cn.Execute("INSERT INTO [" & Ort(Para)(0) & "] (Datum, DatumWert, [" & Ort(Para)(1) & "]) VALUES ('" & Format(New Date(2024, 4, Tag), "dd.MM.yyyy") & "', '" & CInt(New Date(2024, 4, Tag).ToOADate) & "', '" & Wert & "')")
-        Eintrag("Probenart", 3, "2h") : Eintrag("Probenart", 4, "2h")
-        Eintrag("BSB Zulauf", 2, "100") : Eintrag("BSB Zulauf", 3, "10") : Eintrag("BSB Zulauf", 4, "20")
-        cn.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Labor", "Probenart")
+                                 ParameterAnlegen(e, "Zulauflabor", "BSB Zulauf")
+                                 Einstellen(e, "BSB Zulauf", Sub() e.ComboBox4.Text = "Zulauf_BSB5")
+                                 Probenahme(e, e.cbZulProbenahme)
+                             End Sub)
+        Eintragen(New Date(2024, 4, 2), "BSB Zulauf", "100")
+        Eintragen(New Date(2024, 4, 3), "Probenart", "2h", "BSB Zulauf", "10")
+        Eintragen(New Date(2024, 4, 4), "Probenart", "2h", "BSB Zulauf", "20")
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbEKVO").Checked = True
@@ -308,31 +259,12 @@ Public Class BerichtWTests
     ' "Probenart") shows its COD in the third quarter.
     <Fact>
     Public Sub MeasuringProgrammeShowsCodWithoutBod5Parameter()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Labor", "Probenart", "CSB Ablauf")
-        Einstellen(e, "CSB Ablauf", Sub() e.ComboBox4.Text = "Ablauf_CSB")
-        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
-        e.TextBox72.Text = "2h"
-        e.cbAblProbenahme.Text = "Probenart"
-        Rufe(e, "Button20_Click")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Kategorien = 'Labor'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        Dim Nr As New Dictionary(Of String, String), Tabelle As String = ""
-        Do Until bt.EOF
-            Nr(bt.Fields("Parameter").Value) = bt.Fields("DBNr").Value
-            Tabelle = bt.Fields("KatID").Value
-            bt.MoveNext()
-        Loop
-        cn.Execute("INSERT INTO [" & Tabelle & "] (Datum, DatumWert, [" & Nr("Probenart") & "], [" & Nr("CSB Ablauf") & "]) VALUES ('02.07.2024', '45475', '2h', '25')")
-        cn.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Labor", "Probenart", "CSB Ablauf")
+                                 Einstellen(e, "CSB Ablauf", Sub() e.ComboBox4.Text = "Ablauf_CSB")
+                                 Probenahme(e, e.cbAblProbenahme)
+                             End Sub)
+        Eintragen(New Date(2024, 7, 2), "Probenart", "2h", "CSB Ablauf", "25")
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbMessprogramm").Checked = True
@@ -349,43 +281,23 @@ Public Class BerichtWTests
     ' with its date and its value (rounded to whole numbers, as no decimal places are set).
     <Fact>
     Public Sub SingleParameterInEnglishListsEachDayOfTheMonth()
-        Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Klaerung", "Sichttiefe")
-        e.Close()
-        t.Stop()
-        Dim cn As New ADODB.Connection
-        cn.Provider = "Microsoft.Jet.OLEDB.4.0"
-        cn.Properties("Data Source").Value = Db
-        cn.Open()
-        Dim bt = ObreRix.dbOpenRs(cn, "SELECT * FROM tblBt WHERE Parameter = 'Sichttiefe'", ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic, ADODB.CursorLocationEnum.adUseClient)
-        For Each Tag In {New With {.D = "02.01.2024", .W = 45293, .V = "2,4"}, New With {.D = "03.01.2024", .W = 45294, .V = "2"}}
-            cn.Execute("INSERT INTO [" & bt.Fields("KatID").Value & "] (Datum, DatumWert, [" & bt.Fields("DBNr").Value & "]) VALUES ('" & Tag.D & "', '" & Tag.W & "', '" & Tag.V & "')")
-        Next
-        cn.Close()
+        DemoStart.Einrichten(Sub(e) ParameterAnlegen(e, "Klaerung", "Sichttiefe"))
+        Eintragen(New Date(2024, 1, 2), "Sichttiefe", "2,4")
+        Eintragen(New Date(2024, 1, 3), "Sichttiefe", "2")
 
-        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e")
-        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
-        Try
-            DemoStart.Neu().Show()
-            Dim f = Fenster()
-            Feld(Of RadioButton)(f, "rbEinzelParameter").Checked = True
-            Rufe(f, "rbEinzelParameter_Click", Nothing, EventArgs.Empty)
-            f.rbEinzParaMonatsbericht.Checked = True
-            f.cbxParaAuswahl.SelectedItem = "Sichttiefe"
-            f.cbEinzParameterMonate.SelectedIndex = 0
-            Dim g = f.GridEinzParameter
-            Assert.Equal(3, g.Rows.Count)
-            Assert.Equal("02.01.2024", g.Cells(1, 1).Value)
-            Assert.Equal("2", g.Cells(2, 1).Value)
-            Assert.Equal("03.01.2024", g.Cells(1, 2).Value)
-            f.Close()
-        Finally
-            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
-            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
-            DemoStart.Neu().Show()
-        End Try
+        DemoStart.Englisch(Sub()
+                               Dim f = Fenster()
+                               Feld(Of RadioButton)(f, "rbEinzelParameter").Checked = True
+                               Rufe(f, "rbEinzelParameter_Click", Nothing, EventArgs.Empty)
+                               f.rbEinzParaMonatsbericht.Checked = True
+                               f.cbxParaAuswahl.SelectedItem = "Sichttiefe"
+                               f.cbEinzParameterMonate.SelectedIndex = 0
+                               Dim g = f.GridEinzParameter
+                               Assert.Equal(3, g.Rows.Count)
+                               Assert.Equal("02.01.2024", g.Cells(1, 1).Value)
+                               Assert.Equal("2", g.Cells(2, 1).Value)
+                               Assert.Equal("03.01.2024", g.Cells(1, 2).Value)
+                               f.Close()
+                           End Sub)
     End Sub
 End Class

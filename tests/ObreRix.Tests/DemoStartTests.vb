@@ -53,6 +53,31 @@ Friend Module DemoStart
         Return t
     End Function
 
+    ' Einstellungen (frmErstellen) opened, Tu done in it, closed again (its message boxes closed).
+    Friend Sub Einrichten(Tu As Action(Of frmErstellen))
+        Dim t = MsgBoxenSchliessen()
+        Dim e As New frmErstellen
+        e.Show()
+        Application.DoEvents()
+        Tu(e)
+        e.Close()
+        t.Stop()
+    End Sub
+
+    ' Tu run with English picked in frmMain and the program started again; German again after it.
+    Friend Sub Englisch(Tu As Action)
+        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e")
+        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
+        Try
+            Neu().Show()
+            Tu()
+        Finally
+            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
+            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
+            Neu().Show()
+        End Try
+    End Sub
+
     Friend Function Haupt() As frmMain
         Return Global.ObreRix.My.MyProject.Forms.frmMain
     End Function

@@ -129,14 +129,12 @@ Public Class ModuleTests
     <Fact>
     Public Sub MaintenanceListCountsEachCounterFromItsOwnFirstReading()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Zähler", "Zähler A", "Zähler B")
-        For Each p In {"Zähler A", "Zähler B"}
-            Einstellen(e, p, Sub() e.ComboBox3.SelectedIndex = 1)
-        Next
-        e.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Zähler", "Zähler A", "Zähler B")
+                                 For Each p In {"Zähler A", "Zähler B"}
+                                     Einstellen(e, p, Sub() e.ComboBox3.SelectedIndex = 1)
+                                 Next
+                             End Sub)
         Vorlage("Monat", "MBZ", "Zähler A", "Zähler B")
         Dim b = Monatsbericht("MBZ", 2024, 3)
         For d = 1 To 3

@@ -214,16 +214,11 @@ Public Class PETests
     Public Sub MeasuringProgramPrintoutCountsItsPages()
         Daten()
         Dim t = DemoStart.MsgBoxenSchliessen()
-        Dim e As New ObreRix.frmErstellen
-        e.Show()
-        Application.DoEvents()
-        ParameterAnlegen(e, "Labor", "Probenart") ' a text parameter, the effluent's sample type with the 2h marker
-        Einstellen(e, "Probenart", Sub() e.ComboBox3.SelectedItem = "Text")
-        e.TabControl1.SelectedTab = e.TabControl1.TabPages("TabOptionen")
-        e.TextBox72.Text = "2h"
-        e.cbAblProbenahme.Text = "Probenart"
-        Rufe(e, "Button20_Click")
-        e.Close()
+        DemoStart.Einrichten(Sub(e)
+                                 ParameterAnlegen(e, "Labor", "Probenart") ' a text parameter, the effluent's sample type with the 2h marker
+                                 Einstellen(e, "Probenart", Sub() e.ComboBox3.SelectedItem = "Text")
+                                 Probenahme(e, e.cbAblProbenahme)
+                             End Sub)
         Vorlage("Monat", "MP", "Probenart")
         For Monat = 1 To 7
             Dim b = Monatsbericht("MP", 2024, Monat)
@@ -272,33 +267,30 @@ Public Class PETests
     Public Sub LevelGaugePrintoutInEnglishHoldsTheMonthlyMean()
         Daten()
         Monatswerte(5, (1, 2, "2"), (1, 3, "4"))
-        SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "e") ' English picked in frmMain, the program started again
-        SaveSetting("DALTETECBtNet", "frmMain", "Land", "en-GB")
         Dim t = DemoStart.MsgBoxenSchliessen()
         Try
-            DemoStart.Neu().Show()
-            Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
-            m.Show()
-            Application.DoEvents()
-            m.RBWasserWerk.PerformClick()
-            m.TabControl4.SelectedTab = m.TabWWBrunnen
-            Rufe(m, "TabControl4_Click")
-            m.cbBQE_BQBez.Text = "Pegel 1" ' the gauge set up, its level read from Zulaufmenge
-            m.cbBQE_BQKennzahl.SelectedItem = "1131_Level"
-            m.cbBQE_Entnahme.Text = "Zulaufmenge"
-            Rufe(m, "butBQE_Speichern_Click")
-            m.rbBQ_MonatsWerte.Checked = True
-            m.DTPBQmonat.Value = New Date(2024, 5, 15)
-            m.cbBQ_Bez.SelectedItem = "Pegel 1"
-            t.Stop()
-            Dim text = PdfText("WWBrunnen")
-            Assert.Contains("Wells and springs", text)
-            Assert.Matches("May\s+3\.00", text)
-            Zu(m)
+            DemoStart.Englisch(Sub() ' English picked in frmMain, the program started again
+                                   Dim m = Global.ObreRix.My.MyProject.Forms.frmModule
+                                   m.Show()
+                                   Application.DoEvents()
+                                   m.RBWasserWerk.PerformClick()
+                                   m.TabControl4.SelectedTab = m.TabWWBrunnen
+                                   Rufe(m, "TabControl4_Click")
+                                   m.cbBQE_BQBez.Text = "Pegel 1" ' the gauge set up, its level read from Zulaufmenge
+                                   m.cbBQE_BQKennzahl.SelectedItem = "1131_Level"
+                                   m.cbBQE_Entnahme.Text = "Zulaufmenge"
+                                   Rufe(m, "butBQE_Speichern_Click")
+                                   m.rbBQ_MonatsWerte.Checked = True
+                                   m.DTPBQmonat.Value = New Date(2024, 5, 15)
+                                   m.cbBQ_Bez.SelectedItem = "Pegel 1"
+                                   t.Stop()
+                                   Dim text = PdfText("WWBrunnen")
+                                   Assert.Contains("Wells and springs", text)
+                                   Assert.Matches("May\s+3\.00", text)
+                                   Zu(m)
+                               End Sub)
         Finally
             t.Stop()
-            SaveSetting("DALTETECBtNet", "frmMain", "Sprache", "d")
-            SaveSetting("DALTETECBtNet", "frmMain", "Land", "de-DE")
         End Try
     End Sub
 
