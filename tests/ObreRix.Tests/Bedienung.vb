@@ -147,6 +147,23 @@ Friend Module Bedienung
         Return f.GetType().GetProperty(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f)
     End Function
 
+    ' In the extras' maintenance settings the parameters whose name starts with Praefix taken into the maintenance
+    ' list, the first two of it given the task Aufgabe every Stunden operating hours; then the maintenance list shown.
+    Friend Sub Wartungsaufgaben(f As ObreRix.frmModule, Praefix As String, Aufgabe As String, Stunden As String)
+        Rufe(f, "btWakaEinstellungen_Click")
+        For Each i As ListViewItem In f.ListView1.Items
+            i.Selected = i.SubItems(1).Text.StartsWith(Praefix)
+        Next
+        Rufe(f, "Button3_Click")
+        For i = 0 To 1
+            f.ListView2.SelectedItems.Clear()
+            f.ListView2.Items(i).Selected = True
+            f.TextBox10.Text = Aufgabe : f.TextBox16.Text = Stunden
+            Rufe(f, "Button10_Click")
+        Next
+        Rufe(f, "rbWaka_Click")
+    End Sub
+
     ' A handler or method of f run as its event runs it; with no arguments given, as (Nothing, EventArgs.Empty).
     Friend Sub Rufe(f As Object, Name As String, ParamArray a() As Object)
         f.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(f, If(a.Length = 0, New Object() {Nothing, EventArgs.Empty}, a))

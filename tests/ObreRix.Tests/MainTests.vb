@@ -98,18 +98,7 @@ Public Class MainTests
         Dim f As New ObreRix.frmModule
         f.Show()
         Application.DoEvents()
-        Rufe(f, "btWakaEinstellungen_Click")
-        For Each i As ListViewItem In f.ListView1.Items
-            i.Selected = i.SubItems(1).Text.StartsWith("Gebläse")
-        Next
-        Rufe(f, "Button3_Click")
-        For i = 0 To 1
-            f.ListView2.SelectedItems.Clear()
-            f.ListView2.Items(i).Selected = True
-            f.TextBox10.Text = "Lager" : f.TextBox16.Text = "100"
-            Rufe(f, "Button10_Click")
-        Next
-        Rufe(f, "rbWaka_Click")
+        Wartungsaufgaben(f, "Gebläse", "Lager", "100")
         f.DTPWartungsDatum.Value = New Date(2024, 3, 1)
         Dim g = CType(f.Controls.Find("GridWaka", True)(0), dalneVia.Grid)
         For Each p In {"Gebläse 1", "Gebläse 2"}

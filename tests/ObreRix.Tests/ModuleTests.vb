@@ -143,18 +143,7 @@ Public Class ModuleTests
         Next
         b.Close()
         Dim f = Modul()
-        Rufe(f, "btWakaEinstellungen_Click")
-        For Each i As ListViewItem In f.ListView1.Items
-            i.Selected = i.SubItems(1).Text.StartsWith("Zähler ")
-        Next
-        Rufe(f, "Button3_Click")
-        For i = 0 To 1
-            f.ListView2.SelectedItems.Clear()
-            f.ListView2.Items(i).Selected = True
-            f.TextBox10.Text = "Ölwechsel" : f.TextBox16.Text = "100"
-            Rufe(f, "Button10_Click")
-        Next
-        Rufe(f, "rbWaka_Click")
+        Wartungsaufgaben(f, "Zähler ", "Ölwechsel", "100")
         f.DTPWartungsDatum.Value = New Date(2024, 3, 1)
         Dim g = Feld(Of dalneVia.Grid)(f, "GridWaka")
         Dim Zeile = Function(p As String) Enumerable.Range(1, g.Rows.Count - 1).First(Function(r) g.Cells(2, r).Value & "" = p)
