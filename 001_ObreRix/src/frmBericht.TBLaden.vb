@@ -751,7 +751,7 @@ MyCatch:
 
         ' The value rows in the summary loop use these offsets from TBParamt3: +1 sum, +2 min, +3
         ' mean, +4 max, +5 count, +6 and +7 sliding min and max, +8 filter name, +9 daily value.
-        ' The German labels follow that layout.
+        ' The labels of both languages follow that layout.
         If Sprache = "e" Then
             'Spalten unterscheiden sich im Inhalt
             GridTB.Cells(0, TBParamt3 + 1).Value = "Sum"
@@ -773,19 +773,24 @@ MyCatch:
 
             'Anzahl für kleiner als Grenzwert wird gar nicht benötigt
 
-            GridTB.Rows(TBParamt3 + 6).StringAlignHorz = dalneVia.eContentAlign.Center
-            GridTB.Rows(TBParamt3 + 6).Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
-            GridTB.Cells(0, TBParamt3 + 6).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
-            GridTB.Cells(0, TBParamt3 + 6).Value = "Takeover filter"
-            GridTB.Rows(TBParamt3 + 6).BackColorCell = Color.Gray
-            GridTB.Rows(TBParamt3 + 6).ForeColorCell = Color.White
-            GridTB.Cells(0, TBParamt3 + 6).StringAlignHorz = dalneVia.eContentAlign.Near
-            GridTB.Cells(0, TBParamt3 + 6).BackColorFixed = Color.Gray
-            GridTB.Cells(0, TBParamt3 + 6).ForeColorFixed = Color.White
+            GridTB.Cells(0, TBParamt3 + 6).Value = "Slide Min"
+            GridTB.Rows(TBParamt3 + 6).BackColorCell = Color.WhiteSmoke
+            GridTB.Cells(0, TBParamt3 + 7).Value = "Slide Max"
+            GridTB.Rows(TBParamt3 + 7).BackColorCell = Color.WhiteSmoke
+
+            GridTB.Rows(TBParamt3 + 8).StringAlignHorz = dalneVia.eContentAlign.Center
+            GridTB.Rows(TBParamt3 + 8).Font = New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
+            GridTB.Cells(0, TBParamt3 + 8).Font = New Font("Microsoft Sans Serif", 9, FontStyle.Bold)
+            GridTB.Cells(0, TBParamt3 + 8).Value = "Takeover filter"
+            GridTB.Rows(TBParamt3 + 8).BackColorCell = Color.Gray
+            GridTB.Rows(TBParamt3 + 8).ForeColorCell = Color.White
+            GridTB.Cells(0, TBParamt3 + 8).StringAlignHorz = dalneVia.eContentAlign.Near
+            GridTB.Cells(0, TBParamt3 + 8).BackColorFixed = Color.Gray
+            GridTB.Cells(0, TBParamt3 + 8).ForeColorFixed = Color.White
 
             'Dieses feld muss sein, sonst wird das Feld mit dem Gridhintergrund gefärbt
-            GridTB.Cells(0, TBParamt3 + 7).Value = "Daily value"
-            GridTB.Rows(TBParamt3 + 7).BackColorCell = Color.WhiteSmoke
+            GridTB.Cells(0, TBParamt3 + 9).Value = "Daily value"
+            GridTB.Rows(TBParamt3 + 9).BackColorCell = Color.WhiteSmoke
 
         Else
             GridTB.Cells(0, TBParamt3 + 1).Value = "Summe"

@@ -139,6 +139,25 @@ Public Class BerichtTests
         cn.Close()
     End Sub
 
+    ' With the English language setting the day report keeps its summary rows below the readings as the German one
+    ' does: the row labelled "Daily value" holds the day value (the sum of 12 and 8), the filter name above it.
+    <Fact>
+    Public Sub EnglishDayReportShowsTheDayValueInItsRow()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Dim Zeilen As String() = Nothing
+        DemoStart.Englisch(Sub()
+                               Dim f = Tagesbericht("TB1", New Date(2024, 5, 20))
+                               Ablesung(f, 4, New Date(2024, 5, 20, 8, 0, 0), "12")
+                               Ablesung(f, 5, New Date(2024, 5, 20, 16, 0, 0), "8")
+                               Dim g = f.GridTB
+                               Dim Zeile = Enumerable.Range(4, g.Rows.Count - 4).FirstOrDefault(Function(r) g.Cells(0, r).Value & "" = "Daily value")
+                               Zeilen = {g.Cells(1, Zeile - 1).Value & "", g.Cells(1, Zeile).Value & ""}
+                               f.Close()
+                           End Sub)
+        t.Stop()
+        Assert.Equal({"Sum", "20"}, Zeilen)
+    End Sub
+
     ' A day reading of a number parameter is checked as the month entry checks it: "abc" is refused.
     <Fact>
     Public Sub DayEntryRefusesLettersForANumber()
