@@ -98,7 +98,7 @@ Partial Public Class frmBericht
 
 
         With rsBtAdo3
-            .MoveFirst()
+            If Not .EOF Then .MoveFirst()
         End With
 
         ' Template entries whose parameter name is no longer in tblBt are deleted from tblFD

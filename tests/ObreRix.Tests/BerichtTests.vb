@@ -328,6 +328,28 @@ Public Class BerichtTests
         Assert.Equal({"Zulauf", "", "12"}, Zeile)
     End Sub
 
+    ' A month template whose only parameter is deleted in Einstellungen while the report window lists it: the PD
+    ' layout (RB2MB) says that the template holds nothing, as the standard layout does.
+    <Fact>
+    Public Sub PDLayoutOfATemplateLeftEmptySaysSo()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        DemoStart.Einrichten(Sub(e) ParameterAnlegen(e, "Einzeln", "Allein"))
+        Vorlage("Monat", "MBE", "Allein")
+        Dim f = Bericht("Monat", "MBE")
+        DemoStart.Einrichten(Sub(e)
+                                 e.CBKategorien.Text = "Einzeln"
+                                 e.CBParameter.Text = "Allein"
+                                 Rufe(e, "Button3_Click")
+                             End Sub)
+        DemoStart.Meldungen.Clear()
+        Feld(Of RadioButton)(f, "RB2MB").Checked = True
+        f.udMonat.Value = 2024
+        Rufe(f, "btnMonatX_Click", f.GetType().GetProperty("btnMonat3", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), EventArgs.Empty)
+        f.Close()
+        t.Stop()
+        Assert.Contains(DemoStart.Meldungen, Function(m) m.EndsWith("Kein Monatsbericht ausgewählt"))
+    End Sub
+
     ' A weather key held for one day only (a day report's day value taken over into its month): the month report (as
     ' typed and when loaded) and the 365-day year report count that day as the dry-weather (TW) day, not the first of
     ' the range. The key parameter "Wetter" is made in the settings in a category of its own (assignment
