@@ -513,7 +513,7 @@ Partial Public Class frmAuswertung
 
     ''' <summary>
     ''' Builds an outline tree in GridGrafik from tblBt. Row 0 is a header, and each category row
-    ''' has five parameter rows as children.
+    ''' has its own parameters' rows as children.
     ''' </summary>
     Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs)
 
