@@ -2206,7 +2206,8 @@ Public NotInheritable Class KHPE
 
     ''' <summary>
     ''' Writes justified text in lines of Width, starting at X, Y. Words are collected while the
-    ''' line stays narrower than Width. The spare width is shared among the gaps, and on stretched
+    ''' line stays narrower than Width; a line's first word is taken even when it is wider, and a
+    ''' line of one word is not stretched. The spare width is shared among the gaps, and on stretched
     ''' lines the last word is right-aligned at X + Width. For example, Width 1000 with four words
     ''' totalling 820 gives three gaps of 60. The last line of the text is not stretched and uses
     ''' the normal space width.
@@ -2238,7 +2239,7 @@ Public NotInheritable Class KHPE
                     strWord = Text
                 End If
 
-                If gstr_Len_ZMM(tmp & " " & strWord) < Width Then
+                If gstr_Len_ZMM(tmp & " " & strWord) < Width OrElse tmp = "" Then
                     If intPos > 0 Then
                         tmp = tmp & " " & strWord
                         Text = Mid(Text, Len(strWord) + 2)
@@ -2283,7 +2284,7 @@ Public NotInheritable Class KHPE
             End While
 
 
-            If Text.Length > 0 Then
+            If Text.Length > 0 AndAlso UBound(tmpArray) > 0 Then
                 If (Text.Length > 0) Then
                     spaceWidthXtra = Width
                     spaceWidthXtra -= gstr_Len_ZMM(tmp)

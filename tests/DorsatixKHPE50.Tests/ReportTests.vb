@@ -109,6 +109,23 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub TextBlockSetsLongWordsOnLinesOfTheirOwn()
+        ' a justified remark in a column of 40 mm: "Die" stands alone before the long word, which is wider than the column
+        Dim khr = Path.Combine(Dir, "block.khr"), txt = Path.Combine(Dir, "block.txt")
+        Dim k As New KHPE
+        k.C_SetPrinterName("PDF")
+        Assert.True(k.C_Open(False, khr, False))
+        k.sSetFontEasy("Arial", 10)
+        k.pDrawTextBlock("Die Belebungsbeckenbeschickungspumpe wurde am Montag gewartet", 200, 300, 400)
+        k.C_EndPage()
+        k.C_EndPrint()
+        Assert.True(k.C_Export(khr, txt, KHPE.ExportFormat.Text))
+        Dim text = File.ReadAllText(txt, System.Text.Encoding.Default)
+        Assert.All({"Die", "Belebungsbeckenbeschickungspumpe", "Montag", "gewartet"}, Sub(w) Assert.Contains(w, text))
+        k.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub Rtf2FlowsOverPagesAndReturns()
         ' 40 paragraphs, the n-th n letters long, in a box of a third of a page
         Dim rtf = Path.Combine(Dir, "lang.rtf"), khr = Path.Combine(Dir, "rtf2.khr"), pdf = Path.Combine(Dir, "rtf2.pdf")
