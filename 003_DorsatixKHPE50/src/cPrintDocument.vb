@@ -267,6 +267,8 @@ Friend Class cPrintDocument
                 C_SetPrinterPapersize = True
                 Exit Function
             End If
+            C_SetPrinterPapersize = False
+            Exit Function
 
         End If
 
