@@ -140,9 +140,9 @@ namespace dalneVia {
     ///
     internal ControlDisplayInfo (Grid grd, Control ctrl, string propName) {
       vGrid = grd;
+      Init();
       Control = ctrl;
       PropertyName = propName;
-      Init();
     }
 
     ///
