@@ -123,9 +123,9 @@ namespace dalneVia {
 
     private ControlEditInfo (Grid grd, Control ctrl, string propName) {
       vGrid = grd;
+      Init();
       Control = ctrl;
       PropertyName = propName;
-      Init();
     }
 
     ///
