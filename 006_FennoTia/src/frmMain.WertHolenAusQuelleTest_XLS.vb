@@ -246,17 +246,15 @@ Partial Public Class frmMain
             Return Nothing
         End If
 
-        ' Open is outside the Try, so a file that cannot be opened raises the error to the caller
-        ' instead of returning Nothing.
-        connection.Open()
         ' A range from a cell to itself, for example sheet "Data" and cell "B2" giving
         ' [Data$B2:B2], returns one row with one column; HDR=No keeps that cell from being taken
         ' as a header.
         Dim getData As OleDbCommand = New OleDbCommand("SELECT * FROM [" & excelsheet & "$" & cell & ":" & cell & "]", connection)
         Dim _result As String = Nothing
-        ' Read errors are swallowed; the caller then receives whatever was read so far, Nothing if
-        ' no row was read.
+        ' Open and read errors are swallowed; the caller then receives whatever was read so far,
+        ' Nothing if the file could not be opened or no row was read.
         Try
+            connection.Open()
             Dim reader As OleDbDataReader = getData.ExecuteReader()
 
             While reader.Read()

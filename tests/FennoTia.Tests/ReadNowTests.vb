@@ -263,4 +263,20 @@ Public Class ReadNowTests
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each tmp In Directory.GetFiles(Application.StartupPath, "OPCData*_Demo-Version.tmp") : File.Delete(tmp) : Next
     End Sub
+
+    ' A damaged workbook (not a workbook at all) as an xls_1 source: the source screen's test read
+    ' leaves the value empty.
+    <Fact>
+    Public Sub TestReadOfADamagedWorkbookLeavesTheValueEmpty()
+        Dim xls = Path.Combine(Root, "kaputt.xls")
+        File.WriteAllText(xls, "keine Arbeitsmappe")
+        Using f As New FennoTia.frmMain()
+            f.Show()
+            Application.DoEvents()
+            f.CBTypXLS.Text = "xls_1" : f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1"
+            f.txtXLSdatumZelle.Text = "A2" : f.txtXLSparameterZelle.Text = "B2"
+            Rufe(f, "Button8_Click")
+            Assert.Equal("", f.lblErmittelterWertXLS.Text)
+        End Using
+    End Sub
 End Class
