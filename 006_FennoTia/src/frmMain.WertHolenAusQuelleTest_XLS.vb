@@ -128,9 +128,9 @@ Partial Public Class frmMain
 
             'Strin as Reference speicher in Variable
             objConnection = New OleDb.OleDbConnection(strCnn)
-            'Verbindung öffnen, weil wir wollen ja von der Datei etwas auslesen
-            objConnection.Open()
             Try
+                'Verbindung öffnen, weil wir wollen ja von der Datei etwas auslesen
+                objConnection.Open()
 
                 'das sql kann natürlich weitere details enthalten um die auswahl einzugrenzen. welche sqls möglich sind, 
                 'hängt wahrscheinlich komplett vom "treiber" ab.

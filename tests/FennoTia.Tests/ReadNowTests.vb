@@ -264,8 +264,8 @@ Public Class ReadNowTests
         For Each tmp In Directory.GetFiles(Application.StartupPath, "OPCData*_Demo-Version.tmp") : File.Delete(tmp) : Next
     End Sub
 
-    ' A damaged workbook (not a workbook at all) as an xls_1 source: the source screen's test read
-    ' leaves the value empty.
+    ' A damaged workbook (not a workbook at all) as an xls_1 and as an xls_2 source: the source screen's
+    ' test read leaves the value empty (xls_2 shows the error in its message).
     <Fact>
     Public Sub TestReadOfADamagedWorkbookLeavesTheValueEmpty()
         Dim xls = Path.Combine(Root, "kaputt.xls")
@@ -273,10 +273,13 @@ Public Class ReadNowTests
         Using f As New FennoTia.frmMain()
             f.Show()
             Application.DoEvents()
-            f.CBTypXLS.Text = "xls_1" : f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1"
-            f.txtXLSdatumZelle.Text = "A2" : f.txtXLSparameterZelle.Text = "B2"
-            Rufe(f, "Button8_Click")
-            Assert.Equal("", f.lblErmittelterWertXLS.Text)
+            f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1"
+            f.txtXLSdatumZelle.Text = "A2" : f.txtXLSparameterZelle.Text = "B2" : f.txtXLSdatumSpalte.Text = "1" : f.txtXLSparameterSpalte.Text = "2"
+            For Each typ In {"xls_1", "xls_2"}
+                f.CBTypXLS.Text = typ
+                Anlage.MitAntworten(Sub() Rufe(f, "Button8_Click"))
+                Assert.Equal("", f.lblErmittelterWertXLS.Text)
+            Next
         End Using
     End Sub
 End Class
