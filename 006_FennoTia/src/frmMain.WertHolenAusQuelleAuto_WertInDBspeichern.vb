@@ -2087,9 +2087,9 @@ naechsterFahrMonatdir:
                                         ' HDR=No, which returns every row.
                                         strConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source='" & excelAccessPfad & "';Extended Properties=""Excel 8.0;HDR=YES"""
                                         xlDateCn = New OleDb.OleDbConnection(strConnectionString)
-                                        xlDateCn.Open()
 
                                         Try
+                                            xlDateCn.Open()
                                             ' "$" after the name addresses the whole sheet, and
                                             ' "]" is doubled inside the brackets.
                                             xlDateCmd = New OleDb.OleDbCommand("Select * From [" & Replace(strExcelBlatt, "]", "]]") & "$]", xlDateCn)

@@ -282,4 +282,19 @@ Public Class ReadNowTests
             Next
         End Using
     End Sub
+
+    ' A damaged workbook as the xls_2 source of one parameter, read first (sources go by path): the
+    ' read now still stores the csv source of another.
+    <Fact>
+    Public Sub ReadNowGoesOnPastADamagedWorkbookSource()
+        Dim xls = Path.Combine(Root, "kaputt.xls")
+        File.WriteAllText(xls, "keine Arbeitsmappe")
+        Quelle("Temperatur", Sub(f)
+                                 f.CBTypXLS.Text = "xls_2" : f.CBZielXLS.Text = "Monatsbericht"
+                                 f.txtQuellpfad_XLS.Text = xls : f.txtXLStabelle.Text = "Tabelle1"
+                                 f.txtXLSdatumSpalte.Text = "1" : f.txtXLSparameterSpalte.Text = "2"
+                             End Sub)
+        ReadNow("ButtonSofort_Click", "DTPAbfrageDatum")
+        Assert.Equal("12", Monatswert("Menge", Tag))
+    End Sub
 End Class
