@@ -1927,7 +1927,6 @@ naechsterFahrMonatdir:
                                         .Provider = "Microsoft.Jet.OLEDB.4.0"
                                         .CursorLocation = CursorLocationEnum.adUseClient
                                         .Properties("Data Source").Value = strAblagepfad
-                                        .Open()
                                     End With
 
                                     ' The read day as text in the current culture's short date
@@ -1936,6 +1935,7 @@ naechsterFahrMonatdir:
                                     MonatDatum = dtVortag.Date
 
                                     Try
+                                        OPCMBDCn.Open()
                                         ' Table and column names come from the configuration.
                                         ' "]" is doubled so a name cannot close its bracket,
                                         ' and "'" is doubled inside the literal.
@@ -1967,7 +1967,7 @@ naechsterFahrMonatdir:
                                         GoTo kamgleichraus
 
                                     Catch ex As Exception
-                                        ' Any error while querying skips the record.
+                                        ' Any error while opening or querying skips the record.
                                         AusgabeWert = ""
                                         GoTo naechster ' Hier den Datensatz verwerfen
                                     End Try
