@@ -284,8 +284,10 @@ Partial Public Class frmMain
                 strBTB = lbBTB.SelectedItem & ""
 
                 SaveSetting("DALTETECBtNet", "OPC", "_DatenloggerPath", strPfad)
-                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", False)
-                SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", False)
+                If strBTB <> "" Then
+                    SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktiv", False)
+                    SaveSetting("DALTETECBtNet", strBTB, "_LoggerIstAktivImTray", False)
+                End If
                 SaveSetting("DALTETECBtNet", "frmMain", "LoggerEinAus", "0")
                 SaveSetting("DALTETECBtNet", "frmMain", "LoggerOPCEinAus", "0")
 
