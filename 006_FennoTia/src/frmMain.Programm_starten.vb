@@ -272,11 +272,14 @@ Partial Public Class frmMain
         Dim OPCItem As String
 
         ' The last OPC session is stored per plant in the registry section named by AktuBTB2.
-        ' Absent values read as "".
-        OPCTyp = GetSetting("DALTETECBtNet", AktuBTB2, "OPCTyp", "")
-        OPCParameter = GetSetting("DALTETECBtNet", AktuBTB2, "OPCParameter", "")
-        OPCServer = GetSetting("DALTETECBtNet", AktuBTB2, "OPCServer", "")
-        OPCItem = GetSetting("DALTETECBtNet", AktuBTB2, "OPCItem", "")
+        ' Absent values read as "", and so do all four when no plant is selected (the demo
+        ' fallback), as an empty section cannot be read.
+        If AktuBTB2 <> "" Then
+            OPCTyp = GetSetting("DALTETECBtNet", AktuBTB2, "OPCTyp", "")
+            OPCParameter = GetSetting("DALTETECBtNet", AktuBTB2, "OPCParameter", "")
+            OPCServer = GetSetting("DALTETECBtNet", AktuBTB2, "OPCServer", "")
+            OPCItem = GetSetting("DALTETECBtNet", AktuBTB2, "OPCItem", "")
+        End If
 
         ' Resumes only when autostart is on and a parameter was saved. Type, server and item are
         ' applied as saved, even if empty.

@@ -297,4 +297,23 @@ Public Class ReadNowTests
         ReadNow("ButtonSofort_Click", "DTPAbfrageDatum")
         Assert.Equal("12", Monatswert("Menge", Tag))
     End Sub
+
+    ' The logger started with a database path of the plant (Liz0) pointing at a missing file, restored
+    ' afterwards: it starts without an error and without a parameter list. DBPfad: the demo fallback,
+    ' no plant selected.
+    <Fact>
+    Public Sub StartWithAMissingDatabase()
+        For Each k In {"DBPfad"}
+            Dim alt = GetSetting("DALTETECBtNet", "Liz0", k)
+            SaveSetting("DALTETECBtNet", "Liz0", k, Path.Combine(Root, "fehlt.mdb"))
+            Try
+                Using f As New FennoTia.frmMain()
+                    Anlage.MitAntworten(Sub() f.Show())
+                    Assert.Equal(0, f.ListView1.Items.Count)
+                End Using
+            Finally
+                SaveSetting("DALTETECBtNet", "Liz0", k, alt)
+            End Try
+        Next
+    End Sub
 End Class
