@@ -558,8 +558,9 @@ Partial Public Class frmMain
         End If
 
         Dim DBDateiInfo As New FileInfo(DBDatei)
-        ' If the main database is missing, the form closes and neither connection is opened.
-        If Not DBDateiInfo.Exists Then
+        ' If the main or the daily-report database is missing, the form closes and neither
+        ' connection is opened.
+        If Not DBDateiInfo.Exists Or Not File.Exists(DBPfadTB) Then
             If Sprache = "e" Then
 
                 MsgBox("Database was not found. Operation is canceled", MsgBoxStyle.Critical, "Error")

@@ -300,10 +300,10 @@ Public Class ReadNowTests
 
     ' The logger started with a database path of the plant (Liz0) pointing at a missing file, restored
     ' afterwards: it starts without an error and without a parameter list. DBPfad: the demo fallback,
-    ' no plant selected.
+    ' no plant selected; DBPfadTB: the daily-report database, the start says so and stops.
     <Fact>
     Public Sub StartWithAMissingDatabase()
-        For Each k In {"DBPfad"}
+        For Each k In {"DBPfad", "DBPfadTB"}
             Dim alt = GetSetting("DALTETECBtNet", "Liz0", k)
             SaveSetting("DALTETECBtNet", "Liz0", k, Path.Combine(Root, "fehlt.mdb"))
             Try
