@@ -145,9 +145,9 @@ Partial Public Class frmMain
                         Try
                             Umgebungsvariable = Middle(txtQuellpfad_CSV.Text, "%", "%")
 
-                            ' Environ returns an empty string for an unknown name, and then the
-                            ' entered text is used as it stands.
-                            If Umgebungsvariable <> "" Then dateiname = Environ(Umgebungsvariable)
+                            ' The variable is replaced by its value and the rest of the path kept;
+                            ' an unknown name stays as it stands.
+                            If Umgebungsvariable <> "" Then dateiname = Environment.ExpandEnvironmentVariables(txtQuellpfad_CSV.Text)
 
                         Catch ex As Exception
                             dateiname = ""

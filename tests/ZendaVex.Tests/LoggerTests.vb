@@ -220,4 +220,22 @@ Public Class LoggerTests
         Assert.Equal("3", f.txXLSBEBeginn.Text)
         f.Dispose()
     End Sub
+
+    ' A date-named source whose path begins with an environment variable and goes on into a
+    ' subfolder, tried with the CSV tab's test button: the chosen day's file there is read.
+    <Fact>
+    Public Sub DateNamedSourceBelowAnEnvironmentVariable()
+        Directory.CreateDirectory(Path.Combine(Root, "tage"))
+        File.WriteAllLines(Path.Combine(Root, "tage", "werte_10032026.csv"), {"10.03.2026;12,5"})
+        Environment.SetEnvironmentVariable("ZV_QUELLE", Root)
+        Dim f = Start()
+        f.CBTypCSV.Text = "csv_1" : f.CBTrenner.Text = ";" : f.RBQuelleMitDatum.Checked = True
+        f.txtQuellpfad_CSV.Text = "%ZV_QUELLE%/tage/werte_ddmmyyyy.csv" : f.TBKennung.Text = "werte_ddmmyyyy"
+        f.TextBox1.Text = "0" : f.TextBox3.Text = "1" : f.TextBox5.Text = "2"
+        f.DateTimePickerCSV.Value = New Date(2026, 3, 10)
+        Run(f, "Button1_Click")
+        f.Dispose()
+        Assert.Equal("12,5", f.LabelErmittelterWert.Text)
+    End Sub
+
 End Class
