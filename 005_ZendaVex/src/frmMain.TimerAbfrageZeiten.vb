@@ -117,7 +117,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub TimerAbfrageZeiten_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAbfrageZeiten.Tick
-        Dim CTdatum As Date
+        Dim CTdatum As Date = Now.Date
         Dim NextTimeAusgabe As Date
         Dim Minuten As Long
         Dim Minute1 As Date
@@ -161,7 +161,7 @@ Partial Public Class frmMain
                     ' below is skipped.
                     NextAusgabeStartMB = DateAdd(DateInterval.Minute, Minuten, NextAusgabeStartMB)
                     ' Still in the past after one step, so the schedule is rebuilt. CTdatum starts
-                    ' at the default Date, midnight, and advances minute by minute until its
+                    ' at midnight today and advances minute by minute until its
                     ' minute equals the start minute. The search is capped at 61 steps. From there
                     ' it adds Minuten until it passes Now. For example, start minute 15 and
                     ' Minuten 60 give 00:15, 01:15, 02:15, and so on, so every run falls on minute
@@ -194,7 +194,7 @@ ZyklusGefunden:
     End Sub
 
     Private Sub TimerAbfrageZeitenTB_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAbfrageZeitenTB.Tick
-        Dim CTdatum As Date
+        Dim CTdatum As Date = Now.Date
         Dim NextTimeAusgabe As Date
         Dim Minuten As Long
         Dim Minute1 As Date
@@ -268,7 +268,7 @@ ZyklusGefunden:
     End Sub
 
     Private Sub TimerAbfrageZeitenSB_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerAbfrageZeitenSB.Tick
-        Dim CTdatum As Date
+        Dim CTdatum As Date = Now.Date
         Dim NextTimeAusgabe As Date
         Dim Minuten As Long
         Dim Minute1 As Date

@@ -238,4 +238,23 @@ Public Class LoggerTests
         Assert.Equal("12,5", f.LabelErmittelterWert.Text)
     End Sub
 
+    ' Cyclic reading every 60 minutes whose next run lies hours behind (the monthly, daily and
+    ' special-structure report): a tick of its timer puts the next run ahead of now.
+    <Fact>
+    Public Sub CycleFarBehindIsPutAheadOfNow()
+        Dim f = Start()
+        f.txtMinuten.Text = "60" : f.txtMinutenTB.Text = "60" : f.txtMinutenSB.Text = "60"
+        f.txtZyklusStartMinuteMB.Text = "0" : f.txtZyklusStartMinuteTB.Text = "0" : f.txtZyklusStartMinuteSB.Text = "0"
+        f.RBAlleMinuten.Checked = True : f.RBAlleMinutenTB.Checked = True : f.rbAlleMinutenSB.Checked = True
+        f.CBZeitsteuerung.Checked = True
+        For Each b In {"MB", "TB", "SB"}
+            Dim feld = GetType(ZendaVex.frmMain).GetField("NextAusgabeStart" & b, BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim vor = Now
+            feld.SetValue(f, vor.AddHours(-5))
+            Anlage.MitAntworten(Sub() Run(f, "TimerAbfrageZeiten" & If(b = "MB", "", b) & "_Tick"))
+            Assert.True(CDate(feld.GetValue(f)) > vor, b & ": " & feld.GetValue(f))
+        Next
+        f.Dispose()
+    End Sub
+
 End Class
