@@ -399,7 +399,7 @@ Partial Public Class frmMain
                         DTPAbfrageDatumTB.Value = DateAdd(DateInterval.Day, 1, DTPAbfrageDatumTB.Value)
 
                     Else
-                        DBWerte = AnzahlWerte
+                        DBWerte = AnzahlWerte + 1
                     End If
 
 

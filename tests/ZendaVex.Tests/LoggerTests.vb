@@ -257,4 +257,26 @@ Public Class LoggerTests
         f.Dispose()
     End Sub
 
+    ' Stop (Button11) pressed during a daily-report read over ten days: the read ends there. A read
+    ' that does not end is aborted after 30 s.
+    <Fact>
+    Public Sub StopEndsTheDailyRangeRead()
+        Dim f = Start()
+        f.cbAbDatumEinlesenTB.Checked = True
+        f.DTPAbfrageDatumTB.Value = New Date(2026, 3, 1) : f.DTPAbfrageBisDatumTB.Value = New Date(2026, 3, 10)
+        Dim t As New Timer With {.Interval = 1}
+        AddHandler t.Tick, Sub() Run(f, "Button11_Click")
+        Dim ui = Threading.Thread.CurrentThread, fertig As New Threading.ManualResetEvent(False), beendet = False
+        Dim w As New Threading.Thread(Sub() If Not fertig.WaitOne(30000) Then ui.Abort())
+        w.Start() : t.Start()
+        Try
+            Run(f, "ButtonSofortTB_Click") : beendet = True
+        Catch ex As Exception
+            Threading.Thread.ResetAbort()
+        End Try
+        fertig.Set() : t.Dispose()
+        f.Dispose()
+        Assert.True(beendet)
+        Assert.True(f.DTPAbfrageDatumTB.Value.Date < New Date(2026, 3, 11), f.DTPAbfrageDatumTB.Value.ToString())
+    End Sub
 End Class
