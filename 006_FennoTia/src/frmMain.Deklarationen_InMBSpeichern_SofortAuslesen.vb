@@ -132,6 +132,7 @@ Partial Public Class frmMain
         RowZeitTBMBSB = Format(Now, "HH:mm:ss")
         If Not ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.Checked) Then
             MsgBox(If(Sprache = "e", "No parameter enabled !", "Es wurde kein Parameter aktiviert !"), MsgBoxStyle.Information)
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
         SchleifeExit = False
@@ -183,6 +184,7 @@ Partial Public Class frmMain
         RowZeitTBMBSB = Format(Now, "HH:mm:ss")
         If Not ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.Checked) Then
             MsgBox(If(Sprache = "e", "No parameter enabled !", "Es wurde kein Parameter aktiviert !"), MsgBoxStyle.Information)
+            TimerOPCaktualisieren.Start()
             Exit Sub
         End If
         WertHolenAusQuelleAuto_WertInDBspeichern()

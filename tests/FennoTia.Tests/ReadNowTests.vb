@@ -316,4 +316,19 @@ Public Class ReadNowTests
             End Try
         Next
     End Sub
+
+    ' Read now into the daily and the special-structure report with no parameter ticked: after the
+    ' message the update timer runs again.
+    <Fact>
+    Public Sub ReadNowWithNoParameterTickedRestartsTheUpdateTimer()
+        Using f As New FennoTia.frmMain()
+            f.Show()
+            Application.DoEvents()
+            For Each item As ListViewItem In f.ListView1.Items : item.Checked = False : Next
+            For Each h In {"ButtonSofortTB_Click", "ButtonSofortSB_Click"}
+                Anlage.MitAntworten(Sub() Rufe(f, h))
+                Assert.True(f.TimerOPCaktualisieren.Enabled, h)
+            Next
+        End Using
+    End Sub
 End Class
