@@ -54,17 +54,16 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' This is a busy wait on DateAndTime.Timer, the seconds since midnight, with DoEvents. Other
+    ''' This is a busy wait on the clock time, with DoEvents. Other
     ''' event handlers, including button clicks, can run during the wait.
     ''' </summary>
     Sub Pause(ByVal pau As Single)
         '--> pausiert Programmausführung pau Sekunden lang. Keine großen Werte einsetzen,
         '--> sonst reagiert Programm nicht mehr.
-        Dim mal, time2 As Single
+        Dim time2 As Date
 
-        mal = Microsoft.VisualBasic.DateAndTime.Timer
-        time2 = mal + pau
-        Do While Microsoft.VisualBasic.DateAndTime.Timer < time2
+        time2 = Now.AddSeconds(pau)
+        Do While Now < time2
             System.Windows.Forms.Application.DoEvents()
         Loop
 

@@ -110,8 +110,8 @@ Partial Public Class frmMain
 
     ' Waits pau seconds while the form keeps handling events.
     Sub Pause(ByVal pau As Single)
-        Dim time2 As Single = Microsoft.VisualBasic.DateAndTime.Timer + pau
-        Do While Microsoft.VisualBasic.DateAndTime.Timer < time2
+        Dim time2 As Date = Now.AddSeconds(pau)
+        Do While Now < time2
             Application.DoEvents()
         Loop
     End Sub
