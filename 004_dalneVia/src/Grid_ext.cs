@@ -11,8 +11,8 @@ using System.Collections;
 //		
 		public class GridSelColCollection : IList, IEnumerator {
 			/// <summary>
-			/// The collection is its own enumerator, so two enumerations at the same time share
-			/// this position.
+			/// Each enumeration gets a fresh view of its own as its enumerator, so two enumerations
+			/// at the same time do not share this position.
 			/// </summary>
 			private GridSelection	vSel;
 			private int			vCurr;   
@@ -203,8 +203,7 @@ using System.Collections;
 			}
 
 			IEnumerator IEnumerable.GetEnumerator() {
-				vCurr = -1;
-				return this;
+				return new GridSelColCollection(vSel);
 			}
 
 			void IEnumerator.Reset() {
@@ -426,8 +425,7 @@ using System.Collections;
 			}
 
 			IEnumerator IEnumerable.GetEnumerator() {
-				vCurr = new Point(-1, 0);
-				return this;
+				return new GridSelCellCollection(vSel);
 			}
 
 			void IEnumerator.Reset() {

@@ -129,8 +129,8 @@ namespace dalneVia
   #region GridSelRowCollection
     /// <summary>
     /// This is a live view: membership is each row's Selected flag within the selection bounds, and
-    /// nothing is stored. The collection is its own enumerator, so nested or concurrent
-    /// enumerations share a single cursor.
+    /// nothing is stored. Each enumeration gets a fresh view of its own as its enumerator, so nested
+    /// enumerations do not share a cursor.
     /// </summary>
     public class GridSelRowCollection : IList, ICollection, IEnumerable, IEnumerator
     {
@@ -393,8 +393,7 @@ namespace dalneVia
 
 			System.Collections.IEnumerator System.Collections.IEnumerable.GetEnumerator()
 			{
-				vCurr = -1;
-				return this;
+				return new GridSelRowCollection(vSel);
 			}
 
 			void IEnumerator.Reset()

@@ -157,6 +157,31 @@ public class GridTests : IDisposable
 			Assert.StartsWith(n + " 0 obj", pdf.Substring(int.Parse(entries[2 + n].Substring(0, 10))));
 	}
 
+	// A loop over the selected rows, columns or cells inside another loop over the same collection sees each of them once.
+	static int NestedPairs(System.Collections.IEnumerable sel)
+	{
+		int n = 0;
+		foreach (object a in sel)
+		{
+			foreach (object b in sel) n++;
+			if (n > 100) break;
+		}
+		return n;
+	}
+
+	[Fact]
+	public void NestedLoopsOverTheSelection()
+	{
+		grid.Rows[2].Selected = true;
+		grid.Rows[3].Selected = true;
+		Assert.Equal(4, NestedPairs(grid.Selection.Rows));
+		Assert.Equal(64, NestedPairs(grid.Selection.Cells));
+		grid.Selection.Clear();
+		grid.Cols[1].Selected = true;
+		grid.Cols[2].Selected = true;
+		Assert.Equal(4, NestedPairs(grid.Selection.Cols));
+	}
+
 	[Fact]
 	public void SortByColumn()
 	{
