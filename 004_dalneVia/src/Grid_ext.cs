@@ -445,10 +445,14 @@ using System.Collections;
         
 			/// <summary>
 			/// Cells are walked row by row inside the selection rectangle. vEmpty (-1,0) marks the
-			/// state before the first cell or after the last one.
+			/// state before the first cell or after the last one. A rectangle without cells yields none.
 			/// </summary>
 			bool IEnumerator.MoveNext() {
 				Rectangle sel = vSel.vSelection;
+				if( sel.Width <= 0 || sel.Height <= 0) {
+					vCurr = vEmpty;
+					return false;
+				}
 				do {
 					if( vCurr.Equals(vEmpty)) {
 						vCurr = new Point(sel.Left - 1, sel.Top);

@@ -157,7 +157,8 @@ public class GridTests : IDisposable
 			Assert.StartsWith(n + " 0 obj", pdf.Substring(int.Parse(entries[2 + n].Substring(0, 10))));
 	}
 
-	// A loop over the selected rows, columns or cells inside another loop over the same collection sees each of them once.
+	// A loop over the selected rows, columns or cells inside another loop over the same collection sees each of them once;
+	// with nothing selected a loop over the cells sees none.
 	static int NestedPairs(System.Collections.IEnumerable sel)
 	{
 		int n = 0;
@@ -177,6 +178,7 @@ public class GridTests : IDisposable
 		Assert.Equal(4, NestedPairs(grid.Selection.Rows));
 		Assert.Equal(64, NestedPairs(grid.Selection.Cells));
 		grid.Selection.Clear();
+		Assert.Equal(0, NestedPairs(grid.Selection.Cells));
 		grid.Cols[1].Selected = true;
 		grid.Cols[2].Selected = true;
 		Assert.Equal(4, NestedPairs(grid.Selection.Cols));
