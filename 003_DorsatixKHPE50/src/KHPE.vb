@@ -768,11 +768,13 @@ Public NotInheritable Class KHPE
             mvarKhrWrite = Nothing
         End If
 
-        ' A print job goes straight to the printer and the preview flag stays off. A preview job
-        ' arms C_FormShow for one showing.
+        ' A print job sends all its pages straight to the printer and the preview flag stays off. A
+        ' preview job arms C_FormShow for one showing.
         If Not mvarStructure.T_LogigStructure.Druckvorschau Then
             mvarC_OpenEndPrintIsFinished = False
-            PrintReport(mvarKhrFile.FileName, "")
+            Dim Pages As String = "1"
+            For i As Integer = 2 To mvarKhrFile.Seitenzahl : Pages &= "," & i : Next
+            PrintReport(mvarKhrFile.FileName, Pages)
 
         Else
             mvarC_OpenEndPrintIsFinished = True

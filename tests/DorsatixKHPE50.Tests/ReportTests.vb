@@ -69,25 +69,51 @@ Public Class ReportTests
         Dim start = Date.Now.AddSeconds(-2)
         Dim k As New KHPE
         k.C_OpenReport(khr, True, "1")
+        Dim found = Gedruckt(start, "Zulauf Messwerte")
+        Assert.Matches("Page size:\s+841[.0-9]* x 595", PdfInfo(found)) ' a landscape page
+        Dim zeilen = PdfToText(found).Split(ControlChars.Lf)
+        Assert.Contains(zeilen, Function(z) z.Contains("Grenzwerten"))
+        Assert.DoesNotContain(zeilen, Function(z) z.Contains("Der Zulauf") AndAlso z.Contains("Grenzwerten")) ' the wrapped text printed on several lines
+        k.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub DirectPrintJobPrintsAllItsPages()
+        Dim start = Date.Now.AddSeconds(-2)
+        Dim k As New KHPE
+        k.C_SetPrinterName("PDF")
+        Assert.True(k.C_Open(True, Path.Combine(Dir, "direkt.khr"), False)) ' True = straight to the printer, no preview
+        For s = 1 To 3
+            If s > 1 Then k.C_NewPage()
+            k.sSetFontEasy("Arial", 10)
+            k.pTextOut("Direktdruck Seite " & s, 200, 300)
+            k.C_EndPage()
+        Next
+        k.C_EndPrint()
+        Assert.Equal("3", Text.RegularExpressions.Regex.Match(PdfInfo(Gedruckt(start, "Direktdruck Seite 1")), "Pages:\s+(\d+)").Groups(1).Value)
+        k.Dispose()
+    End Sub
+
+    ''' <summary>The PDF that cups-pdf wrote since start with the text in it.</summary>
+    Private Shared Function Gedruckt(start As Date, text As String) As String
         ' cups-pdf writes to Out (/etc/cups/cups-pdf.conf, ${HOME} = the job user's home) or to its anonymous folder.
         Dim home = File.ReadAllLines("/etc/passwd").Select(Function(l) l.Split(":"c)).First(Function(f) f(0) = Environment.UserName)(5)
         Dim outs = File.ReadAllLines("/etc/cups/cups-pdf.conf").Where(Function(l) l.StartsWith("Out ")).Select(Function(l) l.Substring(4).Trim().Replace("${HOME}", home)).Concat({home & "/PDF", "/var/spool/cups-pdf/ANONYMOUS"})
         Dim found = ""
         For i = 1 To 60
             For Each f In outs.Where(AddressOf Directory.Exists).SelectMany(Function(d) Directory.GetFiles(d, "*.pdf"))
-                If File.GetLastWriteTime(f) >= start AndAlso PdfToText(f).Contains("Zulauf Messwerte") Then found = f
+                If File.GetLastWriteTime(f) >= start AndAlso PdfToText(f).Contains(text) Then found = f
             Next
             If found <> "" Then Exit For
             Threading.Thread.Sleep(500)
         Next
-        Assert.True(found <> "", "printed PDF with the report's text in " & String.Join(", ", outs))
-        Dim info = Process.Start(New ProcessStartInfo("pdfinfo", """" & found & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
-        Assert.Matches("Page size:\s+841[.0-9]* x 595", info) ' a landscape page
-        Dim zeilen = PdfToText(found).Split(ControlChars.Lf)
-        Assert.Contains(zeilen, Function(z) z.Contains("Grenzwerten"))
-        Assert.DoesNotContain(zeilen, Function(z) z.Contains("Der Zulauf") AndAlso z.Contains("Grenzwerten")) ' the wrapped text printed on several lines
-        k.Dispose()
-    End Sub
+        Assert.True(found <> "", "printed PDF with """ & text & """ in " & String.Join(", ", outs))
+        Return found
+    End Function
+
+    Private Shared Function PdfInfo(pdf As String) As String
+        Return Process.Start(New ProcessStartInfo("pdfinfo", """" & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+    End Function
 
     <Fact>
     Public Sub RtfDrawnInItsBox()
