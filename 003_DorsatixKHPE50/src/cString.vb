@@ -128,7 +128,7 @@ Friend Class cString
 
     ''' <summary>
     ''' Nothing and "" both equal vbNullString here and return Nothing. Each character code is
-    ''' stored in one byte.
+    ''' stored in one byte; a code above 255 becomes "?", as ISO-8859-1 encodes it.
     ''' </summary>
     Public Shared Function GetISOBytes(ByVal text As String) As Byte()
         If text = vbNullString Then Return Nothing
@@ -139,7 +139,7 @@ Friend Class cString
         Dim bytes(l - 1) As Byte
 
         For i = 0 To l - 1
-            bytes(i) = AscW(text.Chars(i))
+            bytes(i) = If(AscW(text.Chars(i)) < 256, AscW(text.Chars(i)), AscW("?"c))
         Next
 
         Return bytes
