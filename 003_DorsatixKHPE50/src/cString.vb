@@ -7,8 +7,8 @@ Friend Class cString
         If GetStringCount(Value) = 0 Then Return ""
 
         Dim tmp As String = ""
-        For i = Value.Length To 1 Step -1
-            tmp &= Value.Substring(i, 1)
+        For i = Value.Length To Math.Max(1, Value.Length - Lenght + 1) Step -1
+            tmp = Value.Substring(i - 1, 1) & tmp
         Next
         Return tmp
     End Function

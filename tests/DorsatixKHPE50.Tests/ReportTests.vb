@@ -115,6 +115,16 @@ Public Class ReportTests
         Return Process.Start(New ProcessStartInfo("pdfinfo", """" & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
     End Function
 
+    <Theory>
+    <InlineData(" 9638507", KHPE.gBC.EAN8, "4")>
+    <InlineData(" 400638133393", KHPE.gBC.EAN13, "1")>
+    <InlineData(" 12345", KHPE.gBC.EAN5, "1")>
+    Public Sub BarcodeCheckNumber(value As String, typ As KHPE.gBC, pruefziffer As String)
+        Dim k As New KHPE
+        Assert.Equal(pruefziffer, k.gBarcodeCheckNumber(value, typ))
+        k.Dispose()
+    End Sub
+
     <Fact>
     Public Sub RtfDrawnInItsBox()
         ' two paragraphs of the same words, the second bold
