@@ -425,7 +425,8 @@ Partial Public Class frmPE
             dSp = 0
 
             ' This counts how many horizontal bands the columns need. Each band starts with
-            ' the date column width and adds columns until the sum exceeds dC. Example: dC
+            ' the date column width and adds columns until the sum exceeds dC; the column that
+            ' exceeds it begins the next band, as in the drawing loop below. Example: dC
             ' 2640, date column 320 and columns of 300 overflow at the eighth column, so iZ
             ' becomes 2.
             For iSpalte = 1 To iC
@@ -438,7 +439,7 @@ Partial Public Class frmPE
 
                 If dSp > dC Then
                     iZ = iZ + 1
-                    dSp = 0
+                    dSp = dFBreite + dWidht(iSpalte)
                 End If
 
             Next
@@ -495,6 +496,8 @@ Partial Public Class frmPE
                     End If
 
                 Next iTCol
+                ' The count includes the date column 0, so the band's last data column is one less.
+                iSp = Math.Max(iSp - 1, 1)
 
                 sSei = ""
                 sPST = ""
@@ -1158,7 +1161,7 @@ Partial Public Class frmPE
 
                         ' The counted columns are relative to iT, so they are turned back into
                         ' an absolute last index and clamped to the last grid column.
-                        iSp = iT + iSp
+                        iSp = iT + Math.Max(iSp, 1) - 1
                         If iSp > iC Then
                             iSp = iC
                         End If

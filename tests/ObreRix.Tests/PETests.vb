@@ -368,4 +368,32 @@ Public Class PETests
         Assert.Matches(EW & "4167", PdfText("Weitere_EHB32"))
         Zu(bw)
     End Sub
+
+    ' A day report of 23 parameters (template TBV) is wider than a landscape page: each page holds the date column and
+    ' the parameter columns that fit in the table width (11 here), the next column begins the next page, and the
+    ' footer counts the three pages.
+    <Fact>
+    Public Sub WideDayReportPrintsOnEachPageOnlyTheColumnsThatFit()
+        Daten()
+        Dim Namen = Enumerable.Range(1, 23).Select(Function(i) "Messwert" & i.ToString("00")).ToArray()
+        DemoStart.Einrichten(Sub(e) ParameterAnlegen(e, "Viele", Namen))
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        Vorlage("Tag", "TBV", Namen)
+        Dim b = Global.ObreRix.My.MyProject.Forms.frmBericht
+        b.Show()
+        Application.DoEvents()
+        Rufe(b, "BtnTag_Click", Nothing, Nothing)
+        b.ListBoxTag.SelectedItem = "TBV"
+        b.MonthCalendar1.SetDate(New Date(2024, 3, 5))
+        b.RB1TB.Checked = True
+        Rufe(b, "MonthCalendar1_DateSelected", Nothing, Nothing)
+        t.Stop()
+        Dim Seiten = PdfText("Tagesbericht").Split(ChrW(12))
+        Dim Spalte = Function(i As Integer) CStr(b.GridTB.Cells(i, 2).Value)
+        Assert.Contains(Spalte(11), Seiten(0))
+        Assert.DoesNotContain(Spalte(12), Seiten(0)) ' it would reach past the table width
+        Assert.Contains(Spalte(12), Seiten(1))
+        Assert.Contains("Seite: 3 von 3", Seiten(2))
+        Zu(b)
+    End Sub
 End Class
