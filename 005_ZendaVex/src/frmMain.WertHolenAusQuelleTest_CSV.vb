@@ -330,9 +330,9 @@ VERWIRRT:
                         ' StartFZ sets it, and later rows keep comparing that same date.
                         If IsDate(Quelle_maxID_blank_mm_dd_yy) = False Then
                             If StartFZ = 0 Then
-                                Quelle_maxID_YYYY_MM_DD = Feld(StartTZ - 1)
+                                If StartTZ <= Feld.Length Then Quelle_maxID_YYYY_MM_DD = Feld(StartTZ - 1)
                             ElseIf ReihenNummer = StartFZ Then
-                                Quelle_maxID_YYYY_MM_DD = Feld(StartTZ - 1)
+                                If StartTZ <= Feld.Length Then Quelle_maxID_YYYY_MM_DD = Feld(StartTZ - 1)
                             End If
                         ElseIf ReihenNummer = StartFZ Then
                             Quelle_maxID_YYYY_MM_DD = Quelle_maxID_blank_mm_dd_yy

@@ -238,6 +238,22 @@ Public Class LoggerTests
         Assert.Equal("12,5", f.LabelErmittelterWert.Text)
     End Sub
 
+    ' A csv_1 source with the date in column 2 and blank lines, one before the chosen day's row and one at
+    ' the end: the CSV tab's test button shows the day's value.
+    <Fact>
+    Public Sub CsvSourceWithBlankLines()
+        Dim csv = Path.Combine(Root, "leerzeilen.csv")
+        File.WriteAllLines(csv, {"6;09.03.2026", "", "7;10.03.2026", ""})
+        Dim f = Start()
+        f.CBTypCSV.Text = "csv_1" : f.CBZielCSV.Text = "Monatsbericht" : f.CBTrenner.Text = ";"
+        f.txtQuellpfad_CSV.Text = csv : f.RBQuelleGleich.Checked = True
+        f.TextBox1.Text = "0" : f.TextBox3.Text = "2" : f.TextBox5.Text = "1"
+        f.DateTimePickerCSV.Value = New Date(2026, 3, 10)
+        Run(f, "Button1_Click")
+        Assert.Equal("7", f.LabelErmittelterWert.Text)
+        f.Dispose()
+    End Sub
+
     ' Cyclic reading every 60 minutes whose next run lies hours behind (the monthly, daily and
     ' special-structure report): a tick of its timer puts the next run ahead of now.
     <Fact>
