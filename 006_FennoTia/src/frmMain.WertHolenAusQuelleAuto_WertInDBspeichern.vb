@@ -677,9 +677,11 @@ naechsterFahrMonatdir:
                                                     GoTo naechster
                                                 End If
 
-                                                ' Column numbers in the settings are 1-based.
+                                                ' Column numbers in the settings are 1-based. A row
+                                                ' too short for the date column (a blank line) is
+                                                ' skipped.
                                                 If arrDaten.Length < CInt(strCSVDatum) Then
-                                                    GoTo naechster
+                                                    Continue For
                                                 End If
 
                                                 ' Row setting "0" checks the date column of every

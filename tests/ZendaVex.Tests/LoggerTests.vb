@@ -239,7 +239,7 @@ Public Class LoggerTests
     End Sub
 
     ' A csv_1 source with the date in column 2 and blank lines, one before the chosen day's row and one at
-    ' the end: the CSV tab's test button shows the day's value.
+    ' the end: the CSV tab's test button shows the day's value, and read now stores it.
     <Fact>
     Public Sub CsvSourceWithBlankLines()
         Dim csv = Path.Combine(Root, "leerzeilen.csv")
@@ -251,7 +251,11 @@ Public Class LoggerTests
         f.DateTimePickerCSV.Value = New Date(2026, 3, 10)
         Run(f, "Button1_Click")
         Assert.Equal("7", f.LabelErmittelterWert.Text)
+        Run(f, "Button10_Speichern_Click")
+        MonthlyOn10March(f)
+        Run(f, "ButtonSofort_Click")
         f.Dispose()
+        Assert.Equal("7", MonthlyValue("Zulauf"))
     End Sub
 
     ' Cyclic reading every 60 minutes whose next run lies hours behind (the monthly, daily and
