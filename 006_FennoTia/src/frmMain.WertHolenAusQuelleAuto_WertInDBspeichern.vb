@@ -801,6 +801,7 @@ naechsterFahrMonatdir:
                                         ' one tblSBW record per event.
                                         For zeilensprung = 0 To arrInfo.Count - 1
                                             arrDaten = Split(arrInfo(zeilensprung), strTrenn)
+                                            If arrDaten.Length < CInt(strCSVDatum) Then Continue For
                                             strDatumWert = arrDaten(CInt(strCSVDatum) - 1)
 
                                             If IsDate(strDatumWert) = True Then

@@ -186,9 +186,16 @@ Public Class LoggerTests
         Run(f, "Button10_Speichern_Click")
         f.dtpAbfrageDatumSB.Value = New Date(2026, 3, 10)
         Run(f, "ButtonSofortSB_Click")
+        ' The next day's event behind a blank line, its begin and end in columns 2 and 3: it is read too.
+        File.WriteAllLines(csv, {"", "1;11.03.2026 14:30;11.03.2026 16:00"})
+        f.txBEBeginn.Text = "2" : f.txBEEnde.Text = "3"
+        Run(f, "Button10_Speichern_Click")
+        f.dtpAbfrageDatumSB.Value = New Date(2026, 3, 11)
+        Run(f, "ButtonSofortSB_Click")
         f.Dispose()
         Assert.Equal(Anlage.Wert(Db, "SELECT ID FROM tblSBWSetup WHERE AnlagenName = 'RÜB Nord'"),
                      Anlage.Wert(Db, "SELECT SetupID FROM tblSBW WHERE DBNr = '" & DBNr("Becken") & "'"))
+        Assert.Equal("2", Anlage.Wert(Db, "SELECT count(*) FROM tblSBW WHERE DBNr = '" & DBNr("Becken") & "'"))
     End Sub
 
     ' A parameter with the formula "Faktor anwenden" (factor 2) gets the read value times the factor.
