@@ -311,8 +311,8 @@ Partial Public Class frmMain
         'Systemanpassungen auswerten
         '###############################################################################
         If cbLoggerBeimStartAuslesen.Checked = True Or cbLoggerBeimStartAuslesenTB.Checked = True Or cbLoggerBeimStartAuslesenSB.Checked = True Then
-            ' This check runs before the config INI override below. The timer start depends only
-            ' on the values from the logger section.
+            ' This check runs before the config INI override below, which starts the timer again
+            ' when it switches a start read on.
             TimerAusleseverzBeimStart.Start()
         End If
 
@@ -337,6 +337,7 @@ Partial Public Class frmMain
             cbLoggerBeimStartAuslesenTB.Checked = (Buffer.ToString)
             INI.iniR("Startoptionen", "SonderbauwerkBeimStartAuslesen(1,0)", "", Buffer, Buffer.Capacity, INIDatei)
             cbLoggerBeimStartAuslesenSB.Checked = (Buffer.ToString)
+            If cbLoggerBeimStartAuslesen.Checked = True Or cbLoggerBeimStartAuslesenTB.Checked = True Or cbLoggerBeimStartAuslesenSB.Checked = True Then TimerAusleseverzBeimStart.Start()
             INI.iniR("Startoptionen", "BeiStartxTageVorherAuslesen(1,0)", "", Buffer, Buffer.Capacity, INIDatei)
             cbBeiStart3TageVorherAuslesen.Checked = (Buffer.ToString)
             INI.iniR("Startoptionen", "AnzahlTageVorher(Int)", "", Buffer, Buffer.Capacity, INIDatei)

@@ -352,6 +352,7 @@ Partial Public Class frmMain
 
             INI.iniR("Startoptionen", "SonderbauwerkBeimStartAuslesen(1,0)", "", strValue, strValue.Capacity, INIDatei)
             cbLoggerBeimStartAuslesenSB.Checked = CBool(strValue.ToString)
+            If cbLoggerBeimStartAuslesen.Checked Or cbLoggerBeimStartAuslesenTB.Checked Or cbLoggerBeimStartAuslesenSB.Checked Then TimerAusleseverzBeimStart.Start()
 
             INI.iniR("Startoptionen", "BeiStartxTageVorherAuslesen(1,0)", "", strValue, strValue.Capacity, INIDatei)
             cbBeiStart3TageVorherAuslesen.Checked = CBool(strValue.ToString)

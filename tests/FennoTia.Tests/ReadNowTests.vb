@@ -108,6 +108,26 @@ Public Class ReadNowTests
         Assert.Equal("7|8|8", Anlage.Wert(DbTB, "SELECT group_concat(Wert, '|') FROM (SELECT Wert FROM [" & DBNr("pH-Wert") & "] ORDER BY DatumWert)"))
     End Sub
 
+    ' A LoggerConfig.ini in use ([Sicherheit] ConfigIniDatei_verwenden(1,0)=1) that switches the daily
+    ' report's start read on, the logger's own settings not: the start read is timed.
+    <Fact>
+    Public Sub ConfigFileSwitchesTheStartReadOn()
+        Dim ini = Path.Combine(Application.StartupPath, "LoggerConfig.ini")
+        File.WriteAllLines(ini, {"[Sicherheit]", "ConfigIniDatei_verwenden(1,0)=1", "[Startoptionen]", "TagesberichtBeimStartAuslesen(1,0)=1"})
+        Try
+            Using f As New FennoTia.frmMain()
+                f.Show()
+                Application.DoEvents()
+                Dim gestartet = f.TimerAusleseverzBeimStart.Enabled
+                f.TimerAusleseverzBeimStart.Stop()
+                Assert.True(f.cbLoggerBeimStartAuslesenTB.Checked)
+                Assert.True(gestartet)
+            End Using
+        Finally
+            File.Delete(ini)
+        End Try
+    End Sub
+
     ' An Excel source (xls_2: date in column 1, value in column 2 of sheet Tabelle1) and an Access source
     ' (.accdb, table Messwerte), both read now into the monthly report.
     <Fact>

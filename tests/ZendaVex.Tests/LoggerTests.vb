@@ -144,17 +144,21 @@ Public Class LoggerTests
     End Sub
 
     ' "Konfigurationsdatei erstellen" (answered Yes: the logger starts with it) writes the monthly read's
-    ' interval and the special structure's previous-day switch; the next start takes them from it.
+    ' interval, the special structure's previous-day switch and the daily report's start read; the next
+    ' start takes them from it.
     <Fact>
     Public Sub ConfigFileCarriesTheScheduleSettings()
         Dim f = Start()
-        f.txtMinuten.Text = "30" : f.cbAufVortagSB.Checked = True
+        f.txtMinuten.Text = "30" : f.cbAufVortagSB.Checked = True : f.cbLoggerBeimStartAuslesenTB.Checked = True
         Anlage.MitAntworten(Sub() Run(f, "btINIConfig_Click"))
         f.Dispose()
         Try
             Dim g = Start()
+            Dim gestartet = g.TimerAusleseverzBeimStart.Enabled
+            g.TimerAusleseverzBeimStart.Stop()
             Assert.Equal("30", g.txtMinuten.Text)
             Assert.True(g.cbAufVortagSB.Checked)
+            Assert.True(gestartet) ' the daily report's start read, on in the file only, is timed
             g.Dispose()
         Finally
             File.Delete(Path.Combine(Application.StartupPath, "LoggerConfig.ini"))
