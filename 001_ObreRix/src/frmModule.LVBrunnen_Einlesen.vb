@@ -41,8 +41,8 @@ Partial Public Class frmModule
             EndDat = StartDat + DaysInMonth(tmpDatum) - 1
             DVS_Länge = DaysInMonth(tmpDatum)
         ElseIf rbBQ_Zeitraum.Checked = True Then
-            StartDat = DTPBQvon.Value.ToOADate
-            EndDat = DTPBQbis.Value.ToOADate
+            StartDat = DTPBQvon.Value.Date.ToOADate
+            EndDat = DTPBQbis.Value.Date.ToOADate
         End If
         tmpE = cbBQE_Entnahme.Text
         tmpSch = cbBQE_Schüttung.Text

@@ -268,6 +268,40 @@ Public Class ModuleTests
         f.Close()
     End Sub
 
+    ' A well's daily withdrawals (Extras, Wasserwerk, Brunnen) over a period whose pickers hold an afternoon time, as
+    ' their default (now) does: the list runs from the first chosen day to the last; the 1st-quarter button ends it
+    ' on 31 March.
+    <Fact>
+    Public Sub WellListKeepsTheChosenDays()
+        Dim t = DemoStart.MsgBoxenSchliessen()
+        DemoStart.Einrichten(Sub(e) ParameterAnlegen(e, "Brunnen", "Entnahme B1"))
+        Vorlage("Monat", "MBB", "Entnahme B1")
+        For Each m In {(3, {1, 2, 3, 4, 31}), (4, {1})}
+            Dim b = Monatsbericht("MBB", 2024, m.Item1)
+            For Each d In m.Item2
+                Eingabe(b, 1, d, CStr(d * 10))
+            Next
+            b.Close()
+        Next
+        Dim f = Modul()
+        Rufe(f, "RBWasserWerk_Click")
+        f.TabControl4.SelectedTab = f.TabWWBrunnen
+        Rufe(f, "TabControl4_Click")
+        f.cbBQE_BQBez.Text = "Brunnen 1"
+        f.cbBQE_Entnahme.Text = "Entnahme B1"
+        Rufe(f, "butBQE_Speichern_Click")
+        t.Stop()
+        f.rbBQ_TagWerte.Checked = True
+        f.DTPBQvon.Value = New Date(2024, 3, 2, 15, 0, 0)
+        f.DTPBQbis.Value = New Date(2024, 3, 3, 15, 0, 0)
+        f.cbBQ_Bez.SelectedItem = "Brunnen 1"
+        Dim Tage = Function() String.Join(" ", f.lvBrunnen.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.Equal("02.03.2024 03.03.2024", Tage())
+        Rufe(f, "Button51_Click") ' 1st quarter
+        Assert.EndsWith("04.03.2024 31.03.2024", Tage())
+        f.Close()
+    End Sub
+
     ' A fitter deleted in the maintenance file before any fitter or setting was saved (the setup table still
     ' empty): nothing to find, the handler ends and refills the fitter list.
     <Fact>
