@@ -91,8 +91,8 @@ Partial Public Class frmBerichtW
             Try
                 ' CDate uses the current culture, so the stored bounds must be written in a format
                 ' that culture parses. Any failure lands in the Catch below.
-                Von = (CDate(V))
-                Bis = (CDate(B))
+                Von = (CDate(V).Date)
+                Bis = (CDate(B).Date)
                 If Sprache = "e" Then
                     GroupBox11.Text = ("Evaluation period  -  From " & Von & " to " & Bis)
                 Else

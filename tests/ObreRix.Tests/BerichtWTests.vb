@@ -256,7 +256,8 @@ Public Class BerichtWTests
 
     ' The measuring programme for the effluent COD in a plant that has no parameter
     ' assigned Ablauf_BSB5 (looked up before Ablauf_CSB): the 2h sample of 2 July (effluent sample type
-    ' "Probenart") shows its COD in the third quarter.
+    ' "Probenart") shows its COD in the third quarter, and in a free period (btnBeliebigerZeitraum) whose pickers
+    ' hold an afternoon time, as their default (now) does, on its own day.
     <Fact>
     Public Sub MeasuringProgrammeShowsCodWithoutBod5Parameter()
         DemoStart.Einrichten(Sub(e)
@@ -265,12 +266,18 @@ Public Class BerichtWTests
                                  Probenahme(e, e.cbAblProbenahme)
                              End Sub)
         Eintragen(New Date(2024, 7, 2), "Probenart", "2h", "CSB Ablauf", "25")
+        Eintragen(New Date(2024, 7, 3), "Probenart", "2h", "CSB Ablauf", "30")
 
         Dim f = Fenster()
         Feld(Of RadioButton)(f, "rbMessprogramm").Checked = True
         Rufe(f, "rbMessprogramm_Click", Nothing, EventArgs.Empty)
         f.ComboBox1.SelectedIndex = 1
         Rufe(f, "Button26_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("02.07.2024", f.GridAmt3.Cells(1, 2).Value)
+        Assert.Equal("25", f.GridAmt3.Cells(4, 2).Value)
+        f.dtpMessP_Von.Value = New Date(2024, 7, 2, 15, 0, 0)
+        f.dtpMessP_Bis.Value = New Date(2024, 7, 3, 15, 0, 0)
+        Rufe(f, "btnBeliebigerZeitraum_Click", Nothing, EventArgs.Empty)
         Assert.Equal("02.07.2024", f.GridAmt3.Cells(1, 2).Value)
         Assert.Equal("25", f.GridAmt3.Cells(4, 2).Value)
         f.Close()
