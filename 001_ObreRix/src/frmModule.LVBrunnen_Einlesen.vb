@@ -276,11 +276,11 @@ Partial Public Class frmModule
                 End If
                 rsDatum = Strings.Format(Date.FromOADate(Datumswert), "dd.MM.yyy")
                 aktM = CDate(rsDatum).Month
-                ' The finished month is written with the name before aktM, before the totals are
-                ' reset. For example, the first row of March (aktM = 3) writes the row named
-                ' MT(1), February.
-                If Not aktM = alt_M And aktM > 1 Then
-                    lvwAddItem(lvBrunnen, MT(aktM - 2), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Strings.Format(aktM - 1, "000"))
+                ' The finished month is written with its own name, alt_M, before the totals are
+                ' reset. For example, the first row of March after January's rows (alt_M = 1) writes
+                ' the row named MT(0), January; December's is written at January's first row.
+                If Not aktM = alt_M Then
+                    lvwAddItem(lvBrunnen, MT(alt_M - 1), Entn_Monat, Schüt_Monat, Temp_Monat, Wh_Monat, Ls_Monat, "", Strings.Format(alt_M, "000"))
                     Wert_Entn = ""
                     Wert_Schüt = ""
                     Wert_Temp = ""

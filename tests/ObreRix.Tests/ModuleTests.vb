@@ -270,15 +270,16 @@ Public Class ModuleTests
 
     ' A well's daily withdrawals (Extras, Wasserwerk, Brunnen) over a period whose pickers hold an afternoon time, as
     ' their default (now) does: the list runs from the first chosen day to the last; the 1st-quarter button ends it
-    ' on 31 March.
+    ' on 31 March. Its monthly values name each month by its own readings, across a month without readings and
+    ' across the new year.
     <Fact>
-    Public Sub WellListKeepsTheChosenDays()
+    Public Sub WellListKeepsItsDaysAndMonths()
         Dim t = DemoStart.MsgBoxenSchliessen()
         DemoStart.Einrichten(Sub(e) ParameterAnlegen(e, "Brunnen", "Entnahme B1"))
         Vorlage("Monat", "MBB", "Entnahme B1")
-        For Each m In {(3, {1, 2, 3, 4, 31}), (4, {1})}
-            Dim b = Monatsbericht("MBB", 2024, m.Item1)
-            For Each d In m.Item2
+        For Each m In {(2023, 12, {20}), (2024, 1, {15}), (2024, 3, {1, 2, 3, 4, 31}), (2024, 4, {1})}
+            Dim b = Monatsbericht("MBB", m.Item1, m.Item2)
+            For Each d In m.Item3
                 Eingabe(b, 1, d, CStr(d * 10))
             Next
             b.Close()
@@ -299,6 +300,13 @@ Public Class ModuleTests
         Assert.Equal("02.03.2024 03.03.2024", Tage())
         Rufe(f, "Button51_Click") ' 1st quarter
         Assert.EndsWith("04.03.2024 31.03.2024", Tage())
+        f.rbBQ_MonatsWerte.Checked = True
+        Rufe(f, "Button50_Click") ' the year 2024
+        Assert.Equal("Januar März April", Tage())
+        f.DTPBQvon.Value = New Date(2023, 12, 1)
+        f.DTPBQbis.Value = New Date(2024, 1, 31)
+        Assert.Equal("Dezember Januar", Tage())
+        Assert.Equal("150", f.lvBrunnen.Items(1).SubItems(1).Text)
         f.Close()
     End Sub
 
